@@ -1,0 +1,749 @@
+Option Explicit On
+
+Partial Public Class clsComposite
+
+
+#Region "Computing weighted averages"
+
+	''' <summary>
+	''' Recomputes this composite's profile from _Feeds. Each ingredient is weighted by its
+	''' dry-matter share, _DMper(i)/100, and the weighted values are summed. The sums are not
+	''' divided by the total weight, so they are true averages only when the _DMper shares add up to
+	''' 100. Nested composites are recomputed by recursion, so a composite that contains itself,
+	''' directly or further down, recurses without end.
+	''' </summary>
+	Public Sub ComputeWeightedAverages()
+		Dim WtBasePrice As Single = 0
+		Dim WtDM As Single = 0
+		Dim WtConc As Single = 0
+		Dim WtForage As Single = 0
+		Dim WtCP As Single = 0
+		Dim WtSP As Single = 0
+		Dim WtNPN As Single = 0
+		Dim WtADIP As Single = 0
+		Dim WtNDIP As Single = 0
+		Dim WtNFC As Single = 0
+		Dim WtAcetic As Single = 0
+		Dim WtPropionic As Single = 0
+		Dim WtButyric As Single = 0
+		Dim WtLactic As Single = 0
+		Dim WtOtherOas As Single = 0
+		Dim WtSugar As Single = 0
+		Dim WtStarch As Single = 0
+		Dim WtSolFiber As Single = 0
+		Dim WtADF As Single = 0
+		Dim WtNDF As Single = 0
+		Dim WtpeNDF As Single = 0
+		Dim WtLignin As Single = 0
+		Dim WtAsh As Single = 0
+		Dim WtMet As Single = 0
+		Dim WtLys As Single = 0
+		Dim WtArg As Single = 0
+		Dim WtThr As Single = 0
+		Dim WtLeu As Single = 0
+		Dim WtIle As Single = 0
+		Dim WtVal As Single = 0
+		Dim WtHis As Single = 0
+		Dim WtPhe As Single = 0
+		Dim WtTrp As Single = 0
+		Dim WtLeucine As Single = 0
+		Dim WtIsoleucine As Single = 0
+		Dim WtValine As Single = 0
+		Dim WtEE As Single = 0
+		Dim WtTFA_EE As Single = 0
+		Dim WtTFA_DM As Single = 0
+		Dim WtGlycerol As Single = 0
+		Dim WtPigment As Single = 0
+		Dim WtC12_0 As Single = 0
+		Dim WtC14_0 As Single = 0
+		Dim WtC16_0 As Single = 0
+		Dim WtC16_1 As Single = 0
+		Dim WtC18_0 As Single = 0
+		Dim WtC18_1_Trans As Single = 0
+		Dim WtC18_1_Cis As Single = 0
+		Dim WtC18_2 As Single = 0
+		Dim WtC18_3 As Single = 0
+		Dim WtC18_4 As Single = 0
+		Dim WtOtherLipid As Single = 0
+		Dim WtNEl_3X As Single = 0
+		Dim WtCa As Single = 0
+		Dim WtP As Single = 0
+		Dim WtMg As Single = 0
+		Dim WtK As Single = 0
+		Dim WtS As Single = 0
+		Dim WtNa As Single = 0
+		Dim WtCl As Single = 0
+		Dim WtFe As Single = 0
+		Dim WtZn As Single = 0
+		Dim WtCu As Single = 0
+		Dim WtMn As Single = 0
+		Dim WtSe As Single = 0
+		Dim WtCo As Single = 0
+		Dim WtI As Single = 0
+		Dim WtVitA As Single = 0
+		Dim WtVitD As Single = 0
+		Dim WtVitE As Single = 0
+		Dim WtCa_BioAvail As Single = 0
+		Dim WtP_BioAvail As Single = 0
+		Dim WtMg_BioAvail As Single = 0
+		Dim WtK_BioAvail As Single = 0
+		Dim WtS_BioAvail As Single = 0
+		Dim WtNa_BioAvail As Single = 0
+		Dim WtCl_BioAvail As Single = 0
+		Dim WtFe_BioAvail As Single = 0
+		Dim WtZn_BioAvail As Single = 0
+		Dim WtCu_BioAvail As Single = 0
+		Dim WtMn_BioAvail As Single = 0
+		Dim WtSe_BioAvail As Single = 0
+		Dim WtCo_BioAvail As Single = 0
+		Dim WtI_BioAvail As Single = 0
+		Dim WtVitA_BioAvail As Single = 0
+		Dim WtVitD_BioAvail As Single = 0
+		Dim WtVitE_BioAvail As Single = 0
+		Dim WtMonensin As Single = 0
+		Dim WtLasalocid As Single = 0
+		Dim WtDecoquinate As Single = 0
+		Dim WtYeast As Single = 0
+		Dim WtBeta_Agonist As Single = 0
+		Dim WtVirginiamycin As Single = 0
+		Dim WtAureomycin As Single = 0
+		Dim WtChlortetracycline As Single = 0
+		Dim WtOxytetracycline As Single = 0
+		Dim WtSalinomycin As Single = 0
+		Dim WtZinc_Bacitracin As Single = 0
+		Dim WtNiacin As Single = 0
+		Dim WtBiotin As Single = 0
+		Dim WtCholine As Single = 0
+		Dim WtChromium As Single = 0
+		Dim WtOrg_Chromium As Single = 0
+		Dim WtOrg_Zinc As Single = 0
+		Dim WtOrg_Copper As Single = 0
+		Dim WtOrg_Manganese As Single = 0
+		Dim WtOrg_Selenium As Single = 0
+		Dim WtOrg_Cobalt As Single = 0
+		Dim WtEnzymes As Single = 0
+		Dim WtToxin_Binders As Single = 0
+		Dim WtFlavor As Single = 0
+		Dim WtInputted_DCAD1 As Single = 0
+		Dim WtInputted_DCAD2 As Single = 0
+		Dim WtCa_Added As Single = 0
+		Dim WtP_Added As Single = 0
+		Dim WtMg_Added As Single = 0
+		Dim WtK_Added As Single = 0
+		Dim WtS_Added As Single = 0
+		Dim WtNa_Added As Single = 0
+		Dim WtCl_Added As Single = 0
+		Dim WtFe_Added As Single = 0
+		Dim WtZn_Added As Single = 0
+		Dim WtCu_Added As Single = 0
+		Dim WtMn_Added As Single = 0
+		Dim WtSe_Added As Single = 0
+		Dim WtCo_Added As Single = 0
+		Dim WtI_Added As Single = 0
+		Dim WtVitA_Added As Single = 0
+		Dim WtVitD_Added As Single = 0
+		Dim WtVitE_Added As Single = 0
+		Dim WtNiacin_Added As Single = 0
+		Dim WtCholine_Added As Single = 0
+		Dim WtInputted_RUP As Single = 0
+		Dim WtUrea As Single = 0
+		Dim WtVegetable_Fat As Single = 0
+		Dim WtAnimal_Protein As Single = 0
+		Dim WtInputted_NEg As Single = 0
+		Dim WtInputted_NEm As Single = 0
+		Dim WtInputted_TDN As Single = 0
+		Dim WtSalt As Single = 0
+		Dim WtOrganic_Fe As Single = 0
+		Dim WtCarotene As Single = 0
+		Dim WtBeta_Carotene As Single = 0
+		Dim WtThiamine As Single = 0
+		Dim WtAmprolium As Single = 0
+		Dim WtBambermycin As Single = 0
+		Dim WtFenbendazole As Single = 0
+		Dim WtMGA As Single = 0
+		Dim WtNeomycin_Base As Single = 0
+		Dim WtRabon As Single = 0
+		Dim WtRumatel As Single = 0
+		Dim WtTylosin As Single = 0
+		Dim WtTilmicosin As Single = 0
+		Dim WtEDDI As Single = 0
+		Dim WtAltosid As Single = 0
+		Dim WtClarifly As Single = 0
+		Dim WtZilpaterol As Single = 0
+		Dim WtNatural_Vit_E As Single = 0
+		Dim WtTSI As Single = 0
+		Dim WtGosypol As Single = 0
+		Dim WtDHA As Single = 0
+		Dim WtEPA As Single = 0
+		Dim WtDPA As Single = 0
+		Dim WtMolybdenum As Single = 0
+		Dim WtAflatoxin_B1 As Single = 0
+		Dim WtAflatoxin_B2 As Single = 0
+		Dim WtAflatoxin_G1 As Single = 0
+		Dim WtAflatoxin_G2 As Single = 0
+		Dim WtVomitoxin As Single = 0
+		Dim WtDON_3_Acetyl As Single = 0
+		Dim WtDON_15_Acetyl As Single = 0
+		Dim WtZearalenone As Single = 0
+		Dim WtOchratoxin As Single = 0
+		Dim WtT2 As Single = 0
+		Dim WtFumonisin_B1 As Single = 0
+		Dim WtFumonisin_B2 As Single = 0
+		Dim WtFumonisin_B3 As Single = 0
+		Dim WtMold As Single = 0
+		Dim WtErgot As Single = 0
+		Dim WtSlaframine As Single = 0
+		Dim WtPatulin As Single = 0
+		Dim WtCitrinin As Single = 0
+		Dim WtP_Avail As Single = 0
+		Dim WtuNDF As Single = 0
+		Dim WtdNDF_x As Single = 0
+		Dim WtdStarch2 As Single = 0
+		Dim WtdStarch7 As Single = 0
+		Dim WtdNDF_12HR As Single = 0
+		Dim WtdNDF_30HR As Single = 0
+		Dim WtdNDF_72HR As Single = 0
+		Dim WtdNDF_120HR As Single = 0
+		Dim WtdNDF_240HR As Single = 0
+		Dim WtRUN_Ross As Single = 0
+		Dim WtIUN_Ross As Single = 0
+		Dim WtCHO_C As Single = 0
+		Dim WtCP_NPN As Single = 0
+		Dim WtBMD As Single = 0
+		Dim WtSulfamethazine As Single = 0
+		Dim WtLaidlomycin As Single = 0
+		Dim WtPoloxalene As Single = 0
+		Dim WtRactopamine As Single = 0
+		Dim WtMenadione As Single = 0
+		Dim WtVit_C As Single = 0
+		Dim WtRiboflavin As Single = 0
+		Dim WtPantothenicAcid As Single = 0
+		Dim WtPyridoxine As Single = 0
+		Dim WtFolicAcid As Single = 0
+		Dim WtVit_B12 As Single = 0
+		Dim WtCalibrate_Starch As Single = 0
+		Dim WtCalibrate_Fiber As Single = 0
+		Dim WtGPN As Single = 0
+		Dim WtFPN As Single = 0
+		Dim TempWt As Single
+		Dim SumTempWt As Single = 0
+		' This only skips the loop. The assignments below still run, so an empty list leaves every
+		' sum at 0, DM at 0/0 = NaN, and the ratio fields at NaN.
+		If _Feeds.Count > 0 Then
+			For i As Integer = 0 To (_Feeds.Count - 1)
+				' This is the DM share as a fraction. Every nutrient below is scaled by it, so
+				' each sum is in the ingredient's own units on a DM basis.
+				TempWt = _DMper(i) / 100
+				Dim DMIFraction As Single = _AFper(i) / 100
+				' Price is the only value weighted by the as-fed share _AFper. Everything else in
+				' this loop uses the DM share.
+				WtBasePrice += (DMIFraction * Me.Item(i).WorkingPrice)
+				WtDM += _DMper(i)
+				' This converts the DM share into as-fed parts for the DM ratio below. An
+				' ingredient whose DM is 0 makes this sum infinite, and the composite's DM then
+				' comes out 0.
+				SumTempWt += (_DMper(i) / (Me.Item(i).DM / 100))
+				WtConc += (TempWt * Me.Item(i).Conc)
+				WtForage += (TempWt * Me.Item(i).Forage)
+				WtCP += (TempWt * Me.Item(i).CP)
+				WtSP += (TempWt * Me.Item(i).CP * Me.Item(i).SP) / 100
+				' NPN is a percent of SP, and SP is a percent of CP. The product is therefore NPN
+				' as a percent of DM.
+				WtNPN += TempWt * Me.Item(i).CP * Me.Item(i).SP / 100 * Me.Item(i).NPN / 100
+				WtADIP += TempWt * Me.Item(i).CP * Me.Item(i).ADIP / 100
+				WtNDIP += TempWt * Me.Item(i).CP * Me.Item(i).NDIP / 100
+				WtNFC += TempWt * Me.Item(i).NFC
+				WtAcetic += TempWt * Me.Item(i).Acetic
+				WtPropionic += TempWt * Me.Item(i).Propionic
+				WtButyric += TempWt * Me.Item(i).Butyric
+				WtLactic += TempWt * Me.Item(i).Lactic
+				WtOtherOas += TempWt * Me.Item(i).OtherOas
+				WtSugar += TempWt * Me.Item(i).Sugar
+				WtStarch += TempWt * Me.Item(i).Starch
+				WtSolFiber += TempWt * Me.Item(i).SolFiber
+				WtADF += TempWt * Me.Item(i).ADF
+				WtNDF += TempWt * Me.Item(i).NDF
+				WtpeNDF += TempWt * Me.Item(i).NDF * Me.Item(i).peNDF / 100
+				WtLignin += TempWt * Me.Item(i).NDF * Me.Item(i).Lignin / 100
+				WtAsh += TempWt * Me.Item(i).Ash
+				WtMet += TempWt * Me.Item(i).Met
+				WtLys += TempWt * Me.Item(i).Lys
+				WtArg += TempWt * Me.Item(i).Arg
+				WtThr += TempWt * Me.Item(i).Thr
+				WtLeu += TempWt * Me.Item(i).Leu
+				WtIle += TempWt * Me.Item(i).Ile
+				WtVal += TempWt * Me.Item(i).Val
+				WtHis += TempWt * Me.Item(i).His
+				WtPhe += TempWt * Me.Item(i).Phe
+				WtTrp += TempWt * Me.Item(i).Trp
+				WtLeucine += TempWt * Me.Item(i).Leucine
+				WtIsoleucine += TempWt * Me.Item(i).Isoleucine
+				WtValine += TempWt * Me.Item(i).Valine
+				WtEE += TempWt * Me.Item(i).EE
+				WtTFA_EE += TempWt * (Me.Item(i).TFA_EE / 100) * Me.Item(i).EE
+				WtTFA_DM += TempWt * Me.Item(i).TFA_DM
+				WtGlycerol += TempWt * Me.Item(i).Glycerol
+				WtPigment += TempWt * Me.Item(i).Pigment
+				WtC12_0 += TempWt * Me.Item(i).C12_0
+				WtC14_0 += TempWt * Me.Item(i).C14_0
+				WtC16_0 += TempWt * Me.Item(i).C16_0
+				WtC16_1 += TempWt * Me.Item(i).C16_1
+				WtC18_0 += TempWt * Me.Item(i).C18_0
+				WtC18_1_Trans += TempWt * Me.Item(i).C18_1_Trans
+				WtC18_1_Cis += TempWt * Me.Item(i).C18_1_Cis
+				WtC18_2 += TempWt * Me.Item(i).C18_2
+				WtC18_3 += TempWt * Me.Item(i).C18_3
+				WtC18_4 += TempWt * Me.Item(i).C18_4
+				WtOtherLipid += TempWt * Me.Item(i).OtherLipid
+				WtNEl_3X += TempWt * Me.Item(i).NEl_3X
+				WtCa += TempWt * Me.Item(i).Ca
+				WtP += TempWt * Me.Item(i).P
+				WtMg += TempWt * Me.Item(i).Mg
+				WtK += TempWt * Me.Item(i).K
+				WtS += TempWt * Me.Item(i).S
+				WtNa += TempWt * Me.Item(i).Na
+				WtCl += TempWt * Me.Item(i).Cl
+				WtFe += TempWt * Me.Item(i).Fe
+				WtZn += TempWt * Me.Item(i).Zn
+				WtCu += TempWt * Me.Item(i).Cu
+				WtMn += TempWt * Me.Item(i).Mn
+				WtSe += TempWt * Me.Item(i).Se
+				WtCo += TempWt * Me.Item(i).Co
+				WtI += TempWt * Me.Item(i).I
+				WtVitA += TempWt * Me.Item(i).VitA
+				WtVitD += TempWt * Me.Item(i).VitD
+				WtVitE += TempWt * Me.Item(i).VitE
+				WtCa_BioAvail += TempWt * Me.Item(i).Ca_BioAvail
+				WtP_BioAvail += TempWt * Me.Item(i).P_BioAvail
+				WtMg_BioAvail += TempWt * Me.Item(i).Mg_BioAvail
+				WtK_BioAvail += TempWt * Me.Item(i).K_BioAvail
+				WtS_BioAvail += TempWt * Me.Item(i).S_BioAvail
+				WtNa_BioAvail += TempWt * Me.Item(i).Na_BioAvail
+				WtCl_BioAvail += TempWt * Me.Item(i).Cl_BioAvail
+				WtFe_BioAvail += TempWt * Me.Item(i).Fe_BioAvail
+				WtZn_BioAvail += TempWt * Me.Item(i).Zn_BioAvail
+				WtCu_BioAvail += TempWt * Me.Item(i).Cu_BioAvail
+				WtMn_BioAvail += TempWt * Me.Item(i).Mn_BioAvail
+				WtSe_BioAvail += TempWt * Me.Item(i).Se_BioAvail
+				WtCo_BioAvail += TempWt * Me.Item(i).Co_BioAvail
+				WtI_BioAvail += TempWt * Me.Item(i).I_BioAvail
+				WtVitA_BioAvail += TempWt * Me.Item(i).VitA_BioAvail
+				WtVitD_BioAvail += TempWt * Me.Item(i).VitD_BioAvail
+				WtVitE_BioAvail += TempWt * Me.Item(i).VitE_BioAvail
+				WtMonensin += TempWt * Me.Item(i).Monensin
+				WtLasalocid += TempWt * Me.Item(i).Lasalocid
+				WtDecoquinate += TempWt * Me.Item(i).Decoquinate
+				WtYeast += TempWt * Me.Item(i).Yeast
+				WtBeta_Agonist += TempWt * Me.Item(i).Beta_Agonist
+				WtVirginiamycin += TempWt * Me.Item(i).Virginiamycin
+				WtAureomycin += TempWt * Me.Item(i).Aureomycin
+				WtChlortetracycline += TempWt * Me.Item(i).Chlortetracycline
+				WtOxytetracycline += TempWt * Me.Item(i).Oxytetracycline
+				WtSalinomycin += TempWt * Me.Item(i).Salinomycin
+				WtZinc_Bacitracin += TempWt * Me.Item(i).Zinc_Bacitracin
+				WtNiacin += TempWt * Me.Item(i).Niacin
+				WtBiotin += TempWt * Me.Item(i).Biotin
+				WtCholine += TempWt * Me.Item(i).Choline
+				WtChromium += TempWt * Me.Item(i).Chromium
+				WtEnzymes += TempWt * Me.Item(i).Enzymes
+				WtToxin_Binders += TempWt * Me.Item(i).Toxin_Binders
+				WtFlavor += TempWt * Me.Item(i).Flavor
+				WtInputted_DCAD1 += TempWt * Me.Item(i).Inputted_DCAD1
+				WtInputted_DCAD2 += TempWt * Me.Item(i).Inputted_DCAD2
+				If TypeOf _Feeds(i) Is clsFeed Then
+					' For a plain feed, Org_* is the organic percent of that mineral, turned into
+					' an amount on a DM basis. Example: a 10% DM share with Zn 1000 and Org_Zinc
+					' 40 adds 0.1 * 0.4 * 1000 = 40 to WtOrg_Zinc.
+					WtOrg_Chromium += TempWt * (Me.Item(i).Org_Chromium / 100) * Me.Item(i).Chromium
+					WtOrg_Zinc += TempWt * (Me.Item(i).Org_Zinc / 100) * Me.Item(i).Zn
+					WtOrg_Copper += TempWt * (Me.Item(i).Org_Copper / 100) * Me.Item(i).Cu
+					WtOrg_Manganese += TempWt * (Me.Item(i).Org_Manganese / 100) * Me.Item(i).Mn
+					WtOrg_Selenium += TempWt * (Me.Item(i).Org_Selenium / 100) * Me.Item(i).Se
+					WtOrg_Cobalt += TempWt * (Me.Item(i).Org_Cobalt / 100) * Me.Item(i).Co
+					Select Case CType(_Feeds(i), clsFeed).FeedType
+						' Only feeds whose FeedType is exactly one of these strings count toward
+						' the *_Added totals. The minerals and vitamins from every other clsFeed
+						' type stay in the plain totals only.
+						Case "Min/Vit", "Commercial Min/Vit"
+							WtCa_Added += TempWt * Me.Item(i).Ca
+							WtP_Added += TempWt * Me.Item(i).P
+							WtMg_Added += TempWt * Me.Item(i).Mg
+							WtK_Added += TempWt * Me.Item(i).K
+							WtS_Added += TempWt * Me.Item(i).S
+							WtNa_Added += TempWt * Me.Item(i).Na
+							WtCl_Added += TempWt * Me.Item(i).Cl
+							WtFe_Added += TempWt * Me.Item(i).Fe
+							WtZn_Added += TempWt * Me.Item(i).Zn
+							WtCu_Added += TempWt * Me.Item(i).Cu
+							WtMn_Added += TempWt * Me.Item(i).Mn
+							WtSe_Added += TempWt * Me.Item(i).Se
+							WtCo_Added += TempWt * Me.Item(i).Co
+							WtI_Added += TempWt * Me.Item(i).I
+							WtVitA_Added += TempWt * Me.Item(i).VitA
+							WtVitD_Added += TempWt * Me.Item(i).VitD
+							WtVitE_Added += TempWt * Me.Item(i).VitE
+							WtNiacin_Added += TempWt * Me.Item(i).Niacin
+							WtCholine_Added += TempWt * Me.Item(i).Choline
+					End Select
+				Else
+					' Any entry that is not a clsFeed is cast to clsComposite, so _Feeds may hold
+					' only these two types.
+					Dim CompositeFeed As clsComposite = CType(_Feeds(i), clsComposite)
+					' The nested composite is recomputed here. Its Org_* and *_Added totals, and
+					' every sum after this branch, read the refreshed values. The sums earlier in
+					' the loop body have already read its values from before this call, so moving
+					' the call changes which values those sums see.
+					CompositeFeed.ComputeWeightedAverages()
+					' A composite stores its Org_* values as organic amounts on a DM basis, not as
+					' a percent of the mineral, so they are weighted directly. A clsFeed goes
+					' through the percent conversion in the branch above.
+					WtOrg_Chromium += TempWt * CompositeFeed.Org_Chromium
+					WtOrg_Zinc += TempWt * CompositeFeed.Org_Zinc
+					WtOrg_Copper += TempWt * CompositeFeed.Org_Copper
+					WtOrg_Manganese += TempWt * CompositeFeed.Org_Manganese
+					WtOrg_Selenium += TempWt * CompositeFeed.Org_Selenium
+					WtOrg_Cobalt += TempWt * CompositeFeed.Org_Cobalt
+					WtCa_Added += TempWt * CompositeFeed.Ca_Added
+					WtP_Added += TempWt * CompositeFeed.P_Added
+					WtMg_Added += TempWt * CompositeFeed.Mg_Added
+					WtK_Added += TempWt * CompositeFeed.K_Added
+					WtS_Added += TempWt * CompositeFeed.S_Added
+					WtNa_Added += TempWt * CompositeFeed.Na_Added
+					WtCl_Added += TempWt * CompositeFeed.Cl_Added
+					WtFe_Added += TempWt * CompositeFeed.Fe_Added
+					WtZn_Added += TempWt * CompositeFeed.Zn_Added
+					WtCu_Added += TempWt * CompositeFeed.Cu_Added
+					WtMn_Added += TempWt * CompositeFeed.Mn_Added
+					WtSe_Added += TempWt * CompositeFeed.Se_Added
+					WtCo_Added += TempWt * CompositeFeed.Co_Added
+					WtI_Added += TempWt * CompositeFeed.I_Added
+					WtVitA_Added += TempWt * CompositeFeed.VitA_Added
+					WtVitD_Added += TempWt * CompositeFeed.VitD_Added
+					WtVitE_Added += TempWt * CompositeFeed.VitE_Added
+					WtNiacin_Added += TempWt * CompositeFeed.Niacin_Added
+					WtCholine_Added += TempWt * CompositeFeed.Choline_Added
+					CompositeFeed = Nothing
+				End If
+				WtInputted_RUP += TempWt * Me.Item(i).Inputted_RUP
+				WtUrea += TempWt * Me.Item(i).Urea
+				WtVegetable_Fat += TempWt * (Me.Item(i).Vegetable_Fat / 100) * Me.Item(i).EE
+				' Visual Basic names are case-insensitive, so cp here is the same member as CP.
+				WtAnimal_Protein += TempWt * (Me.Item(i).Animal_Protein / 100) * Me.Item(i).cp
+				WtInputted_NEg += TempWt * Me.Item(i).Inputted_NEg
+				WtInputted_NEm += TempWt * Me.Item(i).Inputted_NEm
+				WtInputted_TDN += TempWt * Me.Item(i).Inputted_TDN
+				WtSalt += TempWt * Me.Item(i).Salt
+				WtOrganic_Fe += TempWt * Me.Item(i).Organic_Fe
+				WtCarotene += TempWt * Me.Item(i).Carotene
+				WtBeta_Carotene += TempWt * Me.Item(i).Beta_Carotene
+				WtThiamine += TempWt * Me.Item(i).Thiamine
+				WtAmprolium += TempWt * Me.Item(i).Amprolium
+				WtBambermycin += TempWt * Me.Item(i).Bambermycin
+				WtFenbendazole += TempWt * Me.Item(i).Fenbendazole
+				WtMGA += TempWt * Me.Item(i).MGA
+				WtNeomycin_Base += TempWt * Me.Item(i).Neomycin_Base
+				WtRabon += TempWt * Me.Item(i).Rabon
+				WtRumatel += TempWt * Me.Item(i).Rumatel
+				WtTylosin += TempWt * Me.Item(i).Tylosin
+				WtTilmicosin += TempWt * Me.Item(i).Tilmicosin
+				WtEDDI += TempWt * Me.Item(i).EDDI
+				WtAltosid += TempWt * Me.Item(i).Altosid
+				WtClarifly += TempWt * Me.Item(i).Clarifly
+				WtZilpaterol += TempWt * Me.Item(i).Zilpaterol
+				WtNatural_Vit_E += TempWt * (Me.Item(i).Natural_Vit_E / 100) * Me.Item(i).VitE
+				WtTSI += TempWt * Me.Item(i).TSI
+				WtGosypol += TempWt * Me.Item(i).Gosypol
+				WtDHA += TempWt * Me.Item(i).DHA
+				WtEPA += TempWt * Me.Item(i).EPA
+				WtDPA += TempWt * Me.Item(i).DPA
+				WtMolybdenum += TempWt * Me.Item(i).Molybdenum
+				WtAflatoxin_B1 += TempWt * Me.Item(i).Aflatoxin_B1
+				WtAflatoxin_B2 += TempWt * Me.Item(i).Aflatoxin_B2
+				WtAflatoxin_G1 += TempWt * Me.Item(i).Aflatoxin_G1
+				WtAflatoxin_G2 += TempWt * Me.Item(i).Aflatoxin_G2
+				WtVomitoxin += TempWt * Me.Item(i).Vomitoxin
+				WtDON_3_Acetyl += TempWt * Me.Item(i).DON_3_Acetyl
+				WtDON_15_Acetyl += TempWt * Me.Item(i).DON_15_Acetyl
+				WtZearalenone += TempWt * Me.Item(i).Zearalenone
+				WtOchratoxin += TempWt * Me.Item(i).Ochratoxin
+				WtT2 += TempWt * Me.Item(i).T2
+				WtFumonisin_B1 += TempWt * Me.Item(i).Fumonisin_B1
+				WtFumonisin_B2 += TempWt * Me.Item(i).Fumonisin_B2
+				WtFumonisin_B3 += TempWt * Me.Item(i).Fumonisin_B3
+				WtMold += TempWt * Me.Item(i).Mold
+				WtErgot += TempWt * Me.Item(i).Ergot
+				WtSlaframine += TempWt * Me.Item(i).Slaframine
+				WtPatulin += TempWt * Me.Item(i).Patulin
+				WtCitrinin += TempWt * Me.Item(i).Citrinin
+				WtP_Avail += TempWt * Me.Item(i).P_Avail
+				WtuNDF += TempWt * Me.Item(i).uNDF
+				WtdNDF_x += TempWt * (Me.Item(i).dNDF_x / 100) * Me.Item(i).NDF
+				WtdStarch2 += TempWt * (Me.Item(i).dStarch2 / 100) * Me.Item(i).Starch
+				WtdStarch7 += TempWt * (Me.Item(i).dStarch7 / 100) * Me.Item(i).Starch
+				WtdNDF_12HR += TempWt * (Me.Item(i).dNDF_12HR / 100) * Me.Item(i).NDF
+				WtdNDF_30HR += TempWt * (Me.Item(i).dNDF_30HR / 100) * Me.Item(i).NDF
+				WtdNDF_72HR += TempWt * (Me.Item(i).dNDF_72HR / 100) * Me.Item(i).NDF
+				WtdNDF_120HR += TempWt * (Me.Item(i).dNDF_120HR / 100) * Me.Item(i).NDF
+				WtdNDF_240HR += TempWt * (Me.Item(i).dNDF_240HR / 100) * Me.Item(i).NDF
+				WtRUN_Ross += TempWt * Me.Item(i).RUN_Ross
+				WtIUN_Ross += TempWt * Me.Item(i).IUN_Ross
+				WtCHO_C += TempWt * Me.Item(i).CHO_C
+				WtCP_NPN += TempWt * Me.Item(i).CP_NPN
+				WtBMD += TempWt * Me.Item(i).BMD
+				WtSulfamethazine += TempWt * Me.Item(i).Sulfamethazine
+				WtLaidlomycin += TempWt * Me.Item(i).Laidlomycin
+				WtPoloxalene += TempWt * Me.Item(i).Poloxalene
+				WtRactopamine += TempWt * Me.Item(i).Ractopamine
+				WtMenadione += TempWt * Me.Item(i).Menadione
+				WtVit_C += TempWt * Me.Item(i).Vit_C
+				WtRiboflavin += TempWt * Me.Item(i).Riboflavin
+				WtPantothenicAcid += TempWt * Me.Item(i).PantothenicAcid
+				WtPyridoxine += TempWt * Me.Item(i).Pyridoxine
+				WtFolicAcid += TempWt * Me.Item(i).FolicAcid
+				WtVit_B12 += TempWt * Me.Item(i).Vit_B12
+				WtCalibrate_Starch += TempWt * Me.Item(i).Calibrate_Starch
+				WtCalibrate_Fiber += TempWt * Me.Item(i).Calibrate_Fiber
+				WtGPN += TempWt * Me.Item(i).GPN
+				WtFPN += TempWt * Me.Item(i).FPN
+			Next
+		End If
+		' Every field is overwritten here on every call, including when _Feeds is empty. No value
+		' from an earlier computation is kept.
+		_BasePrice = WtBasePrice
+		' Total DM parts over total as-fed parts. This ratio does not depend on the shares adding
+		' up to 100. Example: two ingredients at 50% of DM each, with DM 90 and 30, give as-fed
+		' parts 55.56 + 166.67 = 222.22, so DM = 100 / 222.22 * 100 = 45, not the simple mean of
+		' 60.
+		_DM = WtDM / SumTempWt * 100
+		_Conc = WtConc
+		_Forage = WtForage
+		_CP = WtCP
+		' SP was summed as a percent of DM, so dividing by CP turns it back into a percent of CP.
+		' Example: at 50/50 shares, CP 20 with SP 30 and CP 10 with SP 50 give WtCP = 15 and WtSP
+		' = 3 + 2.5 = 5.5, so SP = 36.7. The plain average would be 40. If the total CP is zero,
+		' this and the other ratios below come out NaN.
+		_SP = WtSP / WtCP * 100
+		' NPN is stored as a percent of SP, matching the input. The same sum kept as is gives
+		' NH3_DM on a DM basis.
+		_NPN = WtNPN / WtSP * 100
+		_NH3_DM = WtNPN
+		' ADIP and NDIP are stored as percents of CP. Their _DM counterparts keep the DM-basis
+		' sums.
+		_ADIP = WtADIP / WtCP * 100
+		_ADIP_DM = WtADIP
+		_NDIP = WtNDIP / WtCP * 100
+		_NDIP_DM = WtNDIP
+		_NFC = WtNFC
+		_Acetic = WtAcetic
+		_Propionic = WtPropionic
+		_Butyric = WtButyric
+		_Lactic = WtLactic
+		_OtherOas = WtOtherOas
+		_Sugar = WtSugar
+		_Starch = WtStarch
+		_SolFiber = WtSolFiber
+		_ADF = WtADF
+		_NDF = WtNDF
+		' peNDF and lignin were summed as NDF times their percent, so dividing by NDF gives them
+		' back as percents of NDF. Lignin_DM keeps the DM-basis amount.
+		_peNDF = WtpeNDF / WtNDF * 100
+		_Lignin = WtLignin / WtNDF * 100
+		_Lignin_DM = WtLignin
+		_Ash = WtAsh
+		_Met = WtMet
+		_Lys = WtLys
+		_Arg = WtArg
+		_Thr = WtThr
+		_Leu = WtLeu
+		_Ile = WtIle
+		_Val = WtVal
+		_His = WtHis
+		_Phe = WtPhe
+		_Trp = WtTrp
+		_Leucine = WtLeucine
+		_Isoleucine = WtIsoleucine
+		_Valine = WtValine
+		_EE = WtEE
+		' TFA_EE, Vegetable_Fat, Animal_Protein, Natural_Vit_E, dNDF_x, the dStarch values and the
+		' dNDF_*HR values were summed as the share times the parent nutrient. They are stored as
+		' those DM-basis amounts, without dividing back by EE, CP, VitE, NDF or Starch.
+		_TFA_EE = WtTFA_EE
+		_TFA_DM = WtTFA_DM
+		_Glycerol = WtGlycerol
+		_Pigment = WtPigment
+		_C12_0 = WtC12_0
+		_C14_0 = WtC14_0
+		_C16_0 = WtC16_0
+		_C16_1 = WtC16_1
+		_C18_0 = WtC18_0
+		_C18_1_Trans = WtC18_1_Trans
+		_C18_1_Cis = WtC18_1_Cis
+		_C18_2 = WtC18_2
+		_C18_3 = WtC18_3
+		_C18_4 = WtC18_4
+		_OtherLipid = WtOtherLipid
+		_NEl_3X = WtNEl_3X
+		_Ca = WtCa
+		_P = WtP
+		_Mg = WtMg
+		_K = WtK
+		_S = WtS
+		_Na = WtNa
+		_Cl = WtCl
+		_Fe = WtFe
+		_Zn = WtZn
+		_Cu = WtCu
+		_Mn = WtMn
+		_Se = WtSe
+		_Co = WtCo
+		_I = WtI
+		_VitA = WtVitA
+		_VitD = WtVitD
+		_VitE = WtVitE
+		_Ca_BioAvail = WtCa_BioAvail
+		_P_BioAvail = WtP_BioAvail
+		_Mg_BioAvail = WtMg_BioAvail
+		_K_BioAvail = WtK_BioAvail
+		_S_BioAvail = WtS_BioAvail
+		_Na_BioAvail = WtNa_BioAvail
+		_Cl_BioAvail = WtCl_BioAvail
+		_Fe_BioAvail = WtFe_BioAvail
+		_Zn_BioAvail = WtZn_BioAvail
+		_Cu_BioAvail = WtCu_BioAvail
+		_Mn_BioAvail = WtMn_BioAvail
+		_Se_BioAvail = WtSe_BioAvail
+		_Co_BioAvail = WtCo_BioAvail
+		_I_BioAvail = WtI_BioAvail
+		_VitA_BioAvail = WtVitA_BioAvail
+		_VitD_BioAvail = WtVitD_BioAvail
+		_VitE_BioAvail = WtVitE_BioAvail
+		_Monensin = WtMonensin
+		_Lasalocid = WtLasalocid
+		_Decoquinate = WtDecoquinate
+		_Yeast = WtYeast
+		_Beta_Agonist = WtBeta_Agonist
+		_Virginiamycin = WtVirginiamycin
+		_Aureomycin = WtAureomycin
+		_Chlortetracycline = WtChlortetracycline
+		_Oxytetracycline = WtOxytetracycline
+		_Salinomycin = WtSalinomycin
+		_Zinc_Bacitracin = WtZinc_Bacitracin
+		_Niacin = WtNiacin
+		_Biotin = WtBiotin
+		_Choline = WtCholine
+		_Chromium = WtChromium
+		_Org_Chromium = WtOrg_Chromium
+		_Org_Zinc = WtOrg_Zinc
+		_Org_Copper = WtOrg_Copper
+		_Org_Manganese = WtOrg_Manganese
+		_Org_Selenium = WtOrg_Selenium
+		_Org_Cobalt = WtOrg_Cobalt
+		_Enzymes = WtEnzymes
+		_Toxin_Binders = WtToxin_Binders
+		_Flavor = WtFlavor
+		_Inputted_DCAD1 = WtInputted_DCAD1
+		_Inputted_DCAD2 = WtInputted_DCAD2
+		_Ca_Added = WtCa_Added
+		_P_Added = WtP_Added
+		_Mg_Added = WtMg_Added
+		_K_Added = WtK_Added
+		_S_Added = WtS_Added
+		_Na_Added = WtNa_Added
+		_Cl_Added = WtCl_Added
+		_Fe_Added = WtFe_Added
+		_Zn_Added = WtZn_Added
+		_Cu_Added = WtCu_Added
+		_Mn_Added = WtMn_Added
+		_Se_Added = WtSe_Added
+		_Co_Added = WtCo_Added
+		_I_Added = WtI_Added
+		_VitA_Added = WtVitA_Added
+		_VitD_Added = WtVitD_Added
+		_VitE_Added = WtVitE_Added
+		_Niacin_Added = WtNiacin_Added
+		_Choline_Added = WtCholine_Added
+		_Inputted_RUP = WtInputted_RUP
+		_Urea = WtUrea
+		_Vegetable_Fat = WtVegetable_Fat
+		_Animal_Protein = WtAnimal_Protein
+		_Inputted_NEg = WtInputted_NEg
+		_Inputted_NEm = WtInputted_NEm
+		_Inputted_TDN = WtInputted_TDN
+		_Salt = WtSalt
+		_Organic_Fe = WtOrganic_Fe
+		_Carotene = WtCarotene
+		_Beta_Carotene = WtBeta_Carotene
+		_Thiamine = WtThiamine
+		_Amprolium = WtAmprolium
+		_Bambermycin = WtBambermycin
+		_Fenbendazole = WtFenbendazole
+		_MGA = WtMGA
+		_Neomycin_Base = WtNeomycin_Base
+		_Rabon = WtRabon
+		_Rumatel = WtRumatel
+		_Tylosin = WtTylosin
+		_Tilmicosin = WtTilmicosin
+		_EDDI = WtEDDI
+		_Altosid = WtAltosid
+		_Clarifly = WtClarifly
+		_Zilpaterol = WtZilpaterol
+		_Natural_Vit_E = WtNatural_Vit_E
+		_TSI = WtTSI
+		_Gosypol = WtGosypol
+		_DHA = WtDHA
+		_EPA = WtEPA
+		_DPA = WtDPA
+		_Molybdenum = WtMolybdenum
+		_Aflatoxin_B1 = WtAflatoxin_B1
+		_Aflatoxin_B2 = WtAflatoxin_B2
+		_Aflatoxin_G1 = WtAflatoxin_G1
+		_Aflatoxin_G2 = WtAflatoxin_G2
+		_Vomitoxin = WtVomitoxin
+		_DON_3_Acetyl = WtDON_3_Acetyl
+		_DON_15_Acetyl = WtDON_15_Acetyl
+		_Zearalenone = WtZearalenone
+		_Ochratoxin = WtOchratoxin
+		_T2 = WtT2
+		_Fumonisin_B1 = WtFumonisin_B1
+		_Fumonisin_B2 = WtFumonisin_B2
+		_Fumonisin_B3 = WtFumonisin_B3
+		_Mold = WtMold
+		_Ergot = WtErgot
+		_Slaframine = WtSlaframine
+		_Patulin = WtPatulin
+		_Citrinin = WtCitrinin
+		_P_Avail = WtP_Avail
+		_uNDF = WtuNDF
+		_dNDF_x = WtdNDF_x
+		_dStarch2 = WtdStarch2
+		_dStarch7 = WtdStarch7
+		_dNDF_12HR = WtdNDF_12HR
+		_dNDF_30HR = WtdNDF_30HR
+		_dNDF_72HR = WtdNDF_72HR
+		_dNDF_120HR = WtdNDF_120HR
+		_dNDF_240HR = WtdNDF_240HR
+		_RUN_Ross = WtRUN_Ross
+		_IUN_Ross = WtIUN_Ross
+		_CHO_C = WtCHO_C
+		_CP_NPN = WtCP_NPN
+		_BMD = WtBMD
+		_Sulfamethazine = WtSulfamethazine
+		_Laidlomycin = WtLaidlomycin
+		_Poloxalene = WtPoloxalene
+		_Ractopamine = WtRactopamine
+		_Menadione = WtMenadione
+		_Vit_C = WtVit_C
+		_Riboflavin = WtRiboflavin
+		_PantothenicAcid = WtPantothenicAcid
+		_Pyridoxine = WtPyridoxine
+		_FolicAcid = WtFolicAcid
+		_Vit_B12 = WtVit_B12
+		_Calibrate_Starch = WtCalibrate_Starch
+		_Calibrate_Fiber = WtCalibrate_Fiber
+		_GPN = WtGPN
+		_FPN = WtFPN
+	End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,52 @@
+Partial Public Class frmCattleInputs
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents fpCattleInputs As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpCattleInputs_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents CIOptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmCreateNewCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmRenameCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmCutCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmCopyCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmPasteCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmDeleteCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmCloseForm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CIContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents con_tsmCreateNewCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmRenameCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmCutCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmCopyCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmPasteCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmDeleteCattleGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmActivitySep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmADGCalculator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dnbmCattle As DevComponents.DotNetBar.DotNetBarManager
+    Friend WithEvents DockSite4 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite1 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite2 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite3 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite5 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite6 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite7 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents CattleBar As DevComponents.DotNetBar.Bar
+    Friend WithEvents tbtnCreateGroup As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnRenameGroup As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnDeleteGroup As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnADGCalculator As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents DockSite8 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents tbtnCopyCattleGroup As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnCutCattleGroup As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnPasteCattleGroup As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents con_tsmMilkCalc_Sep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmMilkCalculator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbtnWaterSources As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnReorderCattle As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnCattleNotes As DevComponents.DotNetBar.ButtonItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmComposites
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmsCompFeeds As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmCompositeAnalysisReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlpComposites As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnOutput As System.Windows.Forms.Button
+    Friend WithEvents btnImport As System.Windows.Forms.Button
+    Friend WithEvents fpWeightedAverages As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpWeightedAverages_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents panCompFeeds As System.Windows.Forms.Panel
+    Friend WithEvents lblCompLocked As System.Windows.Forms.Label
+    Friend WithEvents fpCompFeeds As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpCompFeeds_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents ppdFeedAnalysis As C1.Win.C1Preview.C1PrintPreviewDialog
+    Friend WithEvents Doc As C1.C1Preview.C1PrintDocument
+    Friend WithEvents sep_RemoveFeed As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmRemoveFeedID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlpTopLeft As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cboCompFeeds As System.Windows.Forms.ComboBox
+    Friend WithEvents lblComposite As System.Windows.Forms.Label
+    Friend WithEvents lblAFAmt As System.Windows.Forms.Label
+    Friend WithEvents nudAFAmt As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblBasis As System.Windows.Forms.Label
+    Friend WithEvents cboBasis As System.Windows.Forms.ComboBox
+    Friend WithEvents btnCreateComposite As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteComposite As System.Windows.Forms.Button
+    Friend WithEvents tlpBottomLeft As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents chkIndWorkingPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents btnCreateCompositeAnalysisReport As System.Windows.Forms.Button
+    Friend WithEvents tlpOutputOptions As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents radBoth As System.Windows.Forms.RadioButton
+    Friend WithEvents radMinVit As System.Windows.Forms.RadioButton
+    Friend WithEvents radMacroNutrients As System.Windows.Forms.RadioButton
+    Friend WithEvents panButtons As System.Windows.Forms.Panel
+    Friend WithEvents btnRemoveFeeds_and_Cancel As System.Windows.Forms.Button
+    Friend WithEvents btnAdjustAmounts As System.Windows.Forms.Button
+    Friend WithEvents sepRemoveMultipleFeeds As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmRemoveMultipleFeeds As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnDefaultAmounts As System.Windows.Forms.Button
+    Friend WithEvents tlpPrice As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblPrice As System.Windows.Forms.Label
+    Friend WithEvents nudPrice As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tlpNotes As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblNotes As System.Windows.Forms.Label
+    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
+    Friend WithEvents btnNotes_Save As System.Windows.Forms.Button
+    Friend WithEvents btnNotes_Cancel As System.Windows.Forms.Button
+    Friend WithEvents btnRenameComposite As System.Windows.Forms.Button
+    Friend WithEvents tlpImportFeeds As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cboSearchIn As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSearchIn As System.Windows.Forms.Label
+    Friend WithEvents prgAvailableFeeds As ProgressBar
+End Class

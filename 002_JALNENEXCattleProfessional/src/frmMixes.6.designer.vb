@@ -1,0 +1,52 @@
+Partial Class frmMixes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents barMixes As DevComponents.DotNetBar.Bar
+    Friend WithEvents cboMixFeeds As DevComponents.DotNetBar.ComboBoxItem
+    Friend WithEvents tabMix As System.Windows.Forms.TabControl
+    Friend WithEvents tbpMix As System.Windows.Forms.TabPage
+    Friend WithEvents splMixes As System.Windows.Forms.SplitContainer
+    Friend WithEvents tlpMix As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents fpMixFeeds As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpMixFeeds_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents tbpNotes As System.Windows.Forms.TabPage
+    Friend WithEvents tbpOptimizer As System.Windows.Forms.TabPage
+    Friend WithEvents tlpPrice As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents chkIndWorkingPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents nudPrice As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblPrice As System.Windows.Forms.Label
+    Friend WithEvents tlpNotes As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnNotes_Save As System.Windows.Forms.Button
+    Friend WithEvents btnNotes_Cancel As System.Windows.Forms.Button
+    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
+    Friend WithEvents cmsCompFeeds As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmRemoveFeedID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sepRemoveMultipleFeeds As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmRemoveMultipleFeeds As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ppdFeedAnalysis As C1.Win.C1Preview.C1PrintPreviewDialog
+    Friend WithEvents tlpSaveChanges As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnSaveChanges As System.Windows.Forms.Button
+    Friend WithEvents OutputsContextMenuStrip As ContextMenuStrip
+    Friend WithEvents con_tsmShowAllOutputs As ToolStripMenuItem
+    Friend WithEvents con_tsmShowSafeMinMax As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents con_tsmSearch_MOs As ToolStripMenuItem
+    Friend WithEvents con_tsmReorderMOs As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents con_tsmSetAsDefaults As ToolStripMenuItem
+    Friend WithEvents con_tsmApplyDefaults As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents con_tsmResetOutputsToJALNENEXDefaults As ToolStripMenuItem
+    Friend WithEvents con_tsmResetOutputsOrderToJALNENEXDefaults As ToolStripMenuItem
+    Friend WithEvents cbtnMO_Templates As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbpMixAnalysisReport As TabPage
+    Friend WithEvents tlpReport_MA As TableLayoutPanel
+    Friend WithEvents tlpCompositeAnalysisReport As TableLayoutPanel
+    Friend WithEvents tlpOptions As TableLayoutPanel
+    Friend WithEvents chkShowSourceIDs_MA As CheckBox
+    Friend WithEvents chkWA_MA As CheckBox
+    Friend WithEvents chkConstFeedCost_MA As CheckBox
+    Friend WithEvents nudNumDecPlaces_MA As NumericUpDown
+    Friend WithEvents lblNumDecPlaces_MA As Label
+    Friend WithEvents nudAFAmt_MA As NumericUpDown
+End Class

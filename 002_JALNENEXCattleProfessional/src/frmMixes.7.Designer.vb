@@ -1,0 +1,56 @@
+Partial Class frmMixes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblAFAmt_MA As System.Windows.Forms.Label
+    Friend WithEvents cboOrder_MA As System.Windows.Forms.ComboBox
+    Friend WithEvents lblOrder_MA As System.Windows.Forms.Label
+    Friend WithEvents cboSortBy_MA As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSortBy_MA As System.Windows.Forms.Label
+    Friend WithEvents chkCF_MA As System.Windows.Forms.CheckBox
+    Friend WithEvents tlpReportNotes_MA As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents chkMixNotes_MA As System.Windows.Forms.CheckBox
+    Friend WithEvents txtNotes_MA As System.Windows.Forms.TextBox
+    Friend WithEvents btnCancelNote_MA As System.Windows.Forms.Button
+    Friend WithEvents btnSaveNote_MA As System.Windows.Forms.Button
+    Friend WithEvents panReport_MA As System.Windows.Forms.Panel
+    Friend WithEvents picLogo_MA As System.Windows.Forms.PictureBox
+    Friend WithEvents picSecondaryLogo_MA As System.Windows.Forms.PictureBox
+    Friend WithEvents PrintPreview_MA As C1.Win.C1Preview.C1PrintPreviewControl
+    Friend WithEvents Doc As C1.C1Preview.C1PrintDocument
+    Friend WithEvents lblNotes_MA As System.Windows.Forms.Label
+    Friend WithEvents tbpDefaultAmounts As System.Windows.Forms.TabPage
+    Friend WithEvents fpCompData As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpCompData_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents tlpMixOutputs As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnImport As System.Windows.Forms.Button
+    Friend WithEvents tlpImportFeeds As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cboSearchIn As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSearchIn As System.Windows.Forms.Label
+    Friend WithEvents prgAvailableFeeds As System.Windows.Forms.ProgressBar
+    Friend WithEvents fpFeedbankFeeds As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpFeedbankFeeds_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents cboFeedType_FeedbankFeeds As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFeedType_Search As System.Windows.Forms.Label
+    Friend WithEvents lblSearchFor As System.Windows.Forms.Label
+    Friend WithEvents txtSearchFor As System.Windows.Forms.TextBox
+    Friend WithEvents fpMixOutputs As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents SheetView1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents tlpOptimizerTab As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnOutputs2 As System.Windows.Forms.Button
+    Friend WithEvents tlpOptimizer As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents fpOptFCs As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpOptFCs_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents btnAccept As System.Windows.Forms.Button
+    Friend WithEvents btnOptimize As System.Windows.Forms.Button
+    Friend WithEvents lblBasis As System.Windows.Forms.Label
+    Friend WithEvents cboBasis As System.Windows.Forms.ComboBox
+    Friend WithEvents fpMixOutputs2 As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents SheetView3 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents lblDesignAFAmt As System.Windows.Forms.Label
+    Friend WithEvents nudDesignAFAmt As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cont_OptFCs As DevComponents.DotNetBar.ItemContainer
+    Friend WithEvents sbtnOptFCs_DM As DevComponents.DotNetBar.SwitchButtonItem
+    Friend WithEvents sbtnOptFCs_AF As DevComponents.DotNetBar.SwitchButtonItem
+    Friend WithEvents cont_Sanpshots As DevComponents.DotNetBar.ItemContainer
+    Friend WithEvents lblSnapshots As DevComponents.DotNetBar.LabelItem
+End Class

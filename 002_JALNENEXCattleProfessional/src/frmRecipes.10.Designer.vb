@@ -1,0 +1,53 @@
+Partial Class frmRecipes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmAutoEvaluate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RemoveRationShotsMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents con_tsmRemoveRationShot As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlpRS_DM_AsFed As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents radRS_AF_Basis As System.Windows.Forms.RadioButton
+    Friend WithEvents radRS_DM_Basis As System.Windows.Forms.RadioButton
+    Friend WithEvents btnPrintRationShots As System.Windows.Forms.Button
+    Friend WithEvents tbpFeedingSheet As System.Windows.Forms.TabPage
+    Friend WithEvents tlpFeedingSheet As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblBy As System.Windows.Forms.Label
+    Friend WithEvents lblNumOrAmt As System.Windows.Forms.Label
+    Friend WithEvents lblDailyIntake As System.Windows.Forms.Label
+    Friend WithEvents lblIncrement As System.Windows.Forms.Label
+    Friend WithEvents lblNumIncrements As System.Windows.Forms.Label
+    Friend WithEvents cboBy As System.Windows.Forms.ComboBox
+    Friend WithEvents nudNumOrAmt As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudDailyIntake As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudIncrement As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudNumIncrements As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblFeedingSheet_Rounding As System.Windows.Forms.Label
+    Friend WithEvents lblForages As System.Windows.Forms.Label
+    Friend WithEvents lblConcentrates As System.Windows.Forms.Label
+    Friend WithEvents lblMinerals As System.Windows.Forms.Label
+    Friend WithEvents lblComposites As System.Windows.Forms.Label
+    Friend WithEvents cboForageRounding As System.Windows.Forms.ComboBox
+    Friend WithEvents cboConcentrateRounding As System.Windows.Forms.ComboBox
+    Friend WithEvents cboMineralRounding As System.Windows.Forms.ComboBox
+    Friend WithEvents cboCompositesRounding As System.Windows.Forms.ComboBox
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents FontDialog As System.Windows.Forms.FontDialog
+    Friend WithEvents FeedingSheetContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents con_tsmReorderFeedingSheetFeeds As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Opt_FC_Costs_Explanation_Checkbox As DevComponents.DotNetBar.Command
+    Friend WithEvents btnCustomReports As System.Windows.Forms.Button
+    Friend WithEvents clbCustomReports As System.Windows.Forms.CheckedListBox
+    Friend WithEvents lblGroupReports As System.Windows.Forms.Label
+    Friend WithEvents lblCustomReports As System.Windows.Forms.Label
+    Friend WithEvents tbpNotes As System.Windows.Forms.TabPage
+    Friend WithEvents tlpNotes As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
+    Friend WithEvents btnSaveNotes As System.Windows.Forms.Button
+    Friend WithEvents btnAnalyzeRationShots As System.Windows.Forms.Button
+    Friend WithEvents tbtnCreateComposite As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnDecomposeComposite As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnRemixComposite As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnCompositeReport As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ppdFeedAnalysis As C1.Win.C1Preview.C1PrintPreviewDialog
+    Friend WithEvents tbtnCreateRecipe As DevComponents.DotNetBar.ButtonItem
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmRecipes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents fpRecipe As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpRecipe_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents tlpRecipeSelection As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblCattle As System.Windows.Forms.Label
+    Friend WithEvents lblRecipe As System.Windows.Forms.Label
+    Friend WithEvents cboRecipe As System.Windows.Forms.ComboBox
+    Friend WithEvents cboFedTo As System.Windows.Forms.ComboBox
+    Friend WithEvents tlpOutputs As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlpImportFeeds As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cboSearchIn As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSearchIn As System.Windows.Forms.Label
+    Friend WithEvents btnTransferAll As System.Windows.Forms.Button
+    Friend WithEvents prgAvailableFeeds As System.Windows.Forms.ProgressBar
+    Friend WithEvents fpFeedbankFeeds As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpFeedbankFeeds_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents cboFeedType_FeedbankFeeds As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFeedType_Search As System.Windows.Forms.Label
+    Friend WithEvents lblSearchFor As System.Windows.Forms.Label
+    Friend WithEvents txtSearchFor As System.Windows.Forms.TextBox
+    Friend WithEvents btnImportFeeds As System.Windows.Forms.Button
+    Friend WithEvents picSecondaryLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents cbtnManageFeeds As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents fpOutputs As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents RecipeOutputs As FarPoint.Win.Spread.SheetView
+    Friend WithEvents AA_Supp_Tool As FarPoint.Win.Spread.SheetView
+    Friend WithEvents CNCPS As FarPoint.Win.Spread.SheetView
+    Friend WithEvents MinVit As FarPoint.Win.Spread.SheetView
+    Friend WithEvents Additives As FarPoint.Win.Spread.SheetView
+    Friend WithEvents AminoAcids As FarPoint.Win.Spread.SheetView
+    Friend WithEvents Met_E_P As FarPoint.Win.Spread.SheetView
+    Friend WithEvents P_E As FarPoint.Win.Spread.SheetView
+    Friend WithEvents PrtPools As FarPoint.Win.Spread.SheetView
+    Friend WithEvents CHOPools As FarPoint.Win.Spread.SheetView
+    Friend WithEvents CHOFerm As FarPoint.Win.Spread.SheetView
+    Friend WithEvents PRTDig As FarPoint.Win.Spread.SheetView
+    Friend WithEvents FattyAcids As FarPoint.Win.Spread.SheetView
+    Friend WithEvents Mycotoxins As FarPoint.Win.Spread.SheetView
+    Friend WithEvents con_tsmSearch_ROs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cbtnRemoveUnfedFeeds As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tlpOutputsCapture As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnOutputs_Capture As System.Windows.Forms.Button
+    Friend WithEvents lblOutputsStatus As System.Windows.Forms.Label
+    Friend WithEvents tpbCustomReports As System.Windows.Forms.TabPage
+    Friend WithEvents tlpMain As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblCustomReport2 As System.Windows.Forms.Label
+    Friend WithEvents btnDesigner As System.Windows.Forms.Button
+    Friend WithEvents lstReports As System.Windows.Forms.ListBox
+    Friend WithEvents LLPreviewControl As combit.ListLabel25.ListLabelPreviewControl
+    Friend WithEvents btnDeleteReport As System.Windows.Forms.Button
+    Friend WithEvents tsm_MilkStep_Sep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmSetMilkStepVariables As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbpAdvOpt As System.Windows.Forms.TabPage
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmRecipes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tlpAdvOpt As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnAdvOpt_Optimize As System.Windows.Forms.Button
+    Friend WithEvents btnAdvOpt_Settings As System.Windows.Forms.Button
+    Friend WithEvents panAdvOpt_ResultsDispalyType As System.Windows.Forms.Panel
+    Friend WithEvents radAdvOpt_AF As System.Windows.Forms.RadioButton
+    Friend WithEvents radAdvOpt_DM As System.Windows.Forms.RadioButton
+    Friend WithEvents panAdvOpt_NumSolutions As System.Windows.Forms.Panel
+    Friend WithEvents nudAdvOpt_MaxSolutions As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblAdvOpt_NumSolutionsLabel As System.Windows.Forms.Label
+    Friend WithEvents btnAdvOpt_AcceptAndReturn As System.Windows.Forms.Button
+    Friend WithEvents btnAdvOpt_Accept As System.Windows.Forms.Button
+    Friend WithEvents btnAdvOpt_AddRationShot As System.Windows.Forms.Button
+    Friend WithEvents btnDownloadCustomReports As System.Windows.Forms.Button
+    Friend WithEvents lblAdvOpt_HighestIOFC As System.Windows.Forms.Label
+    Friend WithEvents lblAdvOpt_LowestCost As System.Windows.Forms.Label
+    Friend WithEvents lblAdvOpt_NumSolutions As System.Windows.Forms.Label
+    Friend WithEvents lblAdvOpt_NumTrials As System.Windows.Forms.Label
+    Friend WithEvents splAdvOpt As System.Windows.Forms.SplitContainer
+    Friend WithEvents fpAdvOpt_Results As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpAdvOpt_Results_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents tlpAdvOpt_NCs As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents fpAdvOpt_NCs As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpAdvOpt_NCs_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents lblAdvOpt_NCs As System.Windows.Forms.Label
+    Friend WithEvents tbtnSetFeedConstraints As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents ColorDialog As System.Windows.Forms.ColorDialog
+    Friend WithEvents lblAdvOpt_MinMaxFitness As System.Windows.Forms.Label
+    Friend WithEvents lblAdvOpt_LastGen_AvgFitness As System.Windows.Forms.Label
+    Friend WithEvents lblAdvOpt_AvgFitness As System.Windows.Forms.Label
+    Friend WithEvents lblAdvOpt_GenerationNum As System.Windows.Forms.Label
+    Friend WithEvents lblAdvOpt_OptStatus As System.Windows.Forms.Label
+    Friend WithEvents btnAdvOpt_SortSolutions As System.Windows.Forms.Button
+    Friend WithEvents tlpAdvOpt_OptType As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblAdvOpt_SearchType As System.Windows.Forms.Label
+    Friend WithEvents cboSearchType As System.Windows.Forms.ComboBox
+    Friend WithEvents barToolbarController As DevComponents.DotNetBar.Bar
+    Friend WithEvents tlblBlan As DevComponents.DotNetBar.LabelItem
+    Friend WithEvents tbtnUp As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents tbtnDown As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnAdvOpt_QS_Guide As Windows.Forms.Button
+    Friend WithEvents tbpCalibrate As Windows.Forms.TabPage
+    Friend WithEvents tlpCalibrate As Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblCalibrateTitle As Windows.Forms.Label
+    Friend WithEvents picCalibrateLogo As Windows.Forms.PictureBox
+    Friend WithEvents lblCalibrateFarmIDTitle As Windows.Forms.Label
+    Friend WithEvents lblRUNDF_Score As Windows.Forms.Label
+    Friend WithEvents lblRDS_Score As Windows.Forms.Label
+    Friend WithEvents lblRUNDF_Score_Title As Windows.Forms.Label
+    Friend WithEvents lblRDS_Score_Title As Windows.Forms.Label
+    Friend WithEvents lblCalibrateCattle As Windows.Forms.Label
+    Friend WithEvents lblCalibrateCattleTitle As Windows.Forms.Label
+    Friend WithEvents lblCalibrateRecipe As Windows.Forms.Label
+    Friend WithEvents lblCalibrateRecipeTitle As Windows.Forms.Label
+End Class

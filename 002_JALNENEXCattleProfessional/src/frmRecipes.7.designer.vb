@@ -1,0 +1,56 @@
+Partial Class frmRecipes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OutputsContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents con_tsmShowAllOutputs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmShowSafeMinMax As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmSetAsDefaults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CompositeFeedsContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmAddCompositeFeed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmRemoveCompositeFeed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecipeFeedsContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmMoveRecipeFeedUp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmMoveRecipeFeedDown As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmDCsep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmDecomposeComposite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmRemoveRecipeFeed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlpReports As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnViewReports As System.Windows.Forms.Button
+    Friend WithEvents btnSelectAll As System.Windows.Forms.Button
+    Friend WithEvents btnClearAll As System.Windows.Forms.Button
+    Friend WithEvents tabGroup As System.Windows.Forms.TabControl
+    Friend WithEvents tbpRation As System.Windows.Forms.TabPage
+    Friend WithEvents tbpRationShots As System.Windows.Forms.TabPage
+    Friend WithEvents splRationShots As System.Windows.Forms.SplitContainer
+    Friend WithEvents fp_RS_Groups As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fp_RS_Groups_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents fp_RS_Outputs As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fp_RS_Outputs_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents lblNoRationShots As System.Windows.Forms.Label
+    Friend WithEvents tbpOptFCs As System.Windows.Forms.TabPage
+    Friend WithEvents tbpOptimizer As System.Windows.Forms.TabPage
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tbpBatchReport As System.Windows.Forms.TabPage
+    Friend WithEvents tlpBatchReport As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblFeedingFractions As System.Windows.Forms.Label
+    Friend WithEvents lblBatchSheetType As System.Windows.Forms.Label
+    Friend WithEvents cboBatchSheetType As System.Windows.Forms.ComboBox
+    Friend WithEvents btnViewBatchSheet As System.Windows.Forms.Button
+    Friend WithEvents lblNumUnitColumns As System.Windows.Forms.Label
+    Friend WithEvents lblRounding As System.Windows.Forms.Label
+    Friend WithEvents con_tsmApplyDefaults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents fpFeedingFractions As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpFeedingFractions_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents fpRounding As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpRounding_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents fpFeedInfo As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpFeedInfo_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents fpBatchInfo As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpBatchInfo_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents tsmSepEditFeed As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmEditFeed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmResetOutputsToJALNENEXDefaults As ToolStripMenuItem
+End Class

@@ -1,0 +1,59 @@
+Partial Class frmRecipes
+    Inherits System.Windows.Forms.Form
+
+
+    Friend WithEvents RecipesOptionsMenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents RecipeOptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmCreateRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmAddRemoveFeeds As ToolStripMenuItem
+    Friend WithEvents tsmCreateComposite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmAssignRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSelectRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmCopyRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmRenameRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmReorderRecipeFeeds As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmRationResultsReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSimpleRecipeReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSumResReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmDeleteRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecipesContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents con_tsmCreateRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmAddRemoveFeeds As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmCreateComposite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmAssignRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmSelectRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmCopyRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmRenameRecipe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmReorderRecipeFeeds As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmRationResultsReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmSimpleRecipeReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents con_tsmSumResReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents con_tsmDeleteRecipe As ToolStripMenuItem
+    Friend WithEvents con_tsmTakeRationShot As ToolStripMenuItem
+    Friend WithEvents con_tsmResetRationShots As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents tsmCloseForm As ToolStripMenuItem
+    Friend WithEvents tbpReports As TabPage
+    Friend WithEvents tlpReportsTab As TableLayoutPanel
+    Friend WithEvents btnSelectAll_Reports As Button
+    Friend WithEvents btnCreateSeparateReportWindow As Button
+    Friend WithEvents btnClearAll_Reports As Button
+    Friend WithEvents clbReports As CheckedListBox
+    Friend WithEvents panPP As Panel
+    Friend WithEvents picLogo As PictureBox
+    Friend WithEvents PrintPreview As C1.Win.C1Preview.C1PrintPreviewControl
+    Friend WithEvents chkNavPanel As CheckBox
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmRecipes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents con_tsmResetOutputsOrderToJALNENEXDefaults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dnbmRecipes As DevComponents.DotNetBar.DotNetBarManager
+    Friend WithEvents DockSite4 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite1 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite2 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite3 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite5 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite6 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents DockSite7 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents barRecipes As DevComponents.DotNetBar.Bar
+    Friend WithEvents cbtnRationShot As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnAddRemoveFeeds As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnReorderRationFeeds As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnManageComposites As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnPrintOutput As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnResetOptFeedCosts As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnSetFeedCostsToOptCosts As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnOptimize As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnOptRationShot As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnAcceptOptSolution As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnAcceptOptReturn As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents cbtnBlank As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents DockSite8 As DevComponents.DotNetBar.DockSite
+    Friend WithEvents con_tsmReorderROs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlpLO As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnxOptGuide As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents nudNumIterations As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblNumIterations As System.Windows.Forms.Label
+    Friend WithEvents radAF As System.Windows.Forms.RadioButton
+    Friend WithEvents radDM As System.Windows.Forms.RadioButton
+    Friend WithEvents btnAcceptAndReturn As System.Windows.Forms.Button
+    Friend WithEvents btnAddRationShot As System.Windows.Forms.Button
+    Friend WithEvents fpOptResults As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpOptResults_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents btnOptimize As System.Windows.Forms.Button
+    Friend WithEvents btnAccept As System.Windows.Forms.Button
+    Friend WithEvents txtInfo As System.Windows.Forms.TextBox
+    Friend WithEvents lblResultsDataType As System.Windows.Forms.Label
+    Friend WithEvents btnxOptFlowchart As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents tlpOptFCs As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnSetFeedCosts_to_OptFeedCosts As System.Windows.Forms.Button
+    Friend WithEvents fpOptFCs As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents fpOptFCs_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents btnResetOptFeedCosts As System.Windows.Forms.Button
+    Friend WithEvents RationShotsWarning_CheckBox As DevComponents.DotNetBar.Command
+    Friend WithEvents cbtnManageRecipes As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents Doc As C1.C1Preview.C1PrintDocument
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmScreenViewingOptions
+    Inherits System.Windows.Forms.Form
+
+End Class

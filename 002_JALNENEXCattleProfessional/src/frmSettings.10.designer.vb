@@ -1,0 +1,53 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboRationShotsFormat As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRationShotsFormat As System.Windows.Forms.Label
+    Friend WithEvents lblShowRationShotsWarning As System.Windows.Forms.Label
+    Friend WithEvents chkShowRationShotsWarning As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAutoCreateFirstRationShot As System.Windows.Forms.CheckBox
+    Friend WithEvents lblAutoCreateFirstRationShot As System.Windows.Forms.Label
+    Friend WithEvents lblRationShotSound As System.Windows.Forms.Label
+    Friend WithEvents cboRationShotSound As System.Windows.Forms.ComboBox
+    Friend WithEvents btnPlayRationShotSound As System.Windows.Forms.Button
+    Friend WithEvents lblRecipes_Max_Feed_Length As System.Windows.Forms.Label
+    Friend WithEvents nudRecipes_Max_Feed_Length As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblAllowMultipleRecipeScreens As System.Windows.Forms.Label
+    Friend WithEvents lblSpanishFeedingSheets As System.Windows.Forms.Label
+    Friend WithEvents lblShowSnapshotColumns As System.Windows.Forms.Label
+    Friend WithEvents tbpROTs As System.Windows.Forms.TabPage
+    Friend WithEvents tlpRO_Templates As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblDefaultROs As System.Windows.Forms.Label
+    Friend WithEvents lblDefault_LBC_ROs As System.Windows.Forms.Label
+    Friend WithEvents lblDefault_DC_ROs As System.Windows.Forms.Label
+    Friend WithEvents lblDefault_RH_ROs As System.Windows.Forms.Label
+    Friend WithEvents lblDefault_GF_ROs As System.Windows.Forms.Label
+    Friend WithEvents lblDefault_DP_ROs As System.Windows.Forms.Label
+    Friend WithEvents btnOpen_RO_Templates_Designer As System.Windows.Forms.Button
+    Friend WithEvents cbo_LDC_Default_RO_Template As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_LBC_Default_RO_Template As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_DC_Default_RO_Template As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_RH_Default_RO_Template As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_GF_Default_RO_Template As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_DP_Default_RO_Template As System.Windows.Forms.ComboBox
+    Friend WithEvents tbpOptimizer As TabPage
+    Friend WithEvents tlpOptSettings As TableLayoutPanel
+    Friend WithEvents nudOptimizerSensitivity As NumericUpDown
+    Friend WithEvents lblOptimizerSensitivity As Label
+    Friend WithEvents chkAdvOptShowAmtChanges As CheckBox
+    Friend WithEvents chkShowOptimizerHelpButtons As CheckBox
+    Friend WithEvents lblNumIterations As Label
+    Friend WithEvents nudNumIterations As NumericUpDown
+    Friend WithEvents SuperTabControlPanel5 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents stiReportSettings As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents chkShow_Outputs_Capture As CheckBox
+    Friend WithEvents tlpReports As TableLayoutPanel
+    Friend WithEvents chkShow_CR_Grid_Lines As CheckBox
+    Friend WithEvents lblZoom As Label
+    Friend WithEvents cboZoom As ComboBox
+    Friend WithEvents lblHeader As Label
+    Friend WithEvents cboHeader As ComboBox
+    Friend WithEvents cboFooter As ComboBox
+    Friend WithEvents lblFooter As Label
+    Friend WithEvents chkShowRationResultsReportStatus As CheckBox
+End Class

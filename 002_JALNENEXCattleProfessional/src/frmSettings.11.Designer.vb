@@ -1,0 +1,56 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkShowUnfedFeedsOnReports As System.Windows.Forms.CheckBox
+    Friend WithEvents chkRationGrid_ShowCostPerHead As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShow_Feed_Price_Column_On_Custom_Report As System.Windows.Forms.CheckBox
+    Friend WithEvents lblCustomReportTags As System.Windows.Forms.Label
+    Friend WithEvents txtCustomReportTags As System.Windows.Forms.TextBox
+    Friend WithEvents btnDownload_JALNENEX_Reports As System.Windows.Forms.Button
+    Friend WithEvents lblFeedingSheet_AltColumnShading As System.Windows.Forms.Label
+    Friend WithEvents cboFeedingSheet_AltColumnShading As System.Windows.Forms.ComboBox
+    Friend WithEvents SuperTabControlPanel6 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents stiReportsSignature As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents tlpSignature As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cboSignatureBlock_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboSignatureBlock_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSignatureBlock_2 As System.Windows.Forms.Label
+    Friend WithEvents lblSignatureBlock_1 As System.Windows.Forms.Label
+    Friend WithEvents btnRemoveSignature As System.Windows.Forms.Button
+    Friend WithEvents picSignature As System.Windows.Forms.PictureBox
+    Friend WithEvents btnSelectSignature As System.Windows.Forms.Button
+    Friend WithEvents lblAppendSignatureTo As System.Windows.Forms.Label
+    Friend WithEvents clbSignature_Reports As System.Windows.Forms.CheckedListBox
+    Friend WithEvents SuperTabControlPanel7 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents stiReconciling As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents tlpReconciling As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlpFeedbanks As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblFeedbanks_Reconciling As System.Windows.Forms.Label
+    Friend WithEvents btnFeedbanks_Test_Reconcile As System.Windows.Forms.Button
+    Friend WithEvents lblFeedbanks_Status As System.Windows.Forms.Label
+    Friend WithEvents btnSet_Feedbanks_Reconcile_Info As System.Windows.Forms.Button
+    Friend WithEvents btnClear_Feedbanks_Reconcile_Info As System.Windows.Forms.Button
+    Friend WithEvents lstFeedbanks As System.Windows.Forms.ListBox
+    Friend WithEvents lblFeedbanks As System.Windows.Forms.Label
+    Friend WithEvents tlpFeedPricing As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lbl_FPs_Reconcile As System.Windows.Forms.Label
+    Friend WithEvents lblFPs_Reconcile_Type As System.Windows.Forms.Label
+    Friend WithEvents btnFPs_Test_Reconcile As System.Windows.Forms.Button
+    Friend WithEvents cboFPs_Reconcile_Type As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFPs_Status As System.Windows.Forms.Label
+    Friend WithEvents btnSet_FPs_Reconcile_Info As System.Windows.Forms.Button
+    Friend WithEvents btnClear_FPs_Reconcile_Info As System.Windows.Forms.Button
+    Friend WithEvents tlpFarmFeedReconciling As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblFarm_Feeds_Reconciling As System.Windows.Forms.Label
+    Friend WithEvents chkFarm_Feeds_Reconciling As System.Windows.Forms.CheckBox
+    Friend WithEvents lblFarmScreen As System.Windows.Forms.Label
+    Friend WithEvents lblCattleScreenOptions As System.Windows.Forms.Label
+    Friend WithEvents tbpJALNENEX As System.Windows.Forms.TabPage
+    Friend WithEvents tlpJALNENEX As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents chkJALNENEX_Testing_Mode As System.Windows.Forms.CheckBox
+    Friend WithEvents lblTestSettings As System.Windows.Forms.Label
+    Friend WithEvents txtTestSettings As System.Windows.Forms.TextBox
+    Friend WithEvents FontDialog As System.Windows.Forms.FontDialog
+    Friend WithEvents ColorDialog As System.Windows.Forms.ColorDialog
+    Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents nudPopulationNumber As NumericUpDown
+    Friend WithEvents nudTournamentSize As NumericUpDown
+    Friend WithEvents nudCrossover As NumericUpDown
+    Friend WithEvents nudMutation As NumericUpDown
+    Friend WithEvents nudGenerations As NumericUpDown
+    Friend WithEvents nudRandomSeed As NumericUpDown
+    Friend WithEvents chkIncludeCurrentRation As CheckBox
+    Friend WithEvents tlpDefaultBtn As TableLayoutPanel
+    Friend WithEvents btnRestoreDefaults As Button
+    Friend WithEvents SuperTabControlPanel10 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents stiCalculationSettings As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents tlpCalculationSettings As TableLayoutPanel
+    Friend WithEvents chkPredDMI_GrowingAnimal_Bias_Adj As CheckBox
+    Friend WithEvents chkAutoCompute_CHO_B3_kd_Rates As CheckBox
+    Friend WithEvents grpPredDMI_Equation As GroupBox
+    Friend WithEvents tlpPredDMI_Equation As TableLayoutPanel
+    Friend WithEvents radPredDMI_CNCPS As RadioButton
+    Friend WithEvents radPredDMI_NRC As RadioButton
+    Friend WithEvents chkNewMixesScreen As CheckBox
+    Friend WithEvents tbpCalibrate As TabPage
+    Friend WithEvents tlp3rdParty As TableLayoutPanel
+    Friend WithEvents tbpAnalysesImport As TabPage
+    Friend WithEvents tlpLabInputs As TableLayoutPanel
+    Friend WithEvents lblAnalysisFile_DecimalSeparator As Label
+    Friend WithEvents lblLab As Label
+    Friend WithEvents cboLab As ComboBox
+    Friend WithEvents cboAnalysisFile_DecimalSeparator As ComboBox
+    Friend WithEvents chkUseSugar_WSC As CheckBox
+    Friend WithEvents grpOptionalMixesColumns As GroupBox
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents chkMixesShowDMPers As CheckBox
+    Friend WithEvents chkMixesShowAFPers As CheckBox
+    Friend WithEvents SuperTabControlPanel11 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents tlpDisclaimers As TableLayoutPanel
+    Friend WithEvents tlpMixesDisclaimer As TableLayoutPanel
+    Friend WithEvents btnEditMixesDisclaimer As Button
+    Friend WithEvents btnUseDefaultMixesDisclaimer As Button
+    Friend WithEvents chkUseMixesDisclaimer As CheckBox
+    Friend WithEvents txtMixesDisclaimer As TextBox
+    Friend WithEvents lblMixesDisclaimer As Label
+    Friend WithEvents tlpGeneralDisclaimer As TableLayoutPanel
+    Friend WithEvents btnEditDisclaimer As Button
+    Friend WithEvents btnUseDefaultDisclaimer As Button
+    Friend WithEvents chkUseDisclaimer As CheckBox
+    Friend WithEvents txtDisclaimer As TextBox
+    Friend WithEvents lblDisclaimer As Label
+    Friend WithEvents stiDisclaimers As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents lblHeaderFooterInfo As Label
+    Friend WithEvents grpCalibrate As GroupBox
+    Friend WithEvents tlpCalibrate As TableLayoutPanel
+    Friend WithEvents lblCalibrateInfo As Label
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents stcSettings As DevComponents.DotNetBar.SuperTabControl
+    Friend WithEvents SuperTabControlPanel1 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents stiUserInfo As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents SuperTabControlPanel2 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents stiProgramSettings As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents SuperTabControlPanel3 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents tlpStartUpSettings As TableLayoutPanel
+    Friend WithEvents lblDefaultOpeningScreen As Label
+    Friend WithEvents stiStartupSettings As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents lblAutoChecks As Label
+    Friend WithEvents btnView_Latest_Announcements As Button
+    Friend WithEvents cboAnnouncements_Check_Rate As ComboBox
+    Friend WithEvents lblAnnouncements_Check_Rate As Label
+    Friend WithEvents chkAutoOpenTree As CheckBox
+    Friend WithEvents cboDefaultOpeningScreen As ComboBox
+    Friend WithEvents chkAutoCheck_Users_Guide As CheckBox
+    Friend WithEvents chkAutoCheck_JALNENEX_Tropical As CheckBox
+    Friend WithEvents chkAutoCheck_JALNENEX_Commercial As CheckBox
+    Friend WithEvents chkAutoCheck_JALNENEX_Feeds As CheckBox
+    Friend WithEvents SuperTabControlPanel4 As DevComponents.DotNetBar.SuperTabControlPanel
+    Friend WithEvents tabScreenSettings As TabControl
+    Friend WithEvents tbpFarmCattle As TabPage
+    Friend WithEvents tlpFarmCattle As TableLayoutPanel
+    Friend WithEvents tlpFarm As TableLayoutPanel
+    Friend WithEvents tbpFeeds As TabPage
+    Friend WithEvents tbpRecipes As TabPage
+    Friend WithEvents stiScreenSettings As DevComponents.DotNetBar.SuperTabItem
+    Friend WithEvents tlpCattle As TableLayoutPanel
+    Friend WithEvents lblMilkPriceOptions As Label
+    Friend WithEvents chk_Milk_Price_Minor As CheckBox
+    Friend WithEvents chk_Milk_Price_CWT As CheckBox
+    Friend WithEvents lblWeightVariableOptions As Label
+    Friend WithEvents chkShowSBW As CheckBox
+    Friend WithEvents chkShowFBW As CheckBox
+    Friend WithEvents chkPeriodDates As CheckBox
+    Friend WithEvents tlpRecipes As TableLayoutPanel
+    Friend WithEvents chkAddRationFeed_Include_Feedbanks As CheckBox
+    Friend WithEvents lblAddRationFeed_Include_Feedbanks As Label
+    Friend WithEvents chkMultipleRecipeScreens As CheckBox
+    Friend WithEvents chkConfirmSanpshotWorkingSwitch As CheckBox
+    Friend WithEvents chkShowSnapshotColumns As CheckBox
+    Friend WithEvents chkSpanishFeedingSheets As CheckBox
+    Friend WithEvents lblConfirmSanpshotWorkingSwitch As Label
+    Friend WithEvents grpRationAmountColumns As GroupBox
+    Friend WithEvents tlpRationAmountColumns As TableLayoutPanel
+    Friend WithEvents chkShowAFJalnenex As CheckBox
+    Friend WithEvents chkShowDMJalnenex As CheckBox
+    Friend WithEvents chkShowDMPers As CheckBox
+    Friend WithEvents chkShowAFPers As CheckBox
+    Friend WithEvents grpRationShots As GroupBox
+    Friend WithEvents tlp_RationShots As TableLayoutPanel
+End Class
