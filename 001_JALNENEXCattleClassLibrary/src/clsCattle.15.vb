@@ -287,7 +287,7 @@ Partial Public Class clsCattle
             For Each Fd As clsFeed In Sgl_Fds
                 _GIT.Add_Feed(Fd, 0)
             Next
-            FeedID = CType(newFd, JALNENEX.clsComposite).ID
+            FeedID = CType(newFd, clsComposite).ID
         End If
         _Ration.Recipe.Add_Feed(newFd, 0, False)
         ' A zero or negative amount leaves the feed at zero and only re-evaluates.
@@ -317,7 +317,7 @@ Partial Public Class clsCattle
             For Each Fd As clsFeed In Sgl_Fds
                 _GIT.Add_Feed(Fd, 0, Evaluate_GIT)
             Next
-            FeedID = CType(newFd, JALNENEX.clsComposite).ID
+            FeedID = CType(newFd, clsComposite).ID
         End If
         _Ration.Recipe.Add_Feed(newFd, 0, False)
         If DM_Amt > 0 Then
@@ -366,17 +366,17 @@ Partial Public Class clsCattle
 
         ' Only single feeds exist in the model under their own ID; a composite is known to the
         ' model only through its ingredients.
-        If TypeOf (_Ration.Recipe(curFeedID)) Is JALNENEX.clsFeed Then
+        If TypeOf (_Ration.Recipe(curFeedID)) Is clsFeed Then
             _GIT.Rename_Feed(curFeedID, newFeedName, newSource, newSourceID, newMill_ID)
         End If
 
         _Ration.Recipe.Edit_FeedID(curFeedID, newFeedName, newSource, newSourceID, newMill_ID)
 
         'update optimization feed constraints
-        Dim OFC As JALNENEX.OptimizerFeedConstraint = Me.get_OptFCs(curFeedID)
+        Dim OFC As OptimizerFeedConstraint = Me.OptFCs(curFeedID)
         ' The constraint is a value that is rebuilt under the new ID. The old entry is removed
         ' before the new one is set, so cost, selection and limits carry over to the renamed feed.
-        Dim newOFC As JALNENEX.OptimizerFeedConstraint
+        Dim newOFC As OptimizerFeedConstraint
         With newOFC
             .FeedID = newFeedID
             .Cost = OFC.Cost
@@ -416,7 +416,7 @@ Partial Public Class clsCattle
     Public Sub Feed_Edited(ByVal newFd As Object)
 
         If TypeOf (newFd) Is clsFeed Then
-            Dim FeedID As String = CType(newFd, JALNENEX.clsFeed).ID
+            Dim FeedID As String = CType(newFd, clsFeed).ID
             _GIT.Replace_Feed(newFd, True)
         Else
             Dim Sgl_Fds As List(Of clsFeed) = CType(newFd, clsComposite).Get_Singleton_Feeds
@@ -448,17 +448,17 @@ Partial Public Class clsCattle
             If _Ration.Recipe.ContainsFeed(FeedID) Then
                 If Not IsNothing(_Ration.Recipe(FeedID)) Then
 
-                    If Not TypeOf (_Ration.Recipe(FeedID)) Is JALNENEX.clsComposite Then
-                        CType(_Ration.Recipe(FeedID), JALNENEX.clsFeed).WorkingPrice = newPrice
+                    If Not TypeOf (_Ration.Recipe(FeedID)) Is clsComposite Then
+                        CType(_Ration.Recipe(FeedID), clsFeed).WorkingPrice = newPrice
                     Else
-                        If CType(_Ration.Recipe(FeedID), JALNENEX.clsComposite).IndependentWorkingPrice Then
-                            CType(_Ration.Recipe(FeedID), JALNENEX.clsComposite).WorkingPrice = newPrice
+                        If CType(_Ration.Recipe(FeedID), clsComposite).IndependentWorkingPrice Then
+                            CType(_Ration.Recipe(FeedID), clsComposite).WorkingPrice = newPrice
                         End If
                     End If
 
                     If Auto_Update_Opt_Feed_Costs Then
-                        Dim OFC As JALNENEX.OptimizerFeedConstraint = Me.get_OptFCs(FeedID)
-                        Dim newOFC As JALNENEX.OptimizerFeedConstraint
+                        Dim OFC As OptimizerFeedConstraint = Me.OptFCs(FeedID)
+                        Dim newOFC As OptimizerFeedConstraint
                         With newOFC
                             .FeedID = OFC.FeedID
                             .Cost = newPrice
@@ -495,13 +495,13 @@ Partial Public Class clsCattle
 
         If _Ration.Recipe.Feeds.Count > 0 Then
             If _Ration.Recipe.ContainsFeed(FeedID) Then
-                If TypeOf (_Ration.Recipe(FeedID)) Is JALNENEX.clsComposite Then
-                    CType(_Ration.Recipe(FeedID), JALNENEX.clsComposite).IndependentWorkingPrice = IWP
+                If TypeOf (_Ration.Recipe(FeedID)) Is clsComposite Then
+                    CType(_Ration.Recipe(FeedID), clsComposite).IndependentWorkingPrice = IWP
                     If Not IWP Then
                         If Auto_Update_Opt_Feed_Costs Then
-                            Dim newPrice As Single = CType(_Ration.Recipe(FeedID), JALNENEX.clsComposite).WorkingPrice
-                            Dim OFC As JALNENEX.OptimizerFeedConstraint = Me.get_OptFCs(FeedID)
-                            Dim newOFC As JALNENEX.OptimizerFeedConstraint
+                            Dim newPrice As Single = CType(_Ration.Recipe(FeedID), clsComposite).WorkingPrice
+                            Dim OFC As OptimizerFeedConstraint = Me.OptFCs(FeedID)
+                            Dim newOFC As OptimizerFeedConstraint
                             With newOFC
                                 .FeedID = OFC.FeedID
                                 .Cost = newPrice
@@ -518,9 +518,9 @@ Partial Public Class clsCattle
             End If
             ' The setting is copied into any composite that uses FeedID as an ingredient.
             For FdIDX As Integer = 0 To _Ration.Recipe.Feeds.Count - 1
-                If TypeOf _Ration.Recipe(FdIDX) Is JALNENEX.clsComposite Then
-                    If CType(_Ration.Recipe(FdIDX), JALNENEX.clsComposite).FeedInUse(FeedID) Then
-                        CType(_Ration.Recipe(FdIDX), JALNENEX.clsComposite).Edit_Feed_Value(FeedID, "IndependentWorkingPrice", IWP)
+                If TypeOf _Ration.Recipe(FdIDX) Is clsComposite Then
+                    If CType(_Ration.Recipe(FdIDX), clsComposite).FeedInUse(FeedID) Then
+                        CType(_Ration.Recipe(FdIDX), clsComposite).Edit_Feed_Value(FeedID, "IndependentWorkingPrice", IWP)
                     End If
                 End If
             Next
@@ -539,12 +539,12 @@ Partial Public Class clsCattle
 
         If _Ration.Recipe.Feeds.Count > 0 Then
             If _Ration.Recipe.ContainsFeed(FeedID) Then
-                If TypeOf (_Ration.Recipe(FeedID)) Is JALNENEX.clsComposite Then
-                    CType(_Ration.Recipe(FeedID), JALNENEX.clsComposite).IndependentWorkingPrice = True
-                    CType(_Ration.Recipe(FeedID), JALNENEX.clsFeed).WorkingPrice = newPrice
+                If TypeOf (_Ration.Recipe(FeedID)) Is clsComposite Then
+                    CType(_Ration.Recipe(FeedID), clsComposite).IndependentWorkingPrice = True
+                    CType(_Ration.Recipe(FeedID), clsFeed).WorkingPrice = newPrice
                     If Auto_Update_Opt_Feed_Costs = True Then
-                        Dim OFC As JALNENEX.OptimizerFeedConstraint = Me.get_OptFCs(FeedID)
-                        Dim newOFC As JALNENEX.OptimizerFeedConstraint
+                        Dim OFC As OptimizerFeedConstraint = Me.OptFCs(FeedID)
+                        Dim newOFC As OptimizerFeedConstraint
                         With newOFC
                             .FeedID = OFC.FeedID
                             .Cost = newPrice
@@ -559,10 +559,10 @@ Partial Public Class clsCattle
                 End If
             End If
             For FdIDX As Integer = 0 To _Ration.Recipe.Feeds.Count - 1
-                If TypeOf _Ration.Recipe(FdIDX) Is JALNENEX.clsComposite Then
-                    If CType(_Ration.Recipe(FdIDX), JALNENEX.clsComposite).FeedInUse(FeedID) Then
-                        CType(_Ration.Recipe(FdIDX), JALNENEX.clsComposite).IndependentWorkingPrice = True
-                        CType(_Ration.Recipe(FdIDX), JALNENEX.clsComposite).Edit_Feed_Value(FeedID, "WorkingPrice", newPrice)
+                If TypeOf _Ration.Recipe(FdIDX) Is clsComposite Then
+                    If CType(_Ration.Recipe(FdIDX), clsComposite).FeedInUse(FeedID) Then
+                        CType(_Ration.Recipe(FdIDX), clsComposite).IndependentWorkingPrice = True
+                        CType(_Ration.Recipe(FdIDX), clsComposite).Edit_Feed_Value(FeedID, "WorkingPrice", newPrice)
                     End If
                 End If
             Next
@@ -578,7 +578,7 @@ Partial Public Class clsCattle
     Public Sub Edit_Ration_Feed_DM_Amount(ByVal FeedID As String, ByVal orgDMamt As Single, ByVal newDMamt As Single, _
                                           ByVal Formulator As String, Optional ByVal Evaluate_Cattle As Boolean = True)
         Dim DeltaDMAmt As Single
-        If Not (_Ration.Recipe.get_IsComposite(FeedID)) Then
+        If Not (_Ration.Recipe.IsComposite(FeedID)) Then
             DeltaDMAmt = newDMamt - orgDMamt
             _GIT.Edit_DM_Feed_Amount(FeedID, DeltaDMAmt)
             _Ration.Edit_DM_Amount(FeedID, orgDMamt, newDMamt, Formulator)
@@ -613,7 +613,7 @@ Partial Public Class clsCattle
                                           ByVal Formulator As String, _
                                           ByVal Evaluate_Cattle As Boolean, ByVal Evaluate_GIT_Edit_Feed_Amt As Boolean)
         Dim DeltaDMAmt As Single
-        If Not (_Ration.Recipe.get_IsComposite(FeedID)) Then
+        If Not (_Ration.Recipe.IsComposite(FeedID)) Then
             DeltaDMAmt = newDMamt - orgDMamt
             _GIT.Edit_DM_Feed_Amount(FeedID, DeltaDMAmt, Evaluate_GIT_Edit_Feed_Amt)
             _Ration.Edit_DM_Amount(FeedID, orgDMamt, newDMamt, Formulator)

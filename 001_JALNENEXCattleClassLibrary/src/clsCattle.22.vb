@@ -192,29 +192,29 @@ Partial Public Class clsCattle
                 '*******************************************************************************************************************************
 
                 'Calculate the total RUP content from unavailable microbial matter
-                Dim RUPUA_AA_CP As Single = _GIT.Fecal.get_RUPA(ID) - _GIT.Fecal.get_FID_RUPA(ID) + _
-                                            (_GIT.Fecal.get_RUPB1(ID) - _GIT.Fecal.get_FID_RUPB1(ID)) + _
-                                            (_GIT.Fecal.get_RUPB2(ID) - _GIT.Fecal.get_FID_RUPB2(ID)) + _
-                                            (_GIT.Fecal.get_RUPB3(ID) - _GIT.Fecal.get_FID_RUPB3(ID)) + _
-                                            (_GIT.Fecal.get_RUPC(ID) - _GIT.Fecal.get_FID_RUPC(ID))
+                Dim RUPUA_AA_CP As Single = _GIT.Fecal.RUPA(ID) - _GIT.Fecal.FID_RUPA(ID) + _
+                                            (_GIT.Fecal.RUPB1(ID) - _GIT.Fecal.FID_RUPB1(ID)) + _
+                                            (_GIT.Fecal.RUPB2(ID) - _GIT.Fecal.FID_RUPB2(ID)) + _
+                                            (_GIT.Fecal.RUPB3(ID) - _GIT.Fecal.FID_RUPB3(ID)) + _
+                                            (_GIT.Fecal.RUPC(ID) - _GIT.Fecal.FID_RUPC(ID))
                 ' This total holds only the unidentified bacterial CP, cell wall and nucleic acid.
                 Dim Total_Bac_UnID As Single = Total_Bac_CPamt + Total_Bac_CW_AllowAmt + Total_Bac_NA_AllowAmt
                 Dim Total_Bac_CHO_UnID As Single = FC_BacCHO_UnID + NFC_BacCHO_UnID
                 'Calculate the total carbohydrate content from unavailable matter
-                Dim RUPUA_CHO As Single = _GIT.Fecal.get_RUCA1(ID) - _GIT.Fecal.get_FID_RUCA1(ID) + _
-                                            (_GIT.Fecal.get_RUCA2(ID) - _GIT.Fecal.get_FID_RUCA2(ID)) + _
-                                            (_GIT.Fecal.get_RUCA3(ID) - _GIT.Fecal.get_FID_RUCA3(ID)) + _
-                                            (_GIT.Fecal.get_RUCA4(ID) - _GIT.Fecal.get_FID_RUCA4(ID)) + _
-                                            (_GIT.Fecal.get_RUCB1(ID) - _GIT.Fecal.get_FID_RUCB1(ID)) + _
-                                            (_GIT.Fecal.get_RUCB2(ID) - _GIT.Fecal.get_FID_RUCB2(ID)) + _
-                                            (_GIT.Fecal.get_RUCB3(ID) - _GIT.Fecal.get_FID_RUCB3(ID)) + _
-                                            (_GIT.Fecal.get_RUCC(ID) - _GIT.Fecal.get_FID_RUCC(ID))
+                Dim RUPUA_CHO As Single = _GIT.Fecal.RUCA1(ID) - _GIT.Fecal.FID_RUCA1(ID) + _
+                                            (_GIT.Fecal.RUCA2(ID) - _GIT.Fecal.FID_RUCA2(ID)) + _
+                                            (_GIT.Fecal.RUCA3(ID) - _GIT.Fecal.FID_RUCA3(ID)) + _
+                                            (_GIT.Fecal.RUCA4(ID) - _GIT.Fecal.FID_RUCA4(ID)) + _
+                                            (_GIT.Fecal.RUCB1(ID) - _GIT.Fecal.FID_RUCB1(ID)) + _
+                                            (_GIT.Fecal.RUCB2(ID) - _GIT.Fecal.FID_RUCB2(ID)) + _
+                                            (_GIT.Fecal.RUCB3(ID) - _GIT.Fecal.FID_RUCB3(ID)) + _
+                                            (_GIT.Fecal.RUCC(ID) - _GIT.Fecal.FID_RUCC(ID))
                 ' Each unavailable estimate joins the bacterial unidentified part with the feed
                 ' fractions that escape minus those identified in the fecal pool.
                 Dim Total_RUP_AA_CHO_Estimate As Single = Total_Bac_CHO_UnID + RUPUA_CHO
                 Dim Total_RUP_AA_CP_Estimate As Single = RUPUA_AA_CP + Total_Bac_UnID
                 'Calculate the total ether extract content from unavailable matter
-                Dim E_E_UA As Single = _GIT.Fecal.get_EE_Escape(ID) - _GIT.Fecal.get_EE_Absorbed(ID)
+                Dim E_E_UA As Single = _GIT.Fecal.EE_Escape(ID) - _GIT.Fecal.EE_Absorbed(ID)
                 ' All bacterial fat is counted as unavailable.
                 Dim EE_FAEstimate As Single = FC_BacFat_UnID + NFC_BacFat_UnID
                 Dim Total_RUP_AA_EEestimate As Single = E_E_UA + EE_FAEstimate
@@ -327,19 +327,19 @@ Partial Public Class clsCattle
                     MP_Bact_Allow_Conc.Add(ID, 0)
                 End If
 
-                Dim Total_RUP_Free As Single = _GIT.Fecal.get_RUPA(ID) + _GIT.Fecal.get_RUPB1(ID) + _
-                                               _GIT.Fecal.get_RUPB2(ID) + _GIT.Fecal.get_RUPB3(ID) + _
-                                               _GIT.Fecal.get_RUPC(ID)
+                Dim Total_RUP_Free As Single = _GIT.Fecal.RUPA(ID) + _GIT.Fecal.RUPB1(ID) + _
+                                               _GIT.Fecal.RUPB2(ID) + _GIT.Fecal.RUPB3(ID) + _
+                                               _GIT.Fecal.RUPC(ID)
                 Dim Total_RDP As Single = _GIT.CP_Intake(ID) * 1000 - Total_RUP_Free
 
                 ' The RUP and RDP values that reach the percent tables are the rumen A, B1, B2, B3
                 ' and C sums assigned here.
-                Total_RUP_Free = _GIT.Rumen.get_RUPA(ID) + _GIT.Rumen.get_RUPB1(ID) + _
-                                         _GIT.Rumen.get_RUPB2(ID) + _GIT.Rumen.get_RUPB3(ID) + _
-                                         _GIT.Rumen.get_RUPC(ID)
-                Total_RDP = _GIT.Rumen.get_RDPA(ID) + _GIT.Rumen.get_RDPB1(ID) + _
-                           _GIT.Rumen.get_RDPB2(ID) + _GIT.Rumen.get_RDPB3(ID) + _
-                           _GIT.Rumen.get_RDPC(ID)
+                Total_RUP_Free = _GIT.Rumen.RUPA(ID) + _GIT.Rumen.RUPB1(ID) + _
+                                         _GIT.Rumen.RUPB2(ID) + _GIT.Rumen.RUPB3(ID) + _
+                                         _GIT.Rumen.RUPC(ID)
+                Total_RDP = _GIT.Rumen.RDPA(ID) + _GIT.Rumen.RDPB1(ID) + _
+                           _GIT.Rumen.RDPB2(ID) + _GIT.Rumen.RDPB3(ID) + _
+                           _GIT.Rumen.RDPC(ID)
 
                 'These individual components cannot be estimated in the optimizer 
                 If DMamt > 0 Then
@@ -420,18 +420,18 @@ Partial Public Class clsCattle
 
 
                 'Calculate NH3 production (gm) as a proxy for N disappearance
-                Dim TotalNH3Hashamt As Single = 0.16 * _GIT.Rumen.get_RDPA(ID)
-                Dim NH3FromPEP As Single = 0.975 * (0.16 * _GIT.Rumen.get_RDPEP(ID))
+                Dim TotalNH3Hashamt As Single = 0.16 * _GIT.Rumen.RDPA(ID)
+                Dim NH3FromPEP As Single = 0.975 * (0.16 * _GIT.Rumen.RDPEP(ID))
                 Dim NH3fromNFC As Single = 0.16 * (.CP / 100 * 1000 * DMamt) * 0.103
                 Dim NH3_Conc As Single = (TotalNH3Hashamt + NH3FromPEP + NH3fromNFC) / DMamt
                 NH3_Allow_Conc.Add(ID, NH3_Conc)
 
-                Dim Ferm_FC_Amt As Single = (_GIT.Rumen.get_RDCA4(ID) + _GIT.Rumen.get_RDCB1(ID) + _
-                                                    _GIT.Rumen.get_RDCB2(ID) + _GIT.Rumen.get_RDCB3(ID)) / DMamt
-                Dim Ferm_Fiber_Amt As Single = _GIT.Rumen.get_RDCB3(ID) / DMamt
-                Dim Ferm_Starch_Amt As Single = _GIT.Rumen.get_RDCB1(ID) / DMamt
-                Dim Ferm_Sugar_Amt As Single = _GIT.Rumen.get_RDCA4(ID) / DMamt
-                Dim Ferm_Sol_Fiber_Amt As Single = _GIT.Rumen.get_RDCB2(ID) / DMamt
+                Dim Ferm_FC_Amt As Single = (_GIT.Rumen.RDCA4(ID) + _GIT.Rumen.RDCB1(ID) + _
+                                                    _GIT.Rumen.RDCB2(ID) + _GIT.Rumen.RDCB3(ID)) / DMamt
+                Dim Ferm_Fiber_Amt As Single = _GIT.Rumen.RDCB3(ID) / DMamt
+                Dim Ferm_Starch_Amt As Single = _GIT.Rumen.RDCB1(ID) / DMamt
+                Dim Ferm_Sugar_Amt As Single = _GIT.Rumen.RDCA4(ID) / DMamt
+                Dim Ferm_Sol_Fiber_Amt As Single = _GIT.Rumen.RDCB2(ID) / DMamt
 
                 ' The local names and the stored names differ. Ferm_CHO_Conc holds the sum of A4,
                 ' B1, B2 and B3, while Ferm_FC_Conc holds B3 alone and later fills

@@ -10,14 +10,7 @@ Partial Public Class clsCattle
 #Region "Class Level Declarations"
 
 
-	Private _L1_per_TDN_1X As Hashtable, _L1_DE_1X_Conc As Hashtable, _L1_MEng_1X_Conc As Hashtable, _
-			_L1_NEm_1X_Conc As Hashtable, _L1_NEm_1X As Hashtable, _L1_per_TDN As Hashtable, _
-			_L1_DE_Conc As Hashtable, _L1_MEng_Conc As Hashtable, _L1_NEm_Conc As Hashtable, _L1_NEl_Conc As Hashtable, _
-			_L1_NEg_Conc As Hashtable, _L1_TDN As Hashtable, _L1_DE As Hashtable, _L1_MEng As Hashtable, _L1_NEm As Hashtable, _
-			_L1_NEl As Hashtable, _L1_NEg As Hashtable, _L1_Prt_a_Factor As Hashtable, _L1_Prt_b_Factor As Hashtable, _
-			_L1_Prt_c_Factor As Hashtable, _L1_Prt_d_Factor As Hashtable, _L1_UIP_1X As Hashtable, _L1_Disc_UIP As Hashtable, _
-			_L1_Disc_UIP_Flow As Hashtable, _DIP_Conc As Hashtable, _L1_Met_Conc As Hashtable, _L1_Lys_Conc As Hashtable, _
-			_L1_MP_Conc As Hashtable
+	Private _L1_per_TDN_1X As Hashtable
 
 #End Region
 

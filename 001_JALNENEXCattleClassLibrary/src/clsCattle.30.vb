@@ -184,16 +184,16 @@ Partial Public Class clsCattle
         ' The array entries are keyed by hand. The suffix after ABS_AA_Maint_Req_ must match the
         ' clsCattle_AA member used as the index, MET with MET and so on. Nothing else ties the key
         ' to the slot it reads, so a mismatch silently mislabels a value.
-        All_Outputs.Add("ABS_AA_Maint_Req_MET", ABS_AA_Maint_Req(clsCattle_AA.MET))
-        All_Outputs.Add("ABS_AA_Maint_Req_LYS", ABS_AA_Maint_Req(clsCattle_AA.LYS))
-        All_Outputs.Add("ABS_AA_Maint_Req_ARG", ABS_AA_Maint_Req(clsCattle_AA.ARG))
-        All_Outputs.Add("ABS_AA_Maint_Req_THR", ABS_AA_Maint_Req(clsCattle_AA.THR))
-        All_Outputs.Add("ABS_AA_Maint_Req_LEU", ABS_AA_Maint_Req(clsCattle_AA.LEU))
-        All_Outputs.Add("ABS_AA_Maint_Req_ILE", ABS_AA_Maint_Req(clsCattle_AA.ILE))
-        All_Outputs.Add("ABS_AA_Maint_Req_VAL", ABS_AA_Maint_Req(clsCattle_AA.VAL))
-        All_Outputs.Add("ABS_AA_Maint_Req_HIS", ABS_AA_Maint_Req(clsCattle_AA.HIS))
-        All_Outputs.Add("ABS_AA_Maint_Req_PHE", ABS_AA_Maint_Req(clsCattle_AA.PHE))
-        All_Outputs.Add("ABS_AA_Maint_Req_TRP", ABS_AA_Maint_Req(clsCattle_AA.TRP))
+        All_Outputs.Add("ABS_AA_Maint_Req_MET", ABS_AA_Maint_Req(AA.MET))
+        All_Outputs.Add("ABS_AA_Maint_Req_LYS", ABS_AA_Maint_Req(AA.LYS))
+        All_Outputs.Add("ABS_AA_Maint_Req_ARG", ABS_AA_Maint_Req(AA.ARG))
+        All_Outputs.Add("ABS_AA_Maint_Req_THR", ABS_AA_Maint_Req(AA.THR))
+        All_Outputs.Add("ABS_AA_Maint_Req_LEU", ABS_AA_Maint_Req(AA.LEU))
+        All_Outputs.Add("ABS_AA_Maint_Req_ILE", ABS_AA_Maint_Req(AA.ILE))
+        All_Outputs.Add("ABS_AA_Maint_Req_VAL", ABS_AA_Maint_Req(AA.VAL))
+        All_Outputs.Add("ABS_AA_Maint_Req_HIS", ABS_AA_Maint_Req(AA.HIS))
+        All_Outputs.Add("ABS_AA_Maint_Req_PHE", ABS_AA_Maint_Req(AA.PHE))
+        All_Outputs.Add("ABS_AA_Maint_Req_TRP", ABS_AA_Maint_Req(AA.TRP))
 
         Export_Protein_Maintenance = All_Outputs
 

@@ -11,10 +11,10 @@ Partial Public Class clsCattle
     Enum TargetWeights
         Breeding
         FirstCalving
-        SecondLact
-        ThirdLact
-        FourthLact
-        FourPlusLact
+        SecondCalving
+        ThirdCalving
+        Greater_Than_Third_Calving
+        [End]
     End Enum
 #End Region
 

@@ -190,6 +190,19 @@ Partial Public Class clsComposite
             Return Nothing
         End Get
     End Property
+    ''' <summary>
+    ''' Default access to Feeds: obj(i) or obj.Item(i) is Feeds(i), and obj(FeedID) is Feeds(FeedID).
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal x As Integer) As Object
+        Get
+            Return Feeds(x)
+        End Get
+    End Property
+    Default Public ReadOnly Property Item(ByVal FeedID As String) As Object
+        Get
+            Return Feeds(FeedID)
+        End Get
+    End Property
 
     ''' <summary>
     '''  The amounts (of a given feed) which make up the composite.

@@ -428,23 +428,6 @@ Partial Public Class clsFecal
     End Set
   End Property
 
-  ''' <summary>
-  ''' Same rules as Ash(X). Writing a key requires _FID_RUPB1 to hold a table already.
-  ''' </summary>
-  Public Property FID_RUPB1(ByVal X As String) As Single  'g/g
-    Get
-      Return _FID_RUPB1(X)
-    End Get
-    Set(ByVal Value As Single)
-      If Value < FID_RUPB1_MIN Then
-        BadInputs &= "FID_RUPB1(" & X & ") = " & Value & " (Minimum Value = " & FID_RUPB1_MIN & "), "
-      ElseIf Value > FID_RUPB1_MAX Then
-        BadInputs &= "FID_RUPB1(" & X & ") = " & Value & " (Maximum Value = " & FID_RUPB1_MAX & "), "
-      Else
-        _FID_RUPB1(X) = Value
-      End If
-    End Set
-  End Property
 
 #End Region
 

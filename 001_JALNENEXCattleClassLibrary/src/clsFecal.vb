@@ -645,6 +645,14 @@ Partial Public Class clsFecal
             _Feeds(X) = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Default access to Feeds: obj(i) or obj.Item(i) is Feeds(i).
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal x As Integer) As clsFeed
+        Get
+            Return Feeds(x)
+        End Get
+    End Property
 
     ''' <summary>
     ''' The getter hands out the internal list itself. Callers that add or remove items through it

@@ -104,7 +104,7 @@ Partial Public Class clsGIT
         _UseAvgBactAAComp = GIT_Original.UseAvgBactAAComp
         ' The loop bound comes from AA_CW_Comp alone. The original's NCW and average-bacteria
         ' arrays, and this object's three arrays, must already exist and be at least that long.
-        For i = 0 To GIT_Original.AA_CW_Comp.Length - 1
+        For i As Integer = 0 To GIT_Original.AA_CW_Comp.Length - 1
             ' Values are copied element by element into this object's arrays. Later changes to the
             ' original's arrays do not reach the copy.
             _AA_CW_Comp(i) = GIT_Original.AA_CW_Comp(i)

@@ -13,15 +13,6 @@ Partial Public Class clsGIT
     'Private Calculated Variables
 
 
-    ''' <summary>
-    ''' Availability fractions applied only for dairy breeds.
-    ''' </summary>
-    Private Const WaterSource_Ca_BioAvail As Single = 0.6F
-    Private Const WaterSource_Mg_BioAvail As Single = 0.16F
-    Private Const WaterSource_Fe_BioAvail As Single = 0.1F
-    Private Const WaterSource_Zn_BioAvail As Single = 0.15F
-    Private Const WaterSource_Cu_BioAvail As Single = 0.04F
-    Private Const WaterSource_Mn_BioAvail As Single = 0.01F
 
 #End Region
 

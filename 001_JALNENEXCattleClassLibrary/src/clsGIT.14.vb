@@ -23,7 +23,7 @@ Partial Public Class clsGIT
     ''' </summary>
     Public Sub Add_Feeds(ByVal newFds As List(Of clsFeed), ByVal DMamts As List(Of Single))
         If newFds.Count > 0 Then
-            For i = 0 To newFds.Count - 1
+            For i As Integer = 0 To newFds.Count - 1
                 Dim FeedID As String = newFds(i).ID
                 Dim FeedType As String = newFds(i).FeedType
                 Dim DMfed As Single = DMamts(i)
@@ -660,7 +660,7 @@ Partial Public Class clsGIT
         _DPA = New Hashtable
         ' Pools are then rebuilt from the feeds currently in the ration, followed by drinking
         ' water and a full evaluation.
-        For Each s In _SingletonFeeds
+        For Each s As KeyValuePair(Of String, clsFeed) In _SingletonFeeds
             Calculate_Feed_Pools(s.Value)
         Next
         Calculate_Drinking_Water_Pools()

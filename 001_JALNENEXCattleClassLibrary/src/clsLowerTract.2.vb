@@ -38,6 +38,14 @@ Partial Public Class clsLowerTract
             _Feeds(X) = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Default access to Feeds: obj(i) or obj.Item(i) is Feeds(i).
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal x As Integer) As clsFeed
+        Get
+            Return Feeds(x)
+        End Get
+    End Property
 
     Public Property Feeds() As List(Of clsFeed)
         Get

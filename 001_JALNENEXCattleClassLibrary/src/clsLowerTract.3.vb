@@ -481,15 +481,6 @@ Partial Public Class clsLowerTract
         End Set
     End Property
 
-    ''' <summary>
-    ''' RUCB3 has no setter, so neither single entries nor the whole table can be changed through
-    ''' this property.
-    ''' </summary>
-    Public ReadOnly Property RUCB3(ByVal X As String) As Single
-        Get
-            Return _RUCB3.Item(X)
-        End Get
-    End Property
 
 #End Region
 End Class

@@ -386,15 +386,6 @@ Partial Public Class clsLowerTract
             Return _kp
         End Get
     End Property
-    ''' <summary>
-    ''' Read-only per-key access. This property has no setter, so Lipolysis values never pass
-    ''' through a range check or reach BadInputs.
-    ''' </summary>
-    Public ReadOnly Property Lipolysis(ByVal X As String) As Single
-        Get
-            Return _Lipolysis(X)
-        End Get
-    End Property
 #End Region
 
 End Class

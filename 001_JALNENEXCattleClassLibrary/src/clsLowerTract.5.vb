@@ -10,7 +10,10 @@ Partial Public Class clsLowerTract
     '''<para>Value: The new value of the Lipolysis for the specified month.</para>
     '''<para>X: The Lipolysis to change (e.g.,"Lact_Month_1").</para>
     '''</summary>
-    Public WriteOnly Property Lipolysis(ByVal X As String) As Single
+    Public Property Lipolysis(ByVal X As String) As Single
+        Get
+            Return _Lipolysis(X)
+        End Get
         Set(ByVal Value As Single)
             ' An out-of-range value is only logged, never clamped. The month keeps its earlier
             ' entry, or stays absent if it had none.
@@ -33,7 +36,6 @@ Partial Public Class clsLowerTract
     '''</summary>
     Public Property Lipolysis() As Hashtable
         Get
-            ' The indexed Lipolysis is write-only, so single months are read through this table.
             ' The stored table itself is returned, so entries changed through it skip the range
             ' checks.
             Return _Lipolysis

@@ -420,14 +420,5 @@ Partial Public Class clsLowerTract
         End Set
     End Property
 
-    ''' <summary>
-    ''' Read-only and without a MIN and MAX pair, so nothing in this file sets or checks these
-    ''' values. A missing key reads as 0.
-    ''' </summary>
-    Public ReadOnly Property FFA_Duodenal_Other(X As String) As Single
-        Get
-            Return _FFA_Duodenal_Other(X)
-        End Get
-    End Property
 
 End Class

@@ -28,11 +28,10 @@ Partial Public Class clsLowerTract
             Return _FFA_Duodenal_Other
         End Get
     End Property
-    ''' <summary>
-    ''' This is write-only, unlike the other keyed properties. Single entries are read through the
-    ''' table returned by FFA_Duodenal_Other.
-    ''' </summary>
-    Public WriteOnly Property FFA_Duodenal_Other(ByVal X As String) As Single
+    Public Property FFA_Duodenal_Other(ByVal X As String) As Single
+        Get
+            Return _FFA_Duodenal_Other(X)
+        End Get
         Set(ByVal Value As Single)
             Select Case Value
                 Case Is < FFA_Duodenal_Other_MIN : BadInputs &= "FFA_Duodenal_Other(" & X & ") = " & Value & " (Minimum Value = " & FFA_Duodenal_Other_MIN & "), "

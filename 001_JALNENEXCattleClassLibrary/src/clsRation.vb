@@ -63,6 +63,19 @@ Public Class clsRation
             End If
         End Get
     End Property
+    ''' <summary>
+    ''' Default access to Feeds: obj(i) or obj.Item(i) is Feeds(i), and obj(FeedID) is Feeds(FeedID).
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal x As Integer) As Object
+        Get
+            Return Feeds(x)
+        End Get
+    End Property
+    Default Public ReadOnly Property Item(ByVal FeedID As String) As Object
+        Get
+            Return Feeds(FeedID)
+        End Get
+    End Property
     Public ReadOnly Property NumFeeds As Integer
         Get
             If Not (Feeds Is Nothing) Then

@@ -1,5 +1,3 @@
-Imports JALNENEX.Cattle_Class_Library.clsFeed
-Imports JALNENEX.Cattle_Class_Library.clsComposite
 
 ''' <summary>
 ''' A recipe keeps two parallel lists: _Feeds holds clsFeed or clsComposite objects and _perDM holds
@@ -88,6 +86,19 @@ Public Class clsRecipe
             Next
          End If
          Return Nothing
+      End Get
+   End Property
+   ''' <summary>
+   ''' Default access to Feeds: obj(i) or obj.Item(i) is Feeds(i), and obj(FeedID) is Feeds(FeedID).
+   ''' </summary>
+   Default Public ReadOnly Property Item(ByVal x As Integer) As Object
+      Get
+         Return Feeds(x)
+      End Get
+   End Property
+   Default Public ReadOnly Property Item(ByVal FeedID As String) As Object
+      Get
+         Return Feeds(FeedID)
       End Get
    End Property
 

@@ -595,30 +595,6 @@ Partial Public Class clsRumen
             End Select
         End Set
     End Property
-    Public Property CHOC() As Hashtable
-        Get
-            ' Returns the stored table itself, so edits through it skip the CHOC range check.
-            CHOC = _CHOC
-        End Get
-        Set(ByVal Value As Hashtable)
-            Dim GoodFlag As Boolean
-            Dim Key As String
-            GoodFlag = True
-            ' All-or-nothing check as in the DMFed table setter: any bad entry keeps the previous
-            ' table, and a Nothing table throws.
-            For Each Key In Value.Keys
-                Select Case Value(Key)
-                    Case Is < CHOC_MIN
-                        BadInputs = BadInputs & "CHOC(" & Key & ") = " & Value(Key) & " (Minimum Value = " & CHOC_MIN & "), "
-                        GoodFlag = False
-                    Case Is > CHOC_MAX
-                        BadInputs = BadInputs & "CHOC(" & Key & ") = " & Value(Key) & " (Maximum Value = " & CHOC_MAX & "), "
-                        GoodFlag = False
-                End Select
-            Next
-            If GoodFlag Then _CHOC = Value.Clone
-        End Set
-    End Property
 
 #End Region
 

@@ -474,16 +474,6 @@ Partial Public Class clsRumen
     End Property
 
 
-    ''' <summary>
-    ''' There is no setter and no range limits here. A missing key reads as 0, and the table must
-    ''' exist before any read.
-    ''' </summary>
-    Public ReadOnly Property FA_Glycerol(ByVal X As String) As Single
-        'default in Warnaars & LopezNobOtero 1977 J Dairy Res 44:193-207
-        Get
-            Return _FA_Glycerol.Item(X)
-        End Get
-    End Property
 
 
 

@@ -656,18 +656,26 @@ Partial Public Class clsRumen
     ''' </summary>
     Public Property Use_Pitt_CHO_B3_kd_Adj As Boolean
     ''' <summary>
-    ''' Default property, so rumen(i) reads or replaces the feed at index i of the live list.
+    ''' Reads or replaces the feed at index i of the live list.
     ''' Both accessors assume _Feeds already holds a list. Valid indices run from 0 to Count -
     ''' 1, and any other index makes List(Of T) throw ArgumentOutOfRangeException. The setter
     ''' can only replace an existing entry and never appends.
     ''' </summary>
-    Default Public Property Feeds(X As Integer) As clsFeed
+    Public Property Feeds(X As Integer) As clsFeed
         Get
             Return _Feeds(X)
         End Get
         Set(value As clsFeed)
             _Feeds(X) = value
         End Set
+    End Property
+    ''' <summary>
+    ''' Default access to Feeds: obj(i) or obj.Item(i) is Feeds(i).
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal x As Integer) As clsFeed
+        Get
+            Return Feeds(x)
+        End Get
     End Property
     ''' <summary>
     ''' Overload of Feeds with no parameters; Visual Basic tells the two apart by their
