@@ -1,0 +1,49 @@
+''' <summary>
+''' The model library's jobs: a composite's weighted averages and growth requirements.
+''' </summary>
+Public Class LibraryTests
+
+    Private Shared Function Feed(name As String, dm As Single, cp As Single, ndf As Single) As clsFeed
+        Dim f As New clsFeed(name, "Test", "1", "JALNENEX")
+        f.DM = dm
+        f.CP = cp
+        f.NDF = ndf
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Composite_averages_weigh_each_feed_by_its_dry_matter_share()
+        Dim hay = Feed("Hay", 88, 18, 45)
+        Dim corn = Feed("Corn", 88, 9, 10)
+        Dim comp As New clsComposite("Mix", "Test", "1", "JALNENEX", New ArrayList From {hay, corn}, New List(Of Single) From {3, 1})
+        comp.ComputeWeightedAverages()
+        ' 75 % of the dry matter is hay: 0.75 * 18 + 0.25 * 9 and 0.75 * 45 + 0.25 * 10.
+        Assert.Equal(15.75!, comp.CP, 3)
+        Assert.Equal(36.25!, comp.NDF, 3)
+        Assert.Equal(88.0!, comp.DM, 3)
+    End Sub
+
+    Private Shared Function Growth(ebg As Single, swg As Single, dietNEg As Single, dietMEng As Single) As clsGrowth
+        Dim g As New clsGrowth("Cattle", False, 600, 330, 280, 300, ebg, swg, swg, 0, 0, dietNEg, dietMEng, New Single(9) {}, 8, 0, 0, "")
+        g.Evaluate()
+        Return g
+    End Function
+
+    <Fact>
+    Public Sub Growth_energy_and_protein_rise_with_gain_and_follow_the_diet()
+        Dim slow = Growth(0.5, 0.5, 1.2, 2.4)
+        Dim fast = Growth(1.0, 1.0, 1.2, 2.4)
+        Assert.True(fast.RE > slow.RE)
+        Assert.True(fast.NP_Req > slow.NP_Req)
+        ' ME for gain is retained energy over kg = NEg / MEng.
+        Assert.Equal(fast.RE / 0.5!, fast.MEng_Req, 3)
+        ' MP is NP over the weight-based ratio 0.834 - 300 * 0.00114.
+        Assert.Equal(fast.NP_Req / (0.834! - 300 * 0.00114!), fast.MP_Req, 2)
+        ' No gain, no growth requirement; no diet MEng, kg 0 and no ME requirement.
+        Dim none = Growth(0, 0, 1.2, 2.4)
+        Assert.Equal(0!, none.RE)
+        Assert.Equal(0!, none.NP_Req)
+        Assert.Equal(0!, Growth(1.0, 1.0, 1.2, 0).MEng_Req)
+    End Sub
+
+End Class
