@@ -190,7 +190,7 @@ Partial Public Class frmRecipes
         Dim HeaderTable As New RenderTable
         HeaderTable = Nothing
 
-        Dim footertable As RenderTable = Nothing
+        Dim footertable As RenderText = Nothing
 
         Dim ReportLogo As New RenderImage
 

@@ -1,7 +1,6 @@
 Imports C1.C1Excel
 Imports C1.C1Preview
 Imports C1.C1Preview.Export
-Imports C1.Win.C1Chart
 Imports C1.Win.C1Chart.Extended
 
 Imports JALNENEX.Cattle_Class_Library
@@ -68,19 +67,19 @@ Partial Module mod_ReportsCode
             .Cells(11, 1).Text = Format(4.9, "0.0") & " - " & Format(5.1, "0.0") : .Cells(12, 1).Text = "< " & Format(1.4, "0.0")
 
             For I As Integer = 0 To 9
-                .Cells(I + 3, 2).Text = Format(C.GIT.get_AA_to_MP(I), "0.00")
-                .Cells(I + 3, 3).Text = Format(C.get_AA_per_Req(I), "0") & "%"
-                .Cells(I + 3, 4).Text = Format(C.get_AA_MP_Balance(I), "0.0")
-                .Cells(I + 3, 5).Text = Format(C.get_AA_MP_Req(I), "0.0")
+                .Cells(I + 3, 2).Text = Format(C.GIT.AA_to_MP(I), "0.00")
+                .Cells(I + 3, 3).Text = Format(C.AA_per_Req(I), "0") & "%"
+                .Cells(I + 3, 4).Text = Format(C.AA_MP_Balance(I), "0.0")
+                .Cells(I + 3, 5).Text = Format(C.AA_MP_Req(I), "0.0")
                 ' Total is absorbed amino acid plus the tissue release shown in column 7, so these
                 ' two columns must read the same Reserves value.
-                .Cells(I + 3, 6).Text = Format(C.GIT.LowerTract.get_AA_Abs(I) + C.Reserves.Target_BCS_Loss_Rel_AA(I), "0.0")
+                .Cells(I + 3, 6).Text = Format(C.GIT.LowerTract.AA_Abs(I) + C.Reserves.Target_BCS_Loss_Rel_AA(I), "0.0")
                 .Cells(I + 3, 7).Text = Format(C.Reserves.Target_BCS_Loss_Rel_AA(I), "0.0")
-                .Cells(I + 3, 8).Text = Format(C.GIT.LowerTract.get_AA_NCW_Abs(I), "0.0")
-                .Cells(I + 3, 9).Text = Format(C.GIT.LowerTract.get_AA_Feed_Abs(I), "0.0")
-                .Cells(I + 3, 10).Text = Format(C.GIT.LowerTract.get_AA_Flow(I), "0.0")
-                .Cells(I + 3, 11).Text = Format(C.GIT.LowerTract.get_AA_Bact_Flow(I), "0.0")
-                .Cells(I + 3, 12).Text = Format(C.GIT.LowerTract.get_AA_Feed_Flow(I), "0.0")
+                .Cells(I + 3, 8).Text = Format(C.GIT.LowerTract.AA_NCW_Abs(I), "0.0")
+                .Cells(I + 3, 9).Text = Format(C.GIT.LowerTract.AA_Feed_Abs(I), "0.0")
+                .Cells(I + 3, 10).Text = Format(C.GIT.LowerTract.AA_Flow(I), "0.0")
+                .Cells(I + 3, 11).Text = Format(C.GIT.LowerTract.AA_Bact_Flow(I), "0.0")
+                .Cells(I + 3, 12).Text = Format(C.GIT.LowerTract.AA_Feed_Flow(I), "0.0")
             Next
 
             ' The widths add up to the 19 inch table width: 2 for column 1, plus 8 x 1.375 = 11

@@ -1,7 +1,6 @@
 Option Compare Text
 
 Imports JALNENEX.Cattle_Class_Library
-Imports C1.Win.C1Chart
 Imports C1.C1Preview
 Imports System.Windows
 Imports C1.C1Excel

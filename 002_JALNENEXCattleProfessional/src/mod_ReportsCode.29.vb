@@ -5,7 +5,6 @@ Imports Microsoft.VisualBasic.ControlChars
 Imports JALNENEX.Cattle_Class_Library
 Imports C1.C1Report
 Imports C1.C1Preview
-Imports C1.Win.C1Chart
 Imports MathNet.Numerics
 #End Region
 
