@@ -1,6 +1,5 @@
 Imports Newtonsoft.Json
 Imports System.Security.Permissions
-Imports Interop
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.CellType
 Imports FarPoint.Win.Spread.TipAppearance

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports JALNENEX.Cattle_Class_Library
-Imports Interop.ADODB
+Imports ADODB
 Imports System.Collections.Generic
 Imports dotCattle_to_Feedsheets
 Imports JALNENEX.Cattle.mod_Cattle_CT_Solver
@@ -136,7 +136,6 @@ Partial Module mod_Actions
                 If TrTarget.Contains(".jalnenex_feedbank") Then
                     FeedID = GetFeedID(Name, Source, SourceID, Mill_ID)
                     Feedbank_Path = Feedbanks_Folder_Path & "\" & TrTarget
-                    Dim curFeed As clsFeed = Farm.Feed(FeedID)
                     Action_Res = Action__Transfer_Feed_To_Feedbank(TrTarget, FarmDB_Get_Feed(Farm.Feed(FeedID)), Caller, Overwrite, Create_Undo_Action)
                 End If
 
