@@ -260,7 +260,7 @@ Public Class CR_Composites
                         ' receives a non-empty password. The same rule applies to nested
                         ' composites below.
                         If CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsFeed).Password <> "" Then
-                            FeedPasswordPresent(CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsFeed).Password)
+                            Feed_Password_Present(CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsFeed).Password)
                         End If
 
                         FeedMatch = CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsFeed).Name
@@ -283,7 +283,7 @@ Public Class CR_Composites
                         ' A nested composite becomes one line under its own name. Its own
                         ' ingredients are not expanded into this list.
                         If CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsComposite).Password <> "" Then
-                            FeedPasswordPresent(CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsComposite).Password)
+                            Feed_Password_Present(CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsComposite).Password)
                         End If
 
                         FeedMatch = CType(.Feeds(CF), JALNENEX.Cattle_Class_Library.clsComposite).Name

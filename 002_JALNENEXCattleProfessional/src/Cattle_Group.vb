@@ -1293,7 +1293,7 @@ Public Class Cattle_Group
         Dim IdealADG(6) As Single
         Dim IdealLactSBW, MaxDaysAnimalIsPregnant As Single
 
-        For Fetal_Target_Weights As clsCattle.TargetWeights = clsCattle.TargetWeights.NonPreg To clsCattle.TargetWeights.gt_Third_NLact
+        For Fetal_Target_Weights As clsCattle.TargetWeights = clsCattle.TargetWeights.Breeding To clsCattle.TargetWeights.[End]
             ' We select target weight by lactation number for cows.
 
             If BreedType = "Dairy" Then
@@ -1308,7 +1308,7 @@ Public Class Cattle_Group
             End If
 
 
-            If Fetal_Target_Weights = clsCattle.TargetWeights.NonPreg Then
+            If Fetal_Target_Weights = clsCattle.TargetWeights.Breeding Then
                 ' The first gain is measured from calf birth weight and each later one from the
                 ' stage before. This relies on the TargetWeights values being consecutive.
                 Target_GAIN(Fetal_Target_Weights) = Target_SBW(Fetal_Target_Weights) - CBW
@@ -1318,9 +1318,9 @@ Public Class Cattle_Group
 
             If AOFC_days - 280 > 0 Then
                 Select Case Fetal_Target_Weights
-                    Case clsCattle.TargetWeights.NonPreg
+                    Case clsCattle.TargetWeights.Breeding
                         IdealADG(Fetal_Target_Weights) = Target_GAIN(Fetal_Target_Weights) / (AOFC_days - 280)
-                    Case clsCattle.TargetWeights.First_Lact
+                    Case clsCattle.TargetWeights.FirstCalving
                         IdealADG(Fetal_Target_Weights) = Target_GAIN(Fetal_Target_Weights) / 280
                     Case Else
                         IdealADG(Fetal_Target_Weights) = Target_GAIN(Fetal_Target_Weights) / DIC
@@ -1338,19 +1338,19 @@ Public Class Cattle_Group
             ' The stage chosen is one ahead of what the animal has reached. An open, never-calved
             ' animal aims at NonPreg, a pregnant one with no lactation aims at First_Lact, and one
             ' lactation aims at Second_Lact.
-            IdealLactSBW = Target_SBW(clsCattle.TargetWeights.NonPreg)
+            IdealLactSBW = Target_SBW(clsCattle.TargetWeights.Breeding)
         Else
             Select Case NumDaysLact
                 Case 0
-                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.First_Lact)
+                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.FirstCalving)
                 Case 1
-                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.Second_Lact)
+                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.SecondCalving)
                 Case 2
-                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.Third_Lact)
+                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.ThirdCalving)
                 Case 3
-                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.gt_Third_Lact)
+                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.Greater_Than_Third_Calving)
                 Case Else   'given and ad-hoc estimation for 4 or more lactations
-                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.gt_Third_NLact)
+                    IdealLactSBW = Target_SBW(clsCattle.TargetWeights.[End])
             End Select
         End If
         ' The floor at the current adjusted mean keeps the needed gain from going negative when

@@ -212,17 +212,17 @@ Partial Module CustomReport_Functions
                 ' Amino acid indices used throughout: 0 MET, 1 LYS, 2 ARG, 3 THR, 4 LEU, 5 ILE, 6
                 ' VAL, 7 HIS, 8 PHE, 9 TRP. The same index must be used for get_AA_to_MP and
                 ' get_AA_per_Req, or the %MP, %Rqd and gram columns of one acid will disagree.
-                Case "LYS (%Rqd)" : V = .get_AA_per_Req(1)
-                Case "LYS (%MP)" : V = .GIT.get_AA_to_MP(1)
+                Case "LYS (%Rqd)" : V = .AA_per_Req(1)
+                Case "LYS (%MP)" : V = .GIT.AA_to_MP(1)
                 ' Grams come from the %MP share applied to total MP supply, e.g. 7 %MP of 2500 g
                 ' MP = 175 g.
-                Case "LYS (g)" : V = .GIT.get_AA_to_MP(1) / 100 * .MP_Total_Supply
-                Case "MET (%Rqd)" : V = .get_AA_per_Req(0)
-                Case "MET (%MP)" : V = .GIT.get_AA_to_MP(0)
-                Case "MET (g)" : V = .GIT.get_AA_to_MP(0) / 100 * .MP_Total_Supply
+                Case "LYS (g)" : V = .GIT.AA_to_MP(1) / 100 * .MP_Total_Supply
+                Case "MET (%Rqd)" : V = .AA_per_Req(0)
+                Case "MET (%MP)" : V = .GIT.AA_to_MP(0)
+                Case "MET (g)" : V = .GIT.AA_to_MP(0) / 100 * .MP_Total_Supply
                 ' Both terms are shares of the same MP supply, so this equals the ratio of the
                 ' gram amounts, e.g. 6.6 / 2.2 = 3.0.
-                Case "LYS:MET" : V = .GIT.get_AA_to_MP(1) / .GIT.get_AA_to_MP(0)
+                Case "LYS:MET" : V = .GIT.AA_to_MP(1) / .GIT.AA_to_MP(0)
                 ' Same value as "NDF (%DM)" below, but zero DM gives 0 here and -999 there.
                 Case "aNDFom (%DM)" : If .TotalDMFed > 0 Then V = .GIT.Total_NDF_Intake / .TotalDMFed * 100 Else V = 0
                 Case "AA Allowable Milk" : V = 999
@@ -409,34 +409,34 @@ Partial Module CustomReport_Functions
                 Case "Org_Chromium (%Chromium)"
                     V = .GIT.per_Org_Chromium
 
-                Case "ARG (%MP)" : V = .GIT.get_AA_to_MP(2)
-                Case "THR (%MP)" : V = .GIT.get_AA_to_MP(3)
-                Case "LEU (%MP)" : V = .GIT.get_AA_to_MP(4)
-                Case "ILE (%MP)" : V = .GIT.get_AA_to_MP(5)
-                Case "VAL (%MP)" : V = .GIT.get_AA_to_MP(6)
-                Case "HIS (%MP)" : V = .GIT.get_AA_to_MP(7)
-                Case "PHE (%MP)" : V = .GIT.get_AA_to_MP(8)
-                Case "TRP (%MP)" : V = .GIT.get_AA_to_MP(9)
+                Case "ARG (%MP)" : V = .GIT.AA_to_MP(2)
+                Case "THR (%MP)" : V = .GIT.AA_to_MP(3)
+                Case "LEU (%MP)" : V = .GIT.AA_to_MP(4)
+                Case "ILE (%MP)" : V = .GIT.AA_to_MP(5)
+                Case "VAL (%MP)" : V = .GIT.AA_to_MP(6)
+                Case "HIS (%MP)" : V = .GIT.AA_to_MP(7)
+                Case "PHE (%MP)" : V = .GIT.AA_to_MP(8)
+                Case "TRP (%MP)" : V = .GIT.AA_to_MP(9)
 
-                Case "ARG (%Rqd)" : V = .get_AA_per_Req(2)
-                Case "THR (%Rqd)" : V = .get_AA_per_Req(3)
-                Case "LEU (%Rqd)" : V = .get_AA_per_Req(4)
-                Case "ILE (%Rqd)" : V = .get_AA_per_Req(5)
-                Case "VAL (%Rqd)" : V = .get_AA_per_Req(6)
-                Case "HIS (%Rqd)" : V = .get_AA_per_Req(7)
-                Case "PHE (%Rqd)" : V = .get_AA_per_Req(8)
-                Case "TRP (%Rqd)" : V = .get_AA_per_Req(9)
+                Case "ARG (%Rqd)" : V = .AA_per_Req(2)
+                Case "THR (%Rqd)" : V = .AA_per_Req(3)
+                Case "LEU (%Rqd)" : V = .AA_per_Req(4)
+                Case "ILE (%Rqd)" : V = .AA_per_Req(5)
+                Case "VAL (%Rqd)" : V = .AA_per_Req(6)
+                Case "HIS (%Rqd)" : V = .AA_per_Req(7)
+                Case "PHE (%Rqd)" : V = .AA_per_Req(8)
+                Case "TRP (%Rqd)" : V = .AA_per_Req(9)
 
-                Case "ARG (g)" : V = .GIT.get_AA_to_MP(2) / 100 * .MP_Total_Supply
-                Case "THR (g)" : V = .GIT.get_AA_to_MP(3) / 100 * .MP_Total_Supply
-                Case "LEU (g)" : V = .GIT.get_AA_to_MP(4) / 100 * .MP_Total_Supply
-                Case "ILE (g)" : V = .GIT.get_AA_to_MP(5) / 100 * .MP_Total_Supply
+                Case "ARG (g)" : V = .GIT.AA_to_MP(2) / 100 * .MP_Total_Supply
+                Case "THR (g)" : V = .GIT.AA_to_MP(3) / 100 * .MP_Total_Supply
+                Case "LEU (g)" : V = .GIT.AA_to_MP(4) / 100 * .MP_Total_Supply
+                Case "ILE (g)" : V = .GIT.AA_to_MP(5) / 100 * .MP_Total_Supply
                 ' Both spellings map to the same value. Keep both if either name is still in saved
                 ' report layouts.
-                Case "VAL (g)", "Val (g)" : V = .GIT.get_AA_to_MP(6) / 100 * .MP_Total_Supply
-                Case "HIS (g)" : V = .GIT.get_AA_to_MP(7) / 100 * .MP_Total_Supply
-                Case "PHE (g)" : V = .GIT.get_AA_to_MP(8) / 100 * .MP_Total_Supply
-                Case "TRP (g)" : V = .GIT.get_AA_to_MP(9) / 100 * .MP_Total_Supply
+                Case "VAL (g)", "Val (g)" : V = .GIT.AA_to_MP(6) / 100 * .MP_Total_Supply
+                Case "HIS (g)" : V = .GIT.AA_to_MP(7) / 100 * .MP_Total_Supply
+                Case "PHE (g)" : V = .GIT.AA_to_MP(8) / 100 * .MP_Total_Supply
+                Case "TRP (g)" : V = .GIT.AA_to_MP(9) / 100 * .MP_Total_Supply
 
                 Case "Milk Fever Risk (%)" : V = .Milk_Fever_Risk
 
@@ -727,8 +727,8 @@ Partial Module CustomReport_Functions
 
                 ' Grams of MET per unit of metabolizable energy supplied, e.g. 2.2 %MP of 2500 g =
                 ' 55 g, over 60 = 0.92.
-                Case "MET:ME" : V = .GIT.get_AA_to_MP(0) / 100 * .MP_Total_Supply / .MEng_Total_Supply
-                Case "LYS:ME" : V = .GIT.get_AA_to_MP(1) / 100 * .MP_Total_Supply / .MEng_Total_Supply
+                Case "MET:ME" : V = .GIT.AA_to_MP(0) / 100 * .MP_Total_Supply / .MEng_Total_Supply
+                Case "LYS:ME" : V = .GIT.AA_to_MP(1) / 100 * .MP_Total_Supply / .MEng_Total_Supply
 
                 Case Else : V = -999
             End Select

@@ -23,6 +23,15 @@ Partial Module CustomReport_Functions
 
     End Function
 
+    ''' <summary>
+    ''' True when Name can stand as a file name: not blank and without characters a file name may
+    ''' not hold.
+    ''' </summary>
+    Public Function IsFileNameValid(Name As String) As Boolean
+        If IsNothing(Name) OrElse Trim(Name) = "" Then Return False
+        Return Name.IndexOfAny(Path.GetInvalidFileNameChars()) < 0
+    End Function
+
     Public Sub Copy_Custom_Report(org_CR_Name As String, new_CR_Name As String)
 
         Dim CR As clsCustomReport = Get_Custom_Report(org_CR_Name)
@@ -52,7 +61,7 @@ Partial Module CustomReport_Functions
             Try
                 fileStream = File.OpenRead(filepath)
                 Dim Formatter As New BinaryFormatter
-                Dim CR As New clsCustomReport(Formatter.Deserialize(fileStream))
+                Dim CR As New clsCustomReport(CType(Formatter.Deserialize(fileStream), clsCustomReport))
                 fileStream.Close()
                 Return CR
             Catch ex As Exception
@@ -75,7 +84,7 @@ Partial Module CustomReport_Functions
             Try
                 fileStream = File.OpenRead(filepath)
                 Dim Formatter As New BinaryFormatter
-                Dim CR As New clsCustomReport(Formatter.Deserialize(fileStream))
+                Dim CR As New clsCustomReport(CType(Formatter.Deserialize(fileStream), clsCustomReport))
                 fileStream.Close()
                 Return CR
             Catch ex As Exception
@@ -161,7 +170,7 @@ Partial Module CustomReport_Functions
         Inputs.Add("ADG")
         Inputs.Add("Final Body Fat")
 
-        For Each Input In Inputs
+        For Each Input As String In Inputs
             Out.Add(Input, Get_Ration_Output_Label(C, Input))
         Next
 

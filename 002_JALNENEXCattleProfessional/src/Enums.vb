@@ -124,6 +124,7 @@ Public Enum JALNENEX_Downloads_Enum
     Polish_Language_Resource_File
     Other
     AA_Conversion_Feedbank
+    None
 End Enum
 
 ''' <summary>
@@ -150,6 +151,7 @@ Public Enum JALNENEX_Messages_Enum
     v_3_4_Quick_Intro
     Ration_Output_Templates_Intro
     v_3_3_New_Ration_Outputs_Msg
+    All
 End Enum
 
 ''' <summary>

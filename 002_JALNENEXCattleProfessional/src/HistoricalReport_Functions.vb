@@ -53,7 +53,7 @@ Module HistoricalReport_Functions
             Try
                 fs = IO.File.OpenRead(outfile_path)
                 Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                Cust_Report = New clsCustomReport(formatter.Deserialize(fs))
+                Cust_Report = New clsCustomReport(CType(formatter.Deserialize(fs), clsCustomReport))
                 fs.Close()
                 Return Cust_Report
             Catch ex As Exception
@@ -79,7 +79,7 @@ Module HistoricalReport_Functions
             Try
                 fs = IO.File.OpenRead(outfile_path)
                 Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                Cust_Report = New clsCustomReport(formatter.Deserialize(fs))
+                Cust_Report = New clsCustomReport(CType(formatter.Deserialize(fs), clsCustomReport))
                 fs.Close()
                 Return Cust_Report
             Catch ex As Exception

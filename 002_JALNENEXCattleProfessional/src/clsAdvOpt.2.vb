@@ -168,7 +168,7 @@ Partial Public Class clsAdvOpt
       If C.Ration.Recipe.Feeds.Count > 0 Then
         For i As Integer = 0 To C.Ration.Recipe.Feeds.Count - 1
           If TypeOf (C.Ration.Recipe.Feeds(i)) Is Cattle_Class_Library.clsFeed Then
-            lstFds.Add(New Cattle_Class_Library.clsFeed(C.Ration.Recipe.Feeds(i)))
+            lstFds.Add(New Cattle_Class_Library.clsFeed(CType(C.Ration.Recipe.Feeds(i), Cattle_Class_Library.clsFeed)))
           Else
             lstFds.Add(New Cattle_Class_Library.clsComposite(C.Ration.Recipe.Feeds(i)))
           End If

@@ -124,43 +124,43 @@ Partial Public Class clsAdvOpt
                     ' Sum of the unsaturated fatty acid intakes over DM scaled by 1000, e.g. 660 /
                     ' (22 * 1000) * 100 = 3.
                     Case "Total UNSAT" : Output = (C.GIT.Total_C16_1_Intake + C.GIT.Total_C18_1_Trans_Intake + C.GIT.Total_C18_1_Cis_Intake + C.GIT.Total_C18_2_Intake + C.GIT.Total_C18_3_Intake) / (C.TotalDMFed * 1000) * 100
-                    Case "MET (%Rqd)" : Output = C.get_AA_per_Req(0)
-                    Case "LYS (%Rqd)" : Output = C.get_AA_per_Req(1)
-                    Case "ARG (%Rqd)" : Output = C.get_AA_per_Req(2)
-                    Case "THR (%Rqd)" : Output = C.get_AA_per_Req(3)
-                    Case "LEU (%Rqd)" : Output = C.get_AA_per_Req(4)
-                    Case "ILE (%Rqd)" : Output = C.get_AA_per_Req(5)
-                    Case "VAL (%Rqd)" : Output = C.get_AA_per_Req(6)
-                    Case "HIS (%Rqd)" : Output = C.get_AA_per_Req(7)
-                    Case "PHE (%Rqd)" : Output = C.get_AA_per_Req(8)
-                    Case "TRP (%Rqd)" : Output = C.get_AA_per_Req(9)
-                    Case "MET (%MP)" : Output = C.GIT.get_AA_to_MP(0)
-                    Case "LYS (%MP)" : Output = C.GIT.get_AA_to_MP(1)
-                    Case "ARG (%MP)" : Output = C.GIT.get_AA_to_MP(2)
-                    Case "THR (%MP)" : Output = C.GIT.get_AA_to_MP(3)
-                    Case "LEU (%MP)" : Output = C.GIT.get_AA_to_MP(4)
-                    Case "ILE (%MP)" : Output = C.GIT.get_AA_to_MP(5)
-                    Case "VAL (%MP)" : Output = C.GIT.get_AA_to_MP(6)
-                    Case "HIS (%MP)" : Output = C.GIT.get_AA_to_MP(7)
-                    Case "PHE (%MP)" : Output = C.GIT.get_AA_to_MP(8)
-                    Case "TRP (%MP)" : Output = C.GIT.get_AA_to_MP(9)
+                    Case "MET (%Rqd)" : Output = C.AA_per_Req(0)
+                    Case "LYS (%Rqd)" : Output = C.AA_per_Req(1)
+                    Case "ARG (%Rqd)" : Output = C.AA_per_Req(2)
+                    Case "THR (%Rqd)" : Output = C.AA_per_Req(3)
+                    Case "LEU (%Rqd)" : Output = C.AA_per_Req(4)
+                    Case "ILE (%Rqd)" : Output = C.AA_per_Req(5)
+                    Case "VAL (%Rqd)" : Output = C.AA_per_Req(6)
+                    Case "HIS (%Rqd)" : Output = C.AA_per_Req(7)
+                    Case "PHE (%Rqd)" : Output = C.AA_per_Req(8)
+                    Case "TRP (%Rqd)" : Output = C.AA_per_Req(9)
+                    Case "MET (%MP)" : Output = C.GIT.AA_to_MP(0)
+                    Case "LYS (%MP)" : Output = C.GIT.AA_to_MP(1)
+                    Case "ARG (%MP)" : Output = C.GIT.AA_to_MP(2)
+                    Case "THR (%MP)" : Output = C.GIT.AA_to_MP(3)
+                    Case "LEU (%MP)" : Output = C.GIT.AA_to_MP(4)
+                    Case "ILE (%MP)" : Output = C.GIT.AA_to_MP(5)
+                    Case "VAL (%MP)" : Output = C.GIT.AA_to_MP(6)
+                    Case "HIS (%MP)" : Output = C.GIT.AA_to_MP(7)
+                    Case "PHE (%MP)" : Output = C.GIT.AA_to_MP(8)
+                    Case "TRP (%MP)" : Output = C.GIT.AA_to_MP(9)
                     ' Grams of one amino acid from its share of MP: 2.2 %MP of a 2500 g supply
                     ' gives 55.
-                    Case "MET (g)" : Output = C.GIT.get_AA_to_MP(0) / 100 * C.MP_Total_Supply
-                    Case "LYS (g)" : Output = C.GIT.get_AA_to_MP(1) / 100 * C.MP_Total_Supply
-                    Case "ARG (g)" : Output = C.GIT.get_AA_to_MP(2) / 100 * C.MP_Total_Supply
-                    Case "THR (g)" : Output = C.GIT.get_AA_to_MP(3) / 100 * C.MP_Total_Supply
-                    Case "LEU (g)" : Output = C.GIT.get_AA_to_MP(4) / 100 * C.MP_Total_Supply
-                    Case "ILE (g)" : Output = C.GIT.get_AA_to_MP(5) / 100 * C.MP_Total_Supply
+                    Case "MET (g)" : Output = C.GIT.AA_to_MP(0) / 100 * C.MP_Total_Supply
+                    Case "LYS (g)" : Output = C.GIT.AA_to_MP(1) / 100 * C.MP_Total_Supply
+                    Case "ARG (g)" : Output = C.GIT.AA_to_MP(2) / 100 * C.MP_Total_Supply
+                    Case "THR (g)" : Output = C.GIT.AA_to_MP(3) / 100 * C.MP_Total_Supply
+                    Case "LEU (g)" : Output = C.GIT.AA_to_MP(4) / 100 * C.MP_Total_Supply
+                    Case "ILE (g)" : Output = C.GIT.AA_to_MP(5) / 100 * C.MP_Total_Supply
                     ' Both spellings of this label map to the same value.
-                    Case "VAL (g)", "Val (g)" : Output = C.GIT.get_AA_to_MP(6) / 100 * C.MP_Total_Supply
-                    Case "HIS (g)" : Output = C.GIT.get_AA_to_MP(7) / 100 * C.MP_Total_Supply
-                    Case "PHE (g)" : Output = C.GIT.get_AA_to_MP(8) / 100 * C.MP_Total_Supply
-                    Case "TRP (g)" : Output = C.GIT.get_AA_to_MP(9) / 100 * C.MP_Total_Supply
+                    Case "VAL (g)", "Val (g)" : Output = C.GIT.AA_to_MP(6) / 100 * C.MP_Total_Supply
+                    Case "HIS (g)" : Output = C.GIT.AA_to_MP(7) / 100 * C.MP_Total_Supply
+                    Case "PHE (g)" : Output = C.GIT.AA_to_MP(8) / 100 * C.MP_Total_Supply
+                    Case "TRP (g)" : Output = C.GIT.AA_to_MP(9) / 100 * C.MP_Total_Supply
 
                     ' Ratio of two %MP values, e.g. 6.6 / 2.2 = 3. A zero MET share gives Infinity
                     ' or NaN.
-                    Case "LYS:MET" : Output = C.GIT.get_AA_to_MP(1) / C.GIT.get_AA_to_MP(0)
+                    Case "LYS:MET" : Output = C.GIT.AA_to_MP(1) / C.GIT.AA_to_MP(0)
                     Case "Predicted Milk True Protein (g)" : Output = C.Pred_Milk_Protein_Yield_g
                     Case "Actual Milk True Protein (g)" : Output = C.Actual_Milk_Protein_Yield_g
                     Case "Predicted Milk True Protein (%)" : Output = C.Pred_Milk_Protein_Yield_per
@@ -497,16 +497,16 @@ Partial Public Class clsAdvOpt
 
                     ' Grams of the amino acid per unit of ME supplied. A zero MEng_Total_Supply
                     ' gives Infinity or NaN.
-                    Case "MET:ME" : Output = C.GIT.get_AA_to_MP(0) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "LYS:ME" : Output = C.GIT.get_AA_to_MP(1) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "ARG:ME" : Output = C.GIT.get_AA_to_MP(2) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "THR:ME" : Output = C.GIT.get_AA_to_MP(3) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "LEU:ME" : Output = C.GIT.get_AA_to_MP(4) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "ILE:ME" : Output = C.GIT.get_AA_to_MP(5) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "VAL:ME" : Output = C.GIT.get_AA_to_MP(6) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "HIS:ME" : Output = C.GIT.get_AA_to_MP(7) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "PHE:ME" : Output = C.GIT.get_AA_to_MP(8) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
-                    Case "TRP:ME" : Output = C.GIT.get_AA_to_MP(9) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "MET:ME" : Output = C.GIT.AA_to_MP(0) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "LYS:ME" : Output = C.GIT.AA_to_MP(1) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "ARG:ME" : Output = C.GIT.AA_to_MP(2) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "THR:ME" : Output = C.GIT.AA_to_MP(3) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "LEU:ME" : Output = C.GIT.AA_to_MP(4) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "ILE:ME" : Output = C.GIT.AA_to_MP(5) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "VAL:ME" : Output = C.GIT.AA_to_MP(6) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "HIS:ME" : Output = C.GIT.AA_to_MP(7) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "PHE:ME" : Output = C.GIT.AA_to_MP(8) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
+                    Case "TRP:ME" : Output = C.GIT.AA_to_MP(9) / 100 * C.MP_Total_Supply / C.MEng_Total_Supply
                     Case "Milk Production (%BW)" : Output = C.MilkProduction / C.FBW * 100
                     Case "ECM" : Output = DisplayWeight(C.MG.Energy_Corrected_Milk)
                     Case "ECM (%BW)" : Output = C.MG.Energy_Corrected_Milk / C.FBW * 100

@@ -21,7 +21,7 @@ Partial Public Class clsAdvOpt
             Dim FC As OptimizerFeedConstraint
             For i = 0 To C.Ration.Recipe.Feeds.Count - 1
                 FID = C.Ration.Recipe.FeedID(i)
-                FC = C.get_OptFCs(FID)
+                FC = C.OptFCs(FID)
                 Dim newFC As New AdvOpt_FC
                 newFC.FeedID = FID
                 newFC.Selected = FC.Selected

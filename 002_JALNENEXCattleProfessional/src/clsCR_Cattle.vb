@@ -236,7 +236,7 @@ Public Class clsCR_Cattle
                     ' and FeedPasswordPresent returns False for it. An empty password always gives
                     ' False, and the composite branch below applies the same rule.
                     If Fd.Password <> "" Then
-                        If FeedPasswordPresent(Fd.Password) = True Then
+                        If Feed_Password_Present(Fd.Password) = True Then
                             Password_Present = False
                         Else
                             Password_Present = True
@@ -249,7 +249,7 @@ Public Class clsCR_Cattle
                     Dim CF As New clsComposite(DirectCast(C.Ration.Feeds(f), clsComposite))
                     Dim Password_Present As Boolean
                     If CF.Password <> "" Then
-                        If FeedPasswordPresent(CF.Password) = True Then
+                        If Feed_Password_Present(CF.Password) = True Then
                             Password_Present = False
                         Else
                             Password_Present = True

@@ -127,7 +127,7 @@ Public Class clsMixOptimizer_AF
                     For FD = 0 To Mix.Feeds.Count - 1
                         Dim FeedID As String
                         If TypeOf Mix.Feeds(FD) Is Cattle_Class_Library.clsFeed Then
-                            FeedID = New Cattle_Class_Library.clsFeed(Mix.Feeds(FD)).ID
+                            FeedID = New Cattle_Class_Library.clsFeed(CType(Mix.Feeds(FD), Cattle_Class_Library.clsFeed)).ID
                         Else
                             FeedID = New Cattle_Class_Library.clsComposite(Mix.Feeds(FD)).ID
                         End If

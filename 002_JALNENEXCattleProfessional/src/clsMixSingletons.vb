@@ -40,7 +40,7 @@ Public Class clsMixSingletons
             If Mix.Feeds.Count > 0 Then
                 For i = 0 To Mix.Feeds.Count - 1
                     If TypeOf Mix.Feeds.Item(i) Is clsFeed Then
-                        Dim feed As clsFeed = New clsFeed(Mix.Feeds.Item(i))
+                        Dim feed As clsFeed = New clsFeed(CType(Mix.Feeds.Item(i), clsFeed))
                         ' The prefix is the ID of the innermost mix holding the feed; outer levels
                         ' copy the feed without renaming it.
                         feed.Name = Mix.ID & "||" & feed.Name

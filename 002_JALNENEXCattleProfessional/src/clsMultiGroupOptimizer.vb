@@ -295,7 +295,7 @@ Public Class clsMultiGroupOptimizer
                         For j As Int32 = 0 To c.Ration.Recipe.Feeds.Count - 1
                             If c.Ration.Recipe.Get_DMamt(j, c.TotalDMFed) = 0.0F Then
                                 ' Sets 0 lbs. as-fed amounts in recipe to some small positive amount (to avoid problem in optimization dat)
-                                Dim recipeFdID As String = c.Ration.Recipe.get_FeedID(j)
+                                Dim recipeFdID As String = c.Ration.Recipe.FeedID(j)
                                 c.Edit_Ration_Feed_DM_Amount(recipeFdID, 0.0F, 0.01F, My.Settings.UserID, False)
                             End If
                         Next
@@ -1141,7 +1141,7 @@ Public Class clsMultiGroupOptimizer
                 ' pass over orgCattle.
                 Dim numF As Int32 = orgCattle(f).Ration.Recipe.Feeds.Count
                 For j As Int32 = 0 To numF - 1
-                    recipeFIDs.Add(orgCattle(f).Ration.Recipe.get_FeedID(j))
+                    recipeFIDs.Add(orgCattle(f).Ration.Recipe.FeedID(j))
                 Next
                 Dim recipeFCtr As Int32 = 0
 
@@ -1740,69 +1740,69 @@ Public Class clsMultiGroupOptimizer
                     Case "EE"
                         val = optC.GIT.Total_EE_Intake / 1000.0F / optC.TotalDMFed * 100.0F
                     Case "MET (%Rqd)"
-                        val = optC.get_AA_per_Req(0)
+                        val = optC.AA_per_Req(0)
                     Case "LYS (%Rqd)"
-                        val = optC.get_AA_per_Req(1)
+                        val = optC.AA_per_Req(1)
                     Case "ARG (%Rqd)"
-                        val = optC.get_AA_per_Req(2)
+                        val = optC.AA_per_Req(2)
                     Case "THR (%Rqd)"
-                        val = optC.get_AA_per_Req(3)
+                        val = optC.AA_per_Req(3)
                     Case "LEU (%Rqd)"
-                        val = optC.get_AA_per_Req(4)
+                        val = optC.AA_per_Req(4)
                     Case "ILE (%Rqd)"
-                        val = optC.get_AA_per_Req(5)
+                        val = optC.AA_per_Req(5)
                     Case "VAL (%Rqd)"
-                        val = optC.get_AA_per_Req(6)
+                        val = optC.AA_per_Req(6)
                     Case "HIS (%Rqd)"
-                        val = optC.get_AA_per_Req(7)
+                        val = optC.AA_per_Req(7)
                     Case "PHE (%Rqd)"
-                        val = optC.get_AA_per_Req(8)
+                        val = optC.AA_per_Req(8)
                     Case "TRP (%Rqd)"
-                        val = optC.get_AA_per_Req(9)
+                        val = optC.AA_per_Req(9)
                     Case "MET (%MP)"
-                        val = optC.GIT.get_AA_to_MP(0)
+                        val = optC.GIT.AA_to_MP(0)
                     Case "LYS (%MP)"
-                        val = optC.GIT.get_AA_to_MP(1)
+                        val = optC.GIT.AA_to_MP(1)
                     Case "ARG (%MP)"
-                        val = optC.GIT.get_AA_to_MP(2)
+                        val = optC.GIT.AA_to_MP(2)
                     Case "THR (%MP)"
-                        val = optC.GIT.get_AA_to_MP(3)
+                        val = optC.GIT.AA_to_MP(3)
                     Case "LEU (%MP)"
-                        val = optC.GIT.get_AA_to_MP(4)
+                        val = optC.GIT.AA_to_MP(4)
                     Case "ILE (%MP)"
-                        val = optC.GIT.get_AA_to_MP(5)
+                        val = optC.GIT.AA_to_MP(5)
                     Case "VAL (%MP)"
-                        val = optC.GIT.get_AA_to_MP(6)
+                        val = optC.GIT.AA_to_MP(6)
                     Case "HIS (%MP)"
-                        val = optC.GIT.get_AA_to_MP(7)
+                        val = optC.GIT.AA_to_MP(7)
                     Case "PHE (%MP)"
-                        val = optC.GIT.get_AA_to_MP(8)
+                        val = optC.GIT.AA_to_MP(8)
                     Case "TRP (%MP)"
-                        val = optC.GIT.get_AA_to_MP(9)
+                        val = optC.GIT.AA_to_MP(9)
                     Case "MET (g)"
-                        val = optC.GIT.get_AA_to_MP(0) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(0) / 100.0F * optC.MP_Total_Supply
                     Case "LYS (g)"
-                        val = optC.GIT.get_AA_to_MP(1) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(1) / 100.0F * optC.MP_Total_Supply
                     Case "ARG (g)"
-                        val = optC.GIT.get_AA_to_MP(2) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(2) / 100.0F * optC.MP_Total_Supply
                     Case "THR (g)"
-                        val = optC.GIT.get_AA_to_MP(3) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(3) / 100.0F * optC.MP_Total_Supply
                     Case "LEU (g)"
-                        val = optC.GIT.get_AA_to_MP(4) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(4) / 100.0F * optC.MP_Total_Supply
                     Case "ILE (g)"
-                        val = optC.GIT.get_AA_to_MP(5) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(5) / 100.0F * optC.MP_Total_Supply
                     Case "VAL (g)"
-                        val = optC.GIT.get_AA_to_MP(6) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(6) / 100.0F * optC.MP_Total_Supply
                     ' This is a second spelling of the VAL (g) case; under binary string
                     ' comparison it would not match that case.
                     Case "Val (g)"
-                        val = optC.GIT.get_AA_to_MP(6) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(6) / 100.0F * optC.MP_Total_Supply
                     Case "HIS (g)"
-                        val = optC.GIT.get_AA_to_MP(7) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(7) / 100.0F * optC.MP_Total_Supply
                     Case "PHE (g)"
-                        val = optC.GIT.get_AA_to_MP(8) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(8) / 100.0F * optC.MP_Total_Supply
                     Case "TRP (g)"
-                        val = optC.GIT.get_AA_to_MP(9) / 100.0F * optC.MP_Total_Supply
+                        val = optC.GIT.AA_to_MP(9) / 100.0F * optC.MP_Total_Supply
                     Case "Ash"
                         val = optC.GIT.AshConc * 100.0F
                     Case "Forage (%DM)"

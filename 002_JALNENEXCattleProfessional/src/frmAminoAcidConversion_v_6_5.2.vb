@@ -25,7 +25,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
         ' FeedPasswordPresent does not find it.
         Dim Protected_Comp As Boolean = False
         If Comp.Password <> "" Then
-            If Not FeedPasswordPresent(Comp.Password) Then
+            If Not Feed_Password_Present(Comp.Password) Then
                 Protected_Comp = True
             End If
         End If
@@ -40,7 +40,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                         Dim Feed_Copy As clsFeed = DirectCast(Comp.Feeds(feed), clsFeed)
                         Dim [Protected] As Boolean = False
                         If Feed_Copy.Password <> "" Then
-                            If Not FeedPasswordPresent(Feed_Copy.Password) Then
+                            If Not Feed_Password_Present(Feed_Copy.Password) Then
                                 [Protected] = True
                             End If
                         End If

@@ -49,7 +49,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                 ' non-empty password and FeedPasswordPresent returns False for it. An empty
                 ' password always gives the full view.
                 If strPassword <> "" Then
-                    If Not FeedPasswordPresent(strPassword) Then
+                    If Not Feed_Password_Present(strPassword) Then
                         blnCurrentFeed_Password_Present = True
                     End If
                 End If
@@ -72,7 +72,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                                 ' Member passwords are passed on even when empty. This differs
                                 ' from the top-level single-feed check, which skips empty
                                 ' passwords.
-                                If Not FeedPasswordPresent(DirectCast(objComposite_Class.Feeds(k2), clsFeed).Password) Then
+                                If Not Feed_Password_Present(DirectCast(objComposite_Class.Feeds(k2), clsFeed).Password) Then
                                     blnCurrentFeed_Password_Present = True
                                     Exit For
                                 End If
@@ -80,7 +80,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                                 ' Every member that is not a clsFeed is cast to clsComposite.
                                 ' Feeds must therefore hold only these two types, or DirectCast
                                 ' throws an InvalidCastException.
-                                If Not FeedPasswordPresent(DirectCast(objComposite_Class.Feeds(k2), clsComposite).Password) Then
+                                If Not Feed_Password_Present(DirectCast(objComposite_Class.Feeds(k2), clsComposite).Password) Then
                                     blnCurrentFeed_Password_Present = True
                                     Exit For
                                 End If

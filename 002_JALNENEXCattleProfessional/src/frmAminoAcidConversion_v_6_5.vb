@@ -249,7 +249,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                     Unlockable = False
                     ' The local Unlockable is True only when the feed has a password that is not
                     ' present, so such feeds are skipped unless Convert_All_Feeds is set.
-                    If Fd.PWD <> "" AndAlso FeedPasswordPresent(Fd.PWD) = False Then Unlockable = True
+                    If Fd.PWD <> "" AndAlso Feed_Password_Present(Fd.PWD) = False Then Unlockable = True
                     ' And/Or do not short-circuit here; every term is evaluated, which has no side
                     ' effects in this expression.
                     If (Fd.Unlockable And Unlockable = False) Or Convert_All_Feeds Then
@@ -333,7 +333,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                 ' Composites are loaded as a whole feed so their components can be matched
                 ' individually.
                 If Fd.IsComposite Then
-                    Dim cmp As clsComposite
+                    Dim cmp As Cattle_Class_Library.clsComposite
                     Dim Components_AA As New List(Of clsFeed_AA_Values)
 
                     If FileType = "Farm" Then

@@ -24,7 +24,7 @@ Partial Public Class frmComposites
 	''' FeedFrom selects the source: the localized "Farm" string means the farm database, and any
 	''' other value is taken as a feedbank file name.
 	''' </summary>
-	Public Sub ViewFeedInfo(ByVal FeedID As String, ByVal FeedFrom As String)
+	Public Overloads Sub ViewFeedInfo(ByVal FeedID As String, ByVal FeedFrom As String)
 
 #Region "Description Line 1"
 		'

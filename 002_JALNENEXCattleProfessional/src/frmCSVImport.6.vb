@@ -324,7 +324,7 @@ Partial Public Class frmCSVImport
             fieldList.RemoveAt(0)
             Dim startRow As Integer = 4
             Dim borderBoy As New FarPoint.Win.LineBorder(Color.Black)
-            For Each str In fieldList
+            For Each str As String In fieldList
                 fpsDataMap.ActiveSheet.AddRows(startRow, 1)
                 fpsDataMap.ActiveSheet.Cells(startRow, 1).Text = str
                 fpsDataMap.ActiveSheet.Cells(startRow, 1).Border = borderBoy

@@ -415,7 +415,7 @@ Partial Public Class frmCSVImport
                 Dim comboBoxCellTypeLoc As ComboBoxCellType = New ComboBoxCellType
                 Dim locItems As New List(Of String)
                 locItems.Add(RM.GetString("Do Not Match"))
-                For Each location In currentFarm.Locations
+                For Each location As Loc In currentFarm.Locations
                     locItems.Add(location.Name)
                 Next
                 locItems.Add(RM.GetString("Create New Location"))

@@ -22,6 +22,62 @@ Partial Public Class frmCattleInputs
 
 #Region "Cell Limits"
     ''' <summary>
+    ''' Limits that SetMinMaxValues sets for the selected animal type; they stay zero until then.
+    ''' Day counts are Integer and the other limits are Single, as on the farm overview.
+    ''' </summary>
+    Dim AOFC_MIN As Single
+    Dim AOFC_MAX As Single
+    Dim Actual_MilkFat_MIN As Single
+    Dim Actual_MilkFat_MAX As Single
+    Dim Actual_MilkLactose_MIN As Single
+    Dim Actual_MilkLactose_MAX As Single
+    Dim Actual_MilkProduction_MIN As Single
+    Dim Actual_MilkProduction_MAX As Single
+    Dim Actual_MilkProtein_MIN As Single
+    Dim Actual_MilkProtein_MAX As Single
+    Dim Age_MIN As Single
+    Dim Age_MAX As Single
+    Dim CBW_MIN As Single
+    Dim CBW_MAX As Single
+    Dim CalvingInterval_MIN As Integer
+    Dim CalvingInterval_MAX As Integer
+    Dim DaysInPeriod_MIN As Integer
+    Dim DaysInPeriod_MAX As Integer
+    Dim DaysPreg_MIN As Integer
+    Dim DaysPreg_MAX As Integer
+    Dim DaysSinceCalving_MIN As Integer
+    Dim DaysSinceCalving_MAX As Integer
+    Dim FinalBodyFat_MIN As Single
+    Dim FinalBodyFat_MAX As Single
+    Dim FinalFBW_MIN As Single
+    Dim FinalFBW_MAX As Single
+    Dim FinalSBW_MIN As Single
+    Dim FinalSBW_MAX As Single
+    Dim MatureFBW_MIN As Single
+    Dim MatureFBW_MAX As Single
+    Dim MatureSBW_MIN As Single
+    Dim MatureSBW_MAX As Single
+    Dim MeanFBW_MIN As Single
+    Dim MeanFBW_MAX As Single
+    Dim MeanSBW_MIN As Single
+    Dim MeanSBW_MAX As Single
+    Dim MilkFat_MIN As Single
+    Dim MilkFat_MAX As Single
+    Dim MilkLactose_MIN As Single
+    Dim MilkLactose_MAX As Single
+    Dim MilkProduction_MIN As Single
+    Dim MilkProduction_MAX As Single
+    Dim MilkProtein_MIN As Single
+    Dim MilkProtein_MAX As Single
+    Dim PeriodInFBW_MIN As Single
+    Dim PeriodInFBW_MAX As Single
+    Dim PeriodInSBW_MIN As Single
+    Dim PeriodInSBW_MAX As Single
+    Dim PeriodOutFBW_MIN As Single
+    Dim PeriodOutFBW_MAX As Single
+    Dim PeriodOutSBW_MIN As Single
+    Dim PeriodOutSBW_MAX As Single
+    ''' <summary>
     ''' Limits for entered values, kept as MIN/MAX pairs per field.
     ''' </summary>
     Dim NumAnimals_MIN As Integer = 1

@@ -4,6 +4,17 @@ Imports FarPoint.Win.Spread
 Partial Public Class frmComposites
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The weighted-average blocks shown (Composites_WAs_Option): 0 the macro nutrients, 1 the
+    ''' minerals and vitamins, 2 both.
+    ''' </summary>
+    Private Enum Options
+        MacroNutrients = 0
+        MinVit = 1
+        Both = 2
+    End Enum
+
+
     Private Sub radMacroNutrients_CheckedChanged(sender As Object, e As EventArgs) Handles radMacroNutrients.CheckedChanged
         ' CheckedChanged also fires on the radio button being unchecked. This test runs the update
         ' once, for the newly chosen option.

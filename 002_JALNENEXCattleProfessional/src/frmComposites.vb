@@ -287,14 +287,14 @@ Partial Public Class frmComposites
                 If Not Comp.Feeds.Count = 0 Then
                     For i As Integer = 0 To Comp.Feeds.Count - 1
                         If TypeOf Comp.Feeds(i) Is clsFeed Then
-                            If FeedPasswordPresent(DirectCast(Comp.Feeds(i), clsFeed).Password) Then
+                            If Feed_Password_Present(DirectCast(Comp.Feeds(i), clsFeed).Password) Then
                                 Continue For
                             Else
                                 HasPwdProtectedFds = True
                                 Exit For
                             End If
                         Else
-                            If FeedPasswordPresent(DirectCast(Comp.Feeds(i), clsComposite).Password) Then
+                            If Feed_Password_Present(DirectCast(Comp.Feeds(i), clsComposite).Password) Then
                                 Continue For
                             Else
                                 HasPwdProtectedFds = True

@@ -285,7 +285,7 @@ Partial Public Class frmEditFeed
     ''' Toggles the notes panel, flips the button caption to the opposite action and stores the
     ''' choice for the next time the dialog opens.
     ''' </summary>
-    Private Sub btnNotes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNotes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNotes.Click
 
 
         If ShowFeedNotes = False Then
@@ -316,7 +316,7 @@ Partial Public Class frmEditFeed
     ''' Handles a click on a group button cell: it shows or hides that group's rows and stores the
     ''' choice in the matching Show_ setting.
     ''' </summary>
-    Private Sub fpFeed_ButtonClicked(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.EditorNotifyEventArgs)
+    Private Sub fpFeed_ButtonClicked(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.EditorNotifyEventArgs) Handles fpFeed.ButtonClicked
 
         ' The cell value is the button's new checked state. Under VB conversion a Nothing value
         ' becomes False, which hides the group.

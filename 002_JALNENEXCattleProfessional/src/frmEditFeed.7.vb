@@ -7,7 +7,7 @@ Partial Public Class frmEditFeed
     Inherits System.Windows.Forms.Form
 
     'This routine handles the screen functions
-    Private Sub fpFeed_CellClick(sender As Object, e As FarPoint.Win.Spread.CellClickEventArgs)
+    Private Sub fpFeed_CellClick(sender As Object, e As FarPoint.Win.Spread.CellClickEventArgs) Handles fpFeed.CellClick
         Dim Row As Integer = e.Row
         Dim Column As Integer = e.Column
 
@@ -29,7 +29,7 @@ Partial Public Class frmEditFeed
     End Sub
 
     'This routine handles the insert of data
-    Private Sub fpFeed_EditModeOn(sender As Object, e As EventArgs)
+    Private Sub fpFeed_EditModeOn(sender As Object, e As EventArgs) Handles fpFeed.EditModeOn
         Dim Row As Integer = Me.fpFeed.ActiveSheet.ActiveCell.Row.Index
         Dim Column As Integer = Me.fpFeed.ActiveSheet.ActiveCell.Column.Index
         Dim lCalcIndex As String
@@ -57,7 +57,7 @@ Partial Public Class frmEditFeed
     End Sub
 
     'This routine handles insert and edits
-    Private Sub fpFeed_EditModeOff(sender As Object, e As EventArgs)
+    Private Sub fpFeed_EditModeOff(sender As Object, e As EventArgs) Handles fpFeed.EditModeOff
         Dim Row As Integer = Me.fpFeed.ActiveSheet.ActiveCell.Row.Index
         Dim Column As Integer = Me.fpFeed.ActiveSheet.ActiveCell.Column.Index
 

@@ -60,7 +60,7 @@ Partial Public Class frmEditFeed
 
     End Sub
 
-    Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
         If Feed_Renamed Then
             Dim Original_Feed As String = CStr(fpFeed.ActiveSheet.Cells(0, 1).Value)
             Dim Feed_Type As String = CStr(fpFeed.ActiveSheet.Cells(2, 1).Value)
@@ -111,21 +111,21 @@ Partial Public Class frmEditFeed
         Me.Close()
     End Sub
 
-    Private Sub btnPrint_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnPrint_Click(sender As System.Object, e As System.EventArgs) Handles btnPrint.Click
         Create_Edit_Feed_Dialog_Report(Me, FeedID, fpFeed.Sheets(0))
     End Sub
 
-    Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
         ' Clearing the flag here means Cancel closes the form without the discard prompt.
         EditsMade = False
         Me.Close()
     End Sub
 
-    Private Sub frmEditFeed_SizeChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub frmEditFeed_SizeChanged(sender As System.Object, e As System.EventArgs) Handles Me.SizeChanged
         ExtendColumn(fpFeed, 3, 0, False)
     End Sub
 
-    Private Sub frmEditFeed_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmEditFeed_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If EditsMade Then
             If MsgBox(RM.GetString("If you exit this screen now, the changes you have made to this feed will be discarded.") & "  " &
                       RM.GetString("Do you want to continue?") + vbCrLf + vbCrLf + RM.GetString("Select 'OK' to discard changes, or 'Cancel' to return."), CType(MsgBoxStyle.OkCancel + _
@@ -133,7 +133,7 @@ Partial Public Class frmEditFeed
         End If
     End Sub
 
-    Private Sub frmEditFeed_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmEditFeed_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             mod_Main.EditFeedForm = Nothing
         Catch ex As Exception
@@ -143,7 +143,7 @@ Partial Public Class frmEditFeed
 
     Private WithEvents CHO_B3_kd_Inputs As frmCHO_B3_kd_Calculator_2
 
-    Private Sub btnCalculate_CHO_B3_kd_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnCalculate_CHO_B3_kd_Click(sender As System.Object, e As System.EventArgs) Handles btnCalculate_CHO_B3_kd.Click
         ' The handler below reads this field, so it is valid only while the modal dialog is open.
         ' It is cleared once the dialog returns.
         CHO_B3_kd_Inputs = New frmCHO_B3_kd_Calculator_2(Fd)
@@ -151,7 +151,7 @@ Partial Public Class frmEditFeed
         CHO_B3_kd_Inputs = Nothing
     End Sub
 
-    Private Sub CHO_B3_kd_Inputs_CHO_B3_kd_Inputs_Set(sender As System.Object, e As System.EventArgs)
+    Private Sub CHO_B3_kd_Inputs_CHO_B3_kd_Inputs_Set(sender As System.Object, e As System.EventArgs) Handles CHO_B3_kd_Inputs.CHO_B3_kd_Inputs_Set
         Dim uNDFforCHOC As Boolean = CHO_B3_kd_Inputs.uNDF_For_CHO_C
         Dim Val_CHOB3kd As Single = CHO_B3_kd_Inputs.CHO_B3_kd
 

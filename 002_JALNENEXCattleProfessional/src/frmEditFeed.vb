@@ -31,6 +31,9 @@ Partial Public Class frmEditFeed
 
     Private ShowFeedNotes As Boolean
 
+    ' The feed's CP, SP and NDF (%DM), kept for converting the %CP and %NDF rows.
+    Private curCP, curSP, curNDF As Single
+
     Friend WithEvents tlpPanel As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents fpFeed As FarPoint.Win.Spread.FpSpread
     Friend WithEvents btnOK As System.Windows.Forms.Button

@@ -47,7 +47,7 @@ Partial Public Class frmFarmFeeds
         ' helper setup.
         If Comp.Password <> "" Then
             PwdProtected = True
-            If FeedPasswordPresent(Comp.Password) = False Then
+            If Feed_Password_Present(Comp.Password) = False Then
                 PwdProtectedFeedPresent = False
             Else
                 PwdProtectedFeedPresent = True
@@ -61,14 +61,14 @@ Partial Public Class frmFarmFeeds
                     ' Any entry that is not a clsFeed is cast to clsComposite, so Feeds must hold
                     ' only those two types or CType throws.
                     If TypeOf (Comp.Feeds(ctr)) Is clsFeed Then
-                        If FeedPasswordPresent(CType(Comp.Feeds(ctr), clsFeed).Password) Then
+                        If Feed_Password_Present(CType(Comp.Feeds(ctr), clsFeed).Password) Then
                             Exit For
                         Else
                             PwdProtected = True
                             Exit For
                         End If
                     Else
-                        If FeedPasswordPresent(CType(Comp.Feeds(ctr), clsComposite).Password) = True Then
+                        If Feed_Password_Present(CType(Comp.Feeds(ctr), clsComposite).Password) = True Then
                             Exit For
                         Else
                             PwdProtected = True

@@ -9,24 +9,6 @@ Imports JALNENEX.Cattle_Class_Library
 Partial Class frmFarmFeeds
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents ppdFeedAnalysis As C1.Win.C1Preview.C1PrintPreviewDialog
-    Friend WithEvents Doc As C1.C1Preview.C1PrintDocument
-    Friend WithEvents fpFeeds_Expanded As FarPoint.Win.Spread.FpSpread
-
-    Dim SettingUp As Boolean
-
-    Dim selFeedID As String
-
-    Dim FeedIDs As List(Of String)
-    Dim Feeds_Expanded_Feeds As ArrayList
-
-    Dim EnteredPwd As String
-    Dim dlgFA_Report As frmFeedAnalysisReport
-    Dim dlgCA_Report As frmCompositeAnalysisReport
-    Private WithEvents dlgIP As frmInputPassword
-
-    Dim Source As String
-    Dim SourceID As String
 
 #Region "Set Up"
     ' Sub to set up the current row.

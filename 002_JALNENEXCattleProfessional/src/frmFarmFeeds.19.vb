@@ -545,7 +545,7 @@ NotOpen:
                     ' Column 0 gets one of two button types depending on whether the feed is
                     ' already on the farm. It stays unlocked so the button can be clicked while
                     ' the data cells are locked.
-                    If Farm.get_Feed_On_Farm(FNs(i), Srcs(i), SIDs(i), MIDs(i)) = False Then
+                    If Farm.Feed_On_Farm(FNs(i), Srcs(i), SIDs(i), MIDs(i)) = False Then
 
                         .Cells(numAdded, 0).CellType = btnTransferFeed
                         .Cells(numAdded, 0).Value = False

@@ -47,7 +47,7 @@ Partial Public Class frmFarmFeeds
                 ' A plain feed is locked only when it has a password and FeedPasswordPresent does
                 ' not find it. A feed with no password is never locked.
                 If strPassword <> "" Then
-                    If Not FeedPasswordPresent(strPassword) Then confirmPassword = True
+                    If Not Feed_Password_Present(strPassword) Then confirmPassword = True
                 End If
 
             ElseIf TypeOf retObj Is JALNENEX.Cattle_Class_Library.clsComposite Then
@@ -71,7 +71,7 @@ Partial Public Class frmFarmFeeds
                         ' FeedPasswordPresent. The first part that is not present locks the whole
                         ' mix, and the loop stops there.
                         If TypeOf theComposite.Feeds(loopfeed) Is JALNENEX.Cattle_Class_Library.clsFeed Then
-                            If Not FeedPasswordPresent(DirectCast(theComposite.Feeds(loopfeed), clsFeed).Password) Then
+                            If Not Feed_Password_Present(DirectCast(theComposite.Feeds(loopfeed), clsFeed).Password) Then
                                 confirmPassword = True
                                 Exit For
                             End If
@@ -79,7 +79,7 @@ Partial Public Class frmFarmFeeds
                             ' Any part that is not a clsFeed is cast to clsComposite, so only
                             ' those two types may appear in Feeds. For a nested mix, only its own
                             ' password is checked here, not the passwords of the feeds inside it.
-                            If Not FeedPasswordPresent(DirectCast(theComposite.Feeds(loopfeed), clsComposite).Password) Then
+                            If Not Feed_Password_Present(DirectCast(theComposite.Feeds(loopfeed), clsComposite).Password) Then
                                 confirmPassword = True
                                 Exit For
                             End If

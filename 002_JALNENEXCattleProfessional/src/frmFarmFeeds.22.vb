@@ -183,7 +183,7 @@ Partial Public Class frmFarmFeeds
         End If
 
 
-        CHO_B3_kd_Calculator = New frmCHO_B3_kd_Calculator_2(CType(FarmDB_Get_Feed(Farm.Item(FeedID)), clsFeed))
+        CHO_B3_kd_Calculator = New frmCHO_B3_kd_Calculator_2(CType(FarmDB_Get_Feed(Farm(FeedID)), clsFeed))
 
         Call CHO_B3_kd_Calculator.ShowDialog()
 
@@ -539,7 +539,7 @@ Partial Public Class frmFarmFeeds
     Private Sub con_tsmUnlockFeed_Click(sender As System.Object, e As System.EventArgs) Handles con_tsmUnlockFeed.Click
 
         If selFeedID <> "" Then
-            Dim selFeed As clsSingleton = Farm.Item(selFeedID)
+            Dim selFeed As Fd = Farm(selFeedID)
         End If
 
         ' Only feeds sourced by another user are unlocked. For the user's own feeds the command
@@ -646,7 +646,7 @@ Partial Public Class frmFarmFeeds
         ' PWD holds a password hash, and "" means the feed is unprotected.
         CurPwd = Farm(FeedID).PWD
 
-        Dim sf As clsSingleton = Farm(FeedID)
+        Dim sf As Fd = Farm(FeedID)
 
         ' An unprotected feed can only be protected by the user it is sourced to. A protected feed
         ' can be unprotected by anyone who supplies the matching password.

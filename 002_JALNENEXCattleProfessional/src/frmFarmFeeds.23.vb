@@ -607,7 +607,7 @@ Partial Public Class frmFarmFeeds
 
     Private Sub tbtnFeedPricingAnalysis_Click(sender As Object, e As EventArgs) Handles tbtnFeedPricingAnalysis.Click
 
-        Show_Feed_Pricing_Form(Nothing, Nothing, Nothing, True)
+        Show_Feed_Pricing_Form(CType(Nothing, List(Of clsFeed)), Nothing, Nothing, True)
 
     End Sub
 

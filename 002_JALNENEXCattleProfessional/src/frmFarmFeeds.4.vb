@@ -82,13 +82,13 @@ Partial Public Class frmFarmFeeds
                         ' without its password.
                         For i = 0 To Comp.Feeds.Count - 1
                             If TypeOf Comp.Feeds(i) Is clsFeed Then
-                                If FeedPasswordPresent(CType(Comp.Feeds(i), clsFeed).Password) = True Then
+                                If Feed_Password_Present(CType(Comp.Feeds(i), clsFeed).Password) = True Then
                                 Else
                                     PWDprot = True
                                     Exit For
                                 End If
                             Else
-                                If FeedPasswordPresent(CType(Comp.Feeds(i), clsComposite).Password) = True Then
+                                If Feed_Password_Present(CType(Comp.Feeds(i), clsComposite).Password) = True Then
                                 Else
                                     PWDprot = True
                                     Exit For

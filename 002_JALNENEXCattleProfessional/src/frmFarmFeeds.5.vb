@@ -63,7 +63,7 @@ Partial Public Class frmFarmFeeds
                     ' this is View
                     ViewFeedInfo(FeedID, "Farm")
                 Case RM.GetString("Edit")
-                    If Farm.Item(selFeedID).PWD <> "" Then
+                    If Farm(selFeedID).PWD <> "" Then
                         If FeedSourceID = "WATER" Then
                             msg = RM.GetString("Water Sources cannot be edited here.") & "  " & RM.GetString("Please go to the Water Sources screen to edit it.")
                             MsgBox(msg, MsgBoxStyle.Information, RM.GetString("Cannot Edit Water Source"))
@@ -71,7 +71,7 @@ Partial Public Class frmFarmFeeds
                         End If
                         ' Loops until the hash of the entered text equals the stored PWD. The only
                         ' other way out is entering CANCEL, in any letter case.
-                        If Farm.Item(selFeedID).Locked Then
+                        If Farm(selFeedID).Locked Then
                             claimedsuccess = False
                             While Not claimedsuccess
                                 ' Cleared before each attempt so an earlier entry is never
@@ -79,7 +79,7 @@ Partial Public Class frmFarmFeeds
                                 EnteredPwd = ""
                                 dlgIP = New frmInputPassword("Feed Password")
                                 dlgIP.ShowDialog()
-                                If GetFeedPasswordHash(EnteredPwd) = Farm.Item(selFeedID).PWD Then
+                                If GetFeedPasswordHash(EnteredPwd) = Farm(selFeedID).PWD Then
                                     claimedsuccess = True
                                 Else
                                     If EnteredPwd.ToUpper = "CANCEL" Then
@@ -169,7 +169,7 @@ Partial Public Class frmFarmFeeds
 ' Reached after an unlock, after a cancelled unlock, and for feeds that need no unlock. Composites
 ' go to the mixes screen, all other feeds to the edit dialog.
 Cancelled_Feed_Unlock:
-                    If Not Farm.Item(FeedID).IsComposite() Then
+                    If Not Farm(FeedID).IsComposite Then
                         EditFeedForm = New frmEditFeed
                         EditFeedForm.SetUp("Farm", FeedID)
                         EditFeedForm.ShowDialog()
@@ -187,7 +187,7 @@ Cancelled_Feed_Unlock:
                 Case " " & My.Settings.CurrencyUnits
                     Dim IWP As Boolean = False
                     Dim WorkingPrice As Single = 0
-                    If Not Farm.Item(FeedID).IWP Then
+                    If Not Farm(FeedID).IWP Then
                         msg = RM.GetString("IWP_1") & " " & RM.GetString("IWP_2") & vbCrLf & vbCrLf &
                               RM.GetString("Do you wish to continue?")
                         If MsgBox(msg, MsgBoxStyle.OkCancel + MsgBoxStyle.Question, RM.GetString("Make Mix Price Editable?")) = MsgBoxResult.Cancel Then
@@ -210,7 +210,7 @@ Cancelled_Feed_Unlock:
                     ' The mode flag is written first. A working price is written only when
                     ' switching to a fixed price, so switching back writes no price here.
                     Action__Edit_Feed("Farm", FeedName, FeedSource, FeedSourceID, FeedMill_ID, "Independent Working Price",
-                                      Farm.Item(FeedID).IWP, IWP, Action_Caller.Farm_Feeds_Screen, 100, True, True)
+                                      Farm(FeedID).IWP, IWP, Action_Caller.Farm_Feeds_Screen, 100, True, True)
                     If IWP Then
                         Action__Edit_Feed("Farm", FeedName, FeedSource, FeedSourceID, FeedMill_ID, "WorkingPrice",
                                           WorkingPrice, WorkingPrice, Action_Caller.Farm_Feeds_Screen, 100, True, True)
@@ -275,9 +275,9 @@ Feed_Not_Edited:
             ' shown.
             FeedID = GetFeedID(FeedName, FeedSource, FeedSourceID, FeedMill_ID)
             If FeedID <> "" Then
-                If Not Farm.Item(FeedID).IsComposite() Then
+                If Not Farm(FeedID).IsComposite Then
                     dlgFA_Report = New frmFeedAnalysisReport
-                    dlgFA_Report.Feed = FarmDB_Get_Singleton_Feed(Farm.Item(FeedID), Nothing)
+                    dlgFA_Report.Feed = FarmDB_Get_Singleton_Feed(Farm(FeedID), Nothing)
                     ' The single-feed report uses this form's document and preview dialog rather
                     ' than its own.
                     dlgFA_Report.Doc = Doc
@@ -285,7 +285,7 @@ Feed_Not_Edited:
                     dlgFA_Report.SetUp()
                     dlgFA_Report.ShowDialog()
                 Else
-                    dlgCA_Report = New frmCompositeAnalysisReport(FarmDB_Get_Composite(Farm.Item(FeedID), Nothing))
+                    dlgCA_Report = New frmCompositeAnalysisReport(FarmDB_Get_Composite(Farm(FeedID), Nothing))
                     dlgCA_Report.SetUp()
                     dlgCA_Report.ShowDialog()
                     ' After the composite report closes, the shared preview dialog has its outline

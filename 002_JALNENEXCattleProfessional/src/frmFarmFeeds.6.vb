@@ -223,7 +223,7 @@ Partial Public Class frmFarmFeeds
 
                 ' The old value is taken from the farm item, not from the held cell value.
                 Action__Edit_Feed("Farm", FeedName, Source, SourceID, Mill_ID, _
-                                  TempVal, Farm.Item(TempKey).Purchased, NewVal_Bool, _
+                                  TempVal, Farm(TempKey).Purchased, NewVal_Bool, _
                                   Action_Caller.Farm_Feeds_Screen, 100, True, True)
 
 
@@ -243,7 +243,7 @@ Partial Public Class frmFarmFeeds
                 ' kg and ×1000 per kg. Imperial uses ×20 per 100 lb and ×2000 per lb. For example,
                 ' 0.25 per lb becomes 500 per ton.
                 If TempVal.Contains("WorkingPrice") Then
-                    Dim isComposite = Farm.Item(TempKey).IsComposite
+                    Dim isComposite = Farm(TempKey).IsComposite
                     Dim NewWorkingPrice, OldWorkingPrice As Single
 
                     If TempVal = "WorkingPrice" Then
@@ -275,9 +275,9 @@ Partial Public Class frmFarmFeeds
                         Dim DM As Single
 
                         If Not isComposite Then
-                            DM = CType(FarmDB_Get_Feed(Farm.Item(TempKey)), clsFeed).DM
+                            DM = CType(FarmDB_Get_Feed(Farm(TempKey)), clsFeed).DM
                         Else
-                            DM = FarmDB_Get_Composite(Farm.Item(TempKey), Nothing).DM
+                            DM = FarmDB_Get_Composite(Farm(TempKey), Nothing).DM
                         End If
 
                         If My.Settings.Metric Then
@@ -301,7 +301,7 @@ Partial Public Class frmFarmFeeds
                     ' switches it back to a computed price. Any other entry is a plain price edit.
                     If isComposite Then
 
-                        If Not (New clsComposite(FarmDB_Get_Composite(Farm.Item(TempKey), Nothing))).IndependentWorkingPrice Then
+                        If Not (New clsComposite(FarmDB_Get_Composite(Farm(TempKey), Nothing))).IndependentWorkingPrice Then
 
                             If My.Settings.Confirm_Composite_IWP_Change Then
                                 Dim currentWorkingPrice As Object = Feeds_Simple_holdVal

@@ -35,7 +35,7 @@ Partial Public Class frmFarmFeeds
             ' non-empty. Every later branch depends on this meaning.
             PWDBlank = True
             'Feed has a password, so set PWDblank to true and query if there is an unlock password.
-            If FeedPasswordPresent(Fd.Password) Then PWDPresent = True Else PWDPresent = False    'Now see if an unlock password is present
+            If Feed_Password_Present(Fd.Password) Then PWDPresent = True Else PWDPresent = False    'Now see if an unlock password is present
         Else
             'No password assigned, so set false.
             PWDBlank = False

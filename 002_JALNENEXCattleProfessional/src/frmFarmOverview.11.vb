@@ -30,7 +30,7 @@ Partial Public Class frmFarmOverview
         ' A feed counts as protected only when it has a password and FeedPasswordPresent returns
         ' False; a feed with an empty password is never protected.
         If Fd.Password <> "" Then
-            If FeedPasswordPresent(Fd.Password) = True Then
+            If Feed_Password_Present(Fd.Password) = True Then
                 ProtectedFeed = False
             Else
                 ProtectedFeed = True

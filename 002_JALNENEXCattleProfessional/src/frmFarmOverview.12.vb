@@ -413,7 +413,7 @@ Partial Public Class frmFarmOverview
                 ' does not by itself force the plain label.
                 If Fd.Password = "" Then
                     Feed_Password_Columns_Visible = False
-                ElseIf mod_Misc_Functions.FeedPasswordPresent(Fd.Password) Then
+                ElseIf Feed_Password_Present(Fd.Password) Then
                     Feed_Password_Columns_Visible = False
                 Else
                     ' Only a non-empty password that FeedPasswordPresent does not accept sets this
@@ -440,7 +440,7 @@ Partial Public Class frmFarmOverview
                 Feed_Preview_Columns_Visible = Comp.Unlockable
                 If Comp.Password = "" Then
                     Feed_Password_Columns_Visible = False
-                ElseIf mod_Misc_Functions.FeedPasswordPresent(Comp.Password) Then
+                ElseIf Feed_Password_Present(Comp.Password) Then
                     Feed_Password_Columns_Visible = False
                 Else
                     Feed_Password_Columns_Visible = True

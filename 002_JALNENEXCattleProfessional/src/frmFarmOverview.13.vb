@@ -288,7 +288,7 @@ Partial Public Class frmFarmOverview
 
         'get individual feed values
         Dim canUserEdit = Fd.Unlockable
-        Dim passwordIsPresent As Boolean = FeedPasswordPresent(Fd.Password)
+        Dim passwordIsPresent As Boolean = Feed_Password_Present(Fd.Password)
 
         ' Three cases decide this flag. Unlockable with Source equal to My.Settings.UserID gives
         ' False. Unlockable with any other Source gives True. A feed that is not Unlockable always

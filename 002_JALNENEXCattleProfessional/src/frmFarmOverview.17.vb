@@ -60,7 +60,7 @@ Partial Public Class frmFarmOverview
         ' A feed counts as protected only when it has a password and FeedPasswordPresent returns
         ' False.
         If Comp.Password <> "" Then
-            If FeedPasswordPresent(Comp.Password) Then
+            If Feed_Password_Present(Comp.Password) Then
                 blIsPwdProtected = False
             Else
                 blIsPwdProtected = True

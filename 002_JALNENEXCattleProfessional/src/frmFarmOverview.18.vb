@@ -33,7 +33,7 @@ Partial Public Class frmFarmOverview
         ' Comp.Source. When the user is the source, the unlockable flag is cleared.
         Dim Oligo As Boolean = Comp.Unlockable
 
-        Dim ValidPassword As Boolean = FeedPasswordPresent(Comp.Password)
+        Dim ValidPassword As Boolean = Feed_Password_Present(Comp.Password)
         If Oligo = True Then
             ' This compares the user ID against Comp.Source as plain values, so an ID that differs
             ' only in form counts as another user.
@@ -129,7 +129,7 @@ Partial Public Class frmFarmOverview
         ' Lactic 0 + OtherOas 0 + Sugar 5 + Starch 30 + SolFiber 5 + NDF 33 + Ash 7 gives
         ' "100.00". Format and CSng both use the current culture's decimal separator, so the round
         ' trip holds.
-        Dim Sum_Nutrients As String = Format(Comp.CP + Comp.EE + Comp.Acetic + Comp.Propionic + Comp.Butyric + Comp.Lactic + Comp.OtherOas + Comp.Sugar + Comp.Starch + Comp.SolFiber + Comp.NDF + Comp.Ash, "0.00")
+        Dim Sum_Nutrients As String = Strings.Format(Comp.CP + Comp.EE + Comp.Acetic + Comp.Propionic + Comp.Butyric + Comp.Lactic + Comp.OtherOas + Comp.Sugar + Comp.Starch + Comp.SolFiber + Comp.NDF + Comp.Ash, "0.00")
         Dim Ca As String = Comp.Ca
         Dim P As String = Comp.P
         Dim Mg As String = Comp.Mg

@@ -113,7 +113,7 @@ Partial Public Class frmFarmOverview
     End Sub
 
 
-    Private Sub fpData_ButtonClicked(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.EditorNotifyEventArgs)
+    Private Sub fpData_ButtonClicked(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.EditorNotifyEventArgs) Handles fpData.ButtonClicked
         Dim sval As String
 
         sval = curValues
@@ -242,11 +242,11 @@ Partial Public Class frmFarmOverview
         End If
     End Sub
 
-    Private Sub fpData_EditModeOn(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub fpData_EditModeOn(ByVal sender As Object, ByVal e As System.EventArgs) Handles fpData.EditModeOn
         holdVal = fpData.ActiveSheet.ActiveCell.Value
     End Sub
 
-    Private Sub fpData_EditModeOff(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub fpData_EditModeOff(ByVal sender As Object, ByVal e As System.EventArgs) Handles fpData.EditModeOff
         Dim ErrorMsg As String
         Dim sval As String
         sval = curValues
@@ -347,7 +347,7 @@ Partial Public Class frmFarmOverview
             Format_Feed_Values()
         End If
     End Sub
-    Private Sub btnButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnButton1.Click
         Dim Fd_ID As String, Feed_Comp_ID As String, Feed_Type As String, Source_Feed_ID As String
         Select Case curValues
             Case "Feed"
@@ -381,7 +381,7 @@ Partial Public Class frmFarmOverview
         End Select
     End Sub
 
-    Private Sub btnButton2_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnButton2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnButton2.Click
         Select Case curValues 'Undo whatever revision to the feed or value that hasn't been saved
             Case "Feed"
                 ' Undo reloads the feed from the farm by selFeedID, which discards every unsaved
@@ -400,7 +400,7 @@ Partial Public Class frmFarmOverview
     ''' This reads CHO_B3_kd_Inputs, so it must run while the dialog is showing. The field is set
     ''' back to Nothing as soon as ShowDialog returns.
     ''' </summary>
-    Private Sub CHO_B3_kd_Inputs_CHO_B3_kd_Inputs_Set(sender As Object, e As EventArgs)
+    Private Sub CHO_B3_kd_Inputs_CHO_B3_kd_Inputs_Set(sender As Object, e As EventArgs) Handles CHO_B3_kd_Inputs.CHO_B3_kd_Inputs_Set
         Dim uNDF_CHO_ind As Boolean = CHO_B3_kd_Inputs.uNDF_For_CHO_C
         Dim cbkd As Single = CHO_B3_kd_Inputs.CHO_B3_kd
         Fd.Edit_Feed_Value("uNDF_For_CHO_C", uNDF_CHO_ind, "", #1/1/1900#)

@@ -464,7 +464,7 @@ Partial Public Class frmFarmOverview
         newNode.Text = GetSimplestFeedID(F.ID)
 
         If myPasswordProtected = True Then
-            If Not FeedPasswordPresent(F.PWD) Then
+            If Not Feed_Password_Present(F.PWD) Then
                 newNode.Image = New Bitmap(My.Resources.Link, New Size(24, 24))
                 newNode.ImageAlignment = eCellPartAlignment.NearCenter
             Else
@@ -568,7 +568,7 @@ Partial Public Class frmFarmOverview
 
     End Sub
 
-    Private Sub tvFarm_AfterNodeSelect(sender As Object, e As AdvTreeNodeEventArgs)
+    Private Sub tvFarm_AfterNodeSelect(sender As Object, e As AdvTreeNodeEventArgs) Handles tvFarm.AfterNodeSelect
 
         e.Node.Expand()
 
@@ -599,7 +599,7 @@ Partial Public Class frmFarmOverview
 
     End Sub
 
-    Private Sub tvFarm_NodeClick(sender As Object, e As DevComponents.AdvTree.TreeNodeMouseEventArgs)
+    Private Sub tvFarm_NodeClick(sender As Object, e As DevComponents.AdvTree.TreeNodeMouseEventArgs) Handles tvFarm.NodeClick
 
         Dim parent As String
         Dim grandparent As String

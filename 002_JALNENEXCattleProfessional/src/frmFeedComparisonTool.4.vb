@@ -237,7 +237,7 @@ Partial Public Class frmFeedComparisonTool
         dNDF_240HR = Fd.dNDF_240HR
 
         'Determine whether a feed password is present
-        If FeedPasswordPresent(Fd.Password) Then
+        If Feed_Password_Present(Fd.Password) Then
             HideComposition = False
         Else
             ' Any result other than a found password takes the reduced branch, where only five

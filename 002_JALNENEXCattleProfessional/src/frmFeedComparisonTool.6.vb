@@ -197,7 +197,7 @@ Partial Public Class frmFeedComparisonTool
         ' Full values are written only when FeedPasswordPresent returns True. Otherwise the
         ' column shows the header rows plus DM, CP, NDF, Ash and EE, with a dash everywhere
         ' else.
-        If FeedPasswordPresent(Comp.Password) Then
+        If Feed_Password_Present(Comp.Password) Then
             NA = False
         Else
             NA = True

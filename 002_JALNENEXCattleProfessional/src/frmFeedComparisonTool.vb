@@ -73,7 +73,7 @@ Partial Public Class frmFeedComparisonTool
                     .Clear()
                     .Add(RM.GetString("Farm"))
                     If Feedbanks.Count > 0 Then
-                        For i = 0 To Feedbanks.Count - 1
+                        For i As Integer = 0 To Feedbanks.Count - 1
                             .Add(Feedbanks(i))
                         Next
                     End If

@@ -15,6 +15,8 @@ Partial Public Class frmFeedMatching
 
     Private MasterFarmFieldsList As List(Of String)
     Private MasterFeedbankFieldsList As List(Of String)
+    Private MasterFarmFieldsODict As Specialized.OrderedDictionary
+    Private MasterFeedbankFieldsODict As Specialized.OrderedDictionary
     ' These lists of Farm feeds and Feedbank feeds need to be created (and also maybe updated if Feeds are edited in the Farm Feed screen)
 
     ' These lists store the current (existing) matched feeds

@@ -123,7 +123,7 @@ Partial Public Class frmFeedMatching
     ''' <summary>
     ''' Builds the default file name as UserID, a space, the localized "Feed Matches" and the
     ''' extension, in the matching files folder. Success is judged by whether the file exists
-    ''' afterwards, not by the return value of CreateFeedMatchDB.
+    ''' afterwards.
     ''' </summary>
     Private Sub CreateDefaultMatchingFile()
 
@@ -136,7 +136,7 @@ Partial Public Class frmFeedMatching
         ' CreateDirectory does nothing if the folder already exists.
         Directory.CreateDirectory(Feed_Matching_Files_Folder_Path)
 
-        DatabaseCreated = CreateFeedMatchDB(DefaultPathName, AllFeedMatches)
+        CreateFeedMatchDB(DefaultPathName, AllFeedMatches)
 
         If File.Exists(DefaultPathName) Then
 

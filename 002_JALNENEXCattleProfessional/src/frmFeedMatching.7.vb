@@ -384,7 +384,7 @@ Partial Public Class frmFeedMatching
         Dim SearchFieldKey As String = ""
         Dim SelectedIndex As Integer = cboSearchInFarm.SelectedIndex
         If SelectedIndex >= 0 Then
-            SearchFieldKey = MasterFarmFieldsODict.Keys(SelectedIndex).ToString
+            SearchFieldKey = MasterFarmFieldsODict.Keys.Cast(Of Object)().ElementAt(SelectedIndex).ToString
         End If
 
         FilteredFarmFeeds.Clear()
@@ -399,7 +399,7 @@ Partial Public Class frmFeedMatching
         Dim SearchFieldKey As String = ""
         Dim SelectedIndex As Integer = cboSearchInFeedbank.SelectedIndex
         If SelectedIndex >= 0 Then
-            SearchFieldKey = MasterFeedbankFieldsODict.Keys(SelectedIndex).ToString
+            SearchFieldKey = MasterFeedbankFieldsODict.Keys.Cast(Of Object)().ElementAt(SelectedIndex).ToString
         End If
 
         FilteredFeedbankFeeds.Clear()

@@ -142,7 +142,7 @@ Partial Public Class frmFeedPricingAnalysis
 
                                 FeedsNameColInd += 1
                                 .Cells(Ind, FeedsNameColInd).Style.TextAlignHorz = AlignHorzEnum.Right
-                                .Cells(Ind, FeedsNameColInd).Text = Format(DisplayPerTon(FPA(FPAFeedIndex)), "Currency")
+                                .Cells(Ind, FeedsNameColInd).Text = Format(DisplayPerTon(FPA.SuppliedDepValuesAF(FPAFeedIndex)), "Currency")
 
                                 FeedsNameColInd += 1
                                 .Cells(Ind, FeedsNameColInd).Style.TextAlignHorz = AlignHorzEnum.Right
@@ -170,7 +170,7 @@ Partial Public Class frmFeedPricingAnalysis
 
                                 FeedsNameColInd += 1
                                 .Cells(Ind, FeedsNameColInd).Style.TextAlignHorz = AlignHorzEnum.Right
-                                .Cells(Ind, FeedsNameColInd).Text = Format(DisplayPerTon(FPA(FPAFeedIndex)), "Currency")
+                                .Cells(Ind, FeedsNameColInd).Text = Format(DisplayPerTon(FPA.SuppliedDepValuesAF(FPAFeedIndex)), "Currency")
 
                                 FeedsNameColInd += 1
                                 .Cells(Ind, FeedsNameColInd).Style.TextAlignHorz = AlignHorzEnum.Right

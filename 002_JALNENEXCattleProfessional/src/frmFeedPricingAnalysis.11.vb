@@ -263,7 +263,7 @@ Partial Public Class frmFeedPricingAnalysis
         ' FPANutPropNamesList must be set before this runs. The list shows each nutrient's
         ' translated ColHeaderName, not its property name.
         For Each strItem As String In FPANutPropNamesList
-            CBItems.Add(RM.GetString(FPANutrientsList.Find(Function(n As FPANutrient) n.NutrientPropertyName = strItem).ColHeaderName))
+            CBItems.Add(RM.GetString(FPANutrientsList.Find(Function(n As FPANutrient) n.PropertyName = strItem).ColHeaderName))
         Next
 
         CBItems = Nothing
@@ -273,9 +273,9 @@ Partial Public Class frmFeedPricingAnalysis
         If Not IsNothing(CheckedItems) Then
             For Each strTemp As String In CheckedItems
                 If TranslateCheckedItems Then
-                    xIndex = CLB.Items.IndexOf(RM.GetString(FPANutrientsList.Find(Function(n As FPANutrient) n.NutrientPropertyName = strTemp).ColHeaderName))
+                    xIndex = CLB.Items.IndexOf(RM.GetString(FPANutrientsList.Find(Function(n As FPANutrient) n.PropertyName = strTemp).ColHeaderName))
                 Else 'Added on 04/30/2015 to handle nutrients values from the SetFromXML sub.
-                    xIndex = CLB.Items.IndexOf(FPANutrientsList.Find(Function(n As FPANutrient) n.NutrientPropertyName = strTemp).ColHeaderName)
+                    xIndex = CLB.Items.IndexOf(FPANutrientsList.Find(Function(n As FPANutrient) n.PropertyName = strTemp).ColHeaderName)
                 End If
                 If xIndex >= 0 Then
                     CLB.SetItemChecked(xIndex, True)

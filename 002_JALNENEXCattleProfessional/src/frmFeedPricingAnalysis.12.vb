@@ -433,6 +433,26 @@ Partial Public Class frmFeedPricingAnalysis
 
     Public FPAReportHeaderInfo = New clsFPAReportHeaderInfo
 
+    ' The recipe and group the analysis is for ("NONE" when it is for feeds only), and the group
+    ' as loaded.
+    Public FPARecipeName As String = ""
+    Public FPALocationName As String = ""
+    Public FPACattleName As String = ""
+    Public OriginalC As clsCattle
+    Public OrigNutPropNamesAll As List(Of String)
+    Public OrigNutPropNamesclsFeedOnly As List(Of String)
+    Public UseNutrientValues As Boolean
+    ' The groups fed the selected recipe, one entry per group in both lists.
+    Private FedToLocation As List(Of String)
+    Private FedToCattle As List(Of String)
+    Private PreviousFedToItem As String = ""
+    Private CurrentProFeedID As String = ""
+    Private PreviousProFeedID As String = ""
+    Private PreviousFPAFeed As clsFPAFeed
+    Private SelectedFeedsCount As Long
+    Private LastCellClickedType As ClickedCellType
+    Private LastKeyCharPressed As Char
+
     Public MasterResultsDisplayTypesList As New List(Of String)
 
     Public FPAReportStdPaddingAll As String = "0.025in"

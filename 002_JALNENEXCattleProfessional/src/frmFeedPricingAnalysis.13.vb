@@ -85,6 +85,12 @@ Partial Public Class frmFeedPricingAnalysis
 #End Region
 
 #Region "Enums Used Internally"
+    ''' <summary>
+    ''' The Direction given to ConvertValue: Metric (1) converts a stored value to the units shown.
+    ''' </summary>
+    Private Enum DisplayUnit
+        Metric = 1
+    End Enum
     Public Enum ClickedCellType
         NormalCell
         RowHeader

@@ -11,10 +11,6 @@ Partial Public Class frmFeedPricingAnalysis
 
     Private SelectedFPANuts As List(Of FPANutrient) ' All selected nuts.
 
-    ''' <summary>
-    ''' Indexed by spreadsheet column number; it must be sized to at least FeedColsEnd + 1.
-    ''' </summary>
-    Private ColHeaderColWidth() As Single
 
     'Cell types.
 

@@ -14,7 +14,6 @@ Partial Public Class frmFeedPricingAnalysis
 
     Private FPA As clsFPA
 
-    Private ColHeaderColWidth() As Single
     Private Feeds As List(Of clsFeed)
 
     Private WorkingC As clsCattle
@@ -140,7 +139,7 @@ Partial Public Class frmFeedPricingAnalysis
                                     CurColNum += 1
                                     .Cells(CurRowNum, CurColNum).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Right
                                     .Cells(CurRowNum, CurColNum).CellPadding = LeftJustifyCP
-                                    .Cells(CurRowNum, CurColNum).Value = DisplayPerTon(CSng(FPA(FeedIndex)))
+                                    .Cells(CurRowNum, CurColNum).Value = DisplayPerTon(CSng(FPA.SuppliedDepValuesAF(FeedIndex)))
                                     .Cells(CurRowNum, CurColNum).Locked = True
                                     CurColNum += 1
 
@@ -174,7 +173,7 @@ Partial Public Class frmFeedPricingAnalysis
                                     CurColNum += 1
                                     .Cells(CurRowNum, CurColNum).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Right
                                     .Cells(CurRowNum, CurColNum).CellPadding = LeftJustifyCP
-                                    .Cells(CurRowNum, CurColNum).Value = DisplayPerTon(CSng(FPA(FeedIndex)))
+                                    .Cells(CurRowNum, CurColNum).Value = DisplayPerTon(CSng(FPA.SuppliedDepValuesAF(FeedIndex)))
                                     .Cells(CurRowNum, CurColNum).Locked = True
                                     CurColNum += 1
 
@@ -356,7 +355,7 @@ Partial Public Class frmFeedPricingAnalysis
 
             ' The display header is used when the nutrient is known to FPANutrientsList. Otherwise
             ' the raw nutrient name is shown.
-            FPANutListIndex = FPANutrientsList.FindIndex(Function(n) n.NutName = SelectedNutrients(curIndx - 1))
+            FPANutListIndex = FPANutrientsList.FindIndex(Function(n) n.PropertyName = SelectedNutrients(curIndx - 1))
             If FPANutListIndex >= 0 Then
                 curColHeader = FPANutrientsList.Item(FPANutListIndex).ColHeaderName
             Else
@@ -371,7 +370,7 @@ Partial Public Class frmFeedPricingAnalysis
                 curNutSlope = mod_ConversionFunctions.DisplayPerTon(FPA.Parameters(curIndx))
                 fmtString = GetAppropriateFormatString(curNutSlope)
 
-                FPANutListIndex = FPANutrientsList.FindIndex(Function(n) n.NutName = SelectedNutrients(curIndx - 1))
+                FPANutListIndex = FPANutrientsList.FindIndex(Function(n) n.PropertyName = SelectedNutrients(curIndx - 1))
                 If FPANutListIndex >= 0 Then
                     curColHeader = FPANutrientsList.Item(FPANutListIndex).ColHeaderName
                 Else
@@ -482,7 +481,7 @@ Partial Public Class frmFeedPricingAnalysis
                 Dim NewFeed As New clsFeed("DummyName", "DummySource", "DummySourceID", "DummyMill_ID")
                 Dim OldFeed As clsFeed = Feeds.Find(Function(f As clsFeed) f.ID = CurStringToFind)
                 Dim CurItmId As Integer = Farm.Get_Feed_Index(CurStringToFind)
-                Dim CurFd As Fd = Farm.Item(CurItmId)
+                Dim CurFd As Fd = Farm(CurItmId)
                 NewFeed = New clsFeed("DummyName2", "DummySource2", "DummySourceID2", "DummyMill_ID2")
                 NewFeed = FarmDB_Get_Feed(CurFd)
 

@@ -548,7 +548,7 @@ Partial Public Class frmFeedPricingAnalysis
             ' Every checked item other than NONE and ALL must match an FPANutrient DisplayName.
             ' Find returns Nothing otherwise, and Nut.PropertyName throws.
             Dim Nut As modFeedPricingAnalysis.FPANutrient = FPANutrientsList.Find(Function(item As modFeedPricingAnalysis.FPANutrient)
-                                                                                      Return item.DisplayName = selItem
+                                                                                      Return RM.GetString(item.ColHeaderName) = selItem
                                                                                   End Function)
             curPN = Nut.PropertyName
             SelectedNutrients.Add(curPN)
@@ -561,7 +561,7 @@ Partial Public Class frmFeedPricingAnalysis
             SelectedNutsAll = New List(Of String)(SelectedNutrients)
             Try
                 My.Settings.frmFeedPricingSelectedNutrientsAll = New System.Collections.Specialized.StringCollection()
-                For Each str In SelectedNutrients
+                For Each str As String In SelectedNutrients
                     My.Settings.frmFeedPricingSelectedNutrientsAll.Add(str)
                 Next
             Catch ex As Exception
@@ -570,7 +570,7 @@ Partial Public Class frmFeedPricingAnalysis
             SelectedNutsclsFeedOnly = New List(Of String)(SelectedNutrients)
             Try
                 My.Settings.frmFeedPricingSelectedNutrientsclsFeedOnly = New System.Collections.Specialized.StringCollection()
-                For Each str In SelectedNutrients
+                For Each str As String In SelectedNutrients
                     My.Settings.frmFeedPricingSelectedNutrientsclsFeedOnly.Add(str)
                 Next
             Catch ex As Exception

@@ -17,7 +17,6 @@ Partial Public Class frmFeedPricingAnalysis
 #Region "Class Variables"
 #End Region
 #Region "Member Variables"
-    Private FPAReportHeaderInfo As clsFPAReportHeaderInfo
     Private FeedIDs As List(Of String)
 #End Region
 
@@ -90,7 +89,7 @@ Partial Public Class frmFeedPricingAnalysis
                 Try
                     ' Find returns Nothing for an unknown nutrient code, and reading ToolTipText
                     ' from it throws, so such columns get an empty tip.
-                    TipText = FPANutrientsList.Find(Function(nut) nut.Code = ColType).ToolTipText
+                    TipText = FPANutrientsList.Find(Function(nut) nut.PropertyName = ColType).ToolTipText
                 Catch ex As Exception
                     TipText = ""
                 End Try

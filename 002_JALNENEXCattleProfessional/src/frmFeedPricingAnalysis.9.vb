@@ -62,9 +62,9 @@ Partial Public Class frmFeedPricingAnalysis
             For i = 1 To SelectedNutrients.Count
                 Slope = DisplayPerTon(FPA.Parameters(i))
                 FormatStr = GetAppropriateFormatString(Slope)
-                ' A nutrient not found in FPANutrientsList is labelled with its VarName instead of
+                ' A nutrient not found in FPANutrientsList is labelled with its property name instead of
                 ' a column header name.
-                FPANutIndex = modFeedPricingAnalysis.FPANutrientsList.FindIndex(Function(p) p.VarName = SelectedNutrients(i - 1))
+                FPANutIndex = modFeedPricingAnalysis.FPANutrientsList.FindIndex(Function(p) p.PropertyName = SelectedNutrients(i - 1))
                 If FPANutIndex >= 0 Then
                     ColHeaderName = modFeedPricingAnalysis.FPANutrientsList(FPANutIndex).ColHeaderName
                 Else

@@ -56,8 +56,6 @@ Partial Public Class frmFeedPricingAnalysis
     Friend WithEvents chkShowNutrients As CheckBox
     Friend WithEvents lblShowNutrients As Label
 
-    Public Property RefreshWht As Integer
-    Public Property Reset_Needed As Boolean
     Private WithEvents dlgReorderRecipes As frmReorderRecipes
     Private LockedCellForegroundColor As Color
 #End Region

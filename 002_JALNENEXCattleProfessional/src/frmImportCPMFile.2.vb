@@ -41,7 +41,7 @@ Partial Public Class frmImportCPMFile
         ' The notes dialog appears only while the setting is True. It is cleared through
         ' commandCheckBox, which is passed to the dialog.
         If My.Settings.CPM_Info_Message = True Then
-            DevComponents.DotNetBar.TaskDialog.Show(mod_Misc_Functions.CreateTaskDialogInfo(RM.GetString("Import CPM Session File"), _
+            DevComponents.DotNetBar.TaskDialog.Show(CreateTaskDialogInfo(RM.GetString("Import CPM Session File"), _
                                     DevComponents.DotNetBar.eTaskDialogIcon.Information, _
                                     RM.GetString("CPM Session File Import Notes"), _
                                     "1.  " & RM.GetString("If you have a mix within a mix in a CPM session, unmix them in CPM prior to importing it.") & vbCrLf & vbCrLf & _

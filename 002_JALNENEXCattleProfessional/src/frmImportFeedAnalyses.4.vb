@@ -141,7 +141,7 @@ Partial Public Class frmImportFeedAnalyses
                 ' A single feed is masked only when it has a password and FeedPasswordPresent
                 ' returns False for it. A feed without a password is never masked.
                 If FeedMixPassword <> "" Then
-                    If Not FeedPasswordPresent(FeedMixPassword) Then
+                    If Not Feed_Password_Present(FeedMixPassword) Then
                         PasswordProtected = True
                     End If
                 End If
@@ -166,11 +166,11 @@ Partial Public Class frmImportFeedAnalyses
                                 ' For ingredients, the result rests entirely on
                                 ' FeedPasswordPresent. There is no separate test for an ingredient
                                 ' with no password, unlike the check on a single feed.
-                                If Not FeedPasswordPresent(CType(F_Com.Feeds(i), clsFeed).Password) Then
+                                If Not Feed_Password_Present(CType(F_Com.Feeds(i), clsFeed).Password) Then
                                     PasswordProtected = True
                                     Exit For
                                 End If
-                            ElseIf Not FeedPasswordPresent(CType(F_Com.Feeds(i), clsComposite).Password) Then
+                            ElseIf Not Feed_Password_Present(CType(F_Com.Feeds(i), clsComposite).Password) Then
                                 PasswordProtected = True
                                 Exit For
                             End If

@@ -137,7 +137,7 @@ Partial Public Class frmInventory_MGO
 
                     ' The farm entry is either a clsFeed or a clsComposite; anything that is not a
                     ' clsFeed is cast to clsComposite.
-                    Fd = FarmDB_Get_Feed(Farm.Item(FeedIDs(i)))
+                    Fd = FarmDB_Get_Feed(Farm(FeedIDs(i)))
 
                     If TypeOf Fd Is clsFeed Then
                         With CType(Fd, clsFeed)
@@ -441,7 +441,7 @@ fakeout:
         End Select
 
         ' The feed is read back after the edit so the optimizer works from the stored values.
-        Dim obj As Object = FarmDB_Get_Feed(Farm.Item(IN_FID))
+        Dim obj As Object = FarmDB_Get_Feed(Farm(IN_FID))
         MGO.Feed_Edited(obj)
         With MGO
         End With

@@ -172,45 +172,45 @@ Partial Public Class frmInventory_MGO
                             ' 1000. For example, 600 over 20 times 1000, times 100 gives 3.
                             Case "Total UNSAT" : lvalue = (.GIT.Total_C16_1_Intake + .GIT.Total_C18_1_Trans_Intake + .GIT.Total_C18_1_Cis_Intake + .GIT.Total_C18_2_Intake + .GIT.Total_C18_3_Intake) / (.TotalDMFed * 1000) * 100
 
-                            Case "MET (%Rqd)" : lvalue = .get_AA_per_Req(0)
-                            Case "LYS (%Rqd)" : lvalue = .get_AA_per_Req(1)
-                            Case "ARG (%Rqd)" : lvalue = .get_AA_per_Req(2)
-                            Case "THR (%Rqd)" : lvalue = .get_AA_per_Req(3)
-                            Case "LEU (%Rqd)" : lvalue = .get_AA_per_Req(4)
-                            Case "ILE (%Rqd)" : lvalue = .get_AA_per_Req(5)
-                            Case "VAL (%Rqd)" : lvalue = .get_AA_per_Req(6)
-                            Case "HIS (%Rqd)" : lvalue = .get_AA_per_Req(7)
-                            Case "PHE (%Rqd)" : lvalue = .get_AA_per_Req(8)
-                            Case "TRP (%Rqd)" : lvalue = .get_AA_per_Req(9)
+                            Case "MET (%Rqd)" : lvalue = .AA_per_Req(0)
+                            Case "LYS (%Rqd)" : lvalue = .AA_per_Req(1)
+                            Case "ARG (%Rqd)" : lvalue = .AA_per_Req(2)
+                            Case "THR (%Rqd)" : lvalue = .AA_per_Req(3)
+                            Case "LEU (%Rqd)" : lvalue = .AA_per_Req(4)
+                            Case "ILE (%Rqd)" : lvalue = .AA_per_Req(5)
+                            Case "VAL (%Rqd)" : lvalue = .AA_per_Req(6)
+                            Case "HIS (%Rqd)" : lvalue = .AA_per_Req(7)
+                            Case "PHE (%Rqd)" : lvalue = .AA_per_Req(8)
+                            Case "TRP (%Rqd)" : lvalue = .AA_per_Req(9)
 
-                            Case "MET (%MP)" : lvalue = .GIT.get_AA_to_MP(0)
-                            Case "LYS (%MP)" : lvalue = .GIT.get_AA_to_MP(1)
-                            Case "ARG (%MP)" : lvalue = .GIT.get_AA_to_MP(2)
-                            Case "THR (%MP)" : lvalue = .GIT.get_AA_to_MP(3)
-                            Case "LEU (%MP)" : lvalue = .GIT.get_AA_to_MP(4)
-                            Case "ILE (%MP)" : lvalue = .GIT.get_AA_to_MP(5)
-                            Case "VAL (%MP)" : lvalue = .GIT.get_AA_to_MP(6)
-                            Case "HIS (%MP)" : lvalue = .GIT.get_AA_to_MP(7)
-                            Case "PHE (%MP)" : lvalue = .GIT.get_AA_to_MP(8)
-                            Case "TRP (%MP)" : lvalue = .GIT.get_AA_to_MP(9)
+                            Case "MET (%MP)" : lvalue = .GIT.AA_to_MP(0)
+                            Case "LYS (%MP)" : lvalue = .GIT.AA_to_MP(1)
+                            Case "ARG (%MP)" : lvalue = .GIT.AA_to_MP(2)
+                            Case "THR (%MP)" : lvalue = .GIT.AA_to_MP(3)
+                            Case "LEU (%MP)" : lvalue = .GIT.AA_to_MP(4)
+                            Case "ILE (%MP)" : lvalue = .GIT.AA_to_MP(5)
+                            Case "VAL (%MP)" : lvalue = .GIT.AA_to_MP(6)
+                            Case "HIS (%MP)" : lvalue = .GIT.AA_to_MP(7)
+                            Case "PHE (%MP)" : lvalue = .GIT.AA_to_MP(8)
+                            Case "TRP (%MP)" : lvalue = .GIT.AA_to_MP(9)
 
                             ' Grams of each amino acid are its %MP share of total MP supply. For
                             ' example, 2.2 % of 2500 gives 55.
-                            Case "MET (g)" : lvalue = .GIT.get_AA_to_MP(0) / 100 * .MP_Total_Supply
-                            Case "LYS (g)" : lvalue = .GIT.get_AA_to_MP(1) / 100 * .MP_Total_Supply
-                            Case "ARG (g)" : lvalue = .GIT.get_AA_to_MP(2) / 100 * .MP_Total_Supply
-                            Case "THR (g)" : lvalue = .GIT.get_AA_to_MP(3) / 100 * .MP_Total_Supply
-                            Case "LEU (g)" : lvalue = .GIT.get_AA_to_MP(4) / 100 * .MP_Total_Supply
-                            Case "ILE (g)" : lvalue = .GIT.get_AA_to_MP(5) / 100 * .MP_Total_Supply
+                            Case "MET (g)" : lvalue = .GIT.AA_to_MP(0) / 100 * .MP_Total_Supply
+                            Case "LYS (g)" : lvalue = .GIT.AA_to_MP(1) / 100 * .MP_Total_Supply
+                            Case "ARG (g)" : lvalue = .GIT.AA_to_MP(2) / 100 * .MP_Total_Supply
+                            Case "THR (g)" : lvalue = .GIT.AA_to_MP(3) / 100 * .MP_Total_Supply
+                            Case "LEU (g)" : lvalue = .GIT.AA_to_MP(4) / 100 * .MP_Total_Supply
+                            Case "ILE (g)" : lvalue = .GIT.AA_to_MP(5) / 100 * .MP_Total_Supply
                             ' Both spellings of the valine output name map to the same value.
-                            Case "VAL (g)", "Val (g)" : lvalue = .GIT.get_AA_to_MP(6) / 100 * .MP_Total_Supply
-                            Case "HIS (g)" : lvalue = .GIT.get_AA_to_MP(7) / 100 * .MP_Total_Supply
-                            Case "PHE (g)" : lvalue = .GIT.get_AA_to_MP(8) / 100 * .MP_Total_Supply
-                            Case "TRP (g)" : lvalue = .GIT.get_AA_to_MP(9) / 100 * .MP_Total_Supply
+                            Case "VAL (g)", "Val (g)" : lvalue = .GIT.AA_to_MP(6) / 100 * .MP_Total_Supply
+                            Case "HIS (g)" : lvalue = .GIT.AA_to_MP(7) / 100 * .MP_Total_Supply
+                            Case "PHE (g)" : lvalue = .GIT.AA_to_MP(8) / 100 * .MP_Total_Supply
+                            Case "TRP (g)" : lvalue = .GIT.AA_to_MP(9) / 100 * .MP_Total_Supply
 
                             ' Ratio of the LYS and MET shares of MP. For example, 6.6 over 2.2
                             ' gives 3.0. A zero MET share leaves nothing to divide by.
-                            Case "LYS:MET" : lvalue = .GIT.get_AA_to_MP(1) / .GIT.get_AA_to_MP(0)
+                            Case "LYS:MET" : lvalue = .GIT.AA_to_MP(1) / .GIT.AA_to_MP(0)
 
                             Case "Predicted Milk True Protein (g)" : lvalue = .Pred_Milk_Protein_Yield_g
                             Case "Actual Milk True Protein (g)" : lvalue = .Actual_Milk_Protein_Yield_g

@@ -1,6 +1,7 @@
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
+    Private components As System.ComponentModel.IContainer
     Friend WithEvents dnbmMain As DevComponents.DotNetBar.DotNetBarManager
     Friend WithEvents DockSite4 As DevComponents.DotNetBar.DockSite
     Friend WithEvents DockSite1 As DevComponents.DotNetBar.DockSite

@@ -369,7 +369,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuBtnFPA_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuBtnFPA.Click
-        Call Show_Feed_Pricing_Form(Nothing, Nothing, Nothing, True)
+        Call Show_Feed_Pricing_Form(CType(Nothing, List(Of clsFeed)), Nothing, Nothing, True)
     End Sub
 
 #End Region

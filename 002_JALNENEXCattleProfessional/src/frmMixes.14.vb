@@ -32,7 +32,7 @@ Partial Public Class frmMixes
 				' file.
 				If FeedFrom = RM.GetString("Farm") Then
 					' Farm feeds use FeedID directly as the key into Farm.
-					FeedObj = FarmDB_Get_Feed(Farm.Item(FeedID))
+					FeedObj = FarmDB_Get_Feed(Farm(FeedID))
 				Else
 					' Feedbank feeds are matched on name, source, source ID and mill ID, all taken
 					' from FeedID, so FeedID must carry all four parts.

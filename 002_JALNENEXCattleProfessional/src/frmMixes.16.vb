@@ -74,7 +74,7 @@ Partial Public Class frmMixes
                 'Ensure mix is not a password-protected feed
                 If Mix.Password <> "" Then
 
-                    If FeedPasswordPresent(Mix.Password) = True Then
+                    If Feed_Password_Present(Mix.Password) = True Then
 
                     Else
                         'Should not happen.
@@ -83,7 +83,7 @@ Partial Public Class frmMixes
                     End If
                 Else
                     'Ensure mix does not contain a password-protected feed, as that would be a way for another farm's password to be compromised.
-                    If Farm.Item(Mix.ID).Has_PwdProtected_Feeds Then
+                    If Farm(Mix.ID).Has_PwdProtected_Feeds Then
                         MsgBox(RM.GetString("Password protected mixex cannot be copied."), MsgBoxStyle.Information, RM.GetString("Copy Mix"))
                         Exit Sub
                     End If
@@ -211,7 +211,7 @@ Partial Public Class frmMixes
             Try
                 ' When no mix is loaded, it is rebuilt from the farm database for selMix. If that
                 ' fails, Mix stays Nothing and no dialog opens.
-                Mix = New clsComposite(FarmDB_Get_Composite(Farm.Item(selMix), Nothing))
+                Mix = New clsComposite(FarmDB_Get_Composite(Farm(selMix), Nothing))
             Catch ex As Exception
                 Mix = Nothing
             End Try

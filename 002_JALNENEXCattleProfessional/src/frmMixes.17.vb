@@ -190,7 +190,7 @@ Partial Public Class frmMixes
                 Notes = ""
                 txtNotes_MA.Enabled = False
             Case Else
-                Notes = Farm.Item(Mix.ID).Notes
+                Notes = Farm(Mix.ID).Notes
                 txtNotes_MA.Enabled = True
         End Select
         txtNotes_MA.Text = Notes

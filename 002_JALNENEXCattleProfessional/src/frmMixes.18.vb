@@ -815,7 +815,7 @@ Partial Public Class frmMixes
                 If Trim(Mx.Password) = "" Then
                     UserAccess = True
                 Else
-                    If FeedPasswordPresent(Mx.Password) Then
+                    If Feed_Password_Present(Mx.Password) Then
                         UserAccess = True
                     Else
                         UserAccess = False

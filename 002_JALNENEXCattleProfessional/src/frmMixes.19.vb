@@ -245,7 +245,7 @@ Partial Public Class frmMixes
     ' An empty ID means the mix is not stored, so there is no note to restore and the box is
     ' disabled.
     If ixID <> "" Then
-      OldNotes = Farm.Item(ixID).Notes
+      OldNotes = Farm(ixID).Notes
       txtNotes_MA.Enabled = True
     Else
       OldNotes = ""
@@ -316,7 +316,7 @@ Partial Public Class frmMixes
       Dim ixID As String = Mix.ID
       Dim OldNotes As String
       If ixID <> "" Then
-        OldNotes = Farm.Item(ixID).Notes
+        OldNotes = Farm(ixID).Notes
         txtNotes_MF.Enabled = True
       Else
         OldNotes = ""

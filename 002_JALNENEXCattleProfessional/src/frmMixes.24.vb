@@ -32,7 +32,7 @@ Partial Public Class frmMixes
                   pwd_protected = False
                   If Farm(fd_id).PWD <> "" Then
                      pwd_protected = True
-                     If Not FeedPasswordPresent(Farm(fd_id).PWD) Then pwd_found = False Else pwd_found = True
+                     If Not Feed_Password_Present(Farm(fd_id).PWD) Then pwd_found = False Else pwd_found = True
                   ElseIf Farm(fd_id).Has_PwdProtected_Feeds Then
                      pwd_protected = True
                   End If

@@ -234,12 +234,12 @@ Partial Public Class frmMixes
                         ' Any entry that is not a clsFeed is cast to clsComposite. The loop stops
                         ' at the first feed whose password has not been entered.
                         If TypeOf Mix.Feeds(i) Is clsFeed Then
-                            If FeedPasswordPresent(CType(Mix.Feeds(i), clsFeed).Password) = False Then
+                            If Feed_Password_Present(CType(Mix.Feeds(i), clsFeed).Password) = False Then
                                 HasPwdProtectedFds = True
                                 Exit For
                             End If
                         Else
-                            If FeedPasswordPresent(CType(Mix.Feeds(i), clsComposite).Password) = False Then
+                            If Feed_Password_Present(CType(Mix.Feeds(i), clsComposite).Password) = False Then
                                 HasPwdProtectedFds = True
                                 Exit For
                             End If

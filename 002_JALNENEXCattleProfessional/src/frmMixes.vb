@@ -75,9 +75,6 @@ Partial Public Class frmMixes
 
     'Feedbank Feeds Tab Variables
     Private SettingUp_FeedbankFeeds, ShowImportFeeds As Boolean
-    Private blankBtn As ButtonCellType
-    Private deleteBtn As ButtonCellType
-    Private infoBtn As ButtonCellType
     Private Feedbanks As List(Of String)
     Private rtMouseBtn, compFeedsRtMouseBtn As Boolean
     Private selRow, selCol As Integer
@@ -113,9 +110,6 @@ Partial Public Class frmMixes
     Private holdVal, holdVal_DefJalnenex As Single
 
     'Integrated Workflow Members
-    Private btnWrkToSnap_DM As ButtonCellType
-    Private btnSnapToWrk_AF As ButtonCellType
-    Private btnWrkToSnap_AF As ButtonCellType
 #End Region
 #Region "Preview Tab Variables"
     Private Recipes, Locations, Cattle As List(Of String)
@@ -128,7 +122,6 @@ Partial Public Class frmMixes
     Private RO_RowHeader_Default_Color As Color
 #End Region
 #Region "Variables used for Mix Formulation Report"
-    Private selNutrientAnalysis_MF As Boolean
 #End Region
 #Region "Variables for Optimizer - Requirements Tab"
 #End Region

@@ -244,7 +244,7 @@ Partial Public Class frmMixes
                     ' protected and is never open, so it is tagged "Pwd Protected".
                     If Farm(FID).PWD <> "" Then     'This is a password protected Mix.
                         Mix_IsPwdProtected = True
-                        If Not FeedPasswordPresent(Farm(FID).PWD) Then
+                        If Not Feed_Password_Present(Farm(FID).PWD) Then
                             '  ...Do Not Show contents of a password Protected Mix unless the Password has been entered and recorded in MyFarm.
                             Mix_PwdIsOpen = False
                         Else    ' The PWD is already recorded in the Farm.

@@ -171,7 +171,7 @@ Partial Public Class frmRationOutputTemplateDesigner
             Dim TemplateName As String = RO_Template.Name
             Dim TemplatePath As String = RO_Templates_Folder_Path & "\" & TemplateName & ".jalnenex_ro_template"
             ' DefaultButton2 makes No the default. Any answer other than No deletes.
-            If MsgBox(RM.GetString("This action will permanently delete the current Ration Outputs Template:") & "  " & RO_Template.Name & vbCrLf & vbCrLf & RM.GetString("Do you wish to continue?"), MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Delete Ration Outputs Template?") = CType(MsgBoxResult.No, MsgBoxResult) Then
+            If MsgBox(RM.GetString("This action will permanently delete the current Ration Outputs Template:") & "  " & RO_Template.Name & vbCrLf & vbCrLf & RM.GetString("Do you wish to continue?"), CType(MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "Delete Ration Outputs Template?") = CType(MsgBoxResult.No, MsgBoxResult) Then
                 'Do NOT delete the template
             Else
                 ' A failed file delete only informs the user, showing the path. The template is

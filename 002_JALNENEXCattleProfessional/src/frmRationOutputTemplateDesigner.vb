@@ -19,14 +19,14 @@ Partial Public Class frmRationOutputTemplateDesigner
     Friend WithEvents btnCopy As System.Windows.Forms.Button
     Friend WithEvents btnDelete As System.Windows.Forms.Button
 
-    Private Sub frmRationOutputTemplateDesigner_SizeChanged(sender As Object, e As EventArgs)
+    Private Sub frmRationOutputTemplateDesigner_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' Filler rows depend on how many rows fit the new height, so they are rebuilt before the
         ' template grid is resized.
         Call SetUp_Ration_Outputs_Grid_Excess_Rows()
         Call Size_RO_Template_Ration_Outputs()
     End Sub
 
-    Private Sub frmRationOutputTemplateDesigner_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmRationOutputTemplateDesigner_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Size and place are saved on every close, so the next opening can restore them.
         My.Settings.RO_Template_Designer_Screen_Size = Size
         My.Settings.RO_Template_Designer_Screen_Location = Location
@@ -102,7 +102,7 @@ Partial Public Class frmRationOutputTemplateDesigner
         End If
     End Sub
 
-    Private Sub cboTemplate_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboTemplate_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTemplate.SelectedIndexChanged
         If cboTemplate.SelectedIndex >= 0 Then
             ' Combo items were added in RO_Templates order, so the combo index is also the list
             ' index.

@@ -181,7 +181,7 @@ Partial Public Class frmRecipes
                 Me.cboFedTo.Items.Clear()
                 ' Fills both lists in matching order, and the combo text is built from them pair
                 ' by pair.
-                mod_Misc_Functions.Get_Groups_Fed_Recipe(Recipe_Screen_ID, Me.RecipeName, FedToLocation, FedToCattle)
+                Get_Groups_Fed_Recipe(Recipe_Screen_ID, Me.RecipeName, FedToLocation, FedToCattle)
                 If Me.FedToLocation.Count > 0 Then
                     For y = 0 To Me.FedToLocation.Count - 1
                         cboFedTo.Items.Add(Me.FedToLocation.Item(y) & "." & Me.FedToCattle.Item(y))

@@ -471,7 +471,7 @@ Partial Public Class frmRecipes
 
         ' Composites skip the password and unlock steps and open the mixes screen instead.
         If Farm(selFeedID).IsComposite = False Then
-            If Not FeedPasswordPresent(feed_pwd) Then
+            If Not Feed_Password_Present(feed_pwd) Then
                 If sid = "WATER" Then
                     MsgBox(RM.GetString("Water Sources cannot be edited here.") & "  " & _
                            RM.GetString("Please go to the Water Sources screen to edit it."), MsgBoxStyle.Information, _

@@ -280,7 +280,7 @@ Partial Public Class frmRecipes
                 FdID = FdIDsToAdd(i)
                 Dim retobj As Object
                 Dim iscomposite As Boolean = False
-                If Not Farm.Composite(FdID) Is Nothing Then
+                If Farm(FdID).IsComposite Then
                     retobj = FarmDB_Get_Composite(Farm(FdID), Nothing)
                     iscomposite = True
                 Else

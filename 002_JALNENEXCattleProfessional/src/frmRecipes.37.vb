@@ -98,8 +98,8 @@ Partial Public Class frmRecipes
                     DMI.Add(AdvOpt_C.Ration.Recipe.Get_DMamt(ID, AdvOpt_C.TotalDMFed))
                     ' Forage is tested first, so a type naming both forage and Min/Vit counts as
                     ' forage. Composites fall to the Min/Vit precision.
-                    If Not Farm.item(ID).IsComposite Then
-                        feedType = Farm.item(ID).FeedType
+                    If Not Farm(ID).IsComposite Then
+                        feedType = Farm(ID).FeedType
                         If feedType.Contains("Forage") Then
                             feedType = "Forage"
                         ElseIf feedType.Contains("Min/Vit") Then
@@ -359,8 +359,8 @@ Partial Public Class frmRecipes
                                 DMIamt = T.Recipe.Get_DMamt(ID, TotalDMFed)
                             End If
                             solDMI.Add(DMIamt)
-                            If Not Farm.item(ID).IsComposite Then
-                                feedType = Farm.item(ID).FeedType
+                            If Not Farm(ID).IsComposite Then
+                                feedType = Farm(ID).FeedType
                                 If feedType.Contains("Forage") Then
                                     feedType = "Forage"
                                 ElseIf feedType.Contains("Min/Vit") Then

@@ -470,7 +470,7 @@ Partial Public Class frmRecipes
 
             ' A feed can be in the ration, in the AA supplement list, or both. Each is removed on
             ' its own.
-            If workingC.Contains_AA_Supp_Feed(Feed_ID) Then
+            If workingC.get_Contains_AA_Supp_Feed(Feed_ID) Then
                 workingC.Remove_AA_Supp_Fd(Feed_ID)
                 Changed1 = True
             End If

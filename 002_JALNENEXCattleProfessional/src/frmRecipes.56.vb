@@ -569,7 +569,7 @@ Partial Public Class frmRecipes
                     Else
 
                         ' A feed is never added twice to the AA Supp. Tool.
-                        If workingC.Contains_AA_Supp_Feed(nFeedID) = False Then
+                        If workingC.get_Contains_AA_Supp_Feed(nFeedID) = False Then
                             ' ADD FEED to recipe and to AA Supp Feed Amount Text Boxes
 
                             If AA_Supp_Tool_Add_Feed(nFeedID) = "OK" Then

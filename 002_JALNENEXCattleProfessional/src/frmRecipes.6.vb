@@ -47,7 +47,7 @@ Partial Public Class frmRecipes
             For Each Loc As Loc In Farm.Locations
                 ' Locations are listed only for species that are licensed. A location with no
                 ' groups still gets an empty submenu.
-                If (Loc.Species = "Cattle" And mod_Licensing.CattleEnabled) Or (Loc.Species = "SheepGoat" And mod_Licensing.SheepGoats) Then
+                If (Loc.Species = "Cattle" And CattleEnabled) Or (Loc.Species = "SheepGoat" And SheepGoats) Then
                     Dim locbtnCR As New DevComponents.DotNetBar.ButtonItem
                     locbtnCR.Text = Loc.Name
                     Dim locbtnFT As New DevComponents.DotNetBar.ButtonItem
@@ -118,14 +118,14 @@ Partial Public Class frmRecipes
                     ' Un-Mix needs a feed password, a displayed formula and an unlockable mix. The
                     ' report menus below need only the password. Because the first test uses And,
                     ' both FeedPasswordPresent and Display_Formula are always evaluated.
-                    If mod_Misc_Functions.FeedPasswordPresent(CType(workingC.Ration.Feeds(i), clsComposite).Password) And CType(workingC.Ration.Feeds(i), clsComposite).Display_Formula AndAlso CType(workingC.Ration.Feeds(i), clsComposite).Unlockable Then
+                    If Feed_Password_Present(CType(workingC.Ration.Feeds(i), clsComposite).Password) And CType(workingC.Ration.Feeds(i), clsComposite).Display_Formula AndAlso CType(workingC.Ration.Feeds(i), clsComposite).Unlockable Then
                         Dim NewbtnDecompose As New DevComponents.DotNetBar.ButtonItem
                         NewbtnDecompose.Text = mod_Main.GetSimplestFeedID(CompID)
                         NewbtnDecompose.Tag = CompID
                         AddHandler NewbtnDecompose.Click, AddressOf tbtnDecompose_Click
                         tbtnDecomposeComposite.SubItems.Add(NewbtnDecompose)
                     End If
-                    If mod_Misc_Functions.FeedPasswordPresent(CType(workingC.Ration.Feeds(i), clsComposite).Password) Then
+                    If Feed_Password_Present(CType(workingC.Ration.Feeds(i), clsComposite).Password) Then
                         Dim NewbtnReport As New DevComponents.DotNetBar.ButtonItem
                         NewbtnReport.Text = mod_Main.GetSimplestFeedID(CompID)
                         NewbtnReport.Tag = CompID

@@ -18,7 +18,7 @@ Partial Public Class frmRecipes
 
         Dim TTmp As New TextCellType
         Dim UnitPrice As Single = Farm(FeedID).WorkingPrice
-        Dim oFC As OptimizerFeedConstraint = workingC.get_OptFCs(FeedID)
+        Dim oFC As OptimizerFeedConstraint = workingC.OptFCs(FeedID)
         Dim MinDM_Val As Single = oFC.MinVal
         Dim MaxDM_Val As Single = oFC.MaxVal
         Dim DM As Single
@@ -45,7 +45,7 @@ Partial Public Class frmRecipes
 
                     .Cells(RecRow, 2).Value = DisplayWeight(FedDMamt)
                     .Cells(RecRow, 4).Value = DisplayWeight(FedAFamt)
-                    .Cells(RecRow, 5).Value = workingC.Ration.Recipe.get_perDM(RecRow)
+                    .Cells(RecRow, 5).Value = workingC.Ration.Recipe.perDM(RecRow)
                     .Cells(RecRow, 6).Value = workingC.Ration.Recipe.Get_perAF(RecRow, TotalDMFed)
 
                     .Cells(RecRow, 7).Value = oFC.Selected
@@ -63,12 +63,12 @@ Partial Public Class frmRecipes
             If My.Settings.Show_Recipes_Per_DM Or My.Settings.Show_Recipes_Per_AF Then
                 If My.Settings.Show_Recipes_Per_DM And My.Settings.Show_Recipes_Per_AF Then
                     For RecRow = 0 To workingC.Ration.Recipe.Feeds.Count - 1
-                        .Cells(RecRow, 5).Value = workingC.Ration.Recipe.get_perDM(RecRow)
+                        .Cells(RecRow, 5).Value = workingC.Ration.Recipe.perDM(RecRow)
                         .Cells(RecRow, 6).Value = workingC.Ration.Recipe.Get_perAF(RecRow, TotalDMFed)
                     Next
                 ElseIf My.Settings.Show_Recipes_Per_DM Then
                     For RecRow = 0 To workingC.Ration.Recipe.Feeds.Count - 1
-                        .Cells(RecRow, 5).Value = workingC.Ration.Recipe.get_perDM(RecRow)
+                        .Cells(RecRow, 5).Value = workingC.Ration.Recipe.perDM(RecRow)
                     Next
                 Else
                     For RecRow = 0 To workingC.Ration.Recipe.Feeds.Count - 1
@@ -257,7 +257,7 @@ Partial Public Class frmRecipes
     ''' </summary>
     Public Sub Update_Opt_FC_On_Recipe_Grid(ByVal FeedID As String)
         Dim UnitPrice As Single = Farm(FeedID).WorkingPrice
-        Dim oFC As OptimizerFeedConstraint = workingC.get_OptFCs(FeedID)
+        Dim oFC As OptimizerFeedConstraint = workingC.OptFCs(FeedID)
         Dim MinDM_Val As Single = oFC.MinVal
         Dim MaxDM_Val As Single = oFC.MaxVal
         Dim DM As Single

@@ -5,7 +5,6 @@ Imports System.Collections.Generic
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.CellType
 Imports JALNENEX.Cattle_Class_Library.clsStartup
-Imports System.String
 Imports MathNet.Numerics
 Imports MathNet.Numerics.Statistics
 Imports System.Threading.Thread

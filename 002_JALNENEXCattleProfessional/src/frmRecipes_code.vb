@@ -496,7 +496,7 @@ Partial Public Class frmRecipes
                                 .Cells(Rw, 0).CellType = blankBtn
                                 .Cells(Rw, 0).Locked = True
                             End If
-                        ElseIf workingC.Contains_AA_Supp_Feed(FeedIDs(Index)) = False Then
+                        ElseIf workingC.get_Contains_AA_Supp_Feed(FeedIDs(Index)) = False Then
                             '-------------------------------------------------------------------------------
                             '   Add the Feed allocation button so the user can select or unselect a feed
                             '   for use in the recipe.

@@ -222,8 +222,8 @@ Partial Public Class frmRobot_Feeding
                     ' The feed type is classified by substring, tested in this order. A type
                     ' naming both Forage and Min/Vit counts as forage, additives share the MinVit
                     ' formatting, and anything else is treated as a concentrate.
-                    If Not Farm.Item(feedid).IsComposite Then
-                        ft = Farm.Item(feedid).FeedType
+                    If Not Farm(feedid).IsComposite Then
+                        ft = Farm(feedid).FeedType
                         If ft.Contains("Forage") Then
                             ft = "Forage"
                         ElseIf ft.Contains("Min/Vit") Then
@@ -326,10 +326,10 @@ Partial Public Class frmRobot_Feeding
                     MaxVal = [of].MaxVal
 
                     'DM pct
-                    If Not Farm.Item(feedid).IsComposite Then
-                        DMPct = FarmDB_Get_Singleton_Feed(Farm.Item(feedid), Nothing).DM
+                    If Not Farm(feedid).IsComposite Then
+                        DMPct = FarmDB_Get_Singleton_Feed(Farm(feedid), Nothing).DM
                     Else
-                        DMPct = FarmDB_Get_Composite(Farm.Item(feedid), Nothing).DM
+                        DMPct = FarmDB_Get_Composite(Farm(feedid), Nothing).DM
                     End If
 
                     ' Converts the DM limits to as-fed by dividing by the dry-matter fraction. For
@@ -406,13 +406,13 @@ Partial Public Class frmRobot_Feeding
 
                     'Set color of composite to highlight nonpart of farm information
                     If ft = "Composite" Then
-                        If Not Feed_Password_Present(Farm.Item(feedid).PWD) Then
+                        If Not Feed_Password_Present(Farm(feedid).PWD) Then
                             .Cells(k, 0).ForeColor = Color.DarkRed
-                        ElseIf Farm.Item(feedid).Source <> My.Settings.UserID And Farm.Item(feedid).Source = "AFGRI" Then
+                        ElseIf Farm(feedid).Source <> My.Settings.UserID And Farm(feedid).Source = "AFGRI" Then
                             .Cells(k, 0).ForeColor = Color.DarkRed
-                        ElseIf Not Farm.Item(feedid).Display_Formula Then
+                        ElseIf Not Farm(feedid).Display_Formula Then
                             .Cells(k, 0).ForeColor = Color.DarkRed
-                        ElseIf Farm.Item(feedid).Source <> My.Settings.UserID Then
+                        ElseIf Farm(feedid).Source <> My.Settings.UserID Then
                             .Cells(k, 0).ForeColor = Color.DarkGreen
                         Else
                             .Cells(k, 0).ForeColor = Color.Blue
@@ -435,8 +435,8 @@ Partial Public Class frmRobot_Feeding
 
                         If Not workingC.Ration.ContainsFeedID(feedid) Then
                             LastRow += 1
-                            If Farm.Item(feedid).IsComposite = False Then
-                                ft = Farm.Item(feedid).FeedType
+                            If Farm(feedid).IsComposite = False Then
+                                ft = Farm(feedid).FeedType
                                 If ft.Contains("Forage") Then
                                     ft = "Forage"
                                 ElseIf ft.Contains("Min/Vit") Then
@@ -998,7 +998,6 @@ Partial Public Class frmRobot_Feeding
         If AutoSearch_FeedIDs.Count Then
             dlgAddRationFeed = New frmSearchAddRationFeed(AutoSearch_FeedIDs, AutoSearch_Locations)
             dlgAddRationFeed.SetUp()
-            AddHandler dlgAddRationFeed.Feed_Selected, AddressOf dlgAddRationFeed_Feed_Selected
         End If
 
         'Disallow the display of Predictions

@@ -279,7 +279,7 @@ Partial Public Class frmRobot_Feeding
                             Dim oldVal_obj As Object = RecipeHoldVal
                             Dim msg1 As String = RM.GetString("Mix Independent Working Price")
                             Dim msg2 As String = RM.GetString("Make Mix Price Editable?")
-                            Dim msg As String = RM.GetString("IWP_1") & RM.GetString("IWP_2") & CRLF & CRLF & RM.GetString("Do you wish to continue?") & CRLF & CRLF & CRLF
+                            Dim msg As String = RM.GetString("IWP_1") & RM.GetString("IWP_2") & vbCrLf & vbCrLf & RM.GetString("Do you wish to continue?") & vbCrLf & vbCrLf & vbCrLf
                             RecipeHoldVal = oldVal_obj ' problem with return here
                         Else
                             ' The IWP flag is set before the price, so the new working price is
@@ -296,7 +296,7 @@ Partial Public Class frmRobot_Feeding
                             If My.Settings.Confirm_Composite_IWP_Change Then
                                 Dim msg1 As String = RM.GetString("Mix Independent Working Price")
                                 Dim msg2 As String = RM.GetString("Compute Mix Price Automatically?")
-                                Dim msg As String = RM.GetString("IWP_3") & RM.GetString("IWP_4") & CRLF & RM.GetString("IWP_5") & CRLF & CRLF & RM.GetString("Do you wish to continue?") & CRLF & CRLF & CRLF
+                                Dim msg As String = RM.GetString("IWP_3") & RM.GetString("IWP_4") & vbCrLf & RM.GetString("IWP_5") & vbCrLf & vbCrLf & RM.GetString("Do you wish to continue?") & vbCrLf & vbCrLf & vbCrLf
                             Else
                                 Action__Edit_Feed("Farm", tempd, tempds, tempdst, tempdstx, "Independent Working Price", True, False, Action_Caller.Recipe_Screen, 100, True, True)
                                 Me.fpRecipe.ActiveSheet.Cells(CurRow, Currcol).Value = DisplayPerTon(CType(workingC.Ration.Recipe.Feeds(FeedName), clsComposite).WorkingPrice)     'reset back to mixed value
@@ -628,7 +628,7 @@ Partial Public Class frmRobot_Feeding
 
     End Sub
 
-    Private Sub FrmRobot_Feeding_SizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FrmRobot_Feeding_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SizeChanged
 
         ' make sure either row heights or column widths are readjusted after major change in screen size
 

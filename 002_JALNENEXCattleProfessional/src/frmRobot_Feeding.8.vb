@@ -65,7 +65,7 @@ Partial Public Class frmRobot_Feeding
         'normal Feeds always have Display_Formula set to true, since there is no recipe
         'Composite Feeds can have Display_Formula set true or false, depending what the user chooses
         If selFeedID <> "" Then
-            Composite = Farm.Item(selFeedID).IsComposite
+            Composite = Farm(selFeedID).IsComposite
         End If
 
         If selRow <> 0 Then
@@ -92,13 +92,13 @@ Partial Public Class frmRobot_Feeding
             If selCol = 0 Then
                 If Composite = True Then
                     ' Mixes whose formula is hidden cannot be opened.
-                    If Farm.Item(selFeedID).Display_Formula = False Then
+                    If Farm(selFeedID).Display_Formula = False Then
                         MsgBox(RM.GetString("The formula for this mix is not visible."), MsgBoxStyle.Information, RM.GetString("Cannot View Definition of Mix"))
                         Exit Sub
                     End If
 
                     Dim Pwd_ok As Boolean
-                    Pwd_ok = Feed_Password_Present(Farm.Item(selFeedID).PWD)
+                    Pwd_ok = Feed_Password_Present(Farm(selFeedID).PWD)
 
                     ' If the password check fails, nothing is shown.
                     If Pwd_ok = True Then
@@ -352,10 +352,7 @@ Partial Public Class frmRobot_Feeding
         e.Cancel = True
     End Sub
 
-    ''' <summary>
-    ''' There is no Handles clause, so this runs only if attached with AddHandler.
-    ''' </summary>
-    Private Sub frmRobot_Feeding_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmRobot_Feeding_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Row 2 holds the step count and row 1 the step size, both in column 1.
         My.Settings.frmRobotStepNum = fpRobotSimSettings.ActiveSheet.Cells(2, 1).Value
         My.Settings.frmRobotStepSize = fpRobotSimSettings.ActiveSheet.Cells(1, 1).Value

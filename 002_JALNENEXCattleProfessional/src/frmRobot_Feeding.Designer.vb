@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class frmRobot_Feeding
     Inherits System.Windows.Forms.Form
 

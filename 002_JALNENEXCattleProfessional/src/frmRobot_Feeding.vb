@@ -56,7 +56,20 @@ Partial Public Class frmRobot_Feeding
 
     Private pelletIndex As List(Of Integer)
 
-    Private Sub FrmRobot_Feeding_Load(sender As Object, e As System.EventArgs)
+    ' Ration grid and ration outputs, as on the recipe screen.
+    Private MaxNumDec As Integer
+    Private TotalFormatType As NumberCellType
+    Private SettingUp_RationOutputs As Boolean = False
+    Private ShowAllOutputs As Boolean
+    Private LastVisibleRowEven As Boolean
+    Private RO_RowHeader_Default_Color As Color
+    Private boldFont As New Font(My.Settings.ProgramFont.Name, 8, FontStyle.Bold)
+    Private blankBtn As New ButtonCellType
+    Private infoBtn As New ButtonCellType
+    Private btnSnapToWrk_DM As New ButtonCellType
+
+
+    Private Sub FrmRobot_Feeding_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         basePMRCalcTypeList = New List(Of String)
         basePMRCalcTypeList.Add(RM.GetString("Manual Entry (kgs dm)"))
         basePMRCalcTypeList.Add(RM.GetString("Manual Entry (lbs dm)"))
@@ -361,10 +374,10 @@ Partial Public Class frmRobot_Feeding
                             bValid = True
                         Else
                             If Not IsNumeric(UserInput) Then
-                                ShowMessage(RM.GetString("Your entry was not a number.") & "  " & RM.GetString("Please try again."))
+                                MsgBox(RM.GetString("Your entry was not a number.") & "  " & RM.GetString("Please try again."))
                             Else
                                 If CType(UserInput, Single) < 0 Then
-                                    ShowMessage(RM.GetString("Total Dry Matter Intake cannot be negative.") & "  " & RM.GetString("Please try again."))
+                                    MsgBox(RM.GetString("Total Dry Matter Intake cannot be negative.") & "  " & RM.GetString("Please try again."))
                                 Else
                                     ' RetrieveWeight turns the displayed entry back into the
                                     ' stored unit. The limit of 100 matches the 100 kg/day
@@ -372,9 +385,9 @@ Partial Public Class frmRobot_Feeding
                                     ' units.
                                     If RetrieveWeight(CType(UserInput, Single)) > 100 Then
                                         If My.Settings.Metric Then
-                                            ShowMessage(RM.GetString("Total Dry Matter Intake cannot be greater than 100 kg/day.") & "  " & RM.GetString("Please try again."))
+                                            MsgBox(RM.GetString("Total Dry Matter Intake cannot be greater than 100 kg/day.") & "  " & RM.GetString("Please try again."))
                                         Else
-                                            ShowMessage(RM.GetString("Total Dry Matter Intake cannot be greater than 220 lbs/day.") & "  " & RM.GetString("Please try again."))
+                                            MsgBox(RM.GetString("Total Dry Matter Intake cannot be greater than 220 lbs/day.") & "  " & RM.GetString("Please try again."))
                                         End If
                                     Else
                                         bValid = True

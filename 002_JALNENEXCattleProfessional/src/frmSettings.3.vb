@@ -19,7 +19,7 @@ Partial Public Class frmSettings
 	''' routine. It starts as True, so the form counts as setting up until the first routine
 	''' finishes.
 	''' </summary>
-	Dim Setting_Up As Boolean = True
+	Friend Setting_Up As Boolean = True
 
 	Public Sub New()
 		InitializeComponent()

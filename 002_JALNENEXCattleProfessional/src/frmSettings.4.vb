@@ -487,4 +487,127 @@ Partial Public Class frmSettings
 
 #End Region
 
+#Region "Ration Output Templates, Optimizer, 3rd Party and JALNENEX Tabs"
+
+    ''' <summary>
+    ''' Fills the default template combos again from the current templates (they may have changed in
+    ''' the designer) and selects each animal type's saved default. A saved name that is no longer
+    ''' a template, or none, selects "JALNENEX Default" at index 0.
+    ''' </summary>
+    Public Sub SetUp_ROTs_Settings_Tab()
+
+        Setting_Up = True
+
+        Call Load_Ration_Output_Templates()
+        Dim Combos() As ComboBox = {cbo_LDC_Default_RO_Template, cbo_LBC_Default_RO_Template, cbo_DC_Default_RO_Template, cbo_RH_Default_RO_Template,
+                                    cbo_GF_Default_RO_Template, cbo_DP_Default_RO_Template, cbo_LS_Default_RO_Template, cbo_DS_Default_RO_Template,
+                                    cbo_GS_Default_RO_Template, cbo_LG_Default_RO_Template, cbo_DG_Default_RO_Template, cbo_GG_Default_RO_Template}
+        Dim Saved() As String = {My.Settings.LDC_Default_RO_Template, My.Settings.LBC_Default_RO_Template, My.Settings.DC_Default_RO_Template,
+                                 My.Settings.RH_Default_RO_Template, My.Settings.GF_Default_RO_Template, My.Settings.DP_Default_RO_Template,
+                                 My.Settings.LS_Default_RO_Template, My.Settings.DS_Default_RO_Template, My.Settings.GS_Default_RO_Template,
+                                 My.Settings.LG_Default_RO_Template, My.Settings.DG_Default_RO_Template, My.Settings.GG_Default_RO_Template}
+        For c As Integer = 0 To Combos.Length - 1
+            With Combos(c)
+                .Items.Clear()
+                .Items.Add(RM.GetString("JALNENEX Default"))
+                If Not IsNothing(RO_Templates) Then
+                    For Each ROT As clsRationOutputTemplate In RO_Templates
+                        .Items.Add(ROT.Name)
+                    Next
+                End If
+                Dim Idx As Integer = If(Saved(c) = "", -1, .Items.IndexOf(Saved(c)))
+                .SelectedIndex = If(Idx < 0, 0, Idx)
+            End With
+        Next
+
+        Setting_Up = False
+
+    End Sub
+
+    ''' <summary>
+    ''' Loads the standard and advanced optimizer settings into their controls.
+    ''' </summary>
+    Public Sub SetUp_Optimizer_Settings_Tabs()
+
+        Setting_Up = True
+
+        nudNumIterations.Value = CDec(Math.Max(nudNumIterations.Minimum, Math.Min(nudNumIterations.Maximum, CDec(Val(My.Settings.Opt_Num_Iterations)))))
+        nudOptimizerSensitivity.Value = CDec(My.Settings.Optimizer_Sensitivity)
+        chkShowShadowPrices.Checked = My.Settings.Opt_Show_Shadow_Prices
+        chkShowOptimizerHelpButtons.Checked = My.Settings.Opt_Show_Optimizer_Help
+        chkAdvOptShowAmtChanges.Checked = My.Settings.AdvOpt_Show_Trial_Feed_Amounts
+
+        nudPopulationNumber.Value = My.Settings.AdvOpt_PopNum
+        nudTournamentSize.Value = My.Settings.AdvOpt_TournamentSize
+        nudCrossover.Value = My.Settings.AdvOpt_Crossover
+        nudMutation.Value = My.Settings.AdvOpt_Mutation
+        nudGenerations.Value = My.Settings.AdvOpt_Generations
+        nudRandomSeed.Value = My.Settings.AdvOpt_RandomSeed
+        chkIncludeCurrentRation.Checked = My.Settings.AdvOpt_Num_Current_Ration_Seeds > 0
+        chkUse_DMI_Sensitivity.Checked = My.Settings.AdvOpt_Use_DMI_Sensitivity
+        nudDMI_Sensitivity.Value = CSng(My.Settings.AdvOpt_DMI_Sensitivity)
+        nudOptimizerSensitivity_AdvOpt.Value = CSng(My.Settings.AdvOpt_Optimizer_Sensitivity)
+
+        Setting_Up = False
+
+    End Sub
+
+    ''' <summary>
+    ''' Loads the Calibrate and Dairy Margin Tracker options; their ID boxes are usable only while
+    ''' the option is on.
+    ''' </summary>
+    Public Sub SetUp_3rd_Party_Settings_Tab()
+
+        Setting_Up = True
+
+        chkCalibrate.Checked = My.Settings.Use_Calibrate
+        txtCalibrateID.Enabled = My.Settings.Use_Calibrate
+        btnSetCalibrateID.Enabled = My.Settings.Use_Calibrate
+        If My.Settings.Use_Calibrate Then
+            txtCalibrateID.Text = My.Settings.Calibrate_ID
+            If Calibrate_Activated Then
+                lblCalibrateInfo.Text = RM.GetString("Calibrate Account Active  -  Expiration Date:") & "  " & Format(Calibrate_ExpDate, "Short Date")
+            Else
+                lblCalibrateInfo.Text = RM.GetString("Calibrate Account Not Active")
+            End If
+        Else
+            lblCalibrateInfo.Text = RM.GetString("Calibrate not currently connected.")
+        End If
+
+        chkDMT.Checked = My.Settings.Use_DMT
+        txtDMT_ID.Enabled = My.Settings.Use_DMT
+        btnSetDMT_ID.Enabled = My.Settings.Use_DMT
+        If My.Settings.Use_DMT Then txtDMT_ID.Text = My.Settings.DMT_ID
+
+        Setting_Up = False
+
+    End Sub
+
+    ''' <summary>
+    ''' The JALNENEX tab (new linear optimizer, testing mode and test settings) is for JALNENEX user
+    ''' IDs only; for other users it is taken off the screen settings.
+    ''' </summary>
+    Public Sub SetUp_JALNENEX_Settings_Tab()
+
+        Setting_Up = True
+
+        If Is_JALNENEX_User_ID() Then
+            chkUseNewLO.Text = RM.GetString("Use New Linear Optimizer")
+            chkNewLO_UseBaseRecipe.Text = RM.GetString("Use Base Recipe with New Linear Optimizer")
+            chkJALNENEX_Testing_Mode.Text = RM.GetString("JALNENEX Testing Mode")
+            lblTestSettings.Text = RM.GetString("Test Settings")
+            chkUseNewLO.Checked = My.Settings.LinearOpt_NEW
+            chkNewLO_UseBaseRecipe.Checked = My.Settings.LinearOptNew_UseBaseRecipe
+            chkJALNENEX_Testing_Mode.Checked = My.Settings.JALNENEX_Testing_Mode
+            txtTestSettings.Text = My.Settings.Test_Settings
+        ElseIf tabScreenSettings.TabPages.Contains(tbpJALNENEX) Then
+            tabScreenSettings.TabPages.Remove(tbpJALNENEX)
+        End If
+
+        Setting_Up = False
+
+    End Sub
+
+#End Region
+
 End Class

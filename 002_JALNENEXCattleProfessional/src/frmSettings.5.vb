@@ -482,4 +482,94 @@ Partial Public Class frmSettings
 
 #End Region
 
+#Region "Report Settings and Advanced Settings Tabs"
+
+    ''' <summary>
+    ''' Texts of the report settings tab, and the header and footer field lists: the report code
+    ''' replaces each of these field names with its value when a report is printed.
+    ''' </summary>
+    Public Sub Format_Report_Settings_Tab()
+
+        lblZoom.Text = RM.GetString("Default Zoom")
+        lblHeader.Text = RM.GetString("Header")
+        lblFooter.Text = RM.GetString("Footer")
+        chkShowRationResultsReportStatus.Text = RM.GetString("Show Status Column on Ration Results Report")
+        chkShowUnfedFeedsOnReports.Text = RM.GetString("Show Unfed Feeds on Reports")
+        chkRationGrid_ShowCostPerHead.Text = RM.GetString("Show Cost/hd Column on Ration Grids")
+        chkShow_CR_Grid_Lines.Text = RM.GetString("Show Custom Report Grid Lines")
+        chkShow_Feed_Price_Column_On_Custom_Report.Text = RM.GetString("Show Feed Price Column on Custom Reports")
+        lblFeedingSheet_AltColumnShading.Text = RM.GetString("Feeding Sheet Report - Alternate Column Shading")
+        lblCustomReportTags.Text = RM.GetString("Custom Report Tags")
+        btnDownload_JALNENEX_Reports.Text = RM.GetString("Download JALNENEX Reports")
+
+        Dim Fields As New List(Of String) From {
+            RM.GetString("_(Farm Name)_"), RM.GetString("_(Company Name)_"), RM.GetString("_(User Name)_"),
+            RM.GetString("_(Short Date)_"), RM.GetString("_(Long Date)_"), RM.GetString("_(Phone)_"),
+            RM.GetString("_(Company Phone)_"), RM.GetString("_(Fax)_"), RM.GetString("_(EMail)_"),
+            RM.GetString("_(Company Fax)_"), RM.GetString("_(User Name)_") & " - " & RM.GetString("_(Company Name)_"),
+            RM.GetString("_(User Name)_") & " (" & RM.GetString("_(Company Name)_") & ")", RM.GetString("_(Recipe Name)_"),
+            RM.GetString("_(Current Date/Time)_"),
+            RM.GetString("Prepared By") & ":  " & RM.GetString("_(User Name)_") & " - " & RM.GetString("_(Company Name)_"),
+            RM.GetString("Report Generated On") & ":  " & RM.GetString("_(Current Date/Time)_")}
+        cboHeader.Items.Clear()
+        cboHeader.Items.AddRange(Fields.ToArray)
+        cboFooter.Items.Clear()
+        cboFooter.Items.AddRange(Fields.ToArray)
+
+        ' The shading setting is stored as the index: 0 None, 1 Light, 2 Dark.
+        With cboFeedingSheet_AltColumnShading.Items
+            .Clear()
+            .Add(RM.GetString("None"))
+            .Add(RM.GetString("Light"))
+            .Add(RM.GetString("Dark"))
+        End With
+
+    End Sub
+
+    Public Sub Format_Advanced_Settings_Tab()
+
+        lblLanguage.Text = RM.GetString("Language")
+        chkUseRegionalSettings.Text = RM.GetString("Select Language Based on Windows Regional Settings")
+        lblAdvancedSettings.Text = RM.GetString("Advanced Settings")
+        chkAutoCompactFarmFiles.Text = RM.GetString("Automatically Compact Farm Files")
+        chkConfirmSave.Text = RM.GetString("Ask for Confirmation Before Saving?")
+        chkSaveReminderOnExit.Text = RM.GetString("Give Save Reminder on Program Exit?")
+        chkAutoSave.Text = RM.GetString("Auto-Save Farms")
+        lblJALNENEXFolderLocation.Text = RM.GetString("JALNENEX.Cattle.Pro Folder Location")
+        btn_Set_JALNENEX_Pro_Folder.Text = RM.GetString("Set JALNENEX.Cattle.Pro Location")
+        btn_Set_JALNENEX_Pro_Folder_Manually.Text = RM.GetString("Set JALNENEX.Cattle.Pro Location (Manual)")
+        btn_Backup_JALNENEX_Pro_Folder.Text = RM.GetString("Backup JALNENEX.Cattle.Pro Folder")
+        btnImportSettings.Text = RM.GetString("Import Settings")
+
+    End Sub
+
+    ''' <summary>
+    ''' Loads the language, saving options and data folder. Also run after the language changes, so
+    ''' the language list is rebuilt in the new language.
+    ''' </summary>
+    Public Sub SetUp_Advanced_Settings_Tab()
+
+        Setting_Up = True
+
+        Format_Advanced_Settings_Tab()
+        cboLanguage.Items.Clear()
+        cboLanguage.Items.AddRange(Get_Available_Languages.ToArray)
+        cboLanguage.Text = RM.GetString(My.Settings.Language)
+        chkUseRegionalSettings.Checked = My.Settings.UseRegionalSettings
+        cboLanguage.Enabled = Not My.Settings.UseRegionalSettings
+
+        chkAutoSave.Checked = My.Settings.Auto_Save
+        chkConfirmSave.Checked = My.Settings.Confirm_Farm_File_Save
+        chkSaveReminderOnExit.Checked = My.Settings.Save_Reminder_On_Program_Exit
+        chkAutoCompactFarmFiles.Checked = My.Settings.Auto_Compact_Farm_Files
+
+        lblJALNENEXFolder.Text = My.Settings.JALNENEX_dotCattle_FolderPath
+        txtAccessCompanyID.Text = AccessCompanyID
+
+        Setting_Up = False
+
+    End Sub
+
+#End Region
+
 End Class

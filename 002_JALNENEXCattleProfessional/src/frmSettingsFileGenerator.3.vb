@@ -265,7 +265,7 @@ Partial Public Class frmSettingsFileGenerator
         End If
 
         ' MinDate is set before SetDate because MonthCalendar rejects a date earlier than MinDate.
-        Me.calExpirationDate.MinDate = Now
+        Me.calExpirationDate.MinDate = Now.Date
 
         ' Any date at or before now is replaced, including an unset one. For example, a file that
         ' expired yesterday shows today plus 7 days. This also changes Settings.ExpirationDate in

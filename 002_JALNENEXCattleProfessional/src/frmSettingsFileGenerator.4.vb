@@ -503,69 +503,69 @@ Partial Public Class frmSettingsFileGenerator
         ' This plays the sound already saved in Settings, not the one currently shown in
         ' cboRationShotSound. A value not listed in a Case plays nothing.
         Select Case Settings.Ration_Shots_Sound_Value
-            Case Cattle_Settings.RationShotSound.ShutterClick
+            Case RationShotSound.ShutterClick
                 ' Background mode returns at once while the sound plays. Any failure to play is
                 ' swallowed so the preview never interrupts the screen.
                 Try
                     My.Computer.Audio.Play(My.Resources.ShutterClick, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.Cow
+            Case RationShotSound.Cow
                 Try
                     My.Computer.Audio.Play(My.Resources.Cow, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.ToyCow
+            Case RationShotSound.ToyCow
                 Try
                     My.Computer.Audio.Play(My.Resources.ToyCow, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.BusHorn
+            Case RationShotSound.BusHorn
                 Try
                     My.Computer.Audio.Play(My.Resources.BusHorn, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.Chimp
+            Case RationShotSound.Chimp
                 Try
                     My.Computer.Audio.Play(My.Resources.Chimp, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.HandClap
+            Case RationShotSound.HandClap
                 Try
                     My.Computer.Audio.Play(My.Resources.HandClap, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.CorkPop
+            Case RationShotSound.CorkPop
                 Try
                     My.Computer.Audio.Play(My.Resources.CorkPop, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.Laser
+            Case RationShotSound.Laser
                 Try
                     My.Computer.Audio.Play(My.Resources.Laser, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.Mechanical
+            Case RationShotSound.Mechanical
                 Try
                     My.Computer.Audio.Play(My.Resources.Mechanical, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.SyntheticBeep
+            Case RationShotSound.SyntheticBeep
                 Try
                     My.Computer.Audio.Play(My.Resources.SyntheticBeep, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.Gun357
+            Case RationShotSound.Gun357
                 Try
                     My.Computer.Audio.Play(My.Resources.Gun357, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.Gun38
+            Case RationShotSound.Gun38
                 Try
                     My.Computer.Audio.Play(My.Resources.Gun38, AudioPlayMode.Background)
                 Catch ex As Exception
                 End Try
-            Case Cattle_Settings.RationShotSound.None
+            Case RationShotSound.None
                 Return
         End Select
 

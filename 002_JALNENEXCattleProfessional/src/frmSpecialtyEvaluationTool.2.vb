@@ -135,9 +135,9 @@ Partial Public Class frmSpecialtyEvaluationTool
                 ReadGridFeedID = C.Ration.Recipe.FeedID(RowCnt)
                 ' Every recipe feed ID must exist in Farm, or this lookup fails before the row is
                 ' filled.
-                FeedPrice = Farm.Item(ReadGridFeedID).WorkingPrice
-                If Not Farm.Item(ReadGridFeedID).IsComposite Then
-                    ReadGridFeedType = Farm.Item(ReadGridFeedID).FeedType
+                FeedPrice = Farm(ReadGridFeedID).WorkingPrice
+                If Not Farm(ReadGridFeedID).IsComposite Then
+                    ReadGridFeedType = Farm(ReadGridFeedID).FeedType
                     ' Order matters: a type containing both "Forage" and "Min/Vit" is classed as
                     ' Forage. Additives share the MinVit decimal setting.
                     If ReadGridFeedType.Contains("Forage") Then
@@ -229,13 +229,13 @@ Partial Public Class frmSpecialtyEvaluationTool
                 ' they are green if another user is the source and blue if it is the user's own.
                 ' Non-composites are purple only when their name matches SelectedEvaluation.
                 If ReadGridFeedType = "Composite" Then
-                    If Not Feed_Password_Present(Farm.Item(ReadGridFeedID).PWD) Then
+                    If Not Feed_Password_Present(Farm(ReadGridFeedID).PWD) Then
                         .Cells(RowCnt, 0).ForeColor = Color.DarkRed '<-- color for password-protected composite (forms with passwords have blue text in UserControl1)
-                    ElseIf (Farm.Item(ReadGridFeedID).Source <> My.Settings.UserID) And (Farm.Item(ReadGridFeedID).Source = "BELTANIX") Then
+                    ElseIf (Farm(ReadGridFeedID).Source <> My.Settings.UserID) And (Farm(ReadGridFeedID).Source = "BELTANIX") Then
                         .Cells(RowCnt, 0).ForeColor = Color.DarkRed '<-- color for password-protected composite (forms with passwords have blue text in UserControl1)
-                    ElseIf (Not Farm.Item(ReadGridFeedID).Display_Formula) Then
+                    ElseIf (Not Farm(ReadGridFeedID).Display_Formula) Then
                         .Cells(RowCnt, 0).ForeColor = Color.DarkRed '<-- color for password-protected composite (forms with passwords have blue text in UserControl1)
-                    ElseIf Farm.Item(ReadGridFeedID).Source <> My.Settings.UserID Then   'If the Feed Source is not the current User-id, change the default font color for this feed to Green.
+                    ElseIf Farm(ReadGridFeedID).Source <> My.Settings.UserID Then   'If the Feed Source is not the current User-id, change the default font color for this feed to Green.
                         .Cells(RowCnt, 0).ForeColor = Color.DarkGreen
                     Else
                         .Cells(RowCnt, 0).ForeColor = Color.Blue

@@ -121,10 +121,10 @@ Partial Public Class frmSpecialtyEvaluationTool
         rn = RecipeLine
 
         FeedID = C.Ration.Recipe.FeedID(RecipeLine)
-        NewPrice = Farm.Item(FeedID).WorkingPrice
+        NewPrice = Farm(FeedID).WorkingPrice
         ' Composites are classed before FeedType is read. Additives share the MinVit decimal
         ' format, and any unmatched type counts as a concentrate.
-        If Not Farm.Item(FeedID).IsComposite Then
+        If Not Farm(FeedID).IsComposite Then
           TempFeedType = Farm(FeedID).FeedType
           If TempFeedType.Contains("Forage") Then
             TempFeedType = "Forage"
@@ -226,12 +226,12 @@ Partial Public Class frmSpecialtyEvaluationTool
         If TempFeedType = "Composite" Then
           If Not Feed_Password_Present(Farm(FeedID).PWD) Then
             .Cells(RecipeLine, 0).ForeColor = Color.DarkRed
-          ElseIf Farm.Item(FeedID).Source <> My.Settings.UserID And Farm.Item(FeedID).Source = "BELTANIX" Then
+          ElseIf Farm(FeedID).Source <> My.Settings.UserID And Farm(FeedID).Source = "BELTANIX" Then
             .Cells(RecipeLine, 0).ForeColor = Color.DarkRed
-          ElseIf Not Farm.Item(FeedID).Display_Formula Then
+          ElseIf Not Farm(FeedID).Display_Formula Then
             .Cells(RecipeLine, 0).ForeColor = Color.DarkRed
           Else
-            If Farm.Item(FeedID).Source <> My.Settings.UserID Then
+            If Farm(FeedID).Source <> My.Settings.UserID Then
               .Cells(RecipeLine, 0).ForeColor = Color.DarkGreen
             Else
               .Cells(RecipeLine, 0).ForeColor = Color.Blue

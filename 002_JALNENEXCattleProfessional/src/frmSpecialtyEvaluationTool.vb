@@ -49,6 +49,8 @@ Partial Public Class frmSpecialtyEvaluationTool
 
     Public Event Ration_Updated As EventHandler
     Public SettingUp As Boolean = True
+    ' Set while the tool is being introduced to the user; grid clicks are ignored meanwhile.
+    Private Introducing As Boolean = False
     Dim btnSnapToWrk_DM As New CellType.ButtonCellType()
     Dim btnWrkToSnap_DM As New CellType.ButtonCellType()
     Dim btnSnapToWrk_AF As New CellType.ButtonCellType()

@@ -142,10 +142,10 @@ Partial Module mod_Actions
         If CompID = "" Then Return "NO COMPOSITE"
 
         '-- Check item is a composite
-        If Not Farm.contains(CompID).IsComposite Then Return "NOT A COMPOSITE"
+        If Not Farm(CompID).IsComposite Then Return "NOT A COMPOSITE"
 
         '-- Get the composite object
-        Dim Comp As New clsComposite(FarmDB_Get_Composite(Farm.contains(CompID), Nothing))
+        Dim Comp As New clsComposite(FarmDB_Get_Composite(Farm(CompID), Nothing))
 
         '-- Check the composite is not locked
         If Comp.Locked Then Return "COMPOSITE LOCKED"
@@ -270,10 +270,10 @@ Partial Module mod_Actions
         If workingR Is Nothing Then Return "NO RECIPE"
 
         '-- Check item is a composite
-        If Not Farm.contains(CompID).IsComposite Then Return "NOT A COMPOSITE"
+        If Not Farm(CompID).IsComposite Then Return "NOT A COMPOSITE"
 
         '-- Get the composite object
-        Dim Comp As New clsComposite(FarmDB_Get_Composite(Farm.contains(CompID), Nothing))
+        Dim Comp As New clsComposite(FarmDB_Get_Composite(Farm(CompID), Nothing))
 
         '-- Subtract the recomposed composite from the recipe
         Dim Comp_perDM_in_recipe_current As Single
@@ -447,7 +447,7 @@ Partial Module mod_Actions
         Dim ItemsOut As New ArrayList
         For f = 0 To FeedIDs.Count - 1
             '-- Retreive feed from DB
-            oFeed = FarmDB_Get_Feed(Farm.contains(FeedIDs(f)))
+            oFeed = FarmDB_Get_Feed(Farm(FeedIDs(f)))
             '-- Add to composite
             ItemsOut.Add(oFeed)
         Next
@@ -544,8 +544,7 @@ Partial Module mod_Actions
         End With
 
         '-- Update any recipes, feeds or mixes open screens
-        With Application
-            For Each Frm As Form In .OpenForms
+            For Each Frm As Form In Application.OpenForms
                 If TypeOf (Frm) Is frmRecipes Then
                     Dim fRecip As frmRecipes = CType(Frm, frmRecipes)
                     If fRecip.workingC.RecipeName = RecipeName Then
@@ -558,7 +557,6 @@ Partial Module mod_Actions
                     CType(Frm, frmMixes).Mix_Added_From_Recipes(Comp.ID)
                 End If
             Next
-        End With
         If Not Farm_Feeds_Screen Is Nothing Then
             ' The feeds screen is skipped when it started this action.
             If Caller <> Action_Caller.Farm_Feeds_Screen Then

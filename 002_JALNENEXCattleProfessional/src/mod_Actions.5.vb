@@ -183,7 +183,7 @@ Partial Module mod_Actions
         Try
             ' The edit screens call without the extra True argument. Every other caller passes
             ' True.
-            If Caller = Action_Caller.Edit_All_Feed_Screen OrElse Caller = Action_Caller.Edit_Feed_Screen Then
+            If Caller = Action_Caller.Edit_Feed_Screen Then
                 FarmDB_Edit_Multiple_Composite_Singleton_Feeds(Name, Source, SourceID, Mill_ID, VarName, newValue)
             Else
                 FarmDB_Edit_Multiple_Composite_Singleton_Feeds(Name, Source, SourceID, Mill_ID, VarName, newValue, True)
@@ -543,7 +543,7 @@ Partial Module mod_Actions
 
         ' Feedbank is a file name inside Feedbanks_Folder_Path, not a full path.
         Dim FeedbankPath As String = Feedbanks_Folder_Path & "\" & Feedbank
-        Dim fbPWD As String = Feedbanks_PWD()
+        Dim fbPWD As String = Feedbanks_PWD
 
         Dim ID As String
         Dim Unlockable As Boolean

@@ -67,9 +67,9 @@ Partial Module mod_Actions
             If Fc.Feeds.Count > 0 Then
                 For i As Integer = 0 To Fc.Feeds.Count - 1
                     If TypeOf (Fc.Feeds(i)) Is clsFeed Then
-                        ORG_Fds.Add(New clsFeed(Fc.Feeds(i)))
+                        ORG_Fds.Add(New clsFeed(CType(Fc.Feeds(i), clsFeed)))
                     Else
-                        ORG_Fds.Add(New clsComposite(Fc.Feeds(i)))
+                        ORG_Fds.Add(New clsComposite(CType(Fc.Feeds(i), clsComposite)))
                     End If
                     ORG_DMamts.Add(Fc.DMper(i))
                 Next

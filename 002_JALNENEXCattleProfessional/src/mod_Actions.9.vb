@@ -128,9 +128,9 @@ Partial Module mod_Actions
             Return "RECIPE NOT ON FARM"
         End If
         If TypeOf (recipe.Feeds(FeedID)) Is clsFeed Then
-            f = New clsFeed(recipe.Feeds(FeedID))
+            f = New clsFeed(CType(recipe.Feeds(FeedID), clsFeed))
         Else
-            f = New clsComposite(recipe.Feeds(FeedID))
+            f = New clsComposite(CType(recipe.Feeds(FeedID), clsComposite))
         End If
         perDM = recipe.perDM(FeedID)
         ' Constraints for the removed feed are not changed here; only adding a feed writes

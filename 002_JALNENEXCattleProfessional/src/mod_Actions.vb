@@ -53,6 +53,10 @@ Partial Module mod_Actions
             Throw New ApplicationException(ErrMsg(ex, "Error creating Farm object."))
         End Try
 
+        ' The farm row goes into the new file, so the farm connection is pointed at it first.
+        If Not IsNothing(Sim_CN) AndAlso Sim_CN.State <> ConnectionState.Closed Then Sim_CN.Close()
+        Sim_CN = New OleDb.OleDbConnection(DB_Provider & "Data Source=" & NewFarmPath & ";Jet OLEDB:Database Password=" & FarmFilePwd)
+
         Try
             Call FarmDB_Add_Farm(Farm)
         Catch ex As Exception
@@ -185,7 +189,7 @@ Partial Module mod_Actions
         Dim bPricesChanged As Boolean = False
 
         Select Case Variable
-            Case "Milk Component Pricing"
+            Case "Milk Component Pricing", "Use Milk Component Pricing"
                 bPricesChanged = True
             Case "Net Milk Price", "Protein Price", "Fat Price", "Other Solids Price", "Total Premiums", "Total Deductions", "Net Animal Value"
                 ' These prices are converted with RetrievePerWeight before storing. The converted

@@ -611,3 +611,15 @@ Module mod_Calibrate
 
     End Sub
 End Module
+
+''' <summary>
+''' Loads the Calibrate calculations assembly, which ships encrypted. Its decryption is not part of
+''' this program, so the assembly can't be loaded here and the Calibrate scores are not computed.
+''' </summary>
+Friend NotInheritable Class EncryptionHelper
+
+    Public Shared Function DecryptAssembly(ByVal Key As String, ByVal EncryptedFileName As String) As Reflection.Assembly
+        Throw New NotSupportedException("The encrypted Calibrate assembly '" & EncryptedFileName & "' can't be decrypted here.")
+    End Function
+
+End Class

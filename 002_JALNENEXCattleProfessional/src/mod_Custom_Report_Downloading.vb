@@ -108,6 +108,55 @@ Module mod_Custom_Report_Downloading
         End If
     End Sub
 #End Region
+#Region "Downloading Custom Reports (S3)"
+    ''' <summary>
+    ''' Same flow as Download_JALNENEX_Custom_Reports, against the "Custom Reports" folder of the
+    ''' JALNENEX server's S3 bucket: every .lst file listed there is fetched into the custom reports
+    ''' folder. With Show_Messages a failed connection, each overwrite and the result are reported.
+    ''' </summary>
+    Public Sub Download_JALNENEX_Custom_Reports_S3(Optional ByVal Show_Messages As Boolean = True)
+        Const BucketName As String = "files.vendor.example"
+        Dim Server_Files As New List(Of String)
+        Dim New_Reports As New List(Of String)
+        Dim Message As String
+        Try
+            Dim DL As New SprightlySoftAWS.S3.DownloadEstimate
+            Dim Request As Net.HttpWebRequest = CType(Net.WebRequest.Create(DL.BuildS3RequestURL(True, "s3.amazonaws.com", BucketName, "", "prefix=" & Uri.EscapeDataString("Custom Reports/"))), Net.HttpWebRequest)
+            Request.Timeout = 15000
+            Dim Listing As New Xml.XmlDocument
+            Using Response As Net.WebResponse = Request.GetResponse(), Body As IO.Stream = Response.GetResponseStream()
+                Listing.Load(Body)
+            End Using
+            For Each Key As Xml.XmlNode In Listing.GetElementsByTagName("Key")
+                Dim File_Name As String = Key.InnerText.Substring(Key.InnerText.LastIndexOf("/"c) + 1)
+                If File_Name.EndsWith(".lst") AndAlso Is_Inside_Folder(Custom_Reports_Folder_Path, File_Name) Then Server_Files.Add(File_Name)
+            Next
+        Catch ex As Exception
+            If Show_Messages = True Then
+                Message = RM.GetString("There was a problem connecting to the JALNENEX site.") & vbNewLine & RM.GetString("Please contact JALNENEX for assistance.")
+                MsgBox(Message, MsgBoxStyle.Information, RM.GetString("Download Incomplete"))
+            End If
+            Exit Sub
+        End Try
+        For Each File_Name As String In Server_Files
+            Dim Local_File As String = Custom_Reports_Folder_Path & "\" & File_Name
+            Dim Report_Name As String = File_Name.Replace(".lst", "")
+            If Show_Messages = True AndAlso IO.File.Exists(Local_File) Then
+                Message = RM.GetString("You already have the report:") & vbNewLine & vbNewLine & vbTab & Report_Name & vbNewLine & vbNewLine & RM.GetString("Would you like to overwrite it?")
+                If MsgBox(Message, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RM.GetString("Overwrite Existing Report?")) = MsgBoxResult.No Then Continue For
+            End If
+            S3_Download("Custom Reports", File_Name, Local_File, BucketName)
+            New_Reports.Add(Report_Name)
+        Next
+        If Show_Messages = True AndAlso New_Reports.Count > 0 Then
+            If New_Reports.Count > 1 Then
+                MsgBox(RM.GetString("The following reports have been downloaded:") & vbNewLine & vbNewLine & vbTab & String.Join(vbNewLine & vbTab, New_Reports), MsgBoxStyle.Information, RM.GetString("Downloads Complete"))
+            Else
+                MsgBox(RM.GetString("The following report has been downloaded:") & vbNewLine & vbNewLine & vbTab & New_Reports(0), MsgBoxStyle.Information, RM.GetString("Download Complete"))
+            End If
+        End If
+    End Sub
+#End Region
 #Region "Downloading Historical Reports"
     ''' <summary>
     ''' Same flow as the custom download, but against the "Historical Reports" server folder, saving

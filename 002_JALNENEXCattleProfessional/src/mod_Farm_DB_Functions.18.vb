@@ -22,6 +22,16 @@ Partial Module mod_Farm_DB_Functions
         End If
     End Function
     ''' <summary>
+    ''' Mix counterpart of FarmDB_Get_Singleton_Feed(Fd, CN): the header values come from the farm
+    ''' feed record. When no connection is given, the module-level Sim_CN is used.
+    ''' </summary>
+    Public Function FarmDB_Get_Composite(Feed As Fd, Optional CN As OleDb.OleDbConnection = Nothing) As Cattle_Class_Library.clsComposite
+        If IsNothing(CN) Then CN = Sim_CN
+        With Feed
+            Return FarmDB_Get_Composite(.Name, .Source, .SourceID, .Mill_ID, .PWD, .Unlockable, .WorkingPrice, .IWP, .Display_Formula, .LastUpdateDate, .LastEditedBy, .Price_LastUpdateDate, .InventoryAmount, .InventoryDays, .ShrinkPercentage, .MinPercentageUsed, .Notes, .TAG_ID, .Alt_ID_1, .Alt_ID_2, .Alt_ID_3, .Alt_ID_4, CN)
+        End With
+    End Function
+    ''' <summary>
     ''' This loads a mix by its four-part key: header values come from the arguments, then default
     ''' amounts, ingredients with their constraints, and outputs come from the database. Inventory
     ''' values come only from the arguments.
@@ -445,7 +455,7 @@ Partial Module mod_Farm_DB_Functions
                     ' The four zeros sit where this function takes InventoryAmount, InventoryDays,
                     ' ShrinkPercentage and MinPercentageUsed. A nested mix gets no inventory
                     ' values of its own here.
-                    Dim KC_Comp As New Cattle_Class_Library.clsComposite(FarmDB_Get_Composite(Temp_FeedNames(i), Temp_FeedSources(i), Temp_FeedSourceIDs(i), Temp_FeedMill_IDs(i), Temp_FeedPWDs(i), Temp_FeedUnlockable(i), Temp_WorkingPrices(i), Temp_FeedIndependentWorkingPrice_Switch(i), Temp_FeedDisplay_Formula(i), Temp_LastUpdateDate(i), Temp_LastEditedBy(i), Temp_Price_LastUpdateDate(i), 0, 0, 0, 0, Temp_Notes(i), Temp_TAG_IDs(i), Temp_Alt_ID_1s(i), Temp_Alt_ID_2s(i), Temp_Alt_ID_3s(i), Temp_Alt_ID_4s(i), Temp_Product_Types(i), Temp_MinCompAmt(i), Temp_MaxCompAmt(i), Temp_LDC_DefaultAmt(i), Temp_LBC_DefaultAmt(i), Temp_DC_DefaultAmt(i), Temp_RH_DefaultAmt(i), Temp_GF_DefaultAmt(i), Temp_DP_DefaultAmt(i), Temp_LDC_Opt_Min(i), Temp_LDC_Opt_Max(i), Temp_LBC_Opt_Min(i), Temp_LBC_Opt_Max(i), Temp_DC_Opt_Min(i), Temp_DC_Opt_Max(i), Temp_RH_Opt_Min(i), Temp_RH_Opt_Max(i), Temp_GF_Opt_Min(i), Temp_GF_Opt_Max(i), Temp_DP_Opt_Min(i), Temp_DP_Opt_Max(i), CN))
+                    Dim KC_Comp As New Cattle_Class_Library.clsComposite(FarmDB_Get_Composite(Temp_FeedNames(i), Temp_FeedSources(i), Temp_FeedSourceIDs(i), Temp_FeedMill_IDs(i), Temp_FeedPWDs(i), Temp_FeedUnlockable(i), Temp_WorkingPrices(i), Temp_FeedIndependentWorkingPrice_Switch(i), Temp_FeedDisplay_Formula(i), Temp_LastUpdateDate(i), Temp_LastEditedBy(i), Temp_Price_LastUpdateDate(i), 0, 0, 0, 0, Temp_Notes(i), Temp_TAG_IDs(i), Temp_Alt_ID_1s(i), Temp_Alt_ID_2s(i), Temp_Alt_ID_3s(i), Temp_Alt_ID_4s(i), CN))
                     KC_ArrayList.Add(KC_Comp)
                 End If
 

@@ -446,7 +446,7 @@ Partial Module mod_Farm_DB_Functions
             ' ingredients decide the result.
             If Not FeedIsComposite Then
                 If FeedPWD <> "" Then
-                    If Not FeedPasswordPresent(FeedPWD) Then
+                    If Not Feed_Password_Present(FeedPWD) Then
                         Return True
                     End If
                 End If

@@ -52,6 +52,9 @@ Partial Module mod_Farm_DB_Functions
                 ColumnName = "OtherSolidsPrice"
             Case "Total Premiums (" & My.Settings.CurrencyUnits & "/kg)", "Total Premiums (" & My.Settings.CurrencyUnits & "/lb)", "Total Premiums"
                 ColumnName = "TotalPremiums"
+            Case "Total Deductions (" & My.Settings.CurrencyUnits & "/kg)", "Total Deductions (" & My.Settings.CurrencyUnits & "/lb)", "Total Deductions"
+                ColumnName = "TotalDeductions"
+            Case "Rolling Herd Average", "RollingHerdAverage" : ColumnName = "RollingHerdAverage"
             ' This label must also match the text returned by RM.GetString("cwt") at run time.
             Case "ppd (" & My.Settings.CurrencyUnits & "/" & RM.GetString("cwt") & ")", "ppd"
                 ColumnName = "ppd"

@@ -36,7 +36,7 @@ Partial Module mod_Farm_DB_Functions
         ' If more than one location row matches, each one overwrites Loc, so only the last row is
         ' kept.
         While Dbd.Read
-            Loc = New clsLocation(Dbd.Item("LocationName"))
+            Loc = New clsLocation(CStr(Dbd.Item("LocationName")))
             Loc.EnvTemplateName = Dbd.Item("EnvTemplateName")
             Loc.ActTemplateName = Dbd.Item("ActTemplateName")
             Loc.LocationType = Dbd.Item("LocationType")
@@ -771,7 +771,7 @@ Partial Module mod_Farm_DB_Functions
                         ' The constraint is written to the database before it is added to the
                         ' table. The row therefore exists on the next load, and the loop does not
                         ' create it again.
-                        Dim Opt_FC As JALNENEX.Cattle_Class_Library.OptimizerFeedConstraint = mod_Misc_Functions.Create_Default_Opt_Feed_Constraint(LocationName, CattleName, OptFeedID, 0)
+                        Dim Opt_FC As JALNENEX.Cattle_Class_Library.OptimizerFeedConstraint = Create_Default_Opt_Feed_Constraint(LocationName, CattleName, OptFeedID, 0)
                         Opt_FC.Selected = False
                         FarmDB_Set_Optimizer_Feed_Constraint(LocationName, CattleName, Opt_FC)
 

@@ -7,6 +7,13 @@ Partial Module mod_Farm_DB_Functions
     Public Sim_CN As OleDbConnection
     Private WithEvents Convert_AA_Values As frmAminoAcidConversion_v_6_5
     Private AA_Values_Converted As Boolean = False
+
+    ''' <summary>
+    ''' Set only when the amino acid conversion tool reports its values accepted.
+    ''' </summary>
+    Private Sub Convert_AA_Values_AA_Values_Accepted(ByVal sender As Object, ByVal e As System.EventArgs) Handles Convert_AA_Values.AA_Values_Accepted
+        AA_Values_Converted = True
+    End Sub
     Public Const CurrentFarmFileVersion As Integer = 50 ' If a new field is added to the Farms table, create another Update... function to add the update.  Also create another case to the
     'Select statement and move the update command to the correctly version being created.
     Public DB_Provider As String = "Provider=Microsoft.Jet.OLEDB.4.0; " 'Need access to database? Use the ACE database instead ("Provider=Microsoft.ACE.OLEDB.12.0; ").

@@ -27,11 +27,10 @@ Partial Module mod_ImportFeedAnalyses
             Case "Fat_EE" : Return NewFeed.EE
             ' Fat_EE and Fat_AH both read the same EE field.
             Case "Fat_AH" : Return NewFeed.EE
-            ' ADF and NDF return their Actual value, not the container object.
-            Case "ADF" : Return NewFeed.ADF.Actual
-            Case "NDF_OM" : Return NewFeed.NDF.Actual
-            Case "NDF" : Return NewFeed.NDF.Actual
-            Case "aNDFom" : Return NewFeed.NDF.Actual
+            Case "ADF" : Return NewFeed.ADF
+            Case "NDF_OM" : Return NewFeed.NDF
+            Case "NDF" : Return NewFeed.NDF
+            Case "aNDFom" : Return NewFeed.NDF
             Case "Lignin_NDF" : Return NewFeed.Lignin
             Case "VitA_KIU_kg" : Return NewFeed.VitA
             Case "VitD_KIU_kg" : Return NewFeed.VitD

@@ -48,10 +48,10 @@ Partial Module mod_LinearOptimizer
                 ' This is the reciprocal of the DM fraction: DM 88 gives 1 / 0.88 = 1.136. DM must
                 ' be non-zero.
                 Case "DM (%)" : TmpVal = 1 / (NFd.DM / 100)
-                Case "ME" : TmpVal = optC.get_Opt_ME_Conc(IDstring)
-                Case "MP" : TmpVal = optC.get_Opt_MP_Conc(IDstring)
-                Case "Rumen NH3" : TmpVal = optC.get_Opt_NH3_Conc(IDstring)
-                Case "MP Supply (g)" : TmpVal = optC.get_Opt_MP_Conc(IDstring)
+                Case "ME" : TmpVal = optC.Opt_ME_Conc(IDstring)
+                Case "MP" : TmpVal = optC.Opt_MP_Conc(IDstring)
+                Case "Rumen NH3" : TmpVal = optC.Opt_NH3_Conc(IDstring)
+                Case "MP Supply (g)" : TmpVal = optC.Opt_MP_Conc(IDstring)
                 Case "NFC" : TmpVal = NFd.NFC / 100
                 ' peNDF is applied as a share of NDF, so two fractions are multiplied. peNDF 80
                 ' and NDF 40 give 0.8 × 0.4 = 0.32.
@@ -69,38 +69,38 @@ Partial Module mod_LinearOptimizer
                 ' The amino acid concentration is scaled by the MP concentration, so MET 2.2 with
                 ' MP 100 gives 220. For single feeds, the (%Rqd), (%MP) and (g) rows all use this
                 ' same product and differ only in name.
-                Case "MET (%Rqd)" : TmpVal = optC.get_Opt_MET_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LYS (%Rqd)" : TmpVal = optC.get_Opt_LYS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ARG (%Rqd)" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "THR (%Rqd)" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LEU (%Rqd)" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ILE (%Rqd)" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "VAL (%Rqd)" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "HIS (%Rqd)" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "PHE (%Rqd)" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "TRP (%Rqd)" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
+                Case "MET (%Rqd)" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LYS (%Rqd)" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ARG (%Rqd)" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "THR (%Rqd)" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LEU (%Rqd)" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ILE (%Rqd)" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "VAL (%Rqd)" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "HIS (%Rqd)" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "PHE (%Rqd)" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "TRP (%Rqd)" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
 
-                Case "MET (%MP)" : TmpVal = optC.get_Opt_MET_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LYS (%MP)" : TmpVal = optC.get_Opt_LYS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ARG (%MP)" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "THR (%MP)" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LEU (%MP)" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ILE (%MP)" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "VAL (%MP)" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "HIS (%MP)" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "PHE (%MP)" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "TRP (%MP)" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
+                Case "MET (%MP)" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LYS (%MP)" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ARG (%MP)" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "THR (%MP)" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LEU (%MP)" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ILE (%MP)" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "VAL (%MP)" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "HIS (%MP)" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "PHE (%MP)" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "TRP (%MP)" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
 
-                Case "MET (g)" : TmpVal = optC.get_Opt_MET_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LYS (g)" : TmpVal = optC.get_Opt_LYS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ARG (g)" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "THR (g)" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LEU (g)" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ILE (g)" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "VAL (g)" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "HIS (g)" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "PHE (g)" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "TRP (g)" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
+                Case "MET (g)" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LYS (g)" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ARG (g)" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "THR (g)" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LEU (g)" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ILE (g)" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "VAL (g)" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "HIS (g)" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "PHE (g)" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "TRP (g)" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
 
                 Case "Ash" : TmpVal = NFd.Ash / 100
                 Case "Forage (%DM)" : TmpVal = NFd.Forage / 100
@@ -196,13 +196,13 @@ Partial Module mod_LinearOptimizer
                 Case "Org_Cu (%Cu)" : TmpVal = NFd.Org_Copper / 100 * (NFd.Cu / 100)
                 Case "Org_Chromium (%Chromium)" : TmpVal = NFd.Org_Chromium / 100 * (NFd.Chromium / 100)
 
-                Case "Ferm. CHO (%DM)" : TmpVal = optC.get_Opt_Ferm_CHO_Conc(IDstring) / 1000
-                Case "Ferm. Fiber (%DM)" : TmpVal = optC.get_Opt_Ferm_Fiber_Conc(IDstring) / 1000
-                Case "Ferm. Starch (%DM)" : TmpVal = optC.get_Opt_Ferm_Starch_Conc(IDstring) / 1000
-                Case "Ferm. Sugar (%DM)" : TmpVal = optC.get_Opt_Ferm_Sugar_Conc(IDstring) / 1000
-                Case "Ferm. Sol. Fiber (%DM)" : TmpVal = optC.get_Opt_Ferm_Sol_Fiber_Conc(IDstring) / 1000
+                Case "Ferm. CHO (%DM)" : TmpVal = optC.Opt_Ferm_CHO_Conc(IDstring) / 1000
+                Case "Ferm. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Fiber_Conc(IDstring) / 1000
+                Case "Ferm. Starch (%DM)" : TmpVal = optC.Opt_Ferm_Starch_Conc(IDstring) / 1000
+                Case "Ferm. Sugar (%DM)" : TmpVal = optC.Opt_Ferm_Sugar_Conc(IDstring) / 1000
+                Case "Ferm. Sol. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Sol_Fiber_Conc(IDstring) / 1000
                 ' RUP in grams comes from optC.GIT for this ID, not from the feed's own fields.
-                Case "RUP (g)" : TmpVal = optC.GIT.get_RUP_g(IDstring)
+                Case "RUP (g)" : TmpVal = optC.GIT.RUP_g(IDstring)
                 ' Urea 1 gives 10 here and 0.01 for "Urea (kg)". Both describe the same amount,
                 ' one in grams and one in kilograms.
                 Case "Urea (g)" : TmpVal = NFd.Urea / 100 * 1000
@@ -314,16 +314,16 @@ Partial Module mod_LinearOptimizer
                 ' Amino acid supply is divided by ME and then by 10. With MET 2.2, MP 100 and ME
                 ' 2.8 the result is 220 / 2.8 / 10 = 7.86. An ME of zero for this ID gives no
                 ' usable coefficient. Each of these rows calls the MP and ME getters again.
-                Case "MET:ME" : TmpVal = optC.get_Opt_MET_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "LYS:ME" : TmpVal = optC.get_Opt_LYS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "ARG:ME" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "THR:ME" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "LEU:ME" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "ILE:ME" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "VAL:ME" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "HIS:ME" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "PHE:ME" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "TRP:ME" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
+                Case "MET:ME" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "LYS:ME" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "ARG:ME" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "THR:ME" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "LEU:ME" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "ILE:ME" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "VAL:ME" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "HIS:ME" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "PHE:ME" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "TRP:ME" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
 
                 Case "CHO-C" : TmpVal = NFd.CHO_C / 100 * 1000
                 Case "TFA (%DM)" : TmpVal = NFd.TFA_DM / 100
@@ -343,10 +343,10 @@ Partial Module mod_LinearOptimizer
                 ' Same reciprocal as for single feeds: a composite DM of 60 gives 1 / 0.6 = 1.667.
                 ' NComp.DM must be non-zero.
                 Case "DM (%)" : TmpVal = 1 / (NComp.DM / 100)
-                Case "ME" : TmpVal = optC.get_Opt_ME_Conc(IDstring)
-                Case "MP" : TmpVal = optC.get_Opt_MP_Conc(IDstring)
-                Case "Rumen NH3" : TmpVal = optC.get_Opt_NH3_Conc(IDstring)
-                Case "MP Supply (g)" : TmpVal = optC.get_Opt_MP_Conc(IDstring)
+                Case "ME" : TmpVal = optC.Opt_ME_Conc(IDstring)
+                Case "MP" : TmpVal = optC.Opt_MP_Conc(IDstring)
+                Case "Rumen NH3" : TmpVal = optC.Opt_NH3_Conc(IDstring)
+                Case "MP Supply (g)" : TmpVal = optC.Opt_MP_Conc(IDstring)
                 Case "NFC" : TmpVal = NComp.NFC / 100
                 Case "peNDF" : TmpVal = NComp.peNDF / 100 * (NComp.NDF / 100)
                 Case "NDF (%DM)", "NDF", "aNDFom" : TmpVal = NComp.NDF / 100
@@ -357,38 +357,38 @@ Partial Module mod_LinearOptimizer
                 Case "Sol. Fiber" : TmpVal = NComp.SolFiber / 100
                 Case "EE" : TmpVal = NComp.EE / 100
 
-                Case "MET (%Rqd)" : TmpVal = optC.get_Opt_MET_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LYS (%Rqd)" : TmpVal = optC.get_Opt_LYS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ARG (%Rqd)" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "THR (%Rqd)" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LEU (%Rqd)" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ILE (%Rqd)" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "VAL (%Rqd)" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "HIS (%Rqd)" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "PHE (%Rqd)" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "TRP (%Rqd)" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
+                Case "MET (%Rqd)" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LYS (%Rqd)" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ARG (%Rqd)" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "THR (%Rqd)" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LEU (%Rqd)" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ILE (%Rqd)" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "VAL (%Rqd)" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "HIS (%Rqd)" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "PHE (%Rqd)" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "TRP (%Rqd)" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
 
-                Case "MET (%MP)" : TmpVal = optC.get_Opt_MET_Conc(IDstring)
-                Case "LYS (%MP)" : TmpVal = optC.get_Opt_LYS_Conc(IDstring)
-                Case "ARG (%MP)" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "THR (%MP)" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LEU (%MP)" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ILE (%MP)" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "VAL (%MP)" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "HIS (%MP)" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "PHE (%MP)" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "TRP (%MP)" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
+                Case "MET (%MP)" : TmpVal = optC.Opt_MET_Conc(IDstring)
+                Case "LYS (%MP)" : TmpVal = optC.Opt_LYS_Conc(IDstring)
+                Case "ARG (%MP)" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "THR (%MP)" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LEU (%MP)" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ILE (%MP)" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "VAL (%MP)" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "HIS (%MP)" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "PHE (%MP)" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "TRP (%MP)" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
 
-                Case "MET (g)" : TmpVal = optC.get_Opt_MET_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LYS (g)" : TmpVal = optC.get_Opt_LYS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ARG (g)" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "THR (g)" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "LEU (g)" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "ILE (g)" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "VAL (g)" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "HIS (g)" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "PHE (g)" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
-                Case "TRP (g)" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring)
+                Case "MET (g)" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LYS (g)" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ARG (g)" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "THR (g)" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LEU (g)" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "ILE (g)" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "VAL (g)" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "HIS (g)" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "PHE (g)" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "TRP (g)" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
 
                 Case "Ash" : TmpVal = NComp.Ash / 100
                 Case "Forage (%DM)" : TmpVal = NComp.Forage / 100
@@ -466,13 +466,13 @@ Partial Module mod_LinearOptimizer
                 Case "Org_Cu (%Cu)" : TmpVal = NComp.Org_Copper / 100 * (NComp.Cu / 100)
                 Case "Org_Chromium (%Chromium)" : TmpVal = NComp.Org_Chromium / 100 * (NComp.Chromium / 100)
 
-                Case "Ferm. CHO (%DM)" : TmpVal = optC.get_Opt_Ferm_CHO_Conc(IDstring)
-                Case "Ferm. Fiber (%DM)" : TmpVal = optC.get_Opt_Ferm_Fiber_Conc(IDstring)
-                Case "Ferm. Starch (%DM)" : TmpVal = optC.get_Opt_Ferm_Starch_Conc(IDstring)
-                Case "Ferm. Sugar (%DM)" : TmpVal = optC.get_Opt_Ferm_Sugar_Conc(IDstring)
-                Case "Ferm. Sol. Fiber (%DM)" : TmpVal = optC.get_Opt_Ferm_Sol_Fiber_Conc(IDstring)
+                Case "Ferm. CHO (%DM)" : TmpVal = optC.Opt_Ferm_CHO_Conc(IDstring)
+                Case "Ferm. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Fiber_Conc(IDstring)
+                Case "Ferm. Starch (%DM)" : TmpVal = optC.Opt_Ferm_Starch_Conc(IDstring)
+                Case "Ferm. Sugar (%DM)" : TmpVal = optC.Opt_Ferm_Sugar_Conc(IDstring)
+                Case "Ferm. Sol. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Sol_Fiber_Conc(IDstring)
                 ' As for single feeds, RUP in grams is read from optC.GIT by ID.
-                Case "RUP (g)" : TmpVal = optC.GIT.get_RUP_g(IDstring)
+                Case "RUP (g)" : TmpVal = optC.GIT.RUP_g(IDstring)
                 Case "Urea (g)" : TmpVal = NComp.Urea / 100 * 1000
                 Case "Vegetable Fat (g)" : TmpVal = NComp.Vegetable_Fat / 100 * NComp.EE * 1000
                 Case "Animal Protein (g)" : TmpVal = NComp.Animal_Protein / 100 * NComp.CP * 1000
@@ -560,16 +560,16 @@ Partial Module mod_LinearOptimizer
                 Case "Vit-D Added (KIU/kg)" : TmpVal = NComp.VitD_Added
                 Case "Vit-E Added (IU/kg)" : TmpVal = NComp.VitE_Added
 
-                Case "MET:ME" : TmpVal = optC.get_Opt_MET_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "LYS:ME" : TmpVal = optC.get_Opt_LYS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "ARG:ME" : TmpVal = optC.get_Opt_ARG_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "THR:ME" : TmpVal = optC.get_Opt_THR_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "LEU:ME" : TmpVal = optC.get_Opt_LEU_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "ILE:ME" : TmpVal = optC.get_Opt_ILE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "VAL:ME" : TmpVal = optC.get_Opt_VAL_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "HIS:ME" : TmpVal = optC.get_Opt_HIS_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "PHE:ME" : TmpVal = optC.get_Opt_PHE_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
-                Case "TRP:ME" : TmpVal = optC.get_Opt_TRP_Conc(IDstring) * optC.get_Opt_MP_Conc(IDstring) / optC.get_Opt_ME_Conc(IDstring) / 10
+                Case "MET:ME" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "LYS:ME" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "ARG:ME" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "THR:ME" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "LEU:ME" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "ILE:ME" : TmpVal = optC.Opt_ILE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "VAL:ME" : TmpVal = optC.Opt_VAL_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "HIS:ME" : TmpVal = optC.Opt_HIS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "PHE:ME" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
+                Case "TRP:ME" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring) / optC.Opt_ME_Conc(IDstring) / 10
 
                 Case "CHO-C" : TmpVal = NComp.CHO_C / 100 * 1000
                 Case "TFA (%DM)" : TmpVal = NComp.TFA_DM / 100

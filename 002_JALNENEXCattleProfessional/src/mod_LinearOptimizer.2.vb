@@ -224,20 +224,14 @@ Partial Module mod_LinearOptimizer
                     Case "CP (%)"
                         If C.RecipeOutputs(i).Visible And C.RecipeOutputs(i).InOpt = True Then
                             perCP = True
-                            Dim len As String = C.RecipeOutputs(i).OptLevelLen
-                            Dim suf As String = C.RecipeOutputs(i).OptLevelSuf
                         End If
                     Case "SP (%CP)"
                         If C.RecipeOutputs(i).Visible And C.RecipeOutputs(i).InOpt = True Then
                             perSP = True
-                            Dim len As String = C.RecipeOutputs(i).OptLevelLen
-                            Dim suf As String = C.RecipeOutputs(i).OptLevelSuf
                         End If
                     Case "SP"
                         If C.RecipeOutputs(i).Visible And C.RecipeOutputs(i).InOpt = True Then
                             perSP = True
-                            Dim len As String = C.RecipeOutputs(i).OptLevelLen
-                            Dim suf As String = C.RecipeOutputs(i).OptLevelSuf
                         End If
                 End Select
             Next i

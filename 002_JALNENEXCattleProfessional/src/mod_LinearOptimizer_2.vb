@@ -89,7 +89,7 @@ Module mod_LinearOptimizer_2
                     Dim f_ID As String = C.Ration.Recipe.FeedID(rr)
                     Dim DM_ As Single = C.Ration.DMFed(rr)
                     Dim incDM As Single = DM_ + dltDM
-                    Dim essential As Boolean = C.Edit_Ration_Feed_DM_Amount(f_ID, DM_, incDM, "", True)
+                    C.Edit_Ration_Feed_DM_Amount(f_ID, DM_, incDM, "", True)
 
                     With C
                         oldTDN = .GIT.TotalAppTDN
@@ -150,7 +150,7 @@ Module mod_LinearOptimizer_2
 
                     Conc_Info.Add(f_ID, Conc_Nutr)
 
-                    essential = C.Edit_Ration_Feed_DM_Amount(f_ID, incDM, DM_, "", True)
+                    C.Edit_Ration_Feed_DM_Amount(f_ID, incDM, DM_, "", True)
 
                 Next
             End If
@@ -168,7 +168,7 @@ Module mod_LinearOptimizer_2
                     '-----------------------------
                     'Not already in the ration
                     'add it first
-                    Dim over As Boolean = C.Add_Ration_Feed(newFeeds(rr), dltDM)
+                    C.Add_Ration_Feed(newFeeds(rr), dltDM)
 
                     With C
                         oldTDN = .GIT.TotalAppTDN
@@ -231,7 +231,7 @@ Module mod_LinearOptimizer_2
                     Conc_Info.Add(f_ID, Conc_Nutr)
 
                     'remove the feed and put the Ration back to what it was before
-                    over = C.Remove_Ration_Feed(f_ID)
+                    C.Remove_Ration_Feed(f_ID)
 
 
                 Next

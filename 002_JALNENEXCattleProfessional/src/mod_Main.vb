@@ -144,6 +144,10 @@ Module mod_Main
     Public Settings As clsCattle_Settings
     Public Cobalt_FeedIDs As List(Of String)
     Public Company_Feed_Prices As clsFeedPrices
+    ' The expired and other-company feedbanks last reported by Get_Active_Feedbanks, so an
+    ' unchanged list is not reported again.
+    Public Expired_Feedbanks As List(Of String)
+    Public Non_Company_Feedbanks As List(Of String)
 
     ' Formatting Cells
     Public TextCell As New TextCellType
@@ -208,6 +212,16 @@ Module mod_Main
     ''' upper-cased inside braces, then dotProInfo.txt.
     ''' </summary>
     Public dotProInfoPathName As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\{" & appGUID.ToUpper & "}\dotProInfo.txt"
+    ''' <summary>
+    ''' A program logo kept beside the licence file; when present it is used instead of the
+    ''' company logo (Set_Program_Logo).
+    ''' </summary>
+    Public logoPathName As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\{" & appGUID.ToUpper & "}\logo.png"
+    ''' <summary>
+    ''' The date this version of the program was built (its executable's date). A system clock
+    ''' earlier than this ends the program at start-up.
+    ''' </summary>
+    Public ReadOnly Version_Creation_Date As Date = IO.File.GetLastWriteTime(Reflection.Assembly.GetExecutingAssembly.Location).Date
 
     ''' <summary>
     ''' Startup runs in a fixed order: settings check and upgrade, defaults, folders, templates,
@@ -839,6 +853,13 @@ Module mod_Main
     End Function
 
     ''' <summary>
+    ''' True for the JALNENEX user IDs and for users of the FBM company (admin IDs included).
+    ''' </summary>
+    Public Function Is_JALNENEX_Or_FBM_User() As Boolean
+        Return Is_JALNENEX_User_ID() OrElse (Not IsNothing(CompanyID) AndAlso CompanyID.Replace("_ADMIN", "") = "FBM")
+    End Function
+
+    ''' <summary>
     ''' Reading any setting forces the user settings file to load, and a damaged file makes that
     ''' read throw. Both answers end the process with Kill, so Main never continues past a damaged
     ''' settings file. Kill runs no Finally blocks and saves nothing.
@@ -1211,6 +1232,15 @@ Module mod_Main
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' The names of the active feedbanks (as Get_Active_Feedbanks found them), for the screens'
+    ''' feedbank lists. A copy, so a screen's changes don't alter ActiveFeedbanks.
+    ''' </summary>
+    Public Function Get_Feedbanks_List() As List(Of String)
+        If IsNothing(ActiveFeedbanks) Then Return New List(Of String)
+        Return New List(Of String)(ActiveFeedbanks)
+    End Function
 
     ''' <summary>
     ''' Writes one embedded ration output template into RO_Templates_Folder_Path, which must already

@@ -1543,7 +1543,7 @@ PASS_1:         MainForm.StartProgress("Saving", 100)
     ''' </summary>
     Public Function Get_AT_CattleDefaults(ByVal LocationName As String, ByVal CattleName As String, ByVal AT As String) As Hashtable
         Dim Results As New Hashtable
-        Dim LastC As clsCattle = Farm.Locations(LocationName).Cattle(CattleName)
+        Dim LastC As Cattle_Group = Farm.Locations(LocationName).Cattle(CattleName)
         Dim Last_CD As clsCattleInputsDefaults = ProgramSettings.CattleInputsDefaults(AT)
         Results.Add("Animal Type", AT)
         Results.Add("Age (months)", Last_CD.Age)
@@ -2401,5 +2401,148 @@ PASS_1:         MainForm.StartProgress("Saving", 100)
         End If
         Return Unused_FeedIDs
     End Function
+
+#Region " Farm File Names "
+
+    ''' <summary>
+    ''' The date and time stamp that farm file names carry after the farm name, for example
+    ''' "Home Farm_20240131_154502.jalnenex_cattle_pro".
+    ''' </summary>
+    Private ReadOnly FarmFileStamp As New System.Text.RegularExpressions.Regex("_\d{8}_\d{6}$")
+
+    ''' <summary>
+    ''' Appends the current date and time to a farm name, with the farm file extension when
+    ''' AddExtension is True.
+    ''' </summary>
+    Public Function AddTimeDateStampToFarmName(ByVal FarmName As String, Optional ByVal AddExtension As Boolean = True) As String
+        Dim Stamped As String = FarmName & "_" & Now.ToString("yyyyMMdd_HHmmss")
+        If AddExtension Then Stamped &= ".jalnenex_cattle_pro"
+        Return Stamped
+    End Function
+
+    ''' <summary>
+    ''' The farm name alone from a farm file path or name: no folder, extension or date and time
+    ''' stamp.
+    ''' </summary>
+    Public Function GetCleanFarmName(ByVal FarmFilePathName As String) As String
+        If String.IsNullOrEmpty(FarmFilePathName) Then Return ""
+        Dim Name As String = System.IO.Path.GetFileName(FarmFilePathName.Replace("\", System.IO.Path.DirectorySeparatorChar))
+        If Name.ToLower.EndsWith(".jalnenex_cattle_pro") Then Name = Name.Substring(0, Name.Length - ".jalnenex_cattle_pro".Length)
+        Return FarmFileStamp.Replace(Name, "")
+    End Function
+
+    ''' <summary>
+    ''' The farm file name with its date and time stamp and extension, without the folder.
+    ''' </summary>
+    Public Function GetCleanFarmName_w_DateTime(ByVal FarmFilePathName As String) As String
+        Return System.IO.Path.GetFileName(FarmFilePathName.Replace("\", System.IO.Path.DirectorySeparatorChar))
+    End Function
+
+    ''' <summary>
+    ''' The last folder name of a folder path.
+    ''' </summary>
+    Public Function GetFolderName(ByVal FolderPath As String) As String
+        Return System.IO.Path.GetFileName(FolderPath.Replace("\", System.IO.Path.DirectorySeparatorChar).TrimEnd(System.IO.Path.DirectorySeparatorChar))
+    End Function
+
+    ''' <summary>
+    ''' A farm name holds letters, digits, spaces and underscores only, and starts with a letter
+    ''' when FirstCharMustBeLetter is True.
+    ''' </summary>
+    Public Function IsNameValid(ByVal Name As String, Optional ByVal FirstCharMustBeLetter As Boolean = True) As Boolean
+        Return Trim(Name) <> "" AndAlso checkAlphaNumeric(Name, FirstCharMustBeLetter)
+    End Function
+
+    ''' <summary>
+    ''' Asks for the name of a new farm until a valid one is entered. Returns "" when the user
+    ''' cancels.
+    ''' </summary>
+    Public Function GetGoodFarmName() As String
+        Do
+            Dim FarmName As String = Trim(InputBox(RM.GetString("Please enter a name for the new farm:"), RM.GetString("Create Farm")))
+            If FarmName = "" Then Return ""
+            If FarmName.IndexOfAny(System.IO.Path.GetInvalidFileNameChars) = -1 AndAlso IsNameValid(FarmName, True) Then Return FarmName
+            MsgBox(RM.GetString("Farm_Name_Reqs_Msg"), MsgBoxStyle.Information, RM.GetString("Invalid Farm Name"))
+        Loop
+    End Function
+
+#End Region
+
+    ''' <summary>
+    ''' The task dialog description that TaskDialog.Show displays: title, icon, heading, text,
+    ''' buttons, background, the command of its check box and the footer.
+    ''' </summary>
+    Public Function CreateTaskDialogInfo(ByVal Title As String, ByVal DialogIcon As eTaskDialogIcon, ByVal Header As String, ByVal Text As String,
+                                         ByVal Buttons As eTaskDialogButton, ByVal BackgroundColor As eTaskDialogBackgroundColor,
+                                         ByVal CheckBoxCommand As Command, ByVal FooterText As String) As TaskDialogInfo
+        Return New TaskDialogInfo(Title, DialogIcon, Header, Text, Buttons, BackgroundColor, CheckBoxCommand, FooterText)
+    End Function
+
+    ''' <summary>
+    ''' The file name alone, without its folder or extension.
+    ''' </summary>
+    Public Function GetCleanFileName(ByVal FilePathName As String) As String
+        Return System.IO.Path.GetFileNameWithoutExtension(FilePathName.Replace("\", System.IO.Path.DirectorySeparatorChar))
+    End Function
+
+    ''' <summary>
+    ''' Plays the ration shot sound chosen in the settings (Ration_Shots_Sound_Value). None plays
+    ''' nothing, and a sound that can't be played is skipped.
+    ''' </summary>
+    Public Sub Play_Ration_Shot()
+        Dim Sound As System.IO.Stream
+        Select Case CType(My.Settings.Ration_Shots_Sound_Value, RationShotSound)
+            Case RationShotSound.ShutterClick : Sound = My.Resources.ShutterClick
+            Case RationShotSound.Cow : Sound = My.Resources.Cow
+            Case RationShotSound.ToyCow : Sound = My.Resources.ToyCow
+            Case RationShotSound.BusHorn : Sound = My.Resources.BusHorn
+            Case RationShotSound.Chimp : Sound = My.Resources.Chimp
+            Case RationShotSound.HandClap : Sound = My.Resources.HandClap
+            Case RationShotSound.CorkPop : Sound = My.Resources.CorkPop
+            Case RationShotSound.Laser : Sound = My.Resources.Laser
+            Case RationShotSound.Mechanical : Sound = My.Resources.Mechanical
+            Case RationShotSound.SyntheticBeep : Sound = My.Resources.SyntheticBeep
+            Case RationShotSound.Gun357 : Sound = My.Resources.Gun357
+            Case RationShotSound.Gun38 : Sound = My.Resources.Gun38
+            Case Else : Exit Sub
+        End Select
+        Try
+            My.Computer.Audio.Play(Sound, AudioPlayMode.Background)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the settings that "JALNENEX Background Updating.exe" reads into its configuration
+    ''' file beside the program, as appSettings entries. A file that can't be written is skipped.
+    ''' </summary>
+    Public Sub Save_Background_App_Info()
+        Dim Values As New Dictionary(Of String, String) From {
+            {"JALNENEX_dotCattle_FolderPath", My.Settings.JALNENEX_dotCattle_FolderPath},
+            {"Feedbanks_Folder_Path", Feedbanks_Folder_Path},
+            {"UserID", My.Settings.UserID},
+            {"CompanyID_Hash", My.Settings.CompanyID_Hash},
+            {"Auto_Check_JALNENEX_Feeds_Feedbank", CStr(My.Settings.Auto_Check_JALNENEX_Feeds_Feedbank)},
+            {"Auto_Check_JALNENEX_Commercial_Feedbank", CStr(My.Settings.Auto_Check_JALNENEX_Commercial_Feedbank)},
+            {"Auto_Check_JALNENEX_Tropical_Feedbank", CStr(My.Settings.Auto_Check_JALNENEX_Tropical_Feedbank)},
+            {"Auto_Check_JALNENEX_EU_Feeds_Feedbank", CStr(My.Settings.Auto_Check_JALNENEX_EU_Feeds_Feedbank)},
+            {"Auto_Check_Users_Guide", CStr(My.Settings.Auto_Check_Users_Guide)}}
+        Try
+            Using Writer As Xml.XmlWriter = Xml.XmlWriter.Create(My.Application.Info.DirectoryPath & "\JALNENEX Background Updating.exe.config", New Xml.XmlWriterSettings With {.Indent = True})
+                Writer.WriteStartElement("configuration")
+                Writer.WriteStartElement("appSettings")
+                For Each Value As KeyValuePair(Of String, String) In Values
+                    Writer.WriteStartElement("add")
+                    Writer.WriteAttributeString("key", Value.Key)
+                    Writer.WriteAttributeString("value", If(Value.Value, ""))
+                    Writer.WriteEndElement()
+                Next
+                Writer.WriteEndElement()
+                Writer.WriteEndElement()
+            End Using
+        Catch ex As Exception When Log_Message(ex)
+        Catch ex As Exception
+        End Try
+    End Sub
 
 End Module

@@ -389,4 +389,47 @@ Module mod_Program_Updates_S3
 
     End Sub
 
+#Region " S3 Requests "
+
+    ''' <summary>
+    ''' Downloads one file of the JALNENEX server (folder and file name in the bucket) to
+    ''' LocalFilePathName. Throws when the server can't be reached or the file can't be had.
+    ''' </summary>
+    Public Sub S3_Download(ByVal S3_Folder As String, ByVal FileName As String, ByVal LocalFilePathName As String, ByVal BucketName As String)
+        Dim DL As New SprightlySoftAWS.S3.DownloadEstimate
+        Dim RequestURL As String = DL.BuildS3RequestURL(True, "s3.amazonaws.com", BucketName, S3_Folder & "/" & FileName, "")
+        If Not DL.DownloadFile(RequestURL, "GET", New Dictionary(Of String, String), LocalFilePathName, False) Then
+            Throw New ApplicationException("Download Failed: " & S3_Folder & "/" & FileName)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' True when the file is on the JALNENEX server; False when it isn't or the server can't be
+    ''' reached.
+    ''' </summary>
+    Public Function S3_File_Exists(ByVal S3_Folder As String, ByVal FileName As String, ByVal BucketName As String) As Boolean
+        Try
+            S3_Get_File_Last_Modified_Date(S3_Folder, FileName, BucketName)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The date the file on the JALNENEX server was last changed. Throws when the server can't be
+    ''' reached or the file isn't there.
+    ''' </summary>
+    Public Function S3_Get_File_Last_Modified_Date(ByVal S3_Folder As String, ByVal FileName As String, ByVal BucketName As String) As Date
+        Dim DL As New SprightlySoftAWS.S3.DownloadEstimate
+        Dim Request As Net.HttpWebRequest = CType(Net.WebRequest.Create(DL.BuildS3RequestURL(True, "s3.amazonaws.com", BucketName, S3_Folder & "/" & FileName, "")), Net.HttpWebRequest)
+        Request.Method = "HEAD"
+        Request.Timeout = 15000
+        Using Response As Net.HttpWebResponse = CType(Request.GetResponse(), Net.HttpWebResponse)
+            Return Response.LastModified
+        End Using
+    End Function
+
+#End Region
+
 End Module

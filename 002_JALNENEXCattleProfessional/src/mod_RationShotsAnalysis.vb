@@ -224,72 +224,72 @@ Module mod_RationShotsAnalysis
                     ' used in the other cases.
                     n = (.GIT.Total_C16_1_Intake + .GIT.Total_C18_1_Trans_Intake + .GIT.Total_C18_1_Cis_Intake + .GIT.Total_C18_2_Intake + .GIT.Total_C18_3_Intake) / (.TotalDMFed * 1000) * 100
                 Case "MET (%Rqd)"
-                    n = .get_AA_per_Req(0)
+                    n = .AA_per_Req(0)
                 Case "LYS (%Rqd)"
-                    n = .get_AA_per_Req(1)
+                    n = .AA_per_Req(1)
                 Case "ARG (%Rqd)"
-                    n = .get_AA_per_Req(2)
+                    n = .AA_per_Req(2)
                 Case "THR (%Rqd)"
-                    n = .get_AA_per_Req(3)
+                    n = .AA_per_Req(3)
                 Case "LEU (%Rqd)"
-                    n = .get_AA_per_Req(4)
+                    n = .AA_per_Req(4)
                 Case "ILE (%Rqd)"
-                    n = .get_AA_per_Req(5)
+                    n = .AA_per_Req(5)
                 Case "VAL (%Rqd)"
-                    n = .get_AA_per_Req(6)
+                    n = .AA_per_Req(6)
                 Case "HIS (%Rqd)"
-                    n = .get_AA_per_Req(7)
+                    n = .AA_per_Req(7)
                 Case "PHE (%Rqd)"
-                    n = .get_AA_per_Req(8)
+                    n = .AA_per_Req(8)
                 Case "TRP (%Rqd)"
-                    n = .get_AA_per_Req(9)
+                    n = .AA_per_Req(9)
                 Case "MET (%MP)"
-                    n = .GIT.get_AA_to_MP(0)
+                    n = .GIT.AA_to_MP(0)
                 Case "LYS (%MP)"
-                    n = .GIT.get_AA_to_MP(1)
+                    n = .GIT.AA_to_MP(1)
                 Case "ARG (%MP)"
-                    n = .GIT.get_AA_to_MP(2)
+                    n = .GIT.AA_to_MP(2)
                 Case "THR (%MP)"
-                    n = .GIT.get_AA_to_MP(3)
+                    n = .GIT.AA_to_MP(3)
                 Case "LEU (%MP)"
-                    n = .GIT.get_AA_to_MP(4)
+                    n = .GIT.AA_to_MP(4)
                 Case "ILE (%MP)"
-                    n = .GIT.get_AA_to_MP(5)
+                    n = .GIT.AA_to_MP(5)
                 Case "VAL (%MP)"
-                    n = .GIT.get_AA_to_MP(6)
+                    n = .GIT.AA_to_MP(6)
                 Case "HIS (%MP)"
-                    n = .GIT.get_AA_to_MP(7)
+                    n = .GIT.AA_to_MP(7)
                 Case "PHE (%MP)"
-                    n = .GIT.get_AA_to_MP(8)
+                    n = .GIT.AA_to_MP(8)
                 Case "TRP (%MP)"
-                    n = .GIT.get_AA_to_MP(9)
+                    n = .GIT.AA_to_MP(9)
                 Case "MET (g)"
                     ' Converts the amino acid percent of MP into an amount on the scale of
                     ' MP_Total_Supply. For example, 2.5 / 100 * 2500 = 62.5.
-                    n = .GIT.get_AA_to_MP(0) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(0) / 100 * .MP_Total_Supply
                 Case "LYS (g)"
-                    n = .GIT.get_AA_to_MP(1) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(1) / 100 * .MP_Total_Supply
                 Case "ARG (g)"
-                    n = .GIT.get_AA_to_MP(2) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(2) / 100 * .MP_Total_Supply
                 Case "THR (g)"
-                    n = .GIT.get_AA_to_MP(3) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(3) / 100 * .MP_Total_Supply
                 Case "LEU (g)"
-                    n = .GIT.get_AA_to_MP(4) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(4) / 100 * .MP_Total_Supply
                 Case "ILE (g)"
-                    n = .GIT.get_AA_to_MP(5) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(5) / 100 * .MP_Total_Supply
                 ' Both spellings of the label map to the same value.
                 Case "VAL (g)", "Val (g)"
-                    n = .GIT.get_AA_to_MP(6) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(6) / 100 * .MP_Total_Supply
                 Case "HIS (g)"
-                    n = .GIT.get_AA_to_MP(7) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(7) / 100 * .MP_Total_Supply
                 Case "PHE (g)"
-                    n = .GIT.get_AA_to_MP(8) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(8) / 100 * .MP_Total_Supply
                 Case "TRP (g)"
-                    n = .GIT.get_AA_to_MP(9) / 100 * .MP_Total_Supply
+                    n = .GIT.AA_to_MP(9) / 100 * .MP_Total_Supply
                 Case "LYS:MET"
                     ' This is the ratio of two percents of MP, so the units cancel. For example,
                     ' 6.6 / 2.2 = 3.
-                    n = .GIT.get_AA_to_MP(1) / .GIT.get_AA_to_MP(0)
+                    n = .GIT.AA_to_MP(1) / .GIT.AA_to_MP(0)
                 Case "Predicted Milk True Protein (g)"
                     n = .Pred_Milk_Protein_Yield_g
                 Case "Actual Milk True Protein (g)"

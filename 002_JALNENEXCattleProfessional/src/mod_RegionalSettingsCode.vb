@@ -16,12 +16,15 @@ Partial Module mod_RegionalSettingsCode
         Dim foundindex As Integer = -1
         Dim i As Integer
 
-        'First, get the available resource files for the language from the directory.
-        For Each foundFile As String In My.Computer.FileSystem.GetFiles(Resources_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.resources")
-            ' Only the bare file name is kept, and it must match a Case in Get_Language_Name
-            ' exactly or that file is left out of the list.
-            CultureFileList.Add(foundFile.Replace(Resources_Folder_Path & "\", ""))
-        Next
+        'First, get the available resource files for the language from the directory (none when
+        'no language file has been installed or downloaded and the folder is missing).
+        If My.Computer.FileSystem.DirectoryExists(Resources_Folder_Path) Then
+            For Each foundFile As String In My.Computer.FileSystem.GetFiles(Resources_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.resources")
+                ' Only the bare file name is kept, and it must match a Case in Get_Language_Name
+                ' exactly or that file is left out of the list.
+                CultureFileList.Add(foundFile.Replace(Resources_Folder_Path & "\", ""))
+            Next
+        End If
 
         'next, convert the file name into the full language name
         If CultureFileList.Count > 0 Then
@@ -234,5 +237,24 @@ Partial Module mod_RegionalSettingsCode
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' The neutral (English) key of a text shown in the current language: the name whose
+    ''' translation in the loaded language file is Value. A value that is no translation, or is
+    ''' not text, is returned as it is.
+    ''' </summary>
+    Public Function CultureNeutralVal(ByVal Value As Object) As Object
+        If Not TypeOf Value Is String OrElse IsNothing(RM) OrElse IsNothing(RM.mgr) Then Return Value
+        Try
+            Dim Translations As System.Resources.ResourceSet = RM.mgr.GetResourceSet(Threading.Thread.CurrentThread.CurrentUICulture, True, True)
+            If Not IsNothing(Translations) Then
+                For Each Entry As DictionaryEntry In Translations
+                    If TypeOf Entry.Value Is String AndAlso CStr(Entry.Value) = CStr(Value) Then Return CStr(Entry.Key)
+                Next
+            End If
+        Catch ex As Exception
+        End Try
+        Return Value
+    End Function
 
 End Module

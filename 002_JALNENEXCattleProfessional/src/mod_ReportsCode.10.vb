@@ -350,16 +350,16 @@ Partial Module mod_ReportsCode
         strUreaCost = Format(DisplayEnergy(C.Urea_Cost), "0.00")
         ' AA indices used here: 0 for MET, 1 for LYS and 7 for HIS, as labelled in the amino acid
         ' table.
-        strMetPrctRqd = Format(C.get_AA_per_Req(0), "0.0")
-        strMetPrctMP = Format(C.GIT.get_AA_to_MP(0), "0.00") & "%"
-        strLysPrctRqd = Format(C.get_AA_per_Req(1), "0.0")
-        strLysPrctMP = Format(C.GIT.get_AA_to_MP(1), "0.00") & "%"
-        strHisPrctRqd = Format(C.get_AA_per_Req(7), "0.0")
-        strHisPrctMP = Format(C.GIT.get_AA_to_MP(7), "0.00") & "%"
+        strMetPrctRqd = Format(C.AA_per_Req(0), "0.0")
+        strMetPrctMP = Format(C.GIT.AA_to_MP(0), "0.00") & "%"
+        strLysPrctRqd = Format(C.AA_per_Req(1), "0.0")
+        strLysPrctMP = Format(C.GIT.AA_to_MP(1), "0.00") & "%"
+        strHisPrctRqd = Format(C.AA_per_Req(7), "0.0")
+        strHisPrctMP = Format(C.GIT.AA_to_MP(7), "0.00") & "%"
         ' LYS:MET divides index 1 by index 0. This matches the MET and LYS rows, which read
         ' indices 0 and 1. Zero methionine shows N/A. Example: 6.60 / 2.20 = 3.00.
-        If C.GIT.get_AA_to_MP(0) > 0 Then
-            strLysToMet = Format(C.GIT.get_AA_to_MP(1) / C.GIT.get_AA_to_MP(0), "0.00")
+        If C.GIT.AA_to_MP(0) > 0 Then
+            strLysToMet = Format(C.GIT.AA_to_MP(1) / C.GIT.AA_to_MP(0), "0.00")
         Else
             strLysToMet = RM.GetString("N/A")
         End If
@@ -499,8 +499,8 @@ Partial Module mod_ReportsCode
             Dim dblMilkPtn As Single = C.MilkProduction
             Dim dblMP_AllowMilk As Single = C.MP_AllowableMilk
             Dim dblMilkProtein As Single = C.MilkProtein
-            Dim dblLysAAPerMP As Single = C.GIT.get_AA_to_MP(0)
-            Dim dblMetAAPerMP As Single = C.GIT.get_AA_to_MP(1)
+            Dim dblLysAAPerMP As Single = C.GIT.AA_to_MP(0)
+            Dim dblMetAAPerMP As Single = C.GIT.AA_to_MP(1)
 
             If My.Settings.Metric Then
                 strExMilk = Format(DisplayWeight(dblMP_AllowMilk), "0.0") & " " & RM.GetString("kg")

@@ -55,14 +55,14 @@ Partial Module mod_ReportsCode
 
         Nutrient.Add(RM.GetString("LYS"))
         ' Index 1 feeds the LYS row and index 0 the MET row.
-        Balance.Add(Format(C.get_AA_MP_Balance(1), "0.0"))
+        Balance.Add(Format(C.AA_MP_Balance(1), "0.0"))
         UnitLabel.Add(RM.GetString("(g)"))
-        PercentReq.Add(Format(C.get_AA_per_Req(1), "0.0"))
+        PercentReq.Add(Format(C.AA_per_Req(1), "0.0"))
 
         Nutrient.Add(RM.GetString("MET"))
-        Balance.Add(Format(C.get_AA_MP_Balance(0), "0.0"))
+        Balance.Add(Format(C.AA_MP_Balance(0), "0.0"))
         UnitLabel.Add(RM.GetString("(g)"))
-        PercentReq.Add(Format(C.get_AA_per_Req(0), "0.0"))
+        PercentReq.Add(Format(C.AA_per_Req(0), "0.0"))
 
         Nutrient.Add(RM.GetString("Ca"))
         Balance.Add(Format(C.Ca_Balance, "0.00"))

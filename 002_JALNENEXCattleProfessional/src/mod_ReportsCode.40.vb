@@ -9,6 +9,8 @@ Imports System.Drawing.Printing
 
 Partial Module mod_ReportsCode
 
+    Private ReportName As String = ""
+
     ''' <summary>
     ''' Adds the title, a 0.5 cm spacer, the summary and the recipe notes to the document body. curX
     ''' and curY go by reference to ReportTitle and Summary, and the notes are placed at whatever

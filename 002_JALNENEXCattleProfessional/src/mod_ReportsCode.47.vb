@@ -311,7 +311,7 @@ Partial Module mod_ReportsCode
                         Doc.Body.Children.Add(ValueChart)
                         ' A blank caption adds no text object. Only the chart height and gap are
                         ' added to Y.
-                        If Trim(ValueNames(i)) <> "" Then
+                        If Strings.Trim(ValueNames(i)) <> "" Then
                             ' A captioned chart takes 10 + 0.1 + 1 + 0.3 = 11.4 cm and an
                             ' uncaptioned one takes 10.3 cm. Starting at 3 cm, the second chart
                             ' begins at 14.4 cm and the third passes the 20 cm test.

@@ -306,15 +306,15 @@ Partial Module mod_ReportsCode
 
             Labels.Add(RM.GetString("LYS"))
             Units.Add(RM.GetString("%MP"))
-            Values.Add(.GIT.AA_to_MP(AminoAcid.iLysine))
+            Values.Add(.GIT.AA_to_MP(Cattle_Class_Library.AA.LYS))
 
             Labels.Add(RM.GetString("MET"))
             Units.Add(RM.GetString("%MP"))
-            Values.Add(.GIT.AA_to_MP(AminoAcid.iMethionine))
+            Values.Add(.GIT.AA_to_MP(Cattle_Class_Library.AA.MET))
 
             Labels.Add(RM.GetString("LYS:MET"))
             Units.Add("-")
-            Values.Add(.GIT.AA_to_MP(AminoAcid.iLysine) / .GIT.AA_to_MP(AminoAcid.iMethionine))
+            Values.Add(.GIT.AA_to_MP(Cattle_Class_Library.AA.LYS) / .GIT.AA_to_MP(Cattle_Class_Library.AA.MET))
 
             ' A case-sensitive substring test. Any animal type whose text lacks "Lactating" gets
             ' the gain rows instead of the milk rows.

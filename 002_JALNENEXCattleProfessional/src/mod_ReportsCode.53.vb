@@ -995,7 +995,7 @@ Partial Module mod_ReportsCode
                 proceed = True
             ElseIf Trim(Comp.Password) = "" Then
                 proceed = True
-            ElseIf FeedPasswordPresent(Comp.Password) Then
+            ElseIf Feed_Password_Present(Comp.Password) Then
                 proceed = True
             Else
                 proceed = False

@@ -60,7 +60,7 @@ Partial Module mod_ReportsCode
             strPercentFermentableC = Format(C.GIT.Rumen.Total_FermentableCHO / 1000 / C.GIT.Total_CHO_Intake * 100, "0.00")
             strPercentFermentableCHO = Format(C.GIT.Rumen.Total_FermentableCHO / 1000 / C.TotalDMFed * 100, "0.00")
             ' Ratio of lysine to methionine, each as a share of MP; 6.6 over 2.2 gives 3.00.
-            strLys_Met_Req = Format(C.GIT.AA_to_MP(aaLys) / C.GIT.AA_to_MP(aaMet), "0.00")
+            strLys_Met_Req = Format(C.GIT.AA_to_MP(Cattle_Class_Library.AA.LYS) / C.GIT.AA_to_MP(Cattle_Class_Library.AA.MET), "0.00")
 
             ' Rumen nitrogen values are shown as whole numbers.
             strPep = Format(C.GIT.Rumen.DailyPep_N_Balance, "0")
@@ -68,12 +68,12 @@ Partial Module mod_ReportsCode
             strNH3 = Format(C.GIT.Rumen.FCBact_NH3_Balance, "0")
             strPerNH3Req = Format(C.GIT.Rumen.perNH3Req, "0")
 
-            strMetBal = Format(C.AA_MP_Balance(aaMet), "0.0")
-            strPerMetReq = Format(C.AA_per_Req(aaMet), "0")
-            strPerMetMP = Format(C.GIT.AA_to_MP(aaMet), "0.0")
-            strLysBal = Format(C.AA_MP_Balance(aaLys), "0.0")
-            strPerLysReq = Format(C.AA_per_Req(aaLys), "0")
-            strPerLysMP = Format(C.GIT.AA_to_MP(aaLys), "0.0")
+            strMetBal = Format(C.AA_MP_Balance(Cattle_Class_Library.AA.MET), "0.0")
+            strPerMetReq = Format(C.AA_per_Req(Cattle_Class_Library.AA.MET), "0")
+            strPerMetMP = Format(C.GIT.AA_to_MP(Cattle_Class_Library.AA.MET), "0.0")
+            strLysBal = Format(C.AA_MP_Balance(Cattle_Class_Library.AA.LYS), "0.0")
+            strPerLysReq = Format(C.AA_per_Req(Cattle_Class_Library.AA.LYS), "0")
+            strPerLysMP = Format(C.GIT.AA_to_MP(Cattle_Class_Library.AA.LYS), "0.0")
 
             strMilkCP = Format(DisplayWeight(.MilkProduction), "0.0")
             strMilkFat = Format(.MilkFat, "0.00")

@@ -130,45 +130,45 @@ Partial Module mod_ReportsCode
                                 ' Index order 0 to 9 is MET, LYS, ARG, THR, LEU, ILE, VAL, HIS,
                                 ' PHE, TRP. The same indices are used for the %MP, gram, ratio and
                                 ' per-ME rows, so all of them must change together.
-                                Case "MET (%Rqd)" : Val = .get_AA_per_Req(0)
-                                Case "LYS (%Rqd)" : Val = .get_AA_per_Req(1)
-                                Case "ARG (%Rqd)" : Val = .get_AA_per_Req(2)
-                                Case "THR (%Rqd)" : Val = .get_AA_per_Req(3)
-                                Case "LEU (%Rqd)" : Val = .get_AA_per_Req(4)
-                                Case "ILE (%Rqd)" : Val = .get_AA_per_Req(5)
-                                Case "VAL (%Rqd)" : Val = .get_AA_per_Req(6)
-                                Case "HIS (%Rqd)" : Val = .get_AA_per_Req(7)
-                                Case "PHE (%Rqd)" : Val = .get_AA_per_Req(8)
-                                Case "TRP (%Rqd)" : Val = .get_AA_per_Req(9)
+                                Case "MET (%Rqd)" : Val = .AA_per_Req(0)
+                                Case "LYS (%Rqd)" : Val = .AA_per_Req(1)
+                                Case "ARG (%Rqd)" : Val = .AA_per_Req(2)
+                                Case "THR (%Rqd)" : Val = .AA_per_Req(3)
+                                Case "LEU (%Rqd)" : Val = .AA_per_Req(4)
+                                Case "ILE (%Rqd)" : Val = .AA_per_Req(5)
+                                Case "VAL (%Rqd)" : Val = .AA_per_Req(6)
+                                Case "HIS (%Rqd)" : Val = .AA_per_Req(7)
+                                Case "PHE (%Rqd)" : Val = .AA_per_Req(8)
+                                Case "TRP (%Rqd)" : Val = .AA_per_Req(9)
 
-                                Case "MET (%MP)" : Val = .GIT.get_AA_to_MP(0)
-                                Case "LYS (%MP)" : Val = .GIT.get_AA_to_MP(1)
-                                Case "ARG (%MP)" : Val = .GIT.get_AA_to_MP(2)
-                                Case "THR (%MP)" : Val = .GIT.get_AA_to_MP(3)
-                                Case "LEU (%MP)" : Val = .GIT.get_AA_to_MP(4)
-                                Case "ILE (%MP)" : Val = .GIT.get_AA_to_MP(5)
-                                Case "VAL (%MP)" : Val = .GIT.get_AA_to_MP(6)
-                                Case "HIS (%MP)" : Val = .GIT.get_AA_to_MP(7)
-                                Case "PHE (%MP)" : Val = .GIT.get_AA_to_MP(8)
-                                Case "TRP (%MP)" : Val = .GIT.get_AA_to_MP(9)
+                                Case "MET (%MP)" : Val = .GIT.AA_to_MP(0)
+                                Case "LYS (%MP)" : Val = .GIT.AA_to_MP(1)
+                                Case "ARG (%MP)" : Val = .GIT.AA_to_MP(2)
+                                Case "THR (%MP)" : Val = .GIT.AA_to_MP(3)
+                                Case "LEU (%MP)" : Val = .GIT.AA_to_MP(4)
+                                Case "ILE (%MP)" : Val = .GIT.AA_to_MP(5)
+                                Case "VAL (%MP)" : Val = .GIT.AA_to_MP(6)
+                                Case "HIS (%MP)" : Val = .GIT.AA_to_MP(7)
+                                Case "PHE (%MP)" : Val = .GIT.AA_to_MP(8)
+                                Case "TRP (%MP)" : Val = .GIT.AA_to_MP(9)
 
                                 ' Grams come from the share of MP multiplied by total MP supply.
                                 ' Example: 2.2% of 2500 g = 55 g.
-                                Case "MET (g)" : Val = .GIT.get_AA_to_MP(0) / 100 * .MP_Total_Supply
-                                Case "LYS (g)" : Val = .GIT.get_AA_to_MP(1) / 100 * .MP_Total_Supply
-                                Case "ARG (g)" : Val = .GIT.get_AA_to_MP(2) / 100 * .MP_Total_Supply
-                                Case "THR (g)" : Val = .GIT.get_AA_to_MP(3) / 100 * .MP_Total_Supply
-                                Case "LEU (g)" : Val = .GIT.get_AA_to_MP(4) / 100 * .MP_Total_Supply
-                                Case "ILE (g)" : Val = .GIT.get_AA_to_MP(5) / 100 * .MP_Total_Supply
+                                Case "MET (g)" : Val = .GIT.AA_to_MP(0) / 100 * .MP_Total_Supply
+                                Case "LYS (g)" : Val = .GIT.AA_to_MP(1) / 100 * .MP_Total_Supply
+                                Case "ARG (g)" : Val = .GIT.AA_to_MP(2) / 100 * .MP_Total_Supply
+                                Case "THR (g)" : Val = .GIT.AA_to_MP(3) / 100 * .MP_Total_Supply
+                                Case "LEU (g)" : Val = .GIT.AA_to_MP(4) / 100 * .MP_Total_Supply
+                                Case "ILE (g)" : Val = .GIT.AA_to_MP(5) / 100 * .MP_Total_Supply
                                 ' Both spellings of the key map to the same row.
-                                Case "VAL (g)", "Val (g)" : Val = .GIT.get_AA_to_MP(6) / 100 * .MP_Total_Supply
-                                Case "HIS (g)" : Val = .GIT.get_AA_to_MP(7) / 100 * .MP_Total_Supply
-                                Case "PHE (g)" : Val = .GIT.get_AA_to_MP(8) / 100 * .MP_Total_Supply
-                                Case "TRP (g)" : Val = .GIT.get_AA_to_MP(9) / 100 * .MP_Total_Supply
+                                Case "VAL (g)", "Val (g)" : Val = .GIT.AA_to_MP(6) / 100 * .MP_Total_Supply
+                                Case "HIS (g)" : Val = .GIT.AA_to_MP(7) / 100 * .MP_Total_Supply
+                                Case "PHE (g)" : Val = .GIT.AA_to_MP(8) / 100 * .MP_Total_Supply
+                                Case "TRP (g)" : Val = .GIT.AA_to_MP(9) / 100 * .MP_Total_Supply
 
                                 ' Both shares are of the same MP supply, so their ratio equals the
                                 ' ratio in grams. Example: 6.6 / 2.2 = 3.0.
-                                Case "LYS:MET" : Val = .GIT.get_AA_to_MP(1) / .GIT.get_AA_to_MP(0)
+                                Case "LYS:MET" : Val = .GIT.AA_to_MP(1) / .GIT.AA_to_MP(0)
 
                                 Case "Predicted Milk True Protein (g)" : Val = .Pred_Milk_Protein_Yield_g
                                 Case "Actual Milk True Protein (g)" : Val = .Actual_Milk_Protein_Yield_g
@@ -403,8 +403,8 @@ Partial Module mod_ReportsCode
                                 Case "Total NDF (%BW)" : Val = .GIT.Total_NDF_Intake / .FBW * 100
                                 ' MET grams are divided by ME supply, so the value is grams per
                                 ' unit of ME.
-                                Case "MET:ME" : Val = .GIT.get_AA_to_MP(0) / 100 * .MP_Total_Supply / .MEng_Total_Supply
-                                Case "LYS:ME" : Val = .GIT.get_AA_to_MP(1) / 100 * .MP_Total_Supply / .MEng_Total_Supply
+                                Case "MET:ME" : Val = .GIT.AA_to_MP(0) / 100 * .MP_Total_Supply / .MEng_Total_Supply
+                                Case "LYS:ME" : Val = .GIT.AA_to_MP(1) / 100 * .MP_Total_Supply / .MEng_Total_Supply
 
                                 Case "Milk Production (%BW)" : Val = .MilkProduction / .FBW * 100
 

@@ -1631,4 +1631,47 @@ Module mod_Screen_Calls
 	
 #End Region
 
+#Region " Ration Exports "
+
+	''' <summary>
+	''' The farm's animal groups as "Location - Group" names, in farm order.
+	''' </summary>
+	Public Function Get_Farm_Group_Names() As List(Of String)
+		Dim Names As New List(Of String)
+		If IsNothing(Farm) Then Return Names
+		For Each L As Loc In Farm.Locations
+			For Each CattleName As String In L.Cattle_Names()
+				Names.Add(L.Name & " - " & CattleName)
+			Next
+		Next
+		Return Names
+	End Function
+
+	''' <summary>
+	''' Writes the rations of the chosen groups ("Location - Group" names) to a CSV file: one line
+	''' per recipe feed with its daily dry matter and as-fed amounts (kg/head/day).
+	''' </summary>
+	Public Sub Write_Group_Rations_CSV(ByVal Group_Names As List(Of String), ByVal FilePathName As String)
+		Dim Q = Function(Value As String) """" & If(Value, "").Replace("""", """""") & """"
+		Dim Lines As New List(Of String)
+		Lines.Add(String.Join(",", {Q("Farm"), Q("Location"), Q("Group"), Q("Recipe"), Q("Feed"), Q("Source"), Q("kg DM/day"), Q("kg As-Fed/day")}))
+		For Each L As Loc In Farm.Locations
+			For Each CattleName As String In L.Cattle_Names()
+				If Not Group_Names.Contains(L.Name & " - " & CattleName) Then Continue For
+				Dim C As JALNENEX.Cattle_Class_Library.clsCattle = FarmDB_Get_Cattle(L.Name, CattleName)
+				If IsNothing(C) OrElse IsNothing(C.Ration) OrElse IsNothing(C.Ration.Recipe) Then Continue For
+				With C.Ration.Recipe
+					For x As Integer = 0 To .NumFeeds - 1
+						Lines.Add(String.Join(",", {Q(Farm.Name), Q(L.Name), Q(CattleName), Q(.Name), Q(.GetFeedName(x)), Q(.GetSource(x)),
+						                             .Get_DMamt(x, C.TotalDMFed).ToString("0.000", Globalization.CultureInfo.InvariantCulture),
+						                             .Get_AFamt(x, C.TotalDMFed).ToString("0.000", Globalization.CultureInfo.InvariantCulture)}))
+					Next
+				End With
+			Next
+		Next
+		IO.File.WriteAllLines(FilePathName, Lines)
+	End Sub
+
+#End Region
+
 End Module

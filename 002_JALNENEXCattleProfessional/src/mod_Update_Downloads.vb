@@ -174,4 +174,50 @@ Module mod_Update_Downloads
 
     End Sub
 
+    ''' <summary>
+    ''' Where the latest JALNENEX announcements are kept once downloaded.
+    ''' </summary>
+    Public Function Announcements_File_PathName() As String
+        Return Misc_Folder_Path & "\JALNENEX Announcements.txt"
+    End Function
+
+    ''' <summary>
+    ''' Fetches the JALNENEX announcements as often as Announcements_Check_Rate asks (the date of
+    ''' the copy kept tells when they were last fetched) and shows them when they have changed.
+    ''' Nothing is shown when the server can't be reached.
+    ''' </summary>
+    Public Sub Announcements_Check()
+        Dim Rate As Announcements_Check_Rate = CType(My.Settings.Announcements_Check_Rate, Announcements_Check_Rate)
+        If Rate = Announcements_Check_Rate.Never Then Exit Sub
+
+        Dim LocalFile As String = Announcements_File_PathName()
+        Dim Previous As String = ""
+        Dim Last_Check As Date = Date.MinValue
+        If IO.File.Exists(LocalFile) Then
+            Previous = IO.File.ReadAllText(LocalFile)
+            Last_Check = IO.File.GetLastWriteTime(LocalFile).Date
+        End If
+
+        Dim Due As Boolean
+        Select Case Rate
+            Case Announcements_Check_Rate.Daily : Due = Now.Date > Last_Check
+            Case Announcements_Check_Rate.Weekly : Due = Now.Date >= Last_Check.AddDays(7)
+            Case Announcements_Check_Rate.Monthly : Due = Now.Date >= Last_Check.AddMonths(1)
+            Case Else : Due = True
+        End Select
+        If Not Due Then Exit Sub
+
+        Try
+            S3_Download("Announcements", "JALNENEX Announcements.txt", LocalFile, "files.vendor.example")
+        Catch ex As Exception
+            Exit Sub
+        End Try
+
+        Dim Latest As String = IO.File.ReadAllText(LocalFile)
+        If Trim(Latest) <> "" AndAlso Latest <> Previous Then
+            Dim dlgA As New frmAnnouncements
+            dlgA.ShowDialog()
+        End If
+    End Sub
+
 End Module

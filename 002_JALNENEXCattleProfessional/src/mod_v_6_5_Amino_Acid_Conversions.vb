@@ -235,7 +235,7 @@ Module mod_v_6_5_Amino_Acid_Conversions
                             ' Protected feeds whose password is not present are still converted.
                             ' They only add to N_PW_Converted_Matched, and their IDs stay out of
                             ' the matched lists.
-                            If FeedPasswordPresent(FarmDB_Feeds(F).PWD) = False Then
+                            If Feed_Password_Present(FarmDB_Feeds(F).PWD) = False Then
 
                                 PwdProtected = True
 
@@ -263,7 +263,7 @@ Module mod_v_6_5_Amino_Acid_Conversions
 
                     If Comp.Password <> "" Then
 
-                        If FeedPasswordPresent(Comp.Password) = False Then
+                        If Feed_Password_Present(Comp.Password) = False Then
 
                             PwdProtected = True
 
@@ -445,7 +445,7 @@ Finish:
 
             If Comp.Password <> "" Then
 
-                If FeedPasswordPresent(Comp.Password) = False Then
+                If Feed_Password_Present(Comp.Password) = False Then
 
                     PwdProtected = True
 
@@ -624,7 +624,7 @@ Finish:
 
                             ' A protected feed is converted like any other, but only counted; its
                             ' ID is not written to the log.
-                            If FeedPasswordPresent(FB_Feeds(F).PWD) = False Then
+                            If Feed_Password_Present(FB_Feeds(F).PWD) = False Then
 
                                 PwdProtected = True
 
@@ -658,7 +658,7 @@ Finish:
 
                     If Comp.Password <> "" Then
 
-                        If FeedPasswordPresent(Comp.Password) = False Then
+                        If Feed_Password_Present(Comp.Password) = False Then
 
                             PwdProtected = True
 
@@ -830,7 +830,7 @@ Finish:
 
             If Comp.Password <> "" Then
 
-                If FeedPasswordPresent(Comp.Password) = False Then
+                If Feed_Password_Present(Comp.Password) = False Then
 
                     PwdProtected = True
 

@@ -744,10 +744,20 @@ Namespace FarPoint.Win.Spread
                 Return mList.First(Function(s) s.SheetName = name)
             End Get
         End Property
-        Public ReadOnly Property Count As Integer
+        ''' <summary>Setting it drops the sheets past the new count, or adds blank ones.</summary>
+        Public Property Count As Integer
             Get
                 Return mList.Count
             End Get
+            Set(value As Integer)
+                While mList.Count > value
+                    mList(mList.Count - 1).Owner = Nothing : mList.RemoveAt(mList.Count - 1)
+                End While
+                While mList.Count < value
+                    Dim s As New SheetView : s.Owner = mSpread : mList.Add(s)
+                End While
+                mSpread.SheetsChanged()
+            End Set
         End Property
         Friend Function IndexOf(sheet As SheetView) As Integer
             Return mList.IndexOf(sheet)

@@ -1,0 +1,58 @@
+Imports JALNENEX.Cattle_Class_Library
+
+''' <summary>
+''' Options for the formulation report of a mix fed in a group's ration. The caller sets
+''' CompTotalAsFed, the mix's as-fed amount in the ration; Create builds the report through
+''' Formulation_Mix_Report, which shows it in its own preview window.
+''' </summary>
+Public Class frmMixFormulationReport
+
+    Private C As clsCattle
+    Private Comp As clsComposite
+    Public CompTotalAsFed As Single
+
+    Public Sub New(ByVal C As clsCattle, ByVal Comp As clsComposite)
+        InitializeComponent()
+        Me.C = C
+        Me.Comp = Comp
+    End Sub
+
+    Public Sub SetUp()
+        Me.Text = RM.GetString("Mix Formulation Report") & "  (" & Comp.Name & ")"
+        chkIngredients.Text = RM.GetString("Show Ingredient Detail")
+        chkNutrients.Text = RM.GetString("Show Nutrient Analysis")
+        chkNotes.Text = RM.GetString("Show Notes")
+        lblAsFed.Text = RM.GetString("As-Fed Amount") & ":  " & Format(CompTotalAsFed, "0.00") & " " & kgORlbs()
+        lblDecimals.Text = RM.GetString("Decimal Places")
+        lblSortBy.Text = RM.GetString("Sort By")
+        lblOrderBy.Text = RM.GetString("Order")
+        btnCreate.Text = RM.GetString("Create")
+        btnCancel.Text = RM.GetString("Cancel")
+
+        ' The report maps these localized texts back to its own keys.
+        cboSortBy.Items.Clear()
+        cboSortBy.Items.AddRange(New Object() {RM.GetString("None"), RM.GetString("Feed Name"), RM.GetString("Dry Matter Amount"), RM.GetString("As-Fed Amount")})
+        cboSortBy.SelectedIndex = 0
+        cboOrderBy.Items.Clear()
+        cboOrderBy.Items.AddRange(New Object() {RM.GetString("Descending"), RM.GetString("Ascending")})
+        cboOrderBy.SelectedIndex = 0
+        cboOrderBy.Enabled = False
+    End Sub
+
+    Private Sub cboSortBy_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSortBy.SelectedIndexChanged
+        cboOrderBy.Enabled = cboSortBy.SelectedIndex > 0
+    End Sub
+
+    Private Sub chkIngredients_CheckedChanged(sender As Object, e As EventArgs) Handles chkIngredients.CheckedChanged
+        cboSortBy.Enabled = chkIngredients.Checked
+    End Sub
+
+    Private Sub btnCreate_Click(sender As Object, e As EventArgs) Handles btnCreate.Click
+        Me.Cursor = Cursors.WaitCursor
+        Formulation_Mix_Report(C, Comp, CompTotalAsFed, chkIngredients.Checked, cboSortBy.Text, cboOrderBy.Text, chkNutrients.Checked, CInt(nudDecimals.Value), chkNotes.Checked)
+        Me.Cursor = Cursors.Default
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,48 @@
+''' <summary>
+''' Lists a mix's feeds, each with its type, for the user to tick the ones to take out. Remove
+''' leaves them in selected_FeedIDs and raises FeedsRemoved; the caller takes them out of the mix
+''' and closes this window when that succeeds.
+''' </summary>
+Public Class frmRemoveFeeds
+
+    Public Event FeedsRemoved(ByVal sender As Object, ByVal e As EventArgs)
+
+    Public selected_FeedIDs As New List(Of String)
+
+    Private FeedIDs As List(Of String)
+
+    Public Sub New(ByVal FeedIDs As List(Of String), ByVal FeedTypes As List(Of String))
+        InitializeComponent()
+        Me.FeedIDs = FeedIDs
+
+        Text = RM.GetString("Remove Feeds")
+        lblFeeds.Text = RM.GetString("Tick the feeds to remove") & ":"
+        btnRemove.Text = RM.GetString("Remove")
+        btnCancel.Text = RM.GetString("Cancel")
+
+        For i As Integer = 0 To FeedIDs.Count - 1
+            If i < FeedTypes.Count Then
+                clbFeeds.Items.Add(GetSimplestFeedID(FeedIDs(i)) & "   (" & FeedTypes(i) & ")")
+            Else
+                clbFeeds.Items.Add(GetSimplestFeedID(FeedIDs(i)))
+            End If
+        Next
+    End Sub
+
+    Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
+        selected_FeedIDs = New List(Of String)
+        For Each i As Integer In clbFeeds.CheckedIndices
+            selected_FeedIDs.Add(FeedIDs(i))
+        Next
+        If selected_FeedIDs.Count = 0 Then
+            MsgBox(RM.GetString("Please tick at least one feed to remove."), MsgBoxStyle.Information, Text)
+            Exit Sub
+        End If
+        RaiseEvent FeedsRemoved(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        Close()
+    End Sub
+
+End Class
