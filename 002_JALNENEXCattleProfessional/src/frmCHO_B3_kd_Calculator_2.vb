@@ -54,7 +54,7 @@ Public Class frmCHO_B3_kd_Calculator_2
         End If
         radTimed.Checked = Fd.uNDF_For_CHO_C
         radSingle.Checked = Not Fd.uNDF_For_CHO_C
-        Set_Enabled()
+        Update_Enabled_Controls()
         lblResult.Text = RM.GetString("CHO-B3 kd (%/hr)") & ":  " & Fd.CHO_B3_kd.ToString("0.00")
     End Sub
 
@@ -62,7 +62,7 @@ Public Class frmCHO_B3_kd_Calculator_2
         nud.Value = Math.Min(Math.Max(CDec(Value), nud.Minimum), nud.Maximum)
     End Sub
 
-    Private Sub Set_Enabled()
+    Private Sub Update_Enabled_Controls()
         nudDNDF_x.Enabled = radSingle.Checked
         nudHours.Enabled = radSingle.Checked
         nudT1.Enabled = radTimed.Checked
@@ -71,7 +71,7 @@ Public Class frmCHO_B3_kd_Calculator_2
     End Sub
 
     Private Sub rad_CheckedChanged(sender As Object, e As EventArgs) Handles radSingle.CheckedChanged, radTimed.CheckedChanged
-        Set_Enabled()
+        Update_Enabled_Controls()
     End Sub
 
     ''' <summary>

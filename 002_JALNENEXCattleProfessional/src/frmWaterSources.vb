@@ -159,7 +159,13 @@ Public Class frmWaterSources
         Dim S As New clsWaterSource_Sample(CType(dgvSamples.Rows(e.RowIndex).Tag, clsWaterSource_Sample))
         If IsNumeric(Cell.Value) AndAlso CSng(Cell.Value) >= 0 Then
             Set_Mineral_Value(S, Minerals(e.ColumnIndex - 1), CSng(Cell.Value))
-            Action__Replace_WaterSource_Sample(S)
+            ' The water's feed values are worked out from the minerals as shares of the dissolved
+            ' solids, so a value the feed can't take is refused here.
+            Try
+                Action__Replace_WaterSource_Sample(S)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
+            End Try
         Else
             MsgBox(RM.GetString("Please enter a number of 0 or more."), MsgBoxStyle.Information, Me.Text)
         End If
