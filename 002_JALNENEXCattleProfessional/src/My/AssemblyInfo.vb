@@ -1,0 +1,2 @@
+' The tests reach the program's modules, which are Friend.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
