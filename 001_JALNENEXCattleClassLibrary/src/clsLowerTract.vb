@@ -139,13 +139,9 @@ Partial Public Class clsLowerTract
 	
 	'Assign variables to use AARD values based on Literature Source
 	Private _UseAvgBactAAComp As Boolean
-	''' <summary>
-	''' An array declared with () and no bounds is Nothing until ReDim or an assignment gives it
-	''' storage. Indexing it before then throws NullReferenceException.
-	''' </summary>
-	Private _AA_CW_Comp() As Single
-	Private _AA_NCW_Comp() As Single
-	Private _AA_Avg_Bact_Comp() As Single
+	Private _AA_CW_Comp(10) As Single
+	Private _AA_NCW_Comp(10) As Single
+	Private _AA_Avg_Bact_Comp(10) As Single
 	Private _AA_CW_Digestibility As Single
 	Private _AA_NCW_Digestibility As Single
 	
@@ -543,13 +539,9 @@ Partial Public Class clsLowerTract
 	Private _Feed_Digested_Ash As Single
 	Private _Micro_Digested_Ash As Single
 	
-	''' <summary>
-	''' These are likewise Nothing until allocated. ReDim without Preserve resets every element to
-	''' 0.
-	''' </summary>
-	Private _AA_CW_Flow() As Single
-	Private _AA_NCW_Flow() As Single
-	Private _AA_Bact_Flow() As Single
+	Private _AA_CW_Flow(10) As Single
+	Private _AA_NCW_Flow(10) As Single
+	Private _AA_Bact_Flow(10) As Single
 	
 	Private _Feed_MET_Flow As Hashtable
 	Private _Feed_LYS_Flow As Hashtable
@@ -562,14 +554,14 @@ Partial Public Class clsLowerTract
 	Private _Feed_PHE_Flow As Hashtable
 	Private _Feed_TRP_Flow As Hashtable
 	
-	Private _AA_Feed_Flow() As Single
-	Private _AA_Flow() As Single
+	Private _AA_Feed_Flow(10) As Single
+	Private _AA_Flow(10) As Single
 	Private _AA_Total_Flow As Single
 	
 	
-	Private _AA_CW_Abs() As Single
-	Private _AA_NCW_Abs() As Single
-	Private _AA_Bact_Abs() As Single
+	Private _AA_CW_Abs(10) As Single
+	Private _AA_NCW_Abs(10) As Single
+	Private _AA_Bact_Abs(10) As Single
 	
 	Private _Feed_MET_Abs As Hashtable
 	Private _Feed_LYS_Abs As Hashtable
@@ -582,8 +574,8 @@ Partial Public Class clsLowerTract
 	Private _Feed_PHE_Abs As Hashtable
 	Private _Feed_TRP_Abs As Hashtable
 	
-	Private _AA_Feed_Abs() As Single
-	Private _AA_Abs() As Single
+	Private _AA_Feed_Abs(10) As Single
+	Private _AA_Abs(10) As Single
 	Private _AA_Total_Abs As Single
 	
 	''' <summary>
