@@ -279,17 +279,15 @@ Partial Public Class clsCattle
     ''' </summary>
     Public Sub Add_Ration_Feed(ByVal newFd As Object, ByVal DM_Amt As Single)
         Dim FeedID As String
+        _Ration.Recipe.Add_Feed(newFd, 0, False)
+        ' The model takes the ration's single feeds as a rebuild gives them (CHO-B3 digestibility
+        ' included); those it already holds are skipped.
+        _GIT.Add_Feeds(New List(Of clsFeed)(_Ration.Get_Singleton_Feeds.Values))
         If TypeOf (newFd) Is clsFeed Then
-            _GIT.Add_Feed(newFd, 0)
             FeedID = CType(newFd, clsFeed).ID
         Else
-            Dim Sgl_Fds As List(Of clsFeed) = CType(newFd, clsComposite).Get_Singleton_Feeds
-            For Each Fd As clsFeed In Sgl_Fds
-                _GIT.Add_Feed(Fd, 0)
-            Next
             FeedID = CType(newFd, clsComposite).ID
         End If
-        _Ration.Recipe.Add_Feed(newFd, 0, False)
         ' A zero or negative amount leaves the feed at zero and only re-evaluates.
         If DM_Amt > 0 Then
             Me.Edit_Ration_Feed_DM_Amount(FeedID, 0, DM_Amt, "", True)
@@ -309,17 +307,13 @@ Partial Public Class clsCattle
                                ByVal Evaluate_GIT As Boolean, _
                                ByVal Evaluate_Edit_Feed_Amt As Boolean)
         Dim FeedID As String
+        _Ration.Recipe.Add_Feed(newFd, 0, False)
+        _GIT.Add_Feeds(New List(Of clsFeed)(_Ration.Get_Singleton_Feeds.Values))
         If TypeOf (newFd) Is clsFeed Then
-            _GIT.Add_Feed(newFd, 0, Evaluate_GIT)
             FeedID = CType(newFd, clsFeed).ID
         Else
-            Dim Sgl_Fds As List(Of clsFeed) = CType(newFd, clsComposite).Get_Singleton_Feeds
-            For Each Fd As clsFeed In Sgl_Fds
-                _GIT.Add_Feed(Fd, 0, Evaluate_GIT)
-            Next
             FeedID = CType(newFd, clsComposite).ID
         End If
-        _Ration.Recipe.Add_Feed(newFd, 0, False)
         If DM_Amt > 0 Then
             Me.Edit_Ration_Feed_DM_Amount(FeedID, 0, DM_Amt, "", Evaluate_Cattle, Evaluate_Edit_Feed_Amt)
         Else
@@ -330,7 +324,8 @@ Partial Public Class clsCattle
     End Sub
 
     ''' <summary>
-    ''' The model works in deltas, so the fed amount is negated to bring it back to zero.
+    ''' The model works in deltas, so the fed amount is negated to bring it back to zero. The ration
+    ''' keeps the feed at zero, with the total DM fed lowered by its amount.
     ''' </summary>
     Public Sub Remove_Ration_Feed(ByVal FeedID As String)
         Dim DMfed As Single = -1 * _Ration.DMFed(FeedID)
@@ -348,6 +343,7 @@ Partial Public Class clsCattle
                 _GIT.Edit_DM_Feed_Amount(SgFdID, SgFdDMorg)
             Next
         End If
+        _Ration.Edit_DM_Amount(FeedID, -DMfed, 0, _Ration.Recipe.Formulator)
         Me.Evaluate_Growth = True
         Me.Evaluate()
     End Sub
@@ -409,28 +405,30 @@ Partial Public Class clsCattle
     End Sub
 
     ''' <summary>
-    ''' The model is updated before the recipe. For a composite, each ingredient is replaced without
-    ''' evaluation and the model is evaluated once after the loop. A composite with no single feeds
-    ''' skips that model evaluation, but the animal is still evaluated.
+    ''' The recipe is updated before the model, which takes the ration's single feeds as a rebuild
+    ''' gives them. For a composite, each ingredient is replaced without evaluation and the model is
+    ''' evaluated once after the loop. A composite with no single feeds skips that model
+    ''' evaluation, but the animal is still evaluated.
     ''' </summary>
     Public Sub Feed_Edited(ByVal newFd As Object)
 
+        Me._Ration.Recipe.Replace_Feed(newFd)
+        Dim Ration_Fds As Dictionary(Of String, clsFeed) = _Ration.Get_Singleton_Feeds
         If TypeOf (newFd) Is clsFeed Then
             Dim FeedID As String = CType(newFd, clsFeed).ID
-            _GIT.Replace_Feed(newFd, True)
+            _GIT.Replace_Feed(If(Ration_Fds.ContainsKey(FeedID), Ration_Fds(FeedID), CType(newFd, clsFeed)), True)
         Else
             Dim Sgl_Fds As List(Of clsFeed) = CType(newFd, clsComposite).Get_Singleton_Feeds
             If Sgl_Fds.Count > 0 Then
                 Dim FeedID As String
                 For i As Integer = 0 To Sgl_Fds.Count - 1
                     FeedID = Sgl_Fds.Item(i).ID
-                    _GIT.Replace_Feed(Sgl_Fds.Item(i), False)
+                    _GIT.Replace_Feed(If(Ration_Fds.ContainsKey(FeedID), Ration_Fds(FeedID), Sgl_Fds.Item(i)), False)
                 Next
                 _GIT.Evaluate()
             End If
         End If
 
-        Me._Ration.Recipe.Replace_Feed(newFd)
         Me.Evaluate_Growth = True
         Me.Evaluate()
 

@@ -82,6 +82,9 @@ Partial Public Class clsCattle
         ' Any feeds that were in the Composite and are no longer
         Dim org_Singleton_Composite_jalnenex As Dictionary(Of String, Single) = oldComp.Get_Singleton_DM_Amounts(org_Composite_DMamt)
         Dim new_Singleton_Composite_jalnenex As Dictionary(Of String, Single) = newComp.Get_Singleton_DM_Amounts(newComp_DMamt)
+        _Ration.Recipe.ReplaceFeed(CompID, newComp)
+        ' Feeds new to the model are taken as a rebuild gives them (CHO-B3 digestibility included).
+        Dim Ration_Fds As Dictionary(Of String, clsFeed) = _Ration.Get_Singleton_Feeds
         Dim Singleton_FeedID As String
         Dim org_Singleton_DM_amt, new_Singleton_DM_amt As Single
         Dim Singleton_FeedChgs As New Dictionary(Of String, Single)
@@ -92,21 +95,25 @@ Partial Public Class clsCattle
         For Each singlekvp As KeyValuePair(Of String, Single) In new_Singleton_Composite_jalnenex
             Singleton_FeedID = singlekvp.Key
             new_Singleton_DM_amt = singlekvp.Value
-            If org_Singleton_Composite_jalnenex.ContainsKey(Singleton_FeedID) Then
-                org_Singleton_DM_amt = org_Singleton_Composite_jalnenex(Singleton_FeedID)
+            ' A feed the GIT already holds (in the old composite, or fed apart from it) only
+            ' changes by the difference; the old composite's amount is 0 when it was not there.
+            If _GIT.SingletonFeeds.ContainsKey(Singleton_FeedID) Then
+                org_Singleton_Composite_jalnenex.TryGetValue(Singleton_FeedID, org_Singleton_DM_amt)
                 Dim chg As Single = new_Singleton_DM_amt - org_Singleton_DM_amt
                 Singleton_FeedChgs.Add(Singleton_FeedID, chg)
             Else
-                ' A feed new to the composite goes to the GIT with its full DM amount, not a
-                ' change, because the GIT holds nothing for it yet.
-                Singleton_FeedsToAdd.Add(newComp.Get_Singleton_Feed(Singleton_FeedID))
+                ' A feed new to the GIT goes to it with its full DM amount, not a change.
+                Singleton_FeedsToAdd.Add(Ration_Fds(Singleton_FeedID))
                 Singleton_FeedJalnenexToAdd.Add(new_Singleton_DM_amt)
             End If
         Next singlekvp
         ' ID the feeds to remove
         For Each singlekvp As KeyValuePair(Of String, Single) In org_Singleton_Composite_jalnenex
             Singleton_FeedID = singlekvp.Key
-            If Not new_Singleton_Composite_jalnenex.ContainsKey(Singleton_FeedID) Then Singleton_FeedsToRemove.Add(Singleton_FeedID)
+            If Not new_Singleton_Composite_jalnenex.ContainsKey(Singleton_FeedID) Then
+                ' A feed that the ration still feeds apart from the composite only loses the old amount.
+                If Ration_Fds.ContainsKey(Singleton_FeedID) Then Singleton_FeedChgs.Add(Singleton_FeedID, -singlekvp.Value) Else Singleton_FeedsToRemove.Add(Singleton_FeedID)
+            End If
         Next singlekvp
         ' Remove feeds from the GIT
         If Singleton_FeedsToRemove.Count > 0 Then _GIT.Remove_Feeds(Singleton_FeedsToRemove, False)
@@ -115,7 +122,6 @@ Partial Public Class clsCattle
         ' Adjust the Feed Inventory singleton feeds.
         If Singleton_FeedChgs.Count > 0 Then _GIT.Edit_DM_Feed_Amounts(Singleton_FeedChgs)
 
-        _Ration.Recipe.ReplaceFeed(CompID, newComp)
         Evaluate_Growth = True
         ' Unlike Edit_Ration_Feed_AF_Amount, this always evaluates.
         Evaluate()

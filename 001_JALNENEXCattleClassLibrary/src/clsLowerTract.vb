@@ -586,190 +586,190 @@ Partial Public Class clsLowerTract
 	
 	'Define initial values for certain coefficients based on literature sources.
 	Private Rumen_FFA_Digestibility_C12_0_MIN As Single
-	Private Rumen_FFA_Digestibility_C12_0_MAX As Single
+	Private Rumen_FFA_Digestibility_C12_0_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C14_0_MIN As Single
-	Private Rumen_FFA_Digestibility_C14_0_MAX As Single
+	Private Rumen_FFA_Digestibility_C14_0_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C16_0_MIN As Single
-	Private Rumen_FFA_Digestibility_C16_0_MAX As Single
+	Private Rumen_FFA_Digestibility_C16_0_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C16_1_MIN As Single
-	Private Rumen_FFA_Digestibility_C16_1_MAX As Single
+	Private Rumen_FFA_Digestibility_C16_1_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C18_0_MIN As Single
-	Private Rumen_FFA_Digestibility_C18_0_MAX As Single
+	Private Rumen_FFA_Digestibility_C18_0_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C18_1_Trans_MIN As Single
-	Private Rumen_FFA_Digestibility_C18_1_Trans_MAX As Single
+	Private Rumen_FFA_Digestibility_C18_1_Trans_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C18_1_Cis_MIN As Single
-	Private Rumen_FFA_Digestibility_C18_1_Cis_MAX As Single
+	Private Rumen_FFA_Digestibility_C18_1_Cis_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C18_2_MIN As Single
-	Private Rumen_FFA_Digestibility_C18_2_MAX As Single
+	Private Rumen_FFA_Digestibility_C18_2_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_C18_3_MIN As Single
-	Private Rumen_FFA_Digestibility_C18_3_MAX As Single
+	Private Rumen_FFA_Digestibility_C18_3_MAX As Single = 100000
 	Private Rumen_FFA_Digestibility_Other_MIN As Single
-	Private Rumen_FFA_Digestibility_Other_MAX As Single
+	Private Rumen_FFA_Digestibility_Other_MAX As Single = 100000
 	Private ID_Glycerol_MIN As Single
-	Private ID_Glycerol_MAX As Single
+	Private ID_Glycerol_MAX As Single = 100000
 	Private ID_Pigment_MIN As Single
-	Private ID_Pigment_MAX As Single
+	Private ID_Pigment_MAX As Single = 100000
 	Private FC_RE_TP_MIN As Single
-	Private FC_RE_TP_MAX As Single
+	Private FC_RE_TP_MAX As Single = 100000
 	Private FC_RE_CW_MIN As Single
-	Private FC_RE_CW_MAX As Single
+	Private FC_RE_CW_MAX As Single = 100000
 	Private FC_RE_NA_MIN As Single
-	Private FC_RE_NA_MAX As Single
+	Private FC_RE_NA_MAX As Single = 100000
 	Private FC_RE_Sugar_MIN As Single
-	Private FC_RE_Sugar_MAX As Single
+	Private FC_RE_Sugar_MAX As Single = 100000
 	Private FC_RE_StarchLike_MIN As Single
-	Private FC_RE_StarchLike_MAX As Single
+	Private FC_RE_StarchLike_MAX As Single = 100000
 	Private FC_RE_CHO_MIN As Single
-	Private FC_RE_CHO_MAX As Single
+	Private FC_RE_CHO_MAX As Single = 100000
 	Private FC_RE_EE_MIN As Single
-	Private FC_RE_EE_MAX As Single
+	Private FC_RE_EE_MAX As Single = 100000
 	Private FC_RE_Ash_MIN As Single
-	Private FC_RE_Ash_MAX As Single
+	Private FC_RE_Ash_MAX As Single = 100000
 	Private NFC_RE_TP_MIN As Single
-	Private NFC_RE_TP_MAX As Single
+	Private NFC_RE_TP_MAX As Single = 100000
 	Private NFC_RE_CW_MIN As Single
-	Private NFC_RE_CW_MAX As Single
+	Private NFC_RE_CW_MAX As Single = 100000
 	Private NFC_RE_NA_MIN As Single
-	Private NFC_RE_NA_MAX As Single
+	Private NFC_RE_NA_MAX As Single = 100000
 	Private NFC_RE_Sugar_MIN As Single
-	Private NFC_RE_Sugar_MAX As Single
+	Private NFC_RE_Sugar_MAX As Single = 100000
 	Private NFC_RE_StarchLike_MIN As Single
-	Private NFC_RE_StarchLike_MAX As Single
+	Private NFC_RE_StarchLike_MAX As Single = 100000
 	Private NFC_RE_CHO_MIN As Single
-	Private NFC_RE_CHO_MAX As Single
+	Private NFC_RE_CHO_MAX As Single = 100000
 	Private NFC_RE_EE_MIN As Single
-	Private NFC_RE_EE_MAX As Single
+	Private NFC_RE_EE_MAX As Single = 100000
 	Private NFC_RE_Ash_MIN As Single
-	Private NFC_RE_Ash_MAX As Single
+	Private NFC_RE_Ash_MAX As Single = 100000
 	Private Micro_RE_Ash_MIN As Single
-	Private Micro_RE_Ash_MAX As Single
+	Private Micro_RE_Ash_MAX As Single = 100000
 	Private FC_ID_TP_MIN As Single
-	Private FC_ID_TP_MAX As Single
+	Private FC_ID_TP_MAX As Single = 100000
 	Private NFC_ID_TP_MIN As Single
-	Private NFC_ID_TP_MAX As Single
+	Private NFC_ID_TP_MAX As Single = 100000
 	Private FC_ID_BNA_MIN As Single
-	Private FC_ID_BNA_MAX As Single
+	Private FC_ID_BNA_MAX As Single = 100000
 	Private NFC_ID_BNA_MIN As Single
-	Private NFC_ID_BNA_MAX As Single
+	Private NFC_ID_BNA_MAX As Single = 100000
 	Private FC_ID_CW_MIN As Single
-	Private FC_ID_CW_MAX As Single
+	Private FC_ID_CW_MAX As Single = 100000
 	Private NFC_ID_CW_MIN As Single
-	Private NFC_ID_CW_MAX As Single
+	Private NFC_ID_CW_MAX As Single = 100000
 	Private FC_ID_CHO_MIN As Single
-	Private FC_ID_CHO_MAX As Single
+	Private FC_ID_CHO_MAX As Single = 100000
 	Private NFC_ID_CHO_MIN As Single
-	Private NFC_ID_CHO_MAX As Single
+	Private NFC_ID_CHO_MAX As Single = 100000
 	Private FC_ID_Fat_MIN As Single
-	Private FC_ID_Fat_MAX As Single
+	Private FC_ID_Fat_MAX As Single = 100000
 	Private NFC_ID_Fat_MIN As Single
-	Private NFC_ID_Fat_MAX As Single
+	Private NFC_ID_Fat_MAX As Single = 100000
 	Private FC_ID_Ash_MIN As Single
-	Private FC_ID_Ash_MAX As Single
+	Private FC_ID_Ash_MAX As Single = 100000
 	Private NFC_ID_Ash_MIN As Single
-	Private NFC_ID_Ash_MAX As Single
+	Private NFC_ID_Ash_MAX As Single = 100000
 	Private Total_Feed_Ash_MIN As Single
-	Private Total_Feed_Ash_MAX As Single
+	Private Total_Feed_Ash_MAX As Single = 100000
 	Private Feed_ID_Ash_MIN As Single
-	Private Feed_ID_Ash_MAX As Single
+	Private Feed_ID_Ash_MAX As Single = 100000
 	Private RUCA1_MIN As Single
-	Private RUCA1_MAX As Single
+	Private RUCA1_MAX As Single = 100000
 	Private RUCA2_MIN As Single
-	Private RUCA2_MAX As Single
+	Private RUCA2_MAX As Single = 100000
 	Private RUCA3_MIN As Single
-	Private RUCA3_MAX As Single
+	Private RUCA3_MAX As Single = 100000
 	Private RUCA4_MIN As Single
-	Private RUCA4_MAX As Single
+	Private RUCA4_MAX As Single = 100000
 	Private RUCB1_MIN As Single
-	Private RUCB1_MAX As Single
+	Private RUCB1_MAX As Single = 100000
 	Private RUCB2_MIN As Single
-	Private RUCB2_MAX As Single
+	Private RUCB2_MAX As Single = 100000
 	Private RUCB3_MIN As Single
-	Private RUCB3_MAX As Single
+	Private RUCB3_MAX As Single = 100000
 	Private RUCC_MIN As Single
-	Private RUCC_MAX As Single
+	Private RUCC_MAX As Single = 100000
 	Private RUPA_MIN As Single
-	Private RUPA_MAX As Single
+	Private RUPA_MAX As Single = 100000
 	Private RUPB1_MIN As Single
-	Private RUPB1_MAX As Single
+	Private RUPB1_MAX As Single = 100000
 	Private RUPB2_MIN As Single
-	Private RUPB2_MAX As Single
+	Private RUPB2_MAX As Single = 100000
 	Private RUPB3_MIN As Single
-	Private RUPB3_MAX As Single
+	Private RUPB3_MAX As Single = 100000
 	Private RUPC_MIN As Single
-	Private RUPC_MAX As Single
+	Private RUPC_MAX As Single = 100000
 	Private Ash_MIN As Single
-	Private Ash_MAX As Single
+	Private Ash_MAX As Single = 100000
 	Private EE_Intake_MIN As Single
-	Private EE_Intake_MAX As Single
+	Private EE_Intake_MAX As Single = 100000
 	Private EE_Rumen_Degraded_MIN As Single
-	Private EE_Rumen_Degraded_MAX As Single
+	Private EE_Rumen_Degraded_MAX As Single = 100000
 	Private kp_MIN As Single
-	Private kp_MAX As Single
+	Private kp_MAX As Single = 100000
 	Private Lipolysis_MIN As Single
-	Private Lipolysis_MAX As Single
+	Private Lipolysis_MAX As Single = 100000
 	Private FAI_C12_0_MIN As Single
-	Private FAI_C12_0_MAX As Single
+	Private FAI_C12_0_MAX As Single = 100000
 	Private FAI_C14_0_MIN As Single
-	Private FAI_C14_0_MAX As Single
+	Private FAI_C14_0_MAX As Single = 100000
 	Private FAI_C16_0_MIN As Single
-	Private FAI_C16_0_MAX As Single
+	Private FAI_C16_0_MAX As Single = 100000
 	Private FAI_C16_1_MIN As Single
-	Private FAI_C16_1_MAX As Single
+	Private FAI_C16_1_MAX As Single = 100000
 	Private FAI_C18_0_MIN As Single
-	Private FAI_C18_0_MAX As Single
+	Private FAI_C18_0_MAX As Single = 100000
 	Private FAI_C18_1_Trans_MIN As Single
-	Private FAI_C18_1_Trans_MAX As Single
+	Private FAI_C18_1_Trans_MAX As Single = 100000
 	Private FAI_C18_1_Cis_MIN As Single
-	Private FAI_C18_1_Cis_MAX As Single
+	Private FAI_C18_1_Cis_MAX As Single = 100000
 	Private FAI_C18_2_MIN As Single
-	Private FAI_C18_2_MAX As Single
+	Private FAI_C18_2_MAX As Single = 100000
 	Private FAI_C18_3_MIN As Single
-	Private FAI_C18_3_MAX As Single
+	Private FAI_C18_3_MAX As Single = 100000
 	Private FAI_Other_MIN As Single
-	Private FAI_Other_MAX As Single
+	Private FAI_Other_MAX As Single = 100000
 	Private FFA_Duodenal_C12_0_MIN As Single
-	Private FFA_Duodenal_C12_0_MAX As Single
+	Private FFA_Duodenal_C12_0_MAX As Single = 100000
 	Private FFA_Duodenal_C14_0_MIN As Single
-	Private FFA_Duodenal_C14_0_MAX As Single
+	Private FFA_Duodenal_C14_0_MAX As Single = 100000
 	Private FFA_Duodenal_C16_0_MIN As Single
-	Private FFA_Duodenal_C16_0_MAX As Single
+	Private FFA_Duodenal_C16_0_MAX As Single = 100000
 	Private FFA_Duodenal_C16_1_MIN As Single
-	Private FFA_Duodenal_C16_1_MAX As Single
+	Private FFA_Duodenal_C16_1_MAX As Single = 100000
 	Private FFA_Duodenal_C18_0_MIN As Single
-	Private FFA_Duodenal_C18_0_MAX As Single
+	Private FFA_Duodenal_C18_0_MAX As Single = 100000
 	Private FFA_Duodenal_C18_1_Trans_MIN As Single
-	Private FFA_Duodenal_C18_1_Trans_MAX As Single
+	Private FFA_Duodenal_C18_1_Trans_MAX As Single = 100000
 	Private FFA_Duodenal_C18_1_Cis_MIN As Single
-	Private FFA_Duodenal_C18_1_Cis_MAX As Single
+	Private FFA_Duodenal_C18_1_Cis_MAX As Single = 100000
 	Private FFA_Duodenal_C18_2_MIN As Single
-	Private FFA_Duodenal_C18_2_MAX As Single
+	Private FFA_Duodenal_C18_2_MAX As Single = 100000
 	Private FFA_Duodenal_C18_3_MIN As Single
-	Private FFA_Duodenal_C18_3_MAX As Single
+	Private FFA_Duodenal_C18_3_MAX As Single = 100000
 	Private FFA_Duodenal_Other_MIN As Single
-	Private FFA_Duodenal_Other_MAX As Single
+	Private FFA_Duodenal_Other_MAX As Single = 100000
 	Private FFA_Duodenal_MIN As Single
-	Private FFA_Duodenal_MAX As Single
+	Private FFA_Duodenal_MAX As Single = 100000
 	Private Glycerol_Intake_MIN As Single
-	Private Glycerol_Intake_MAX As Single
+	Private Glycerol_Intake_MAX As Single = 100000
 	Private Glycerol_Degraded_MIN As Single
-	Private Glycerol_Degraded_MAX As Single
+	Private Glycerol_Degraded_MAX As Single = 100000
 	Private Pigment_Intake_MIN As Single
-	Private Pigment_Intake_MAX As Single
+	Private Pigment_Intake_MAX As Single = 100000
 	Private Pigment_Degraded_MIN As Single
-	Private Pigment_Degraded_MAX As Single
+	Private Pigment_Degraded_MAX As Single = 100000
 	Private AA_CW_Comp_MIN As Single
-	Private AA_CW_Comp_MAX As Single
+	Private AA_CW_Comp_MAX As Single = 100000
 	Private AA_NCW_Comp_MIN As Single
-	Private AA_NCW_Comp_MAX As Single
+	Private AA_NCW_Comp_MAX As Single = 100000
 	Private AA_Avg_Bact_Comp_MIN As Single
-	Private AA_Avg_Bact_Comp_MAX As Single
+	Private AA_Avg_Bact_Comp_MAX As Single = 100000
 	Private AA_CW_Digestibility_MIN As Single
-	Private AA_CW_Digestibility_MAX As Single
+	Private AA_CW_Digestibility_MAX As Single = 100000
 	Private AA_NCW_Digestibility_MIN As Single
-	Private AA_NCW_Digestibility_MAX As Single
+	Private AA_NCW_Digestibility_MAX As Single = 100000
 	Private Micro_RE_TP_MIN As Single
-	Private Micro_RE_TP_MAX As Single
+	Private Micro_RE_TP_MAX As Single = 100000
 	Private Micro_RE_CW_MIN As Single
-	Private Micro_RE_CW_MAX As Single
+	Private Micro_RE_CW_MAX As Single = 100000
 	
 End Class

@@ -1,0 +1,206 @@
+''' <summary>
+''' The model library's main job: a group of cattle evaluated on a ration that the program builds
+''' (a farm, a location, a group from the animal type's defaults, shipped feeds moved to the farm,
+''' a recipe assigned to the group and filled the way the recipe screen fills it), then the rules
+''' that the evaluation rests on.
+''' </summary>
+Public Class CattleTests
+
+    Private Shared ReadOnly FeedNames As String() = {"Corn Silage", "Alfalfa Hay Mid Maturity", "Corn Grain Ground", "Soybean Meal 48 Solvent"}
+    Private Shared Farms As Integer
+
+    ''' <summary>The shipped feed of this name, moved to the farm as the recipe screen moves it.</summary>
+    Private Shared Function FarmFeed(Name As String) As clsFeed
+        Dim Fd = Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\JALNENEX Feeds.jalnenex_feedbank", Feedbanks_PWD).Find(Function(x) x.Name = Name)
+        Dim ID = Action__Transfer_Feed("JALNENEX Feeds", "Farm", Fd.Name, Fd.Source, Fd.SourceID, Fd.Mill_ID, Action_Caller.Recipe_Screen)
+        Return FarmDB_Get_Singleton_Feed(Farm(ID), Nothing)
+    End Function
+
+    ''' <summary>
+    ''' A new farm with the group Barn.Cows of AnimalType; the recipe screen's steps add the first
+    ''' feeds of FeedNames at these kg DM to its ration, with the default constraints, and save it.
+    ''' </summary>
+    Private Shared Function NewGroup(AnimalType As String, ParamArray amounts As Single()) As clsCattle
+        ProgramStart.Start()
+        Farms += 1
+        Assert.Equal("OK", Action__Create_Farm("Cattle Tests " & Farms))
+        Action__Create_Location("Barn")
+        Action__Create_Cattle("Barn", "Cows", AnimalType)
+        Action__Create_Recipe("Cows Ration", "")
+        Action__Assign_Recipe("Cows Ration", "Barn", "Cows")
+        Dim C As New clsCattle(FarmDB_Get_Cattle("Barn", "Cows"), "N/A", True)
+        For i = 0 To amounts.Length - 1
+            Dim Fd = FarmFeed(FeedNames(i))
+            C.Add_Ration_Feed(Fd, amounts(i))
+            Dim FC = Create_Default_Opt_Feed_Constraint("Barn", "Cows", Fd.ID, 0)
+            FarmDB_Set_Optimizer_Feed_Constraint("Barn", "Cows", FC)
+            C.Set_Feed_Constraint(FC)
+        Next
+        Action__Replace_Recipe(C.Ration.Recipe)
+        Action__Edit_Cattle("Barn", "Cows", "TotalDMFed", 0!, C.TotalDMFed)
+        Return C
+    End Function
+
+    ''' <summary>The same group with its tract built afresh from the recipe's feeds at these kg DM.</summary>
+    Private Shared Function Afresh(C As clsCattle, ParamArray amounts As Single()) As clsCattle
+        Dim F As New clsCattle(C, "Afresh", True)
+        F.Set_Ration(New clsRation("Afresh", New ArrayList(C.Ration.Recipe.Feeds), New List(Of Single)(amounts)))
+        Return F
+    End Function
+
+    Private Shared Sub Assert_Same_Supply(expected As clsCattle, actual As clsCattle)
+        Assert.Equal(expected.TotalDMFed, actual.TotalDMFed, 3)
+        Assert.Equal(expected.GIT.Total_CP_Intake, actual.GIT.Total_CP_Intake, 3)
+        Assert.Equal(expected.GIT.Total_NDF_Intake, actual.GIT.Total_NDF_Intake, 3)
+        Assert.Equal(expected.MEng_Total_Supply, actual.MEng_Total_Supply, 2)
+        Assert.Equal(expected.MP_Total_Supply, actual.MP_Total_Supply, 0)
+        Assert.Equal(expected.MEng_Total_Req, actual.MEng_Total_Req, 2)
+        Assert.Equal(expected.MP_Total_Req, actual.MP_Total_Req, 0)
+    End Sub
+
+    <Fact>
+    Public Sub Group_is_evaluated_on_the_ration_the_recipe_screen_builds()
+        Dim amounts = {8.0!, 4.0!, 6.0!, 3.0!}
+        Dim C = NewGroup("Lactating Dairy Cow", amounts)
+
+        ' Intake is the sum of the feeds' dry matter; the tract takes in each feed's CP share of it.
+        Assert.Equal(21.0!, C.TotalDMFed, 3)
+        Assert.Equal(21.0!, C.GIT.Ration_TotalDMFed, 3)
+        Dim CP As Single = 0
+        For i = 0 To 3
+            Assert.Equal(amounts(i), C.Ration.DMFed(i), 3)
+            CP += amounts(i) * CType(C.Ration.Recipe.Feeds(i), clsFeed).CP / 100
+        Next
+        Assert.Equal(CP, C.GIT.Total_CP_Intake, 3)
+
+        ' Supply comes from the tract; requirements are the sum of their parts; balance = supply - requirement.
+        Assert.Equal(C.GIT.ME_LactCows, C.Diet_MEng, 3)
+        Assert.Equal(C.GIT.MP_Feed + C.GIT.MP_Bact, C.GIT.MP_Total, 1)
+        Assert.True(C.GIT.MP_Feed > 0 AndAlso C.GIT.MP_Bact > 0 AndAlso C.Diet_MEng > 0)
+        Assert.Equal(C.MEng_Maint_Req + C.MEng_Preg_Req + C.MEng_Lact_Req + C.MEng_Growth_Req + C.MEng_Des_Reserves_Req, C.MEng_Total_Req, 2)
+        Assert.Equal(C.MP_Maint_Req + C.MP_Preg_Req + C.MP_Lact_Req + C.MP_Growth_Req + C.MP_Des_Reserves_Req, C.MP_Total_Req, 0)
+        Assert.Equal(C.MEng_Total_Supply - C.MEng_Total_Req, C.MEng_Total_Bal, 2)
+        Assert.Equal(C.MP_Total_Supply - C.MP_Total_Req, C.MP_Total_Bal, 0)
+
+        ' More milk: lactation requirements rise in proportion, the ration's supply stays.
+        Dim More As New clsCattle(C, "RS#1", True)
+        More.Edit_Cattle_Input("Milk Production (kg/day)", C.MilkProduction * 1.5!)
+        Assert.Equal(1.5! * C.MEng_Lact_Req, More.MEng_Lact_Req, 2)
+        Assert.Equal(1.5! * C.MP_Lact_Req, More.MP_Lact_Req, 0)
+        Assert.True(More.MEng_Total_Req > C.MEng_Total_Req)
+        Assert.True(More.MP_Total_Req > C.MP_Total_Req)
+        Assert.Equal(C.MEng_Total_Supply, More.MEng_Total_Supply, 2)
+
+        ' The group the recipe screen loads next time is fed the saved ration.
+        Dim Again As New clsCattle(FarmDB_Get_Cattle("Barn", "Cows"), "N/A", True)
+        Assert_Same_Supply(C, Again)
+    End Sub
+
+    <Fact>
+    Public Sub Editing_or_removing_a_feed_leaves_the_tract_as_building_it_afresh()
+        Dim C = NewGroup("Lactating Dairy Cow", 8, 4, 6, 3)
+        C.Edit_Ration_Feed_DM_Amount(C.Ration.Recipe.FeedID(2), 6, 9, "tester")
+        Assert_Same_Supply(Afresh(C, 8, 4, 9, 3), C)
+        Dim Silage = CType(C.Ration.Recipe.Feeds(0), clsFeed)
+        C.Edit_Ration_Feed_AF_Amount(Silage.ID, 8 / (Silage.DM / 100), 10 / (Silage.DM / 100), "tester")
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 3), C)
+        ' The farm feeds screen edits the soybean meal's CP; the open recipe screen takes the new feed.
+        Dim Soy = CType(C.Ration.Recipe.Feeds(3), clsFeed), CP = C.GIT.Total_CP_Intake
+        Action__Edit_Farm_Feed(Soy.Name, Soy.Source, Soy.SourceID, Soy.Mill_ID, "CP", Soy.CP, Soy.CP + 4, Action_Caller.Edit_Feed_Screen)
+        C.Feed_Edited(FarmDB_Get_Feed(Farm(Soy.ID)))
+        Assert.Equal(CP + 3 * 0.04!, C.GIT.Total_CP_Intake, 3)
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 3), C)
+        C.Remove_Ration_Feed(Soy.ID)
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 0), C)
+        ' A mix of hay and corn, 1:3 by DM, fed at 4 kg DM, then 8.
+        Dim Mix As New clsComposite("Mix", "tester", "1", "Farm", New ArrayList From {C.Ration.Recipe.Feeds(1), C.Ration.Recipe.Feeds(2)}, New List(Of Single) From {1, 3})
+        C.Add_Ration_Feed(Mix, 4)
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 4), C)
+        C.Edit_Ration_Feed_DM_Amount(Mix.ID, 4, 8, "tester")
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 8), C)
+        ' The mix screen adds grass hay to the mix, 1:3:4.
+        Dim Mix2 As New clsComposite("Mix", "tester", "1", "Farm", New ArrayList From {C.Ration.Recipe.Feeds(1), C.Ration.Recipe.Feeds(2), FarmFeed("Grass Hay Mid Maturity")}, New List(Of Single) From {1, 3, 4})
+        C.Edit_Ration_Composite(Mix2)
+        Assert.Equal(4.0!, C.GIT.DMFed(CType(Mix2.Feeds(2), clsFeed).ID), 3)
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 8), C)
+        ' Silage, which the cows also eat apart from the mix, goes into the mix and out again.
+        Dim Mix3 As New clsComposite("Mix", "tester", "1", "Farm", New ArrayList From {C.Ration.Recipe.Feeds(1), C.Ration.Recipe.Feeds(2), C.Ration.Recipe.Feeds(0)}, New List(Of Single) From {1, 3, 4})
+        C.Edit_Ration_Composite(Mix3)
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 8), C)
+        C.Edit_Ration_Composite(Mix)
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 8), C)
+        C.Remove_Ration_Feed(Mix.ID)
+        Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 0), C)
+    End Sub
+
+    <Fact>
+    Public Sub Renaming_a_feed_keeps_its_amount_constraint_and_supply()
+        Dim C = NewGroup("Lactating Dairy Cow", 8, 4, 6, 3)
+        Dim OldID = C.Ration.Recipe.FeedID(2)
+        Dim FC = C.OptFCs(OldID)
+        FC.MinVal = 1.5! : FC.MaxVal = 7.0! : FC.Cost = 123.0!
+        C.Set_Feed_Constraint(FC)
+        Dim Before As New clsCattle(C, "Before", True)
+        Dim Fd = CType(C.Ration.Recipe.Feeds(2), clsFeed)
+        C.Edit_FeedID(OldID, "Our Corn", Fd.Source, Fd.SourceID, Fd.Mill_ID)
+        Dim NewID = C.Ration.Recipe.FeedID(2)
+        Assert.Equal("Our Corn-" & Fd.Source & "-" & Fd.SourceID & "-" & Fd.Mill_ID, NewID)
+        Assert.False(C.Ration.ContainsFeedID(OldID))
+        Assert.Equal(6.0!, C.Ration.DMFed(NewID), 3)
+        Assert.Equal(6.0!, C.GIT.DMFed(NewID), 3)
+        Assert.False(C.OptFCs.ContainsKey(OldID))
+        Assert.Equal(1.5!, C.OptFCs(NewID).MinVal)
+        Assert.Equal(7.0!, C.OptFCs(NewID).MaxVal)
+        Assert.Equal(123.0!, C.OptFCs(NewID).Cost)
+        Assert_Same_Supply(Before, C)
+    End Sub
+
+    <Fact>
+    Public Sub Dairy_and_beef_follow_their_own_lactation_and_pregnancy_rules()
+        Dim Dairy = NewGroup("Lactating Dairy Cow", 8, 4, 6, 3)
+        ' The cattle screen saves the breed type; the recipe screen then reloads the group.
+        Action__Edit_Cattle("Barn", "Cows", "Breed Type", "Dairy", "Beef")
+        Dim Beef As New clsCattle(FarmDB_Get_Cattle("Barn", "Cows"), "N/A", True)
+        Assert.Equal("Beef", Beef.BreedType)
+        ' The breed changes what the cow needs, not what the ration supplies.
+        Assert.Equal(Dairy.MEng_Total_Supply, Beef.MEng_Total_Supply, 2)
+        Assert.Equal(Dairy.MP_Total_Supply, Beef.MP_Total_Supply, 0)
+
+        ' Milk's net needs become ME and MP through each breed's own efficiencies.
+        With ProgramSettings
+            Assert.Equal(Dairy.MG.NE_Req / .NE_Lact_Constant, Dairy.MEng_Lact_Req, 2)
+            Assert.Equal(Beef.MG.NE_Req / .NELact_to_MELact_Beef, Beef.MEng_Lact_Req, 2)
+            Assert.Equal(Dairy.MG.NP_Req / .NPLact_to_MPLact_Dairy, Dairy.MP_Lact_Req, 0)
+            Assert.Equal(Beef.MG.NP_Req / .NPLact_to_MPLact_Beef, Beef.MP_Lact_Req, 0)
+        End With
+        ' Dairy milk energy counts the milk's protein, beef milk energy only its fat.
+        Dim DairyNE = Dairy.MG.NE_Req, BeefNE = Beef.MG.NE_Req
+        For Each C In {Dairy, Beef}
+            C.Edit_Cattle_Input("Milk True Protein", C.MilkProtein + 0.5!)
+        Next
+        Assert.True(Dairy.MG.NE_Req > DairyNE)
+        Assert.Equal(BeefNE, Beef.MG.NE_Req, 3)
+        ' No milk, no lactation needs.
+        For Each C In {Dairy, Beef}
+            C.Edit_Cattle_Input("Milk Production (kg/day)", 0!)
+            Assert.Equal(0!, C.MEng_Lact_Req)
+            Assert.Equal(0!, C.MP_Lact_Req)
+        Next
+
+        ' Open cows need nothing for pregnancy; dairy (Bell) needs start after day 190, beef (NRC)
+        ' needs from the first day, and both grow with the calf.
+        Dim Req = Function(C As clsCattle, Days As Integer)
+                      C.Edit_Cattle_Input("Days Pregnant", Days)
+                      Return {C.MEng_Preg_Req, C.MP_Preg_Req}
+                  End Function
+        Assert.Equal({0!, 0!}, Req(Dairy, 0))
+        Assert.Equal({0!, 0!}, Req(Beef, 0))
+        Assert.Equal({0!, 0!}, Req(Dairy, 150))
+        Dim Beef150 = Req(Beef, 150)
+        Assert.True(Beef150(0) > 0 AndAlso Beef150(1) > 0)
+        Dim Dairy250 = Req(Dairy, 250), Beef250 = Req(Beef, 250)
+        Assert.True(Dairy250(0) > 0 AndAlso Dairy250(1) > 0)
+        Assert.True(Beef250(0) > Beef150(0) AndAlso Beef250(1) > Beef150(1))
+    End Sub
+
+End Class
