@@ -15,6 +15,8 @@ Public Module ProgramStart
     Public Sub Start()
         If Started Then Return
         Started = True
+        ' The program's settings file goes under the data folder too, so runs don't share it.
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", IO.Path.Combine(DataFolder, "settings"))
         Dim S = MySettings.Default
         S.JALNENEX_dotCattle_FolderPath = DataFolder
         S.UserID = "tester"

@@ -411,10 +411,10 @@ Partial Public Class clsGIT
             _per_RDP_of_DM = 0.0!
         End If
 
-        ' _Total_RUP is in grams (rumen pools), while _Total_RDP is in kg (a fraction of DM times
-        ' kg DM). For example, 0.104 × 20 = 2.08 kg.
+        ' Both in grams: _Total_RUP from the rumen pools, _Total_RDP as a fraction of DM times kg DM.
+        ' For example, 0.104 × 20 × 1000 = 2080 g.
         _Total_RUP = fRUPA + fRUPB1 + fRUPB2 + fRUPB3 + fRUPC
-        _Total_RDP = _per_RDP_of_DM * _TotalDMFed
+        _Total_RDP = _per_RDP_of_DM * _TotalDMFed * 1000
 
         ' Microbial MP is the absorbed microbial true protein, in grams like _MP_Feed.
         _MP_Bact = _LowerTract.Micro_Abs_TP

@@ -108,7 +108,7 @@ Partial Module CustomReport_Functions
                                             "*.jalnenex_cr")
 
         For Each SubName In lst
-            SubName = SubName.Replace(Custom_Reports_Folder_Path & "\", "")
+            SubName = Path.GetFileName(SubName)
             SubName = SubName.Replace(".jalnenex_cr", "")
             SubNames.Add(SubName)
         Next

@@ -102,7 +102,7 @@ Module HistoricalReport_Functions
             My.Computer.FileSystem.GetFiles(Captured_Data_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, _
                                                                                                             "*.jalnenex_hr")
         For Each path As String In reports_info
-            CR_Name = path.Replace(Captured_Data_Folder_Path & "\", "")
+            CR_Name = GetFileName(path)
             CR_Name = CR_Name.Replace(".jalnenex_hr", "")
             Report_names.Add(CR_Name)
         Next

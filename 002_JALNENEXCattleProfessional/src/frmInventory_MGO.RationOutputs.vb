@@ -187,7 +187,7 @@ Partial Public Class frmInventory_MGO
             RationsTable.X = New C1.C1Preview.Unit(XPos, C1.C1Preview.UnitTypeEnum.Inch)
             RationsTable.Y = New C1.C1Preview.Unit(YPos, C1.C1Preview.UnitTypeEnum.Inch)
 
-            XPos = XPos + (RationsTable.Width.Value + 0.5)
+            XPos = XPos + (RationsTable.Width.Value / 100 * (.PageLayout.PageSettings.Width.Value - .PageLayout.PageSettings.LeftMargin.Value - .PageLayout.PageSettings.RightMargin.Value) + 0.5) 'the width is a percentage of the width between the margins, all in inches here
 
             ResultsTable.X = New C1.C1Preview.Unit(XPos, C1.C1Preview.UnitTypeEnum.Inch)
             ResultsTable.Y = New C1.C1Preview.Unit(YPos, C1.C1Preview.UnitTypeEnum.Inch)

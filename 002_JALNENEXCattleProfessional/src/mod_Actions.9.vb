@@ -81,7 +81,7 @@ Partial Module mod_Actions
         ElseIf TypeOf (Fd) Is clsComposite Then
             fid = DirectCast(Fd, clsComposite).ID
         End If
-        recipe.Add_Feed(Fd, perDM)
+        recipe.Add_Feed(Fd, perDM, 0, False)
         recipe.Formulator = My.Settings.UserID
         recipe.DateLastEdited = CDate(Now.ToShortDateString)
         Try

@@ -230,7 +230,7 @@ Partial Module mod_ReportsCode
                         Dim F1 As Cattle_Class_Library.clsFeed = CType(full_R.Feeds(i), Cattle_Class_Library.clsFeed)
 
                         '-- Populate variables for feed
-                        Dim ID As Long = F1.ID
+                        Dim ID As String = F1.ID
                         Dim Name As String = F1.Name
                         ' The marker is reset for every plain feed, so a composite earlier in the
                         ' list does not turn later feed rows into "n/a".
@@ -322,7 +322,7 @@ Partial Module mod_ReportsCode
                         Dim CO As Cattle_Class_Library.clsComposite = CType(full_R.Feeds(i), Cattle_Class_Library.clsComposite)
 
                         '-- Load values for ingredient
-                        Dim ID As Long = CO.ID
+                        Dim ID As String = CO.ID
                         Dim Name As String = CO.Name
                         ' This marker makes the row print "n/a". The curr_ values left from the
                         ' previous feed are therefore never written for a composite.

@@ -87,7 +87,7 @@ Partial Module mod_ReportsCode
             WorkingPrice_dec = Farm.Feeds(index).WorkingPrice
 
             'Determine the Feed's Amount of DM
-            Dim theFeed As Object = FarmDB_Get_Feed(Farm.Feeds(FeedID_str))
+            Dim theFeed As Object = FarmDB_Get_Feed(Farm.Feed(FeedID_str))
 
             'Add that information to the respective list 
             FeedIDs.Add(FeedID_str)
@@ -426,8 +426,8 @@ Partial Module mod_ReportsCode
             ' Composite feeds and additives take the Min/Vit decimal setting. A feed type that
             ' contains none of the three names takes the concentrate setting, and Contains is
             ' case-sensitive.
-            If Not Farm.Feeds(FeedID_str).IsComposite Then
-                FeedType_ = Farm.Feeds(FeedID_str).FeedType
+            If Not Farm.Feed(FeedID_str).IsComposite Then
+                FeedType_ = Farm.Feed(FeedID_str).FeedType
                 If (FeedType_.Contains("Forage")) Then
                     FeedType_ = "Forage"
                 ElseIf (FeedType_.Contains("Min/Vit")) Then
@@ -1005,14 +1005,14 @@ Partial Module mod_ReportsCode
                             End If
                         End If
                         'Now fill column 3 (0 based column 2.. the "pct DM" column), and column 4 (0 based column 3.. the price column)
-                        If Not Farm.Feeds(FeedIDs(index)).IsComposite Then
+                        If Not Farm.Feed(FeedIDs(index)).IsComposite Then
                             ' %DM and price come from a fresh FarmDB read of each feed, not from
                             ' the values captured at the start.
-                            DM_perFd_dec = DirectCast(FarmDB_Get_Feed(Farm.Feeds(FeedIDs(index))), clsFeed).DM
-                            WorkingPrice_dec = DirectCast(FarmDB_Get_Feed(Farm.Feeds(FeedIDs(index))), clsFeed).WorkingPrice
+                            DM_perFd_dec = DirectCast(FarmDB_Get_Feed(Farm.Feed(FeedIDs(index))), clsFeed).DM
+                            WorkingPrice_dec = DirectCast(FarmDB_Get_Feed(Farm.Feed(FeedIDs(index))), clsFeed).WorkingPrice
                         Else
-                            DM_perFd_dec = FarmDB_Get_Composite(Farm.Feeds(FeedIDs(index)), Nothing).DM
-                            WorkingPrice_dec = FarmDB_Get_Composite(Farm.Feeds(FeedIDs(index)), Nothing).WorkingPrice
+                            DM_perFd_dec = FarmDB_Get_Composite(Farm.Feed(FeedIDs(index)), Nothing).DM
+                            WorkingPrice_dec = FarmDB_Get_Composite(Farm.Feed(FeedIDs(index)), Nothing).WorkingPrice
                         End If
 
                         .Cells(RowNum_int, 2).Text = Format(DM_perFd_dec, "0.00")

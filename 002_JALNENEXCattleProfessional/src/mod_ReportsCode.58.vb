@@ -108,9 +108,10 @@ Partial Module mod_ReportsCode
     Public Function Get_Text_Width_In_CM(ByVal txt As String, ByVal Fnt As Font) As Single
         Dim bmSize As Size = TextRenderer.MeasureText(txt, Fnt)
         Dim bm As New Bitmap(bmSize.Width, bmSize.Height)
-        ' Pixels are converted to millimetres at the bitmap's DPI, then divided by 10 to give cm.
+        ' Pixels are converted to millimetres at the DPI of a Graphics on the bitmap (a new
+        ' bitmap's own resolution reads 0 under Mono), then divided by 10 to give cm.
         ' For example, 96 px at 96 DPI gives 25.4 mm, which is 2.54 cm.
-        Dim Width_CM As Decimal = CDec(bmSize.Width * 25.4 / bm.HorizontalResolution) / 10
+        Dim Width_CM As Decimal = CDec(bmSize.Width * 25.4 / Graphics.FromImage(bm).DpiX) / 10
         Return CSng(Width_CM)
     End Function
 
@@ -207,8 +208,9 @@ Public Structure Group_FeedReqs
 End Structure
 
 ''' <summary>
-''' Unlike Group_FeedReqs, Cost here is divided by NumAnimals for a per-head figure and multiplied
-''' only by NumDays.
+''' Unlike Group_FeedReqs, Cost here is the daily cost of all the animals. It is divided by
+''' NumAnimals for a per-head figure, and multiplied only by NumDays to match TotalDMFed and
+''' TotalAsFed, which cover the whole period.
 ''' </summary>
 Public Structure Location_FeedReqs
     Public Name As String
@@ -249,7 +251,7 @@ Public Structure Location_FeedReqs
     Public ReadOnly Property Avg_Cost_per_Wt_DM() As Single
         Get
             If TotalDMFed > 0 Then
-                Return Cost / DisplayWeight(TotalDMFed)
+                Return Cost * NumDays / DisplayWeight(TotalDMFed)
             Else
                 Return 0
             End If
@@ -259,7 +261,7 @@ Public Structure Location_FeedReqs
     Public ReadOnly Property Avg_Cost_per_Wt_AF() As Single
         Get
             If TotalAsFed > 0 Then
-                Return Cost / DisplayWeight(TotalAsFed)
+                Return Cost * NumDays / DisplayWeight(TotalAsFed)
             Else
                 Return 0
             End If
@@ -314,7 +316,7 @@ Public Structure Farm_FeedReqs
     Public ReadOnly Property Avg_Cost_per_Wt_DM() As Single
         Get
             If TotalDMFed > 0 Then
-                Return Cost / DisplayWeight(TotalDMFed)
+                Return Cost * NumDays / DisplayWeight(TotalDMFed)
             Else
                 Return 0
             End If
@@ -324,7 +326,7 @@ Public Structure Farm_FeedReqs
     Public ReadOnly Property Avg_Cost_per_Wt_AF() As Single
         Get
             If TotalAsFed > 0 Then
-                Return Cost / DisplayWeight(TotalAsFed)
+                Return Cost * NumDays / DisplayWeight(TotalAsFed)
             Else
                 Return 0
             End If

@@ -1,0 +1,323 @@
+Imports System.Linq
+Imports C1.C1Preview
+Imports P = JALNENEX.Cattle.Professional
+Imports S = JALNENEX.Cattle.Professional.My.MySettings
+
+''' <summary>
+''' Reports: a group's ration report, ration output templates, custom reports and captured
+''' outputs, built through the program's own report code from a group made as the screens make it.
+''' </summary>
+Public Class ReportsTests
+
+    Private Shared ReadOnly FeedNames As String() = {"Corn Silage", "Alfalfa Hay Mid Maturity", "Corn Grain Ground", "Soybean Meal 48 Solvent"}
+    Private Shared ReadOnly SourceIDs As String() = {"JAL001", "JAL002", "JAL004", "JAL006"}
+    Private Shared ReadOnly DMs As Single() = {12, 6, 3.6, 2.4}  ' kg DM a day, 24 in all
+
+    ''' <summary>A new farm with one lactating group fed a four-feed recipe at the given kg DM.</summary>
+    Private Shared Function MakeGroup(FarmName As String, Optional Amounts As Single() = Nothing) As clsCattle
+        ProgramStart.Start()
+        Amounts = If(Amounts, DMs)
+        Assert.Equal("OK", Action__Create_Farm(FarmName))
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Fresh Cows", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Recipe("Fresh TMR", ""))
+        For i = 0 To FeedNames.Length - 1
+            Dim ID = Action__Transfer_Feed("JALNENEX Feeds", "Farm", FeedNames(i), "JALNENEX", SourceIDs(i), DefaultMillID, Action_Caller.Recipe_Screen)
+            Assert.Equal("OK", Action__Add_Recipe_Feed("Fresh TMR", FarmDB_Get_Feed(Farm.Feed(ID))))
+        Next
+        Dim Total = Action__Edit_Recipe("Fresh TMR", Amounts.ToList())
+        Assert.Equal("OK", Action__Assign_Recipe("Fresh TMR", "Barn", "Fresh Cows"))
+        Assert.Equal("OK", Action__Edit_Cattle("Barn", "Fresh Cows", "TotalDMFed", 0, Total, Action_Caller.Recipe_Screen))
+        Return Group()
+    End Function
+
+    Private Shared Function Group() As clsCattle
+        Dim C As New clsCattle(FarmDB_Get_Cattle("Barn", "Fresh Cows"), "N/A", True)
+        C.Evaluate()
+        Return C
+    End Function
+
+    ''' <summary>The preview window Create_Report opened last, its document read back.</summary>
+    Private Shared Function ReportDoc(Reports As List(Of String), C As clsCattle) As C1PrintDocument
+        Create_Report(Reports, C, False)
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        Assert.EndsWith("(" & C.Name & ")", X.Text)
+        X.Close()
+        Return X.Doc
+    End Function
+
+    Private Shared Function Tables(Doc As C1PrintDocument) As List(Of RenderTable)
+        Return Doc.Body.Children.OfType(Of RenderTable)().ToList()
+    End Function
+
+    ''' <summary>The texts of column Col, row by row.</summary>
+    Private Shared Function Column(T As RenderTable, Col As Integer) As List(Of String)
+        Return Enumerable.Range(0, T.Rows.Count).Select(Function(r) T.Cells(r, Col).Text).ToList()
+    End Function
+
+    <Fact>
+    Public Sub Ration_report_shows_the_group_its_feeds_and_amounts()
+        Dim C = MakeGroup("Ration Report Farm")
+        Dim Doc = ReportDoc(New List(Of String) From {"Ration Report"}, C)
+        Dim T = Tables(Doc)
+        ' Title, summary, ingredients, nutrient amounts, nutrient analysis, in that order.
+        Assert.Equal(5, T.Count)
+        Assert.Contains("Fresh Cows - Fresh TMR", T(0).Cells(0, 0).Text)
+        Assert.Contains("Ration Report Farm", Column(T(1), 1)(0))
+        Assert.Equal("Nutrient Amounts", T(3).Cells(0, 0).Text)
+        Assert.Equal("Nutrient Analysis", T(4).Cells(0, 0).Text)
+
+        ' Ingredient rows follow the recipe: name, DM fed, share of DM, as fed from the feed's DM.
+        Dim Ingr = T(2)
+        Dim AsFedSum As Single = 0
+        For i = 0 To FeedNames.Length - 1
+            Dim r = i + 2
+            Assert.Equal(SourceIDs(i), Ingr.Cells(r, 0).Text)
+            Assert.Equal(FeedNames(i), Ingr.Cells(r, 1).Text)
+            Assert.Equal(Format(DMs(i), "0.0000"), Ingr.Cells(r, 4).Text)
+            Assert.Equal(Format(DMs(i) / 24 * 100, "0.0000"), Ingr.Cells(r, 7).Text)
+            Dim AsFed = CSng(Ingr.Cells(r, 2).Text), FeedDM = CSng(Ingr.Cells(r, 3).Text)
+            Assert.Equal(DMs(i), AsFed * FeedDM / 100, 2)
+            AsFedSum += AsFed
+        Next
+        Assert.Equal(Format(24, "0.0000"), Ingr.Cells(6, 4).Text)
+        Assert.Equal(AsFedSum, CSng(Ingr.Cells(6, 2).Text), 2)
+        ' The amounts table gives the same intakes.
+        Dim Amts = T(3)
+        Dim DMRow = Column(Amts, 0).IndexOf("DM Intake")
+        Assert.Equal(Format(24, "0.0000"), Amts.Cells(DMRow, 2).Text)
+        Assert.Equal(Ingr.Cells(6, 2).Text, Amts.Cells(Column(Amts, 0).IndexOf("As-Fed Intake"), 2).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Ration_report_rules_unfed_feeds_notes_and_page_breaks()
+        Dim C = MakeGroup("Unfed Feeds Farm", {12, 6, 0, 2.4})
+        Dim Shown = S.Default.Show_Unfed_Recipe_Feeds_On_Reports
+        Try
+            ' An unfed feed is listed only when the setting says so.
+            S.Default.Show_Unfed_Recipe_Feeds_On_Reports = True
+            Assert.Contains("Corn Grain Ground", Column(Tables(ReportDoc(New List(Of String) From {"Ration Report"}, C))(2), 1))
+            S.Default.Show_Unfed_Recipe_Feeds_On_Reports = False
+            Dim Names = Column(Tables(ReportDoc(New List(Of String) From {"Ration Report"}, C))(2), 1)
+            Assert.DoesNotContain("Corn Grain Ground", Names)
+            Assert.Equal(FeedNames.Where(Function(n) n <> "Corn Grain Ground"), Names.Where(Function(n) n <> ""))
+        Finally
+            S.Default.Show_Unfed_Recipe_Feeds_On_Reports = Shown
+        End Try
+
+        ' A recipe note closes the report; a blank one adds nothing.
+        Action__Edit_Recipe_Notes("Fresh TMR", "  ")
+        Dim Plain = ReportDoc(New List(Of String) From {"Ration Report"}, Group()).Body.Children
+        Assert.IsType(Of RenderTable)(Plain.Last())
+        Action__Edit_Recipe_Notes("Fresh TMR", " Top-dress the minerals. ")
+        Dim Noted = ReportDoc(New List(Of String) From {"Ration Report"}, Group()).Body.Children
+        Assert.Equal(Plain.Count + 2, Noted.Count)
+        Assert.Equal("Top-dress the minerals.", DirectCast(Noted.Last(), RenderText).Text)
+
+        ' Each report after the first starts on a new page.
+        Dim Two = ReportDoc(New List(Of String) From {"Ration Report", "Ration Report"}, Group()).Body.Children
+        Dim Breaks = Two.Where(Function(o) o.BreakBefore = BreakEnum.Page).ToList()
+        Assert.Single(Breaks)
+        Assert.Equal(Noted.Count, Two.IndexOf(Breaks(0)))
+        Assert.Equal(2 * Noted.Count + 1, Two.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Report_pages_carry_the_header_and_footer_filled_in_for_the_group()
+        Dim C = MakeGroup("Header Farm")
+        Dim Saved = {S.Default.ReportHeader, S.Default.ReportFooter, S.Default.Disclaimer}
+        Dim Disclaim = S.Default.UseDisclaimer
+        Try
+            S.Default.ReportHeader = RM.GetString("_(Farm Name)_") & " / " & RM.GetString("_(Recipe Name)_")
+            S.Default.ReportFooter = "For " & RM.GetString("_(Farm Name)_")
+            S.Default.UseDisclaimer = False
+            Dim Layout = ReportDoc(New List(Of String) From {"Ration Report"}, C).PageLayout
+            Assert.Equal("Header Farm / Fresh TMR", DirectCast(Layout.PageHeader, RenderTable).Cells(0, 0).Text)
+            Assert.Equal("For Header Farm", DirectCast(Layout.PageFooter, RenderText).Text)
+            Assert.Equal(0.635, Layout.PageSettings.BottomMargin.Value, 3)
+            ' The disclaimer replaces the footer and takes a deeper bottom margin; an empty
+            ' header and footer leave the pages without them.
+            S.Default.ReportHeader = ""
+            S.Default.UseDisclaimer = True
+            S.Default.Disclaimer = ""
+            Layout = ReportDoc(New List(Of String) From {"Ration Report"}, C).PageLayout
+            Assert.Null(Layout.PageHeader)
+            Assert.Null(Layout.PageFooter)
+            Assert.Equal(1.27, Layout.PageSettings.BottomMargin.Value, 3)
+            S.Default.Disclaimer = "Advice only: " & RM.GetString("_(Recipe Name)_")
+            Assert.Equal("Advice only: Fresh TMR", DirectCast(ReportDoc(New List(Of String) From {"Ration Report"}, C).PageLayout.PageFooter, RenderText).Text)
+        Finally
+            S.Default.ReportHeader = Saved(0) : S.Default.ReportFooter = Saved(1) : S.Default.Disclaimer = Saved(2)
+            S.Default.UseDisclaimer = Disclaim
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ration_output_template_sets_the_groups_outputs_and_their_order()
+        Dim C = MakeGroup("Template Farm")
+        Dim Count = C.RecipeOutputs.Count
+        Dim Both As New List(Of String) From {"Ration Outputs", "Ration Report"}
+        ' More than 112 outputs shown push the next report one page further.
+        Assert.True(C.RecipeOutputs.Where(Function(r) r.Visible).Count() > 112)
+        Assert.Equal(3, ReportDoc(Both, C).Body.Children.Where(Function(o) o.BreakBefore = BreakEnum.Page).Count())
+        Dim Org = C.RecipeOutputs.First(Function(r) r.Output = "DMI")
+        ' A template of three outputs, the last hidden, with its own limits on DMI.
+        Dim Tm As New clsRationOutputTemplate("Three Outputs", RO_Template_Version)
+        For Each Name In {"MP Supply (g)", "DMI", "Cost"}
+            Dim RO As New RationOutput(C.RecipeOutputs.First(Function(r) r.Output = Name))
+            RO.Visible = Name <> "Cost"
+            If Name = "DMI" Then RO.MinVal = Org.MinVal + 7
+            Tm.Add_RO(RO)
+        Next
+        Save_Ration_Outputs_Template(Tm)
+        Load_Ration_Output_Templates()
+        Dim Saved = Get_Ration_Outputs_Template("Three Outputs")
+        Assert.Equal(Tm.ROs.Select(Function(r) r.Output), Saved.ROs.Select(Function(r) r.Output))
+
+        ' Applied as the Recipes screen applies it, and saved with the group.
+        Apply_Ration_Output_Template(C, Saved, True)
+        FarmDB_Set_Ration_Outputs(C.Location, C.Name, C.RecipeOutputs)
+        Dim Back = Group()
+        Assert.Equal(Count, Back.RecipeOutputs.Count)
+        Assert.Equal({"MP Supply (g)", "DMI", "Cost"}, Back.RecipeOutputs.Take(3).Select(Function(r) r.Output))
+        Assert.Equal({True, True, False}, Back.RecipeOutputs.Take(3).Select(Function(r) r.Visible))
+        Assert.DoesNotContain(Back.RecipeOutputs.Skip(3), Function(r) r.Visible)
+        Assert.Equal(Org.MinVal + 7, Back.RecipeOutputs(1).MinVal)
+        Assert.Equal(Count, Back.RecipeOutputs.Select(Function(r) r.Output).Distinct().Count())
+
+        ' The Ration Outputs report lists the visible outputs in that order, with their values.
+        Dim Outs = Tables(ReportDoc(New List(Of String) From {"Ration Outputs"}, Back)).Last()
+        Assert.Equal(3, Outs.Rows.Count)
+        Assert.Equal(Get_Ration_Output_Label(Back, "MP Supply (g)"), Outs.Cells(1, 0).Text)
+        Assert.Equal(Format(Back.MP_Total_Supply, "0.00"), Outs.Cells(1, 2).Text)
+        Assert.Equal(Format(24, "0.00"), Outs.Cells(2, 2).Text)
+        Assert.Equal(Format(Org.MinVal + 7, "0.00"), Outs.Cells(2, 1).Text)
+        Assert.Equal(2, ReportDoc(Both, Back).Body.Children.Where(Function(o) o.BreakBefore = BreakEnum.Page).Count())
+
+        ' Without values the group keeps its own limits; only order and visibility follow.
+        Dim Fresh = MakeGroup("Template Farm 2")
+        Apply_Ration_Output_Template(Fresh, Saved, False)
+        Assert.Equal({"MP Supply (g)", "DMI", "Cost"}, Fresh.RecipeOutputs.Take(3).Select(Function(r) r.Output))
+        Assert.Equal(Org.MinVal, Fresh.RecipeOutputs(1).MinVal)
+        Assert.False(Fresh.RecipeOutputs(2).Visible)
+        Assert.Equal(Count, Fresh.RecipeOutputs.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Feed_requirements_report_scales_the_ration_to_the_animals_and_period()
+        Dim C = MakeGroup("Requirements Farm")
+        Assert.Equal("OK", Action__Edit_Cattle("Barn", "Fresh Cows", "Number of Animals", 1, 10))
+        Dim PerDay = Get_Ration_Output_Value("Cost", C)
+        ' Run from the Multi-Group Report screen, a month for 10 cows, by group, barn and farm.
+        Dim F As New frmMultiGroupReport
+        MultiGroupReport = F
+        F.Show()
+        F.cboTimeIncr.SelectedIndex = 2
+        F.cboFeedBasis.SelectedIndex = 2
+        F.chkByGroup.Checked = True : F.chkByLocation.Checked = True : F.chkByFarm.Checked = True
+        F.chkPerKG.Checked = True : F.chkShowCosts.Checked = True : F.chkOneAnimal.Checked = False
+        F.btnCreate.PerformClick()
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        X.Close()
+        Dim T = Tables(X.Doc)
+        Assert.Equal(4, T.Count)
+        Dim First = Function(Tb As RenderTable, Label As String) CSng(Split(Tb.Cells(Column(Tb, 0).FindIndex(Function(l) l.Contains(Label)), 1).Text, " / ")(0))
+        Assert.Equal("10 / 30", T(1).Cells(Column(T(1), 0).IndexOf("# Animals / # Days"), 1).Text)
+        For i = 0 To FeedNames.Length - 1
+            Assert.Equal(DMs(i) * 300, First(T(1), FeedNames(i)), 1)
+        Next
+        Assert.Equal(24 * 300, First(T(1), "Total"), 1)
+        Assert.Equal(PerDay * 300, First(T(1), "/Group/"), 1)
+        ' The cost of a kg of DM is the same for the group, its barn and the farm.
+        For Each Tb In T.Skip(1)
+            Assert.Equal(PerDay / 24, First(Tb, "/kg DM"), 2)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Carbohydrate_pools_report_adds_up_by_feed_and_by_pool()
+        Dim C = MakeGroup("Pools Farm")
+        Dim Pools = Tables(ReportDoc(New List(Of String) From {"Carbohydrate Pools_AMT"}, C)).Last()
+        Dim V = Function(r As Integer, col As Integer) CSng(Pools.Cells(r, col).Text)
+        Dim Rows = Enumerable.Range(3, FeedNames.Length).ToList()
+        Assert.Equal(FeedNames, Rows.Select(Function(r) Pools.Cells(r, 0).Text))
+        Dim RationRow = Column(Pools, 0).IndexOf("Ration")
+        For Each r In Rows.Concat({RationRow})
+            ' Total = NFC + NDF CHO; NFC = VFAs to soluble fibre; NDF CHO = available + unavailable.
+            Assert.Equal(V(r, 1), V(r, 10) + V(r, 11), 1)
+            Assert.Equal(V(r, 10), Enumerable.Range(2, 6).Sum(Function(col) V(r, col)), 1)
+            Assert.Equal(V(r, 11), V(r, 8) + V(r, 9), 1)
+        Next
+        For col = 1 To 11
+            Assert.Equal(V(RationRow, col), Rows.Sum(Function(r) V(r, col)), 1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Custom_report_is_saved_read_back_and_pulls_the_groups_values()
+        Dim C = MakeGroup("Custom Report Farm")
+        Dim CR As New clsCustomReport("Intake Check", New List(Of String) From {"DMI", "", "Milk Production", "Name", "", ""}, True)
+        Assert.Equal("OK", Save_Custom_Report(CR))
+        Assert.Contains("Intake Check", Get_Custom_Reports())
+        Dim Back = Get_Custom_Report("Intake Check")
+        Assert.Equal(CR.Outputs, Back.Outputs)
+        Assert.True(Back.Show_Ration)
+
+        ' Opened by name, as the Recipes screen's report list opens it.
+        Dim T = Tables(ReportDoc(New List(Of String) From {"Intake Check"}, C))
+        Assert.Contains("Intake Check (Fresh Cows)", T(0).Cells(0, 0).Text)
+        Dim Outs = T.Last()
+        ' Header, then one row per output down to the last one that is not blank.
+        Assert.Equal(5, Outs.Rows.Count)
+        Assert.Equal(Get_CR_Input_Output_Label(C, "DMI"), Outs.Cells(1, 0).Text)
+        Assert.Equal(Format(24, "0.00"), Outs.Cells(1, 1).Text)
+        Assert.Equal("", Outs.Cells(2, 0).Text)
+        Assert.Equal(Format(C.MilkProduction, "0.00"), Outs.Cells(3, 1).Text)
+        Assert.Equal("Fresh Cows", Outs.Cells(4, 1).Text)
+
+        ' Names that can't be files, and a report of blank outputs, which gets no outputs table.
+        Assert.Equal("EMPTY", Save_Custom_Report(Nothing))
+        Assert.Equal("INVALID NAME", Save_Custom_Report(New clsCustomReport("a/b")))
+        Assert.Equal("INVALID NAME", Save_Custom_Report(New clsCustomReport(" ")))
+        Assert.Equal("OK", Save_Custom_Report(New clsCustomReport("Blank", New List(Of String) From {"", " "}, True)))
+        Assert.Equal(T.Count - 1, Tables(ReportDoc(New List(Of String) From {"Blank"}, C)).Count)
+    End Sub
+
+    <Fact>
+    Public Sub Captured_outputs_are_read_back_for_the_historical_report()
+        Dim C = MakeGroup("Captured Farm")
+        Dim Before = Now.AddSeconds(-1)
+        Capture_Outputs(C, Outputs_CN)
+        Assert.True(Outputs_DB_Has_Rows())
+        Assert.Single(Outputs_DB_Get_Capture_Dates(C, Outputs_CN))
+
+        ' The raw data report: the group's rows in the date range.
+        Dim Groups As New List(Of P.Cattle) From {New P.Cattle("Barn", "Fresh Cows")}
+        Dim DS = Create_Historical_Report_DataSet(Outputs_CN, Before, Now.AddDays(1), 0, Groups, New List(Of P.Feed))
+        Dim Inputs = DS.Tables("Cattle_Inputs")
+        Assert.Equal(1, Inputs.Rows.Count)
+        Assert.Equal("Fresh Cows", Inputs.Rows(0)("CattleName"))
+        Assert.Equal(C.MilkProduction, CSng(Inputs.Rows(0)("MilkProduction")), 2)
+        ' The ration captured with it: each feed's kg DM.
+        Dim Fed = DS.Tables("Rations").Rows.Cast(Of DataRow)().ToDictionary(Function(r) CStr(r("FeedName")), Function(r) CSng(r("DMFed")))
+        Assert.Equal(FeedNames.Length, Fed.Count)
+        For i = 0 To FeedNames.Length - 1
+            Assert.Equal(DMs(i), Fed(FeedNames(i)), 3)
+        Next
+        ' Another group, or a range before the capture, gives no rows.
+        Dim Other As New List(Of P.Cattle) From {New P.Cattle("Barn", "Dry Cows")}
+        Assert.Equal(0, Create_Historical_Report_DataSet(Outputs_CN, Before, Now.AddDays(1), 0, Other, New List(Of P.Feed)).Tables("Cattle_Inputs").Rows.Count)
+        Assert.Equal(0, Create_Historical_Report_DataSet(Outputs_CN, Before.AddDays(-2), Before, 0, Groups, New List(Of P.Feed)).Tables("Cattle_Inputs").Rows.Count)
+
+        ' The diet report: only the chosen feeds.
+        Dim Silage As New P.Feed(GetFeedID(FeedNames(0), "JALNENEX", SourceIDs(0), DefaultMillID))
+        Dim Diet = Create_Historical_Report_DataSet(Outputs_CN, Before, Now.AddDays(1), 1, Groups, New List(Of P.Feed) From {Silage})
+        Assert.Equal({FeedNames(0)}, Diet.Tables("FarmFeeds").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("FeedName"))))
+
+        ' A historical report definition is saved and read back like a custom one.
+        Assert.Equal("OK", Save_Historical_Report(New clsCustomReport("Milk History", New List(Of String) From {"Milk Production"}, False)))
+        Assert.Contains("Milk History", Get_Historical_Reports())
+        Assert.Equal({"Milk Production"}, Get_Historical_Report("Milk History").Outputs)
+    End Sub
+
+End Class
