@@ -125,6 +125,12 @@ Partial Public Class frmEditFeed
         ExtendColumn(fpFeed, 3, 0, False)
     End Sub
 
+    ' EditModeOff checks and keeps an edit only while this is the current screen; the callers
+    ' set their own screen again once the dialog closes.
+    Private Sub frmEditFeed_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
+        curScreen = "Edit Feed"
+    End Sub
+
     Private Sub frmEditFeed_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If EditsMade Then
             If MsgBox(RM.GetString("If you exit this screen now, the changes you have made to this feed will be discarded.") & "  " &

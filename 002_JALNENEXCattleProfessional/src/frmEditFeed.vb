@@ -24,10 +24,10 @@ Partial Public Class frmEditFeed
     Private Feed_Price_Changed As Boolean
     Private newName As String, newPrice As Single, orgPrice As Single
     Private cboBooleanstr() As String
-    Private cboBoolean As CellType.ComboBoxCellType
+    Private cboBoolean As New CellType.ComboBoxCellType
     Private cboFeedTypestr() As String
-    Private cboFeedType As CellType.ComboBoxCellType
-    Private noWrap As GeneralCellType
+    Private cboFeedType As New CellType.ComboBoxCellType
+    Private noWrap As New GeneralCellType
 
     Private ShowFeedNotes As Boolean
 

@@ -137,7 +137,7 @@ Partial Public Class frmFarmFeeds
                     Else
                         If CType(Feeds_Expanded_Feeds.Item(theIndex), clsComposite).ID = theOldFeedID Then
                             CType(Feeds_Expanded_Feeds(theIndex), clsComposite).Name = NewValue
-                            CType(Feeds_Expanded_Feeds(theIndex), clsComposite).Name = NewSource
+                            CType(Feeds_Expanded_Feeds(theIndex), clsComposite).Source = NewSource
                         End If
                     End If
                 End If
@@ -149,11 +149,11 @@ Partial Public Class frmFarmFeeds
 
             Case "Working Price", "Price"
 
-                If Farm.Feeds(ID).IsComposite Then
+                If Farm.Feed(ID).IsComposite Then
 
                     ' A mix whose price is computed automatically becomes independently priced
                     ' once its price is typed in.
-                    If New clsComposite(FarmDB_Get_Composite(Farm.Feeds(ID), Nothing)).IndependentWorkingPrice = False Then
+                    If New clsComposite(FarmDB_Get_Composite(Farm.Feed(ID), Nothing)).IndependentWorkingPrice = False Then
 
                         If My.Settings.Confirm_Composite_IWP_Change = True Then
 

@@ -88,7 +88,7 @@ Partial Public Class frmFarmFeeds
                     End If
                     ' Notes are looked up on the farm by ID, so every listed ID must exist in
                     ' Farm.Feeds.
-                    Notes = Trim(Farm.Feeds.Item(FID).Notes)
+                    Notes = Trim(Farm.Feed(FID).Notes)
                     With fpFeeds_Expanded.ActiveSheet
                         If Notes = "" Then
                             .Cells(i, 3).NoteStyle = NoteStyle.PopupNote

@@ -464,7 +464,7 @@ Partial Public Class frmFarmFeeds
             For feedBank As Integer = 0 To Mix_Feed_IDs.Count - 1
                 ' Farm.Feeds is looked up by feed ID here, and only unlockable feeds get a CHO-B3
                 ' kd entry.
-                If Farm.Feeds(Mix_Feed_IDs(feedBank)).Unlockable Then
+                If Farm.Feed(Mix_Feed_IDs(feedBank)).Unlockable Then
                     z = New DevComponents.DotNetBar.ButtonItem
                     z.Text = GetFeedName(Mix_Feed_IDs(feedBank))
                     z.Tag = Mix_Feed_IDs(feedBank)

@@ -708,7 +708,7 @@ Partial Public Class frmFarmFeeds
 
                             EnteredPwd_Correct = True
 
-                        ElseIf EnteredPwd = RM.GetString("Cancel") Then
+                        ElseIf EnteredPwd.ToUpper = "CANCEL" Then
 
                             Exit Sub
 

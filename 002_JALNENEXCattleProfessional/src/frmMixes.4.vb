@@ -192,6 +192,8 @@ Partial Public Class frmMixes
                 End If
                 Float_Ingredient_ID = ""
 
+                ' A mix with no saved values starts from the 1000 batch an empty screen shows.
+                BatchSize = 1000
                 Call FarmDB_Get_Mixes_Screen_Values(Mix.ID, BatchSize, BatchSize_DM_Basis, Float_Ingredient_ID)
                 nudBatchSize.Value = BatchSize
                 If BatchSize_DM_Basis = True Then

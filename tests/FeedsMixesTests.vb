@@ -1,0 +1,229 @@
+Imports JALNENEX.Cattle.Professional.My
+
+''' <summary>
+''' Area E: farm feeds, composites, mixes and the feed pricing analysis, run through the actions and
+''' functions the Feeds, Mixes and Feed Pricing screens call, on a farm made by Action__Create_Farm
+''' with feeds from the shipped feedbank.
+''' </summary>
+Public Class FeedsMixesTests
+
+    Private Const Bank As String = "JALNENEX Feeds.jalnenex_feedbank"
+
+    ''' <summary>A new farm (the name keeps farms of one run apart) with the user set as at sign-in.</summary>
+    Private Shared Sub NewFarm(Name As String)
+        ProgramStart.Start()
+        UserID = MySettings.Default.UserID
+        Assert.Equal("OK", Action__Create_Farm(Name))
+    End Sub
+
+    ''' <summary>A shipped feed brought to the farm as the feedbank grid's transfer button does.</summary>
+    Private Shared Function Bring(Name As String, SourceID As String) As clsFeed
+        Dim ID = Action__Transfer_Feed(Bank, "Farm", Name, "JALNENEX", SourceID, "JALNENEX", Action_Caller.Farm_Feeds_Screen, False, True)
+        Return FarmDB_Get_Singleton_Feed(Farm(ID), Nothing)
+    End Function
+
+    ''' <summary>A new, empty mix made as the Create Mix buttons make one.</summary>
+    Private Shared Function NewMix(Name As String) As String
+        Return Action__Transfer_Feed_To_Farm(New clsComposite(Name, UserID, "C010101", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+    End Function
+
+    Private Shared Function Stored(ID As String) As clsComposite
+        Return FarmDB_Get_Composite(Farm(ID), Nothing)
+    End Function
+
+    Private Shared Sub SetDM(CompID As String, Fds As Object(), DMAmts As Single())
+        Dim C = Stored(CompID)
+        Action__Edit_Farm_Composite(C.Name, C.Source, C.SourceID, C.Mill_ID, New ArrayList(Fds), New List(Of Single)(DMAmts), "", Action_Caller.Composites_Screen)
+    End Sub
+
+    <Fact>
+    Public Sub Farm_feeds_job_a_feedbank_feed_is_brought_in_copied_and_its_edits_reach_farm_and_database()
+        NewFarm("Feeds Job")
+        Dim Org = Bring("Corn Silage", "JAL001")
+        Assert.Contains(Org.ID, Farm.FeedIDs)
+        ' The shipped feed is padlocked, so the Feeds screen edits a copy the user owns.
+        Action__Copy_Feed("Farm", Org.Name, Org.Source, Org.SourceID, Org.Mill_ID, "My Silage", UserID, Org.SourceID, Org.Mill_ID, Action_Caller.Farm_Feeds_Screen, True)
+        Dim CopyID = GetFeedID("My Silage", UserID, Org.SourceID, Org.Mill_ID)
+
+        Dim NewPrice = DisplayPerTon(Org.WorkingPrice) + 20
+        Action__Edit_Feed("Farm", "My Silage", UserID, Org.SourceID, Org.Mill_ID, "CP (%DM)", Org.CP, Org.CP + 1, Action_Caller.Farm_Feeds_Screen, 1)
+        Action__Edit_Feed("Farm", "My Silage", UserID, Org.SourceID, Org.Mill_ID, "Working Price", DisplayPerTon(Org.WorkingPrice), NewPrice, Action_Caller.Feeds_Screen)
+
+        Dim Copy = FarmDB_Get_Singleton_Feed(Farm(CopyID), Nothing)
+        Assert.Equal(Org.CP + 1, Copy.CP, 3)
+        Assert.Equal(RetrievePerTon(NewPrice), Copy.WorkingPrice, 2)
+        Assert.Equal(Copy.WorkingPrice, Farm(CopyID).WorkingPrice, 2)
+        Assert.Equal(Org.DM, Copy.DM, 3)
+        ' The original stays as it came from the feedbank.
+        Dim After = FarmDB_Get_Singleton_Feed(Farm(Org.ID), Nothing)
+        Assert.Equal(Org.CP, After.CP, 3)
+        Assert.Equal(Org.WorkingPrice, After.WorkingPrice, 2)
+    End Sub
+
+    <Fact>
+    Public Sub Composites_job_a_composite_takes_its_profile_by_dm_share_and_its_price_by_as_fed_share()
+        NewFarm("Composites Job")
+        Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Soybean Meal 48 Solvent", "JAL006")
+        Dim CompID = NewMix("Blend")
+        SetDM(CompID, {A, B}, {6, 4})
+
+        Dim C = Stored(CompID)
+        Assert.True(Farm(CompID).IsComposite)
+        Assert.Equal({A.ID, B.ID}, {C.FeedID(0), C.FeedID(1)})
+        Assert.Equal(60, C.DMper(0), 3)
+        Assert.Equal(40, C.DMper(1), 3)
+        Assert.Equal(0.6 * A.CP + 0.4 * B.CP, C.CP, 3)
+        Assert.Equal(0.6 * A.NDF + 0.4 * B.NDF, C.NDF, 3)
+        Dim AFa = 6 / (A.DM / 100), AFb = 4 / (B.DM / 100)
+        Assert.Equal(10 / (AFa + AFb) * 100, C.DM, 2)
+        Assert.Equal((AFa * A.WorkingPrice + AFb * B.WorkingPrice) / (AFa + AFb), C.WorkingPrice, 2)
+    End Sub
+
+    <Fact>
+    Public Sub Mixes_job_amounts_set_on_the_mixes_screen_give_the_saved_mix_and_its_outputs()
+        NewFarm("Mixes Job")
+        Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Barley Grain Rolled", "JAL005")
+        Dim MixID = NewMix("Ration Mix")
+        ' Feeds are picked one at a time: the first takes 100%, a later one joins at 0.
+        For Each F In {A, B}
+            Dim M = Stored(MixID), Parts As New ArrayList, Factors As New List(Of Single)
+            M.Decompose(100, Parts, Factors)
+            Parts.Add(F) : Factors.Add(If(Parts.Count = 1, 100, 0))
+            Action__Edit_Farm_Composite(M.Name, M.Source, M.SourceID, M.Mill_ID, Parts, Factors, "", Action_Caller.Mixes_Screen, True, True)
+        Next
+        Assert.Equal({100.0F, 0.0F}, {Stored(MixID).DMper(0), Stored(MixID).DMper(1)})
+
+        ' The amounts typed into the grid (kg DM), then Save Changes.
+        Dim Mix = Stored(MixID)
+        Dim AFa = 300 / (A.DM / 100), AFb = 700 / (B.DM / 100)
+        Mix.SetFeeds_DM(New List(Of String) From {A.ID, B.ID}, New List(Of Single) From {300, 700}, 1000, AFa + AFb)
+        Action__Edit_Farm_Composite(New clsComposite(Mix), "", Action_Caller.Mixes_Screen, True, True)
+        FarmDB_Set_Mixes_Screen_Values(MixID, 1000, True, "")
+
+        Dim Saved = Stored(MixID)
+        Assert.Equal(30, Saved.DMper(0), 3)
+        Assert.Equal(AFa / (AFa + AFb) * 100, Saved.AFper(0), 3)
+        Assert.NotEmpty(Saved.MixOutputs)
+        Assert.Equal(1000 / (AFa + AFb) * 100, Get_Mix_Output_Value_DM("DM", Saved), 2)
+        Assert.Equal(0.3 * A.CP + 0.7 * B.CP, Get_Mix_Output_Value_DM("CP", Saved), 3)
+        Assert.Equal((300 * A.CP + 700 * B.CP) / (AFa + AFb), Get_Mix_Output_Value_AsFed("CP", Saved), 3)
+        Assert.Equal(DisplayPerTon((AFa * A.WorkingPrice + AFb * B.WorkingPrice) / (AFa + AFb)), Get_Mix_Output_Value_DM("Price", Saved), 2)
+        Dim Batch As Integer, DMBasis As Boolean, Float As String = ""
+        FarmDB_Get_Mixes_Screen_Values(MixID, Batch, DMBasis, Float)
+        Assert.Equal(1000, Batch)
+        Assert.True(DMBasis)
+    End Sub
+
+    <Fact>
+    Public Sub Feed_pricing_analysis_recovers_prices_that_follow_a_nutrient_exactly()
+        NewFarm("Pricing Job")
+        Dim Fds = {Bring("Corn Silage", "JAL001"), Bring("Alfalfa Hay Mid Maturity", "JAL002"),
+                   Bring("Corn Grain Ground", "JAL004"), Bring("Soybean Meal 48 Solvent", "JAL006")}
+        ' Each price per ton of DM is set to 50 + 10 x CP, so the fit must give that line back.
+        For Each F In Fds
+            Action__Edit_Feed("Farm", F.Name, F.Source, F.SourceID, F.Mill_ID, "Working Price", DisplayPerTon(F.WorkingPrice), DisplayPerTon((50 + 10 * F.CP) * F.DM / 100), Action_Caller.Feeds_Screen)
+        Next
+        Dim FPAFeeds = CreateFPAFeedsFromclsFeeds(Nothing, New List(Of String) From {"CP"}, Nothing, False)
+        Assert.Equal(Fds.Length, FPAFeeds.Count)
+        Dim FPA As New clsFPA(FPAFeeds, "WorkingPrice_DM", New List(Of String) From {"CP"})
+        Assert.False(FPA.RegressionFailed)
+        Assert.Equal(50, FPA.Parameters(0), 1)
+        Assert.Equal(10, FPA.Parameters(1), 2)
+        Assert.Equal(1, FPA.RSquared, 4)
+        For i = 0 To Fds.Length - 1
+            Assert.Equal(100, FPA.PredOverSuppDepValuesDM(i), 1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Edits_renames_and_inner_mixes_carry_into_the_composites_that_hold_them()
+        NewFarm("Carry Through")
+        Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Soybean Meal 48 Solvent", "JAL006")
+        Dim CompID = NewMix("Carry Blend")
+        SetDM(CompID, {A, B}, {5, 5})
+
+        ' A price edit on the Feeds screen moves the composite's computed price.
+        Action__Edit_Feed("Farm", A.Name, A.Source, A.SourceID, A.Mill_ID, "Working Price", DisplayPerTon(A.WorkingPrice), DisplayPerTon(A.WorkingPrice) + 100, Action_Caller.Feeds_Screen)
+        Dim C = Stored(CompID), NewA = RetrievePerTon(DisplayPerTon(A.WorkingPrice) + 100)
+        Assert.Equal(NewA, CType(C.Feeds(0), clsFeed).WorkingPrice, 2)
+        Assert.Equal(C.AFper(0) / 100 * NewA + C.AFper(1) / 100 * B.WorkingPrice, C.WorkingPrice, 2)
+
+        ' Unlocking (a rename to the user's source) carries the new ID into the composite.
+        Action__Rename_Feed("Farm", A.Name, A.Source, A.SourceID, A.Mill_ID, "Silage-B", UserID, A.SourceID, A.Mill_ID, Action_Caller.Farm_Feeds_Screen, True, True)
+        Dim NewID = GetFeedID("Silage_B", UserID, A.SourceID, A.Mill_ID)
+        Assert.Contains(NewID, Farm.FeedIDs)
+        Assert.DoesNotContain(A.ID, Farm.FeedIDs)
+        C = Stored(CompID)
+        Assert.Equal({NewID, B.ID}, {C.FeedID(0), C.FeedID(1)})
+        Assert.Equal(50, C.DMper(0), 3)
+
+        ' A mix inside another mix: the outer one follows a later change of the inner one.
+        Dim D = Bring("Corn Grain Ground", "JAL004")
+        Dim OuterID = Action__Transfer_Feed_To_Farm(New clsComposite("Outer", UserID, "C020202", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        SetDM(OuterID, {Stored(CompID), D}, {5, 5})
+        SetDM(CompID, {Stored(CompID).Feeds(0), B}, {9, 1})
+        Dim Inner = Stored(CompID), Outer = Stored(OuterID)
+        Assert.Equal(0.9 * CType(Inner.Feeds(0), clsFeed).CP + 0.1 * B.CP, Inner.CP, 3)
+        Assert.Equal(Inner.CP, CType(Outer.Feeds(0), clsComposite).CP, 3)
+        Assert.Equal(0.5 * Inner.CP + 0.5 * D.CP, Outer.CP, 3)
+    End Sub
+
+    <Fact>
+    Public Sub Removing_or_reordering_mix_feeds_keeps_each_share_and_an_own_price_stays_put()
+        NewFarm("Remove Feed")
+        Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Corn Grain Ground", "JAL004"), D = Bring("Soybean Meal 48 Solvent", "JAL006")
+        Dim CompID = NewMix("Three Way")
+        SetDM(CompID, {A, B, D}, {5, 3, 2})
+
+        ' The Remove Feeds path: decompose, drop the feed, store what is left.
+        Dim C = Stored(CompID), Parts As New ArrayList, Shares As New List(Of Single)
+        C.Decompose(100, Parts, Shares)
+        Assert.Equal(B.ID, C.FeedID(1))
+        Parts.RemoveAt(1) : Shares.RemoveAt(1)
+        Action__Edit_Farm_Composite(C.Name, C.Source, C.SourceID, C.Mill_ID, Parts, Shares, "", Action_Caller.Composites_Screen)
+        C = Stored(CompID)
+        Assert.Equal(2, C.Feeds.Count)
+        Assert.Equal({A.ID, D.ID}, {C.FeedID(0), C.FeedID(1)})
+        Assert.Equal(100, C.DMper(0) + C.DMper(1), 3)
+        Assert.Equal(5 / 7 * 100, C.DMper(0), 3)
+
+        ' Reorder Mix Feeds, then Save Changes: each feed keeps its own share.
+        C.ReOrderFeeds(New List(Of String) From {D.ID, A.ID}, New List(Of Integer) From {0, 1})
+        Action__Edit_Farm_Composite(New clsComposite(C), "", Action_Caller.Mixes_Screen, True, True)
+        C = Stored(CompID)
+        Assert.Equal({D.ID, A.ID}, {C.FeedID(0), C.FeedID(1)})
+        Assert.Equal(2 / 7 * 100, C.DMper(0), 3)
+
+        ' A price typed for the mix (Feeds or Mixes screen) makes it independent of its feeds' prices.
+        Action__Edit_Feed("Farm", C.Name, C.Source, C.SourceID, C.Mill_ID, "Independent Working Price", False, True, Action_Caller.Mixes_Screen)
+        Action__Edit_Feed("Farm", C.Name, C.Source, C.SourceID, C.Mill_ID, "Working Price", DisplayPerTon(C.WorkingPrice), 333, Action_Caller.Mixes_Screen)
+        Action__Edit_Feed("Farm", D.Name, D.Source, D.SourceID, D.Mill_ID, "Working Price", DisplayPerTon(D.WorkingPrice), DisplayPerTon(D.WorkingPrice) * 2, Action_Caller.Feeds_Screen)
+        C = Stored(CompID)
+        Assert.True(C.IndependentWorkingPrice)
+        Assert.Equal(RetrievePerTon(333), C.WorkingPrice, 2)
+    End Sub
+
+    <Fact>
+    Public Sub Transfer_and_delete_branches_keep_one_copy_of_a_feed()
+        NewFarm("Transfer Branches")
+        Dim A = Bring("Corn Silage", "JAL001")
+        Dim Count = Farm.Feeds.Count
+        Dim OnFarm = Function() FarmDB_Get_Feeds_By_FeedType("ALL").Cast(Of Object).Count(Function(F) CStr(F.ID) = A.ID)
+        ' Bringing an edited feed again with overwrite puts the feedbank's values back in its place.
+        Action__Edit_Feed("Farm", A.Name, A.Source, A.SourceID, A.Mill_ID, "Working Price", DisplayPerTon(A.WorkingPrice), DisplayPerTon(A.WorkingPrice) + 50, Action_Caller.Feeds_Screen)
+        Assert.Equal(A.ID, Action__Transfer_Feed(Bank, "Farm", A.Name, A.Source, A.SourceID, A.Mill_ID, Action_Caller.Farm_Feeds_Screen, True, True))
+        Assert.Equal(Count, Farm.Feeds.Count)
+        Assert.Equal(1, OnFarm())
+        Assert.Equal(A.WorkingPrice, FarmDB_Get_Singleton_Feed(Farm(A.ID), Nothing).WorkingPrice, 2)
+        Assert.Equal(A.WorkingPrice, Farm(A.ID).WorkingPrice, 2)
+        ' The import screen without overwrite leaves the feed; anything but a feed is refused.
+        Assert.Equal("CANCEL", Action__Transfer_Feed_To_Farm(New clsFeed(A), Action_Caller.Import_CPM_Screen, False))
+        Assert.Equal("NOT A FEED", Action__Transfer_Feed_To_Farm("Corn Silage", Action_Caller.Farm_Feeds_Screen))
+        Assert.Equal(Count, Farm.Feeds.Count)
+
+        Action__Delete_Feed("Farm", A.Name, A.Source, A.SourceID, A.Mill_ID, Action_Caller.Farm_Feeds_Screen)
+        Assert.DoesNotContain(A.ID, Farm.FeedIDs)
+        Assert.Equal(0, OnFarm())
+    End Sub
+
+End Class
