@@ -69,19 +69,19 @@ Public Class clsCattleInputsDefaults
             Case "Dual Purpose"
                 Set_Values("Dairy x Beef", "Simmental", 48, 60, 120, 13, 39, 26, 15, 4, 3.4, 4.8, 600, 600)
             Case "Lactating Sheep"
-                Set_Values("Dairy", "-", 36, 0, 60, 12, 4, 14, 2, 6.5, 5.5, 4.8, 70, 70)
+                Set_Values("Dairy", "Sheep", 36, 0, 60, 12, 4, 14, 2, 6.5, 5.5, 4.8, 70, 70)
             Case "Dry Sheep"
-                Set_Values("Dairy", "-", 36, 100, 0, 12, 4, 14, 0, 0, 0, 0, 70, 70)
+                Set_Values("Dairy", "Sheep", 36, 100, 0, 12, 4, 14, 0, 0, 0, 0, 70, 70)
             Case "Growing Sheep"
-                Set_Values("Beef", "-", 4, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 70)
+                Set_Values("Beef", "Lamb", 4, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 70)
                 ADG = 0.25
                 HowToComputeGain = "Use Inputted ADG"
             Case "Lactating Goat"
-                Set_Values("Dairy", "-", 36, 0, 60, 12, 3.5, 14, 3, 3.5, 3.2, 4.5, 60, 60)
+                Set_Values("Dairy", "Goat", 36, 0, 60, 12, 3.5, 14, 3, 3.5, 3.2, 4.5, 60, 60)
             Case "Dry Goat"
-                Set_Values("Dairy", "-", 36, 100, 0, 12, 3.5, 14, 0, 0, 0, 0, 60, 60)
+                Set_Values("Dairy", "Goat", 36, 100, 0, 12, 3.5, 14, 0, 0, 0, 0, 60, 60)
             Case "Growing Goat"
-                Set_Values("Beef", "-", 4, 0, 0, 0, 0, 0, 0, 0, 0, 0, 25, 60)
+                Set_Values("Beef", "Kid", 4, 0, 0, 0, 0, 0, 0, 0, 0, 0, 25, 60)
                 ADG = 0.15
                 HowToComputeGain = "Use Inputted ADG"
             Case Else

@@ -262,6 +262,14 @@ Public Class clsProgramSettings
         Add_Breed("Tarentaise", 0.092F, 33, 9, 4, 3.4F, 0.6F, 2)
         Add_Breed("Wagyu", 0.077F, 28, 6, 4, 3.4F, 0.6F, 2)
         Add_Breed("Bonsmara", 0.077F, 35, 8, 4, 3.4F, 0.6F, 1)
+        ' The sheep and goat entries that FarmDB_Get_Cattle names for their animal types (they carry no
+        ' breed of their own).
+        Add_Breed("Sheep", 0.056F, 4, 2.5F, 6.5F, 5.5F, 0.6F, 1)
+        Add_Breed("Lamb", 0.056F, 4, 2.5F, 6.5F, 5.5F, 0.6F, 1)
+        Add_Breed("Goat", 0.07F, 3.5F, 3.5F, 3.5F, 3.2F, 0.6F, 1)
+        Add_Breed("Kid", 0.07F, 3.5F, 3.5F, 3.5F, 3.2F, 0.6F, 1)
+        Add_Breed("Meat Goat", 0.07F, 3.5F, 1.5F, 4.5F, 3.5F, 0.6F, 1)
+        Add_Breed("Meat Kid", 0.07F, 3.5F, 1.5F, 4.5F, 3.5F, 0.6F, 1)
         For Each AT As String In New String() {"Lactating Dairy Cow", "Dry Cow", "Replacement Heifer", "Growing/Finishing",
                                                "Lactating Beef Cow", "Dual Purpose", "Lactating Sheep", "Dry Sheep",
                                                "Growing Sheep", "Lactating Goat", "Dry Goat", "Growing Goat"}

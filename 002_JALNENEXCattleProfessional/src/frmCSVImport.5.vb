@@ -181,7 +181,7 @@ Partial Public Class frmCSVImport
     Private Sub TxtDataMappingFile_Leave(sender As Object, e As System.EventArgs) Handles txtDataMappingFile.Leave
         If txtDataMappingFile.Text <> dataMapPath Then
             Try
-                If File.Exists(txtDataMappingFile.Text) And txtDataMappingFile.Text.Substring(txtDataMappingFile.Text.Length - 9, 9) = ".jalnenex_map" Then
+                If File.Exists(txtDataMappingFile.Text) And txtDataMappingFile.Text.Substring(txtDataMappingFile.Text.Length - 13, 13) = ".jalnenex_map" Then
                     dataMapPath = txtDataMappingFile.Text
 
                     Try
@@ -327,7 +327,7 @@ Partial Public Class frmCSVImport
         Try
             ' The whole check sits in a Try, so a path with no dot, an empty path or one too short
             ' for the substring shows the same message as a wrong extension.
-            If dataMapPath.Substring(txtDataMappingFile.Text.LastIndexOf("."), 9) <> ".jalnenex_map" Then
+            If dataMapPath.Substring(txtDataMappingFile.Text.LastIndexOf("."), 13) <> ".jalnenex_map" Then
                 MessageBox.Show(RM.GetString("Please make sure a valid JALNENEX_Map file is selected"))
                 Exit Sub
             End If

@@ -84,7 +84,7 @@ Partial Public Class frmCSVImport
             ' Any exception from the extension check, such as one caused by an empty path, ends in
             ' the same message instead of an error.
             Try
-                If Not dataMapPath.Substring(txtDataMappingFile.Text.LastIndexOf("."), 9) = ".jalnenex_map" Then
+                If Not dataMapPath.Substring(txtDataMappingFile.Text.LastIndexOf("."), 13) = ".jalnenex_map" Then
                     MessageBox.Show(RM.GetString("Please make sure a valid JALNENEX_Map file is selected"))
                     Return
                 End If

@@ -15,7 +15,7 @@ Partial Public Class frmCSVImport
     Private Sub TlpDataMap_Leave(sender As Object, e As EventArgs) Handles tlpDataMap.Validated
         'this checks incase import fil eis removed at point of file explorer. so to stop user adding items to spreadsheet when no import file is listed
         Try
-            If dataMapPath.Substring(dataMapPath.LastIndexOf("."), 9) <> ".jalnenex_map" Then
+            If dataMapPath.Substring(dataMapPath.LastIndexOf("."), 13) <> ".jalnenex_map" Then
                 Exit Sub
             End If
         Catch ex As Exception

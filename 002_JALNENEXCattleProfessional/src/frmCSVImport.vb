@@ -11,7 +11,7 @@ Partial Public Class frmCSVImport
 
     Dim settingsChanged As Boolean
 
-    Private Sub frmCSVImport_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmCSVImport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         fpsImport.Sheets.Clear()
         fpsDataMap.Sheets.Clear()
         fpsGroupMatch.Sheets.Clear()
@@ -178,7 +178,7 @@ Partial Public Class frmCSVImport
         Return retVal
     End Function
 
-    Private Sub FrmCSVImport_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub FrmCSVImport_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Clears both paths and their text boxes when the form closes.
         importFilePath = ""
         txtImportFile.Text = ""
@@ -186,7 +186,7 @@ Partial Public Class frmCSVImport
         txtDataMappingFile.Text = ""
     End Sub
 
-    Private Sub FrmCSVImport_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FrmCSVImport_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' Each grid is resized in its own Try, so a failure on one grid does not stop the others;
         ' errors are dropped.
         Try

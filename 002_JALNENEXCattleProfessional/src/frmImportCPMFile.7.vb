@@ -50,7 +50,10 @@ Partial Public Class frmImportCPMFile
             .FileName = ""
             If .ShowDialog() <> DialogResult.OK Then Exit Sub
         End With
-        Dim FileName As String = OpenFileDialog.FileName
+        Load_CPM_File(OpenFileDialog.FileName)
+    End Sub
+
+    Private Sub Load_CPM_File(ByVal FileName As String)
         My.Settings.CPM_Files_Last_Path = IO.Path.GetDirectoryName(FileName)
         My.Settings.Save()
 
@@ -110,7 +113,7 @@ Partial Public Class frmImportCPMFile
     ''' A feed from an element whose children are named like the CPM_Feed fields.
     ''' </summary>
     Private Function Read_CPM_Feed(ByVal E As Xml.XmlElement) As CPM_Feed
-        Dim Boxed As Object = New CPM_Feed
+        Dim Boxed As ValueType = New CPM_Feed
         For Each C As Xml.XmlElement In E.ChildNodes.OfType(Of Xml.XmlElement)()
             Dim Field As Reflection.FieldInfo = GetType(CPM_Feed).GetField(C.Name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If Field IsNot Nothing Then Field.SetValue(Boxed, Convert_XML_Value(C.InnerText, Field.FieldType))

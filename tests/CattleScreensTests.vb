@@ -1,0 +1,415 @@
+Imports System.Windows.Forms
+Imports FarPoint.Win.Spread
+Imports JALNENEX.Cattle.Professional.My
+
+''' <summary>
+''' The cattle and sheep/goat input screens, the herd (CSV) and CPM imports, the settings file
+''' generator and the multi-group optimizer, driven through the screens' own handlers.
+''' </summary>
+Public Class CattleScreensTests
+
+#Region " Helpers "
+
+    ''' <summary>
+    ''' Runs Body while answering each modal window that opens: OnModal may handle it (returning
+    ''' True); otherwise a message box is answered with its first button (OK/Yes) and any other
+    ''' window is closed. The titles seen are returned.
+    ''' </summary>
+    Private Shared Function With_Modals(Body As System.Action, Optional OnModal As Func(Of Form, Boolean) = Nothing) As List(Of String)
+        Dim Seen As New List(Of String)
+        Dim Busy As New HashSet(Of Form)
+        Dim T As New Timer With {.Interval = 100}
+        AddHandler T.Tick, Sub()
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not Busy.Contains(x)).ToList
+                                   Busy.Add(F)
+                                   Seen.Add(F.Text)
+                                   Dim G As Form = F
+                                   G.BeginInvoke(Sub()
+                                                     If OnModal IsNot Nothing AndAlso OnModal(G) Then Return
+                                                     Dim B = G.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text = "OK" OrElse x.Text = "Yes")
+                                                     If G.GetType.Name = "MessageBoxForm" AndAlso B IsNot Nothing Then B.PerformClick() Else G.Close()
+                                                 End Sub)
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            Body()
+        Finally
+            T.Stop()
+            T.Dispose()
+        End Try
+        Return Seen
+    End Function
+
+    ''' <summary>Types Text into a grid cell, as a user edits it.</summary>
+    Private Shared Sub Type_In(fp As FpSpread, Row As Integer, Column As Integer, Text As String)
+        fp.ActiveSheet.SetActiveCell(Row, Column)
+        fp.EditMode = True
+        fp.Controls.OfType(Of TextBox).Single.Text = Text
+        fp.EditMode = False
+    End Sub
+
+    ''' <summary>Types into a group's column of the row tagged Tag on an inputs screen's location sheet.</summary>
+    Private Shared Sub Type_In(fp As FpSpread, Location As String, Group As String, Tag As String, Text As String)
+        Dim S As SheetView = fp.Sheets.Cast(Of SheetView).First(Function(x) x.SheetName = Location)
+        fp.ActiveSheet = S
+        Type_In(fp, Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = Tag),
+                Enumerable.Range(0, S.ColumnCount).First(Function(j) S.ColumnHeader.Columns(j).Label = Group), Text)
+    End Sub
+
+    ''' <summary>Calls a screen's own (private) handler or routine by name.</summary>
+    Private Shared Function Run(Target As Object, Name As String, ParamArray Args() As Object) As Object
+        Dim M = Target.GetType.GetMethods(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).
+            First(Function(x) x.Name = Name AndAlso x.GetParameters.Length = Args.Length)
+        Return M.Invoke(Target, Args)
+    End Function
+
+    Private Shared Function Field(Target As Object, Name As String) As Object
+        Return Target.GetType.GetField(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Target)
+    End Function
+
+    ''' <summary>The cell a grid's ComboCloseUp event reports.</summary>
+    Private Shared Function Cell_Event(Row As Integer, Column As Integer) As EditorNotifyEventArgs
+        Return CType(Activator.CreateInstance(GetType(EditorNotifyEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {Row, Column}, Nothing), EditorNotifyEventArgs)
+    End Function
+
+    Private Shared Function Stored(Location As String, Group As String) As clsCattle
+        Return New clsCattle(FarmDB_Get_Cattle(Location, Group), "N/A", True)
+    End Function
+
+    ''' <summary>
+    ''' Closes a screen. The main window stays hidden here (its Load runs the licence check), so its
+    ''' child screens never get a window of their own; such a screen is closed by raising the closing
+    ''' events a shown window raises, which is where each screen lets go of its global reference.
+    ''' </summary>
+    Private Shared Sub Close_Screen(F As Form)
+        If F Is Nothing OrElse F.IsDisposed Then Return
+        If F.IsHandleCreated Then
+            F.Close()
+        Else
+            Run(F, "OnFormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False))
+            Run(F, "OnFormClosed", New FormClosedEventArgs(CloseReason.UserClosing))
+            F.Dispose()
+        End If
+    End Sub
+
+    Private Shared Sub New_Farm(Name As String)
+        ProgramStart.Start()
+        For Each F In MainForm.MdiChildren
+            Close_Screen(F)
+        Next
+        MySettings.Default.Metric = True
+        Assert.Equal("OK", Action__Create_Farm(Name))
+    End Sub
+
+    Private Shared Sub Near(Expected As Double, Actual As Double, Optional Tolerance As Double = 0.001)
+        Assert.InRange(Actual, Expected * (1 - Tolerance) - 0.000001, Expected * (1 + Tolerance) + 0.000001)
+    End Sub
+
+#End Region
+
+    <Fact>
+    Public Sub Inputs_typed_on_the_cattle_and_sheep_screens_reach_the_group_the_farm_file_and_its_requirements()
+        New_Farm("Inputs Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Dim Before As clsCattle = Stored("Barn", "Cows")
+
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Type_In(Cattle_Screen.fpCattleInputs, "Barn", "Cows", "Milk Production (kg/day)", CStr(Before.MilkProduction + 10))
+        Close_Screen(Cattle_Screen)
+
+        Dim After As clsCattle = Stored("Barn", "Cows")
+        Assert.Equal(Before.MilkProduction + 10, Farm.Locations("Barn").Get_Group("Cows").MilkProduction)
+        Assert.Equal(Before.MilkProduction + 10, After.MilkProduction)
+        ' Lactation protein and energy needs scale with the milk yield at the same composition.
+        Near((Before.MilkProduction + 10) / Before.MilkProduction, After.MP_Lact_Req / Before.MP_Lact_Req)
+        Near((Before.MilkProduction + 10) / Before.MilkProduction, After.MEng_Lact_Req / Before.MEng_Lact_Req)
+        Assert.True(After.MP_Total_Req > Before.MP_Total_Req)
+
+        ' A sheep group lives in a barn/lot of a sheep animal type and is edited on its own screen.
+        Dim Fold As New Loc("Fold")
+        Fold.AnimalType = "Lactating Sheep"
+        Assert.Equal("OK", Action__Create_Location("Fold", Fold))
+        Assert.Equal("OK", Action__Create_Cattle("Fold", "Ewes", "Lactating Sheep"))
+        Dim Ewes0 As clsCattle = Stored("Fold", "Ewes")
+        Assert.Equal("Sheep", Ewes0.Species)
+
+        Show_SheepGoats_Screen()
+        curScreen = "Sheep/Goat Inputs"
+        Type_In(SheepGoats_Screen.fpSheepGoats, "Fold", "Ewes", "Milk Production (kg/day)", CStr(Ewes0.MilkProduction * 2))
+        Close_Screen(SheepGoats_Screen)
+
+        Dim Ewes1 As clsCattle = Stored("Fold", "Ewes")
+        Assert.Equal(Ewes0.MilkProduction * 2, Farm.Locations("Fold").Get_Group("Ewes").MilkProduction)
+        Near(2, Ewes1.MP_Lact_Req / Ewes0.MP_Lact_Req)
+        ' The cows were not touched by the sheep edit.
+        Assert.Equal(After.MilkProduction, Stored("Barn", "Cows").MilkProduction)
+    End Sub
+
+    <Fact>
+    Public Sub Cattle_screen_refuses_values_outside_the_animal_type_limits_and_keeps_the_group()
+        New_Farm("Limits Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Dim Milk As Single = Farm.Locations("Barn").Get_Group("Cows").MilkProduction
+
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        ' 200 kg/day is the lactating cow's limit: just above it is refused with a message, the
+        ' cell goes back to the old value and nothing is stored.
+        Dim Titles = With_Modals(Sub() Type_In(Screen.fpCattleInputs, "Barn", "Cows", "Milk Production (kg/day)", "200.5"))
+        Assert.Contains(RM.GetString("Invalid Entry"), Titles)
+        Assert.Equal(CDbl(Milk), CDbl(Screen.fpCattleInputs.ActiveSheet.ActiveCell.Value))
+        Assert.Equal(Milk, Farm.Locations("Barn").Get_Group("Cows").MilkProduction)
+        Assert.Equal(Milk, Stored("Barn", "Cows").MilkProduction)
+
+        ' The limits: both ends inclusive, by animal type.
+        Assert.Equal("OK", Screen.Cattle_Value_Eval("Lactating Dairy Cow", "Milk Production (kg/day)", 200))
+        Assert.NotEqual("OK", Screen.Cattle_Value_Eval("Dry Cow", "Milk Production (kg/day)", 1))
+        Assert.Equal("OK", Screen.Cattle_Value_Eval("Replacement Heifer", "Age (months)", 0.1))
+        Assert.NotEqual("OK", Screen.Cattle_Value_Eval("Lactating Dairy Cow", "Age (months)", 0.1))
+        ' Crude protein is checked as 0.93 of the true-protein limit.
+        Assert.Equal("OK", Screen.Cattle_Value_Eval("Lactating Dairy Cow", "Milk True Protein", 9.5))
+        Assert.NotEqual("OK", Screen.Cattle_Value_Eval("Lactating Dairy Cow", "Milk Crude Protein", 9.5))
+        Close_Screen(Screen)
+
+        ' The edit itself refuses a missing group or value.
+        Assert.Equal("Invalid input", Action__Edit_Cattle("Barn", "", "Milk Production (kg/day)", Milk, 30))
+        Assert.Equal("Invalid input", Action__Edit_Cattle("Barn", "Cows", "Milk Production (kg/day)", Milk, Nothing))
+        Assert.Equal(Milk, Stored("Barn", "Cows").MilkProduction)
+    End Sub
+
+    <Fact>
+    Public Sub Settings_file_written_by_the_generator_reads_back_and_is_applied_unless_expired()
+        New_Farm("Settings Farm")
+        Dim S = MySettings.Default
+        Dim Kept = S.Properties.Cast(Of Configuration.SettingsProperty).ToDictionary(Function(p) p.Name, Function(p) S(p.Name))
+        Dim Folder = IO.Path.Combine(DataFolder, "Settings Files")
+        IO.Directory.CreateDirectory(Folder)
+        Try
+            Dim G As New frmSettingsFileGenerator
+            G.Show()
+            G.btnImportCurrentSettings.PerformClick()
+            G.txtCompanyName.Text = "Hill Farm Co"
+            G.chkNoExpiration.Checked = False
+            G.calExpirationDate.SetDate(Today.AddDays(1))
+            G.Retrieve_Settings_Values()
+            Dim Good = Folder & "\Hill.jalnenex_cattle_settings"
+            Assert.Equal("OK", G.Save_dotCattle_Settings_File(Good))
+            G.Close()
+
+            Dim Read = Get_dotCattle_Settings(Good)
+            Assert.Equal("Hill Farm Co", Read.Company_Name)
+            Assert.Equal(Today.AddDays(1), Read.ExpirationDate.Date)
+            Assert.Equal(S.Metric, Read.Metric)
+
+            Dim Titles = With_Modals(Sub() Import_dotCattle_Settings(Read))
+            Assert.Equal("Hill Farm Co", S.CompanyName)
+            Assert.Contains("User Settings Set", Titles)
+
+            ' Once past its expiration date the same file is refused: nothing is set.
+            Dim Old = Get_dotCattle_Settings(Good)
+            Old.Company_Name = "Old Co"
+            Old.ExpirationDate = Today.AddDays(-1)
+            Titles = With_Modals(Sub() Import_dotCattle_Settings(Old))
+            Assert.Equal(New String() {"Settings File Expired"}, Titles.ToArray)
+            Assert.Equal("Hill Farm Co", S.CompanyName)
+
+            ' A file that is no settings file reads as nothing.
+            Dim Junk = Folder & "\Junk.jalnenex_cattle_settings"
+            IO.File.WriteAllText(Junk, "not a settings file")
+            Assert.Null(Get_dotCattle_Settings(Junk))
+        Finally
+            For Each K In Kept.Keys
+                S(K) = Kept(K)
+            Next
+            S.Save()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Herd_CSV_import_fills_matched_groups_from_the_file_and_skips_values_out_of_range()
+        New_Farm("Herd Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Dim CowsMilk As Single = Farm.Locations("Barn").Get_Group("Cows").MilkProduction
+        Dim Folder = IO.Path.Combine(DataFolder, "Herd Import")
+        IO.Directory.CreateDirectory(Folder)
+        ' Two herd records (calving interval in days), and the data map naming each column.
+        Dim Csv = Folder & "\herd.csv"
+        IO.File.WriteAllText(Csv, "Pen,Head,Milk,CI" & vbCrLf & "P7,120,38.5,395" & vbCrLf & "P8,60,250,365" & vbCrLf)
+        Dim Map = Folder & "\herd.jalnenex_map"
+        IO.File.WriteAllText(Map, "Pen,Head,Milk,CI" & vbCrLf & "Pen," & vbCrLf & "Pen," & vbCrLf & "Head,Number of Animals" & vbCrLf & "Milk,Milk Production" & vbCrLf & "CI,Calving Interval" & vbCrLf)
+
+        Dim F As frmCSVImport = MyProject.Forms.frmCSVImport
+        F.Show()
+        F.txtImportFile.Text = Csv
+        Run(F, "TxtImportFile_Leave", F, EventArgs.Empty)
+        F.txtDataMappingFile.Text = Map
+        Run(F, "TxtDataMappingFile_Leave", F, EventArgs.Empty)
+        F.tabMain.SelectedTab = F.tpGroupMatch
+        Dim GM As SheetView = F.fpsGroupMatch.ActiveSheet
+        Assert.Equal({"P7", "P8"}, {GM.Cells(3, 0).Text, GM.Cells(4, 0).Text})
+
+        ' Group match: P7 goes into a new group made on the spot, P8 to the existing cows.
+        GM.Cells(3, 4).Value = "Barn"
+        Run(F, "FpsGroupMatch_ComboCloseUp", F.fpsGroupMatch, Cell_Event(3, 4))
+        GM.Cells(3, 5).Value = RM.GetString("Create New Group")
+        With_Modals(Sub() Run(F, "FpsGroupMatch_ComboCloseUp", F.fpsGroupMatch, Cell_Event(3, 5)),
+                    Function(D)
+                        If TypeOf D IsNot frmCSVImportCreateCattleGroup Then Return False
+                        Dim C = CType(D, frmCSVImportCreateCattleGroup)
+                        C.txtName.Text = "Pen 7"
+                        C.cboType.SelectedIndex = 0
+                        C.btnCreate.PerformClick()
+                        Return True
+                    End Function)
+        Assert.True(Farm.Cattle_Group_Exists("Barn", "Pen 7"))
+        GM.Cells(4, 4).Value = "Barn"
+        Run(F, "FpsGroupMatch_ComboCloseUp", F.fpsGroupMatch, Cell_Event(4, 4))
+        GM.Cells(4, 5).Value = "Cows"
+        Run(F, "FpsGroupMatch_ComboCloseUp", F.fpsGroupMatch, Cell_Event(4, 5))
+        F.btnCloseGroupMatch.PerformClick()
+        Assert.Same(F.tpImport, F.tabMain.SelectedTab)
+
+        ' 250 kg/day is beyond a lactating cow's 200: the import asks, and Skip leaves it out.
+        Dim Asked As String = Nothing
+        With_Modals(Sub() F.btnImport.PerformClick(),
+                    Function(D)
+                        If TypeOf D IsNot frmCSVImportMessage Then Return False
+                        Asked = CType(D, frmCSVImportMessage).lblValue.Text
+                        CType(D, frmCSVImportMessage).btnSkip.PerformClick()
+                        Return True
+                    End Function)
+        F.Close()
+        Assert.Contains("250", Asked)
+
+        Dim P7 = Farm.Locations("Barn").Get_Group("Pen 7")
+        Assert.Equal("Lactating Dairy Cow", P7.AnimalType)
+        Assert.Equal({120.0F, 38.5F}, {CSng(P7.NumAnimals), P7.MilkProduction})
+        ' Days are read as months at 30.4 days a month.
+        Assert.Equal(CInt(Math.Round(395 / 30.4, 2)), CInt(P7.CalvingInterval))
+        Assert.Equal(38.5F, Stored("Barn", "Pen 7").MilkProduction)
+        Dim Cows = Stored("Barn", "Cows")
+        Assert.Equal({60.0F, CowsMilk}, {CSng(Cows.NumAnimals), Cows.MilkProduction})
+        Assert.Equal(CInt(Math.Round(365 / 30.4, 2)), CInt(Cows.CalvingInterval))
+    End Sub
+
+    <Fact>
+    Public Sub CPM_session_import_creates_barn_recipe_feeds_and_group_and_refuses_a_recipe_twice()
+        New_Farm("CPM Farm")
+        Dim Folder = IO.Path.Combine(DataFolder, "CPM Files")
+        IO.Directory.CreateDirectory(Folder)
+        ' A session: the group's values, and two ration feeds (kg DM fed) taken from the JALNENEX feeds.
+        Dim Feed = Function(Name As String, Type As String, DM As Single, JAL As String, JALID As String)
+                       Return "<Feed><Name>" & Name & "</Name><FeedType>" & Type & "</FeedType><kg_DMFed>" & DM & "</kg_DMFed><kg_AsFed>" & DM * 2 &
+                              "</kg_AsFed><DM>50</DM><CP>12</CP><NDF>35</NDF><ADF>20</ADF><Ash>5</Ash><EE>3</EE><Starch_NFC>60</Starch_NFC><CostPerTonAsFed>150</CostPerTonAsFed>" &
+                              "<JALNENEX_FeedName>" & JAL & "</JALNENEX_FeedName><JALNENEX_SourceID>" & JALID & "</JALNENEX_SourceID></Feed>"
+                   End Function
+        Dim Ssn = Folder & "\Cows (1).ssn"
+        IO.File.WriteAllText(Ssn, "<?xml version=""1.0""?><Session><AnimalType>Lactating Dairy Cow</AnimalType><Age>40</Age><AOFC>24</AOFC>" &
+                             "<DaysPreg>90</DaysPreg><CI>13</CI><FBW>650</FBW><MatureWeight>700</MatureWeight><CBW>43</CBW><BCS9>5</BCS9>" &
+                             "<MilkProd>40</MilkProd><MilkFat>3.8</MilkFat><MilkTrueProtein>3.1</MilkTrueProtein><DaysInMilk>120</DaysInMilk>" &
+                             "<HowToComputeGain>Use Target SWG</HowToComputeGain><Temp>20</Temp><PrevTemp>20</PrevTemp><RH>60</RH><PrevRH>60</PrevRH>" &
+                             "<CoatCondition>Clean and Dry</CoatCondition><HairDepth>0.5</HairDepth><TimeStanding>12</TimeStanding>" &
+                             Feed("CPM Silage", "Forage", 12, "Corn Silage", "JAL001") & Feed("CPM Corn", "Concentrate", 8, "Corn Grain Ground", "JAL004") &
+                             "</Session>")
+
+        Dim F As frmImportCPMFile = Nothing
+        With_Modals(Sub()
+                        F = New frmImportCPMFile
+                        F.Show()
+                    End Sub)
+        Run(F, "Load_CPM_File", Ssn)
+        ' The group, recipe and barn take the file's name, without its copy number.
+        Assert.Equal({"Cows", "Cows", "Cows"}, {F.txtCattleName.Text, F.txtRecipeName.Text, F.txtNewLocationName.Text})
+        F.chkAcknowledgement.Checked = True
+        Dim Titles = With_Modals(Sub() F.btnImport.PerformClick())
+        Assert.Contains(RM.GetString("Group Imported"), Titles)
+
+        Assert.Equal("Small Free-Stall", Farm.Locations("Cows").LocationType)
+        Dim C = Stored("Cows", "Cows")
+        Assert.Equal({40.0F, 40.0F, 120.0F}, {C.MilkProduction, C.Age, CSng(C.DaysSinceCalving)})
+        Assert.Equal("Cows", C.RecipeName)
+        Assert.Equal(2, C.Ration.Recipe.Feeds.Count)
+        ' Each feed's share of the recipe is its share of the dry matter fed: 12 and 8 of 20 kg.
+        Near(60, C.Ration.Recipe.perDM(0))
+        Near(40, C.Ration.Recipe.perDM(1))
+        Near(20, C.TotalDMFed)
+
+        ' The same session into another barn: its recipe name is taken, so nothing is added.
+        F.txtNewLocationName.Text = "Cows 2"
+        F.chkAcknowledgement.Checked = True
+        Titles = With_Modals(Sub() F.btnImport.PerformClick())
+        Assert.Equal(New String() {RM.GetString("Recipe Already Exists")}, Titles.ToArray)
+        Assert.False(Farm.Location_Exists("Cows 2"))
+        With_Modals(Sub() F.Close())
+    End Sub
+
+    <Fact>
+    Public Sub Multi_group_optimizer_keeps_the_groups_use_of_a_feed_within_its_daily_inventory()
+        New_Farm("MGO Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        ' Two groups, each on its own recipe of the same four farm feeds.
+        Dim IDs As New List(Of String)
+        For Each N In {"Corn Silage|JAL001", "Alfalfa Hay Mid Maturity|JAL002", "Corn Grain Ground|JAL004", "Soybean Meal 48 Solvent|JAL006"}
+            IDs.Add(Action__Transfer_Feed("JALNENEX Feeds", "Farm", N.Split("|"c)(0), "JALNENEX", N.Split("|"c)(1), DefaultMillID, Action_Caller.Feeds_Screen))
+        Next
+        Dim Corn As String = IDs(2)
+        For Each G In {"Cows|R1|100", "Fresh|R2|50"}
+            Dim P = G.Split("|"c)
+            Assert.Equal("OK", Action__Create_Cattle("Barn", P(0), "Lactating Dairy Cow"))
+            Assert.Equal("OK", Action__Create_Recipe(P(1), ""))
+            Assert.Equal("OK", Action__Assign_Recipe(P(1), "Barn", P(0)))
+            For i = 0 To 3
+                Assert.Equal("OK", Action__Add_Recipe_Feed(P(1), FarmDB_Get_Singleton_Feed(Farm(IDs(i)), Nothing), {40, 20, 25, 15}(i)))
+                ' The group's optimizer limit for each feed: up to 20 kg DM a head.
+                Dim FC = Create_Default_Opt_Feed_Constraint("Barn", P(0), IDs(i))
+                FC.MinVal = 0
+                FC.MaxVal = 20
+                Set_Opt_Feed_Constraint("Barn", P(0), FC, True)
+            Next
+            Action__Edit_Cattle("Barn", P(0), "TotalDMFed", 0, 22.0F)
+            Action__Edit_Cattle("Barn", P(0), "Number of Animals", 1, CInt(P(2)))
+        Next
+
+        Dim F As frmInventory_MGO = Nothing
+        With_Modals(Sub()
+                        F = New frmInventory_MGO
+                        F.Show()
+                        F.btnRecipes_SelectAll.PerformClick()
+                        F.tabMain.SelectedIndex = 1
+                    End Sub)
+        ' Inventory typed in per feed (tons, days): plenty of all but the corn, 30 t for 100 days.
+        Dim S As SheetView = F.fpInventoryInputs.ActiveSheet
+        For r = 0 To IDs.Count - 1
+            Dim Row = Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = IDs(r))
+            Type_In(F.fpInventoryInputs, Row, 0, If(IDs(r) = Corn, "30", "1000"))
+            Type_In(F.fpInventoryInputs, Row, 1, If(IDs(r) = Corn, "100", "365"))
+        Next
+        F.tabMain.SelectedIndex = 2
+        Dim CornPerDay = Function()
+                             Dim M = CType(Field(F, "MGO"), clsMultiGroupOptimizer)
+                             Assert.Equal(2, M.optCattle.Count)
+                             Return M.optCattle.Sum(Function(C) C.NumAnimals * C.Ration.Recipe.Get_DMamt(Enumerable.Range(0, 4).First(Function(i) C.Ration.Recipe.FeedID(i) = Corn), C.TotalDMFed))
+                         End Function
+        Dim Stock As Single = 30 * 1000 / 100 ' kg a day
+
+        With_Modals(Sub() F.btnOptimize_wo_Inventory.PerformClick())
+        Dim Free As Single = CornPerDay()
+        With_Modals(Sub() F.btnOptimize.PerformClick())
+        Dim Limited As Single = CornPerDay()
+        Dim Fed = CType(Field(F, "MGO"), clsMultiGroupOptimizer).optCattle
+        With_Modals(Sub() F.Close())
+
+        ' Left free the groups would eat more corn than the stock gives a day; held to the
+        ' inventory they stay within it, and both groups are still fed.
+        Assert.True(Free > Stock, "free " & Free)
+        Assert.InRange(Limited, 0, Stock * 1.0001)
+        Assert.All(Fed, Sub(C) Assert.True(C.TotalDMFed > 0))
+    End Sub
+
+End Class
