@@ -34,6 +34,13 @@ Public Module ProgramStart
         Save_Mix_Output_Template_Resource_File("JALNENEX Mix Default")
         Load_Ration_Output_Templates()
         Load_Mix_Output_Templates()
+        Try
+            Load_Monthly_Environmental_Templates_OLD()
+        Catch ex As Exception
+        End Try
+        If Not IsNothing(METs) AndAlso METs.Count > 0 Then Convert_Old_METs(METs)
+        Load_Monthly_Environmental_Templates()
+        Load_Monthly_Activity_Templates()
         Load_Default_Ration_Outputs()
         Load_Default_Mix_Outputs()
         SetUpCellFormatting()
