@@ -377,9 +377,9 @@ Partial Module mod_Actions
         ' Farm feeds and feedbank feeds have separate delete actions. A location that is neither
         ' "Farm" nor a feedbank file name is ignored, but still returns "OK".
         If FeedLocation = "Farm" Then
-            Action__Delete_Farm_Feed(Name, Source, SourceID, Mill_ID, Create_Undo_Action)
+            Action__Delete_Farm_Feed(Name, Source, SourceID, Mill_ID, Caller, Create_Undo_Action)
         ElseIf FeedLocation.Contains(".jalnenex_feedbank") Then
-            Action__Delete_Feedbank_Feed(FeedLocation, Name, Source, SourceID, Mill_ID, Create_Undo_Action)
+            Action__Delete_Feedbank_Feed(FeedLocation, Name, Source, SourceID, Mill_ID, Caller, Create_Undo_Action)
         End If
 
         Return "OK"
@@ -393,14 +393,14 @@ Partial Module mod_Actions
 
         Select Case FeedLocation
             Case "Farm"
-                Action__Copy_Farm_Feed(Name, Source, SourceID, Mill_ID, newName, newSource, newSourceID, newMill_ID, Create_Undo_Action)
+                Action__Copy_Farm_Feed(Name, Source, SourceID, Mill_ID, newName, newSource, newSourceID, newMill_ID, Caller, Create_Undo_Action)
             ' Library feeds are read-only, so this returns a status string instead of "OK" and
             ' nothing is copied.
             Case "JALNENEX Feed Library"
                 Return "CAN'T COPY JALNENEX FEED LIBRARY FEED"
             ' Every location other than the farm and the library is treated as a feedbank name.
             Case Else
-                Action__Copy_Feedbank_Feed(FeedLocation, Name, Source, SourceID, Mill_ID, newName, newSource, newSourceID, newMill_ID, Create_Undo_Action)
+                Action__Copy_Feedbank_Feed(FeedLocation, Name, Source, SourceID, Mill_ID, newName, newSource, newSourceID, newMill_ID, Caller, Create_Undo_Action)
         End Select
 
         Return "OK"
