@@ -495,8 +495,8 @@ Public Class clsJALNENEX_Optimizer
                     Dim AmtToReduce As Double
                     Dim ReductionFinished As Boolean = False
                     ' This branch starts every feed at dblMin and adds random amounts until DMI
-                    ' reaches DMI_Min. DMI_diff is the room still left below DMI_Max, and no more
-                    ' is added once it reaches 0.
+                    ' reaches DMI_Min. DMI_diff is the room still left below DMI_Max; a step takes
+                    ' at most that room and the feed's own room below dblMax.
                     For i As Integer = 0 To Ration.Count - 1
                         feedValue(i) = Ration(i).dblMin
                         DMI_diff -= Ration(i).dblMin
@@ -510,7 +510,7 @@ Public Class clsJALNENEX_Optimizer
                         While Not Finished
                             If Ration(CurrentIndex).dblMax > Ration(CurrentIndex).dblMin Then
                                 If DMI_diff > 0 Then
-                                    AmtToReduce = Math.Max(0, iRandom.NextDouble * (Math.Min(Ration(CurrentIndex).dblMax, DMI_diff) - Ration(CurrentIndex).dblMin))
+                                    AmtToReduce = Math.Max(0, iRandom.NextDouble * Math.Min(Ration(CurrentIndex).dblMax - feedValue(CurrentIndex), DMI_diff))
                                     AmtToReduce = Math.Round(AmtToReduce, 6)
                                 Else
                                     AmtToReduce = 0

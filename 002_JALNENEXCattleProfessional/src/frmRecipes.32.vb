@@ -185,8 +185,8 @@ Partial Public Class frmRecipes
             btnAddRationShot.Enabled = False
             btnAccept.Enabled = False
             btnAcceptAndReturn.Enabled = False
-            ' The match is case-sensitive on the optimizer's own result text.
-            If OptResult.Contains("infeasible") Then
+            ' The optimizer reports "INFEASIBLE", so the match ignores case.
+            If OptResult.ToLower.Contains("infeasible") Then
                 strError = OptResult & vbCrLf & vbCrLf & RM.GetString("Please check your nutrient and feed constraints to ensure that a solution is possible, and try again.")
                 If Not Seeding_Pal_Opt Then
                     MsgBox(strError, MsgBoxStyle.Information, RM.GetString("Infeasible Solution"))
@@ -268,7 +268,7 @@ Partial Public Class frmRecipes
         Else
             optC = Nothing
             optRecipe = Nothing
-            If OptResult.Contains("infeasible") Then
+            If OptResult.ToLower.Contains("infeasible") Then
                 MsgBox(OptResult & vbCrLf & vbCrLf & RM.GetString("Please check your nutrient and feed constraints to ensure that a solution is possible, and try again."), MsgBoxStyle.Information, RM.GetString("Infeasible Solution"))
             Else
                 MsgBox(OptResult, MsgBoxStyle.Information, RM.GetString("Optimization Failed"))

@@ -1,0 +1,238 @@
+Imports JALNENEX.Cattle_Class_Library
+
+''' <summary>
+''' Recipes and optimizers: a group's ration built on the recipe screen, the least-cost ration from
+''' the linear optimizer through lp_solve, the mix optimizer and the advanced optimizer.
+''' </summary>
+Public Class RecipeOptimizerTests
+
+    Private Shared FarmNo As Integer
+    Private Shared ReadOnly FeedNames() As String = {"Corn Silage", "Alfalfa Hay Mid Maturity", "Corn Grain Ground", "Soybean Meal 48 Solvent"}
+
+    ' A new farm with one lactating group fed recipe "R1" of four feeds brought in from the shipped
+    ' feedbank, and the recipe screen open on the group.
+    Private Function Open_Recipe_Screen(ByRef IDs As List(Of String)) As frmRecipes
+        ProgramStart.Start()
+        FarmNo += 1
+        Assert.Equal("OK", Action__Create_Farm("RecipeFarm" & FarmNo))
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        IDs = New List(Of String)
+        For Each N In FeedNames
+            Dim F = Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\JALNENEX Feeds.jalnenex_feedbank", Feedbanks_PWD).Find(Function(x) x.Name = N)
+            IDs.Add(Action__Transfer_Feed("JALNENEX Feeds", "Farm", F.Name, F.Source, F.SourceID, F.Mill_ID, Action_Caller.Feeds_Screen))
+        Next
+        Assert.Equal("OK", Action__Create_Recipe("R1", ""))
+        Assert.Equal("OK", Action__Assign_Recipe("R1", "Barn", "Cows"))
+        For Each ID In IDs
+            Assert.Equal("OK", Action__Add_Recipe_Feed("R1", FarmDB_Get_Feed(Farm(ID))))
+        Next
+        Dim Screen As New frmRecipes("Barn", "Cows")
+        Screen.Show()
+        Return Screen
+    End Function
+
+    ' DM amounts typed into the recipe grid, one feed at a time.
+    Private Sub Set_DM_Amounts(Screen As frmRecipes, IDs As List(Of String), Amts() As Single)
+        For i = 0 To IDs.Count - 1
+            Assert.Equal("OK", Action__Edit_Ration_Amount("Barn", "Cows", Screen.workingC.TotalDMFed, IDs(i), Screen.workingC.Ration.DMFed(IDs(i)), Amts(i), True))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Ration_totals_follow_the_DM_amounts_entered_on_the_recipe_screen()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            Dim Amts() As Single = {10, 5, 5, 2}
+            Set_DM_Amounts(Screen, IDs, Amts)
+            Dim C = Screen.workingC
+            Dim AsFed, Cost, CP As Single
+            For i = 0 To IDs.Count - 1
+                Dim F As clsFeed = C.Ration.Feeds(IDs(i))
+                Assert.Equal(Amts(i), C.Ration.DMFed(IDs(i)), 3)
+                Assert.Equal(Amts(i) / 22 * 100, C.Ration.Recipe.perDM(IDs(i)), 2)
+                AsFed += Amts(i) / (F.DM / 100)
+                Cost += Amts(i) / (F.DM / 100) * F.WorkingPrice / 1000
+                CP += Amts(i) * F.CP / 100
+            Next
+            Assert.Equal(22, C.TotalDMFed, 3)
+            Assert.Equal(AsFed, C.Ration.TotalAsFed, 2)
+            Assert.Equal(Cost, C.Ration.TotalCost, 2)
+            Assert.Equal(CP / 22 * 100, Get_Ration_Output_Value("CP (%)", C), 2)
+            ' What the screen saved is what the farm file gives back.
+            Dim Saved As New clsCattle(FarmDB_Get_Cattle("Barn", "Cows"), "N/A", True)
+            For i = 0 To IDs.Count - 1
+                Assert.Equal(Amts(i), Saved.Ration.DMFed(IDs(i)), 3)
+            Next
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    ' The limits as entered on the screen: DMI 21..23 kg (safe 20..24) and CP 16..17 % of DM
+    ' (safe 15..18) the only nutrients in the optimizer; feed limits in kg DM.
+    Private Sub Set_Limits(Screen As frmRecipes, IDs As List(Of String), Mins() As Single, Maxs() As Single, Selected() As Boolean)
+        Dim ROs As New List(Of RationOutput)
+        For Each RO In Screen.workingC.RecipeOutputs
+            RO.InOpt = (RO.Output = "DMI" OrElse RO.Output = "CP (%)")
+            If RO.Output = "DMI" Then RO.MinVal = 21 : RO.MaxVal = 23 : RO.SafeMinVal = 20 : RO.SafeMaxVal = 24 : RO.Visible = True
+            If RO.Output = "CP (%)" Then RO.MinVal = 16 : RO.MaxVal = 17 : RO.SafeMinVal = 15 : RO.SafeMaxVal = 18 : RO.Visible = True
+            ROs.Add(RO)
+        Next
+        Assert.Equal("OK", Action__Edit_Ration_Outputs("Barn", "Cows", Screen.workingC.RecipeOutputs, ROs))
+        For i = 0 To IDs.Count - 1
+            Dim FC = Screen.workingC.OptFCs(IDs(i))
+            FC.MinVal = Mins(i) : FC.MaxVal = Maxs(i) : FC.Selected = Selected(i)
+            Set_Opt_Feed_Constraint("Barn", "Cows", FC, True)
+        Next
+    End Sub
+
+    ' The linear optimizer run as the screen runs it: constraints built from a copy of the group,
+    ' solved by frmLinearOptimizer.
+    Private Function Optimize(Screen As frmRecipes, IDs As List(Of String), Mins() As Single, Maxs() As Single, Selected() As Boolean,
+                              ByRef FCs As List(Of linFC), ByRef NCs As List(Of linNC), ByRef Conflicts As List(Of String)) As frmLinearOptimizer
+        Set_Limits(Screen, IDs, Mins, Maxs, Selected)
+        Dim FeedIDs As List(Of String) = Nothing, orgDMamts As List(Of Single) = Nothing, orgDMs As List(Of Single) = Nothing
+        Dim orgCosts As List(Of Single) = Nothing, optCosts As List(Of Single) = Nothing, Warnings As List(Of String) = Nothing
+        Initialize_Linear_Optimizer_Values(New clsCattle(Screen.workingC, "N/A", True), FeedIDs, orgDMamts, orgDMs, orgCosts, optCosts, FCs, NCs, Conflicts, Warnings)
+        Dim optC As New clsCattle(Screen.workingC, "Cows - Optimized", False)
+        optC.Evaluate()
+        Dim LinOpt As New frmLinearOptimizer(Screen.workingC, optC, FCs, NCs, 1, Nothing, -1, -1, Nothing, -1, -1)
+        LinOpt.ShowDialog()
+        Return LinOpt
+    End Function
+
+    ' Cost of the solution at the optimizer's own per-kg-DM feed costs.
+    Private Function Checked_Solution(LinOpt As frmLinearOptimizer, IDs As List(Of String), FCs As List(Of linFC), NCs As List(Of linNC)) As Double
+        Assert.Equal("OPTIMAL SOLUTION FOUND", LinOpt.Opt_Result)
+        Dim C = LinOpt.optC
+        Dim Total, CP, Cost As Double
+        For i = 0 To IDs.Count - 1
+            Dim Amt = C.Ration.DMFed(IDs(i))
+            If FCs(i).Selected Then
+                Assert.InRange(Amt, FCs(i).Min - 0.001, FCs(i).Max + 0.001)
+            Else
+                Assert.Equal(0, Amt, 3)
+            End If
+            Total += Amt
+            CP += Amt * CType(C.Ration.Feeds(IDs(i)), clsFeed).CP / 100
+            Cost += Amt * FCs(i).Cost
+        Next
+        Assert.Equal(LinOpt.optTotalDMFed, Total, 3)
+        Assert.InRange(Total, NCs(0).Min - 0.001, NCs(0).Max + 0.001)
+        Assert.InRange(CP, NCs(1).Min - 0.001, NCs(1).Max + 0.001)
+        Assert.Equal(RM.GetString("This solution meets all of the specified constraints."), EvaluateSolution(C, NCs))
+        Return Cost
+    End Function
+
+    <Fact>
+    Public Sub Linear_optimizer_finds_the_least_cost_ration_within_the_feed_and_nutrient_limits()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            Dim FCs As List(Of linFC) = Nothing, NCs As List(Of linNC) = Nothing, Conflicts As List(Of String) = Nothing
+            Dim All() As Boolean = {True, True, True, True}
+
+            Dim LinOpt = Optimize(Screen, IDs, {0, 0, 0, 0}, {14, 6, 8, 4}, All, FCs, NCs, Conflicts)
+            Assert.Empty(Conflicts)
+            Assert.Equal({"DMI", "CP (%)"}, NCs.Select(Function(x) x.Name))
+            ' DMI 21..23 kg; CP 16..17 % of DM becomes 0.16 x 21 .. 0.17 x 23 kg.
+            Assert.Equal(3.36, NCs(1).Min, 3)
+            Assert.Equal(3.91, NCs(1).Max, 3)
+            Dim Cost = Checked_Solution(LinOpt, IDs, FCs, NCs)
+            ' A ration within the same limits set by hand, 14, 4, 0, 3 kg DM (21 kg, 3.54 kg CP), costs no less.
+            Dim Hand() As Double = {14, 4, 0, 3}
+            Assert.True(Cost <= Enumerable.Range(0, 4).Sum(Function(i) Hand(i) * FCs(i).Cost) + 0.0001)
+
+            ' A wider limit on the cheapest feed can't make the ration dearer.
+            LinOpt = Optimize(Screen, IDs, {0, 0, 0, 0}, {18, 6, 8, 4}, All, FCs, NCs, Conflicts)
+            Assert.True(Checked_Solution(LinOpt, IDs, FCs, NCs) <= Cost + 0.0001)
+
+            ' A feed left out is not fed, and losing it can't make the ration cheaper.
+            LinOpt = Optimize(Screen, IDs, {0, 0, 0, 0}, {14, 6, 8, 4}, {True, False, True, True}, FCs, NCs, Conflicts)
+            Assert.True(Checked_Solution(LinOpt, IDs, FCs, NCs) >= Cost - 0.0001)
+
+            ' Feed minimums over the DMI maximum: a conflict before the run, infeasible after it.
+            LinOpt = Optimize(Screen, IDs, {12, 6, 8, 0}, {14, 6, 8, 4}, All, FCs, NCs, Conflicts)
+            Assert.Contains(RM.GetString("The sum of your minimum feed amount constraints is greater than your maximum Dry Matter Intake constraint."), Conflicts)
+            Assert.Equal("INFEASIBLE", LinOpt.Opt_Result)
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Mix_optimizer_meets_the_batch_and_the_CP_minimum_at_least_cost()
+        Dim IDs As List(Of String) = Nothing
+        Open_Recipe_Screen(IDs).Close()
+        ' A mix of corn silage (CP 8.5 % of DM, DM 35 %) and soybean meal (CP 53, DM 89), the dearer one.
+        Dim User = JALNENEX.Cattle.Professional.My.MySettings.Default.UserID
+        Assert.Equal("OK", Action__Create_Composite_From_Recipe("R1", "Mix1", User, "C000000", DefaultMillID, New List(Of String) From {IDs(0), IDs(3)}, New List(Of Single) From {500, 500}, 50))
+        Dim Mix = FarmDB_Get_Composite(Farm(GetFeedID("Mix1", User, "C000000", DefaultMillID)))
+        Dim MOs As New List(Of MixOutput)
+        For Each MO In Mix.MixOutputs
+            MO.InOpt = (MO.Output = "CP")
+            If MO.InOpt Then MO.MinVal = 16 : MO.MaxVal = 20
+            MOs.Add(MO)
+        Next
+        Mix.Set_Mix_Outputs(MOs)
+        Mix.Set_Feed_Constraint(New MixFeedConstraint With {.FeedID = IDs(0), .Selected = True, .MinVal = 0, .MaxVal = 1000})
+        Mix.Set_Feed_Constraint(New MixFeedConstraint With {.FeedID = IDs(3), .Selected = True, .MinVal = 0, .MaxVal = 1000})
+
+        ' Least cost puts CP at its minimum: on a DM basis the meal's share of the 1000 kg DM batch
+        ' is (16 - 8.5) / (53 - 8.5); on an as-fed basis CP counts per kg as fed, 0.085 x 0.35 and 0.53 x 0.89.
+        Dim DMOpt As New clsMixOptimizer_DM(Mix, 1000)
+        Assert.Equal("OPTIMAL SOLUTION FOUND", DMOpt.Optimize())
+        Assert.Equal(7.5 / 44.5 * 100, DMOpt.optMix.DMper(1), 2)
+        Assert.Equal(16, DMOpt.optMix.CP, 2)
+        Dim AFOpt As New clsMixOptimizer_AF(Mix, 1000)
+        Assert.Equal("OPTIMAL SOLUTION FOUND", AFOpt.Optimize())
+        Assert.Equal((160 - 1000 * 0.085 * 0.35) / (0.53 * 0.89 - 0.085 * 0.35) / 10, AFOpt.optMix.AFper(1), 1)
+
+        ' With the meal held to 100 kg DM the CP minimum can't be met: no mix, and CP named.
+        Mix.Set_Feed_Constraint(New MixFeedConstraint With {.FeedID = IDs(3), .Selected = True, .MinVal = 0, .MaxVal = 100})
+        DMOpt = New clsMixOptimizer_DM(Mix, 1000)
+        Assert.Equal("NO SOLUTION FOUND", DMOpt.Optimize())
+        Assert.Null(DMOpt.optMix)
+        Assert.EndsWith("CP", DMOpt.Result)
+    End Sub
+
+    <Fact>
+    Public Sub Advanced_optimizer_trials_keep_feed_limits_and_score_by_the_safe_ranges()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            Dim Mins() As Single = {8, 0, 0, 0}, Maxs() As Single = {14, 6, 8, 4}
+            Set_Limits(Screen, IDs, Mins, Maxs, {True, True, False, True})
+            ' As the screen starts it, with a small population, a fixed seed and no sensitivity.
+            Dim AdvC As New clsCattle(Screen.workingC, "N/A", True)
+            Dim NCs = clsAdvOpt.Get_Opt_NCs(AdvC), FCs = clsAdvOpt.Get_Opt_FCs(AdvC)
+            Dim Adv As New clsAdvOpt(AdvC, FCs, NCs, True, 20, 4, 30, 50, 20, 123, 3, 0, False, 4, New List(Of List(Of Double)), True, Nothing)
+            Adv.Optimize(AdvC, FCs, NCs, True, 20, 4, 30, 50, 20, 123, 3)
+
+            Assert.NotEmpty(Adv.OptTrials)
+            For Each T In Adv.OptTrials
+                Dim Cost As Double = 0
+                For i = 0 To IDs.Count - 1
+                    Dim Amt = T.Feeds(i).DMamt, F As clsFeed = AdvC.Ration.Feeds(IDs(i))
+                    If FCs(i).Selected Then Assert.InRange(Amt, Mins(i) - 0.0001, Maxs(i) + 0.0001) Else Assert.Equal(0, Amt)
+                    Cost += Amt / (F.DM / 100) * F.WorkingPrice / 1000
+                Next
+                Assert.Equal(Cost, T.Cost, 2)
+                ' A trial is a solution when every output is inside its safe range.
+                Dim InSafe = T.Outputs.All(Function(O) O.Value >= NCs.Find(Function(N) N.Name = O.Output).SafeMin AndAlso O.Value <= NCs.Find(Function(N) N.Name = O.Output).SafeMax)
+                Assert.Equal(InSafe, T.Fitness >= Adv.minFitness)
+            Next
+            ' The solutions offered are the valid ones, cheapest first.
+            Assert.NotEmpty(Adv.SortedTrials)
+            Assert.All(Adv.SortedTrials, Sub(T) Assert.True(T.Fitness >= Adv.minFitness))
+            Assert.Equal(Adv.SortedTrials.OrderBy(Function(T) T.Cost).Select(Function(T) T.Cost), Adv.SortedTrials.Select(Function(T) T.Cost))
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+End Class
