@@ -70,6 +70,16 @@ Partial Module mod_DatabaseFunctions
                 For Each C As String() In RefCols
                     If Not CurCols.Contains(C(0).ToUpperInvariant) Then
                         Call New OleDbCommand("ALTER TABLE " & T & " ADD COLUMN " & C(0) & " " & C(1), CN).ExecuteNonQuery()
+                        ' The rows already there get the column's empty value, which the readers
+                        ' take as they take it from a new row (a Null would not convert).
+                        Dim Fill As New OleDbCommand("UPDATE " & T & " SET " & C(0) & " = ?", CN)
+                        Select Case C(1)
+                            Case "STRING" : Fill.Parameters.AddWithValue("@" & C(0), "")
+                            Case "DATE" : Fill.Parameters.AddWithValue("@" & C(0), #1/1/1900#)
+                            Case "BIT" : Fill.Parameters.AddWithValue("@" & C(0), False)
+                            Case Else : Fill.Parameters.AddWithValue("@" & C(0), 0)
+                        End Select
+                        Fill.ExecuteNonQuery()
                     End If
                 Next
             End If

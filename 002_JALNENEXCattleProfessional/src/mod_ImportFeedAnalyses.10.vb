@@ -130,7 +130,7 @@ Partial Module mod_ImportFeedAnalyses
 
         Dim TempSF As clsFeed
 
-        TempSF = FarmDB_Get_Feed(Farm.Feeds(TempFeedID))
+        TempSF = FarmDB_Get_Feed(Farm.Feed(TempFeedID))
 
         If LabName <> "" Then TempSF.Lab = LabName
         If SampleID <> "" Then TempSF.LabSampleID = SampleID

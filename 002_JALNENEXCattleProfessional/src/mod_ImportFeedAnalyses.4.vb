@@ -16,20 +16,20 @@ Partial Module mod_ImportFeedAnalyses
     ''' itself Nothing. A Nothing or empty Tag matches no case and also yields Nothing.
     ''' </summary>
     Public Function GetFeedValFromTag_JALNENEX_Format(ByVal FeedID As String, ByVal Tag As String)
-        ' This runs before Farm.Feeds(FeedID) is indexed, so the lookups below only see an ID the
+        ' This runs before Farm.Feed(FeedID) is indexed, so the lookups below only see an ID the
         ' farm holds.
         If Farm.Contains_Feed(FeedID) = False Then
             Return Nothing
         End If
         ' Composite feeds are refused before any library read, so their values are never produced
         ' here, even for tags they might carry.
-        If Farm.Feeds(FeedID).IsComposite Then
+        If Farm.Feed(FeedID).IsComposite Then
             Return Nothing
         End If
 
         ' Every tag below reads from this one loaded feed. Add new tags here rather than loading a
         ' second copy.
-        Dim TheFeed As clsFeed = FarmDB_Get_Feed(Farm.Feeds(FeedID))
+        Dim TheFeed As clsFeed = FarmDB_Get_Feed(Farm.Feed(FeedID))
         Select Case Tag
             Case "FeedType" : Return TheFeed.FeedType
             ' This is the only tag whose value is passed through a conversion. The stored

@@ -1,0 +1,232 @@
+''' <summary>
+''' Farm data: a farm built through the program's actions is read back by the Open Farm code, and
+''' the rules that farm files, feeds and lab analyses rest on.
+''' </summary>
+Public Class FarmDataTests
+
+    Private Const Feedbank As String = "JALNENEX Feeds"
+    Private ReadOnly Picked As String() = {"Corn Silage", "Alfalfa Hay Mid Maturity", "Soybean Meal 48 Solvent"}
+
+    ''' <summary>
+    ''' A farm made the way the screens make it: a location, a lactating group, three feeds taken from
+    ''' the shipped feedbank, and a recipe of them (dry matter amounts DM) fed to the group. Returns
+    ''' the farm file.
+    ''' </summary>
+    Private Function Build_Farm(FarmName As String, DM As Single()) As String
+        Assert.Equal("OK", Action__Create_Farm(FarmName))
+        Action__Create_Location("Barn")
+        Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow")
+        Dim Listed = Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\" & Feedbank & ".jalnenex_feedbank", Feedbanks_PWD)
+        Dim Fds = Picked.Select(Function(N) Listed.Single(Function(F) F.Name = N)).ToList
+        Assert.Equal("OK", Action__Transfer_Feeds(Feedbank, "Farm", Fds.Select(Function(F) F.Name).ToList, Fds.Select(Function(F) F.Source).ToList,
+                                                  Fds.Select(Function(F) F.SourceID).ToList, Fds.Select(Function(F) F.Mill_ID).ToList, Action_Caller.Feedbank_Manager_Screen))
+        Action__Create_Recipe("Lact 1", "")
+        For Each F In Fds
+            Action__Add_Recipe_Feed("Lact 1", FarmDB_Get_Feed(Farm(F.ID)))
+        Next
+        Action__Edit_Recipe("Lact 1", DM.ToList)
+        Action__Assign_Recipe("Lact 1", "Barn", "Cows")
+        Return Farm_File(FarmName)
+    End Function
+
+    ''' <summary>
+    ''' The farm's file, named as the program writes it (so Open Farm knows it when it names itself).
+    ''' </summary>
+    Private Function Farm_File(FarmName As String) As String
+        Return Current_Farms_Folder_Path & "\" & IO.Path.GetFileName(IO.Directory.GetFiles(Current_Farms_Folder_Path, FarmName & "_*").Single)
+    End Function
+
+    ''' <summary>
+    ''' Open Farm, as the menu runs it for a chosen file. It copies the file to a name stamped with the
+    ''' current second; under Mono a copy onto the same name empties the file, so a farm made in this
+    ''' second is opened in the next.
+    ''' </summary>
+    Private Sub Open_Farm(Path As String)
+        Dim Made = Now
+        Do While Now.ToString("yyyyMMddHHmmss") = Made.ToString("yyyyMMddHHmmss")
+            Threading.Thread.Sleep(50)
+        Loop
+        Farm = Nothing
+        Load_Farm(Path)
+    End Sub
+
+    Private Function Shipped_Feed(Name As String) As clsFeed
+        Return Get_Feed_From_Feedbank(Feedbanks_Folder_Path & "\" & Feedbank & ".jalnenex_feedbank", Feedbanks_PWD, Name, "JALNENEX",
+                                      Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\" & Feedbank & ".jalnenex_feedbank", Feedbanks_PWD).Single(Function(F) F.Name = Name).SourceID, DefaultMillID)
+    End Function
+
+    <Fact>
+    Public Sub A_farm_saved_through_the_actions_is_read_back_by_Open_Farm()
+        ProgramStart.Start()
+        Dim DM As Single() = {12, 6, 2}
+        Dim Path = Build_Farm("Round Trip", DM)
+        Action__Edit_Farm("Owner Name", "", "Jo O'Neil")
+        Action__Edit_Cattle("Barn", "Cows", "Milk Production", 0, 41.5F)
+        Action__Edit_Cattle("Barn", "Cows", "Number of Animals", 1, 120)
+        Dim IDs = New List(Of String)(Farm.FeedIDs)
+
+        Open_Farm(Path)
+
+        Assert.Equal("Round Trip", Farm.Name)
+        Assert.Equal("Jo O'Neil", Farm.OwnerName)
+        Dim C = Farm.Locations("Barn").Cattle("Cows")
+        Assert.Equal(41.5F, C.MilkProduction)
+        Assert.Equal(120, C.NumAnimals)
+        Assert.Equal("Lact 1", C.Recipe)
+        Assert.Equal(IDs, Farm.FeedIDs)
+        For Each N In Picked
+            Dim Shipped = Shipped_Feed(N)
+            Dim OnFarm As clsFeed = FarmDB_Get_Feed(Farm(Shipped.ID))
+            Assert.Equal(Shipped.DM, OnFarm.DM)
+            Assert.Equal(Shipped.CP, OnFarm.CP)
+            Assert.Equal(Shipped.NDF, OnFarm.NDF)
+            Assert.Equal(Shipped.Ca, OnFarm.Ca)
+            Assert.Equal(Shipped.WorkingPrice, OnFarm.WorkingPrice)
+        Next
+        Dim R = FarmDB_Get_Recipe("Lact 1")
+        Assert.Equal(IDs, Enumerable.Range(0, R.Feeds.Count).Select(Function(i) R.FeedID(i)).ToList)
+        For i = 0 To DM.Length - 1
+            Assert.Equal(100 * DM(i) / DM.Sum, R.perDM(i), 3)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Without_auto_save_edits_reach_the_farm_file_only_when_it_is_saved()
+        ProgramStart.Start()
+        Dim Path = Build_Farm("Manual Save", {12, 6, 2})
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        S.Auto_Save = False : S.Confirm_Farm_File_Save = False : S.Save_Reminder_On_Program_Exit = False
+        Try
+            Open_Farm(Path)
+            Assert.NotEqual(Path, currentFarm_TempFile)
+            Action__Edit_Farm("Owner Name", "", "Saved Owner")
+            Save_Farm()
+            Action__Edit_Farm("Owner Name", "Saved Owner", "Unsaved Owner")
+
+            ConnectTo_Farm_DB(Path)
+            Assert.Equal("Saved Owner", Farm.OwnerName)
+            Assert.Equal("Lact 1", Farm.Locations("Barn").Cattle("Cows").Recipe)
+        Finally
+            S.Auto_Save = True : S.Confirm_Farm_File_Save = True : S.Save_Reminder_On_Program_Exit = True
+            S.Save()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Renaming_and_deleting_a_farm_feed_carry_through_the_farm_file()
+        ProgramStart.Start()
+        Dim Path = Build_Farm("Rename Delete", {12, 6, 2})
+        Dim Silage = Farm(Farm.FeedIDs(0)), Hay = Farm(Farm.FeedIDs(1)), Meal = Farm(Farm.FeedIDs(2))
+        ' A dash would split the feed ID, so the rename stores it as an underscore; a quote is kept.
+        Action__Rename_Feed("Farm", Silage.Name, Silage.Source, Silage.SourceID, Silage.Mill_ID,
+                            "Farmer's Corn-Silage", Silage.Source, Silage.SourceID, Silage.Mill_ID, Action_Caller.Farm_Feeds_Screen)
+        Dim NewID = GetFeedID("Farmer's Corn_Silage", Silage.Source, Silage.SourceID, Silage.Mill_ID)
+        Action__Delete_Farm_Feed(Hay.Name, Hay.Source, Hay.SourceID, Hay.Mill_ID, Action_Caller.Farm_Feeds_Screen)
+
+        Open_Farm(Path)
+
+        Assert.Equal({NewID, Meal.ID}, Farm.FeedIDs)
+        Assert.Equal(Shipped_Feed(Silage.Name).CP, CType(FarmDB_Get_Feed(Farm(NewID)), clsFeed).CP)
+        Dim R = FarmDB_Get_Recipe("Lact 1")
+        Assert.Equal({NewID, Meal.ID}, Enumerable.Range(0, R.Feeds.Count).Select(Function(i) R.FeedID(i)))
+        Assert.Equal(60, R.perDM(0), 3)
+        Assert.Equal(10, R.perDM(1), 3)
+        Assert.Equal(NewID, FarmDB_Get_Optimizer_Feed_Constraint("Barn", "Cows", NewID).FeedID)
+        Assert.Null(FarmDB_Get_Optimizer_Feed_Constraint("Barn", "Cows", Silage.ID).FeedID)
+        Assert.Null(FarmDB_Get_Optimizer_Feed_Constraint("Barn", "Cows", Hay.ID).FeedID)
+    End Sub
+
+    ''' <summary>
+    ''' Runs Jet SQL on the farm connection (the program's OleDb classes, named late: the test project
+    ''' also sees the framework's own).
+    ''' </summary>
+    Private Function Run(Q As String) As Object
+        Dim Cmd As Object = Sim_CN.GetType.Assembly.CreateInstance("System.Data.OleDb.OleDbCommand")
+        Cmd.CommandText = Q
+        Cmd.Connection = Sim_CN
+        Return Cmd.ExecuteScalar()
+    End Function
+
+    <Fact>
+    Public Sub Opening_an_older_farm_file_adds_what_it_lacks_and_a_newer_one_is_refused()
+        ProgramStart.Start()
+        Assert.Equal("OK", Action__Create_Farm("Older File"))
+        Dim Path = Farm_File("Older File")
+        Action__Create_Location("Pen 4")
+        For Each Q In {"DROP TABLE WaterSources", "ALTER TABLE Farm DROP COLUMN DMT_ID", "ALTER TABLE Locations DROP COLUMN Rainfall",
+                         "UPDATE Farm SET FarmFileVersion = " & (CurrentFarmFileVersion - 1)}
+            Run(Q)
+        Next
+
+        Open_Farm(Path)
+
+        Assert.Equal("Older File", Farm.Name)
+        Assert.Equal({"Pen 4"}, Farm.Location_Names)
+        Assert.Equal(0, CInt(Run("SELECT COUNT(*) FROM WaterSources")))
+        Assert.Contains("DMT_ID", Table_Columns(Sim_CN, "Farm").Select(Function(C) C(0)))
+        Assert.Contains("Rainfall", Table_Columns(Sim_CN, "Locations").Select(Function(C) C(0)))
+        Assert.Equal(CurrentFarmFileVersion, CInt(Run("SELECT FarmFileVersion FROM Farm")))
+
+        ' A file from a newer program is not opened, and is left as it was.
+        Run("UPDATE Farm SET FarmFileVersion = " & (CurrentFarmFileVersion + 1))
+        Assert.Throws(Of ApplicationException)(Sub() ConnectTo_Farm_DB(currentFarm))
+        Assert.Equal(CurrentFarmFileVersion + 1, CInt(Run("SELECT FarmFileVersion FROM Farm")))
+    End Sub
+
+    <Fact>
+    Public Sub A_lab_analysis_file_is_read_and_transferred_into_a_farm_feed()
+        ProgramStart.Start()
+        Dim Path = Build_Farm("Lab Import", {12, 6, 2})
+        Dim Silage = Farm(Farm.FeedIDs(0))
+        Dim XML_File = IO.Path.Combine(DataFolder, "analyses.xml")
+        ' A value before the feed names itself is not kept; text that is no number is not imported.
+        IO.File.WriteAllText(XML_File, "<JALNENEX_Cattle_Feeds><LabName>County Lab</LabName><AcctNum>77</AcctNum>" &
+            "<Feed><CP>99</CP><Identifier>Silage bunker 2</Identifier><Sample_ID>S-17</Sample_ID><Sample_Date>2024-03-05</Sample_Date>" &
+            "<DM>33.5</DM><CP>7.9</CP><NDF>n/a</NDF><Starch>29.5</Starch></Feed></JALNENEX_Cattle_Feeds>")
+
+        Dim ALA = ImportFeedData_JALNENEX_Format(XML_File)
+
+        Assert.Equal("County Lab", ALA.LabName)
+        Dim A = ALA.Analyses.Single
+        Assert.Equal("S-17", A.Sample_No)
+        Assert.Equal({"DM", "CP", "NDF", "Starch"}, A.Vals.Select(Function(V) V.Component))
+        Assert.Equal({True, True, False, True}, A.Vals.Select(Function(V) V.ImportValue))
+
+        TransferFeedAnalysisToFarm(Silage.ID, A.Vals, True, ALA.LabName, A.Sample_No, CDate(A.Sample_Date))
+        Open_Farm(Path)
+
+        ' The analysed feed becomes the user's own, under the same name, and the recipe follows it.
+        Dim NewID = GetFeedID(Silage.Name, JALNENEX.Cattle.Professional.My.MySettings.Default.UserID, Silage.SourceID, Silage.Mill_ID)
+        Assert.False(Farm.Contains_Feed(Silage.ID))
+        Dim Analysed As clsFeed = FarmDB_Get_Feed(Farm(NewID))
+        Assert.Equal(33.5F, Analysed.DM)
+        Assert.Equal(7.9F, Analysed.CP)
+        Assert.Equal(Shipped_Feed(Silage.Name).NDF, Analysed.NDF)
+        Assert.Equal(29.5F, Analysed.Starch)
+        Assert.Equal("County Lab", Analysed.Lab)
+        Assert.Equal("S-17", Analysed.LabSampleID)
+        Assert.Equal(#3/5/2024#, Analysed.LabSubmissionDate)
+        Assert.Equal(NewID, FarmDB_Get_Recipe("Lact 1").FeedID(0))
+    End Sub
+
+    <Fact>
+    Public Sub A_farm_feed_saved_to_a_new_feedbank_is_listed_there_with_its_values()
+        ProgramStart.Start()
+        Build_Farm("To Feedbank", {12, 6, 2})
+        Create_Feedbank("Herd Feeds")
+        Dim Meal = Farm(Farm.FeedIDs(2))
+        Assert.Equal("OK", Action__Transfer_Feeds("Farm", "Herd Feeds.jalnenex_feedbank", {Meal.Name}.ToList, {Meal.Source}.ToList,
+                                                  {Meal.SourceID}.ToList, {Meal.Mill_ID}.ToList, Action_Caller.Feedbank_Manager_Screen))
+
+        Dim Bank = Feedbanks_Folder_Path & "\Herd Feeds.jalnenex_feedbank"
+        Assert.Equal({Meal.ID}, Get_Feeds_List_From_Feedbank(Bank, Feedbanks_PWD).Select(Function(F) F.ID))
+        Dim Saved As clsFeed = Get_Feed_From_Feedbank(Bank, Feedbanks_PWD, Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID)
+        Dim OnFarm As clsFeed = FarmDB_Get_Feed(Meal)
+        Assert.Equal(OnFarm.FeedType, Saved.FeedType)
+        Assert.Equal(OnFarm.CP, Saved.CP)
+        Assert.Equal(OnFarm.Lys, Saved.Lys)
+        Assert.Equal(OnFarm.P, Saved.P)
+        Assert.Equal(OnFarm.WorkingPrice, Saved.WorkingPrice)
+    End Sub
+
+End Class
