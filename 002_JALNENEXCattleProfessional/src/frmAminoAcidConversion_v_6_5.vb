@@ -150,9 +150,9 @@ Partial Public Class frmAminoAcidConversion_v_6_5
             ' "\Dairy.jalnenex_feedbank" becomes "Dairy". A path outside the expected folder keeps
             ' its full folder text.
             If FilePathName.Contains("Quarantined") Then
-                FileName = FilePathName.Replace(Quarantined_Feedbanks_Folder_Path & "\", "").Replace(".jalnenex_feedbank", "")
+                FileName = IO.Path.GetFileName(FilePathName).Replace(".jalnenex_feedbank", "")
             Else
-                FileName = FilePathName.Replace(Feedbanks_Folder_Path & "\", "").Replace(".jalnenex_feedbank", "")
+                FileName = IO.Path.GetFileName(FilePathName).Replace(".jalnenex_feedbank", "")
             End If
 
         End If

@@ -619,7 +619,7 @@ Done:
         ' A top-level sheet loads the mix from the farm database. A nested sheet resolves its
         ' parent first, then looks the mix up among the parent's feeds.
         If ParentSheet.Tag Is Nothing Then
-            C = FarmDB_Get_Composite(Farm.Feeds(CompID), Nothing)
+            C = FarmDB_Get_Composite(Farm.Feed(CompID), Nothing)
         Else
             Dim ParentCompID As String
             Dim Tmp_C As clsComposite
@@ -637,7 +637,7 @@ Done:
         ' This walks up to the sheet with no Tag and returns the outermost mix of the chain, not
         ' the direct parent.
         If ParentSheet.Tag Is Nothing Then
-            C = FarmDB_Get_Composite(Farm.Feeds(CompID), Nothing)
+            C = FarmDB_Get_Composite(Farm.Feed(CompID), Nothing)
         Else
             Dim ParentCompID As String
             ParentCompID = CType(ParentSheet.Tag, String)

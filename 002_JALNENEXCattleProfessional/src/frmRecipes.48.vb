@@ -503,7 +503,7 @@ Partial Public Class frmRecipes
 
         For Each FullName As String In found
             ReportNames_list.Add(FullName)
-            ShortName = FullName.Replace(Custom_Reports_Folder_Path & "\", "")
+            ShortName = IO.Path.GetFileName(FullName)
             ShortName = ShortName.Replace(".lst", "")
             ShortNames_list.Add(ShortName)
         Next
@@ -549,7 +549,7 @@ Partial Public Class frmRecipes
 
         For Each FullName As String In found
             ReportNames_list.Add(FullName)
-            ShortName = FullName.Replace(Custom_Reports_Folder_Path & "\", "")
+            ShortName = IO.Path.GetFileName(FullName)
             ShortName = ShortName.Replace(".lst", "")
             ShortNames_list.Add(ShortName)
 

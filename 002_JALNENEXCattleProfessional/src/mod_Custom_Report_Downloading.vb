@@ -37,7 +37,7 @@ Module mod_Custom_Report_Downloading
             ' Contains, not EndsWith, so any name holding ".lst" counts. The folder prefix is
             ' stripped so entries compare with the bare server names; List.Contains compares them
             ' case-sensitively.
-            If Sub_File.Contains(".lst") = True Then Current_Files.Add(Sub_File.Replace(Custom_Reports_Folder_Path & "\", ""))
+            If Sub_File.Contains(".lst") = True Then Current_Files.Add(IO.Path.GetFileName(Sub_File))
         Next
         Dim Con As FTPConnection
         Dim myFiles() As FTPFile
@@ -173,7 +173,7 @@ Module mod_Custom_Report_Downloading
         Dim Updated_File_Count As Integer
         Captured_Data_Folder_Path.Replace("\\", "\")
         For Each Sub_File As String In System.IO.Directory.GetFiles(Captured_Data_Folder_Path)
-            If Sub_File.Contains(".lst") = True Then Current_Files.Add(Sub_File.Replace(Captured_Data_Folder_Path & "\", ""))
+            If Sub_File.Contains(".lst") = True Then Current_Files.Add(IO.Path.GetFileName(Sub_File))
         Next
         Dim Con As FTPConnection
         Dim myFiles() As FTPFile

@@ -279,7 +279,7 @@ Partial Module mod_DatabaseFunctions
 
         ' The folder is removed only when the path contains exactly Feedbanks_Folder_Path followed
         ' by "\". With that folder as C:\FB, "C:\FB\Dairy.jalnenex_feedbank" gives "Dairy".
-        FBName = FB_PathName.Replace(Feedbanks_Folder_Path & "\", "").Replace(".jalnenex_feedbank", "")
+        FBName = IO.Path.GetFileName(FB_PathName).Replace(".jalnenex_feedbank", "")
 
         Return FBName
 

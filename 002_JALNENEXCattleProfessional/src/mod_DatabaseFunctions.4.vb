@@ -57,7 +57,7 @@ Partial Module mod_DatabaseFunctions
 
                 ' The name keeps its extension because Quarantine_Feedbank receives it as is. The
                 ' extension is only stripped when building the message text.
-                Dim FB_FN_Only = FB.Replace(Feedbanks_Folder_Path & "\", "")
+                Dim FB_FN_Only = IO.Path.GetFileName(FB)
 
                 cnnStr = DB_Provider & "Data Source=" & FB & ";Jet OLEDB:Database Password=" & Feedbanks_PWD
                 cnn = New OleDbConnection(cnnStr)
@@ -191,7 +191,7 @@ Partial Module mod_DatabaseFunctions
                     ' the end of the loop covers the branch that skips this line.
                     cnn.Close()
 
-                    Dim FB_shortName = FB.Replace(Feedbanks_Folder_Path & "\", "")
+                    Dim FB_shortName = IO.Path.GetFileName(FB)
                     FB_shortName = FB_shortName.Replace(".jalnenex_feedbank", "")
 
                     Dim FB_Expired As Boolean = False
@@ -453,7 +453,7 @@ Partial Module mod_DatabaseFunctions
         cnn.Close()
 
         'Now evaluate the expiration status.
-        Dim FB_shortName = FB.Replace(Feedbanks_Folder_Path & "\", "")
+        Dim FB_shortName = IO.Path.GetFileName(FB)
         FB_shortName = FB_shortName.Replace(".jalnenex_feedbank", "")
 
         Dim FB_Expired As Boolean = False

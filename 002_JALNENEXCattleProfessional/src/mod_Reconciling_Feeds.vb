@@ -61,7 +61,7 @@ Module mod_Reconciling_Feeds
                     ' The bare name is what Get_Feedbank_Info and Import_Reconcilable_Feedbank use
                     ' to rebuild the path. This Replace is case-sensitive, so only a lower-case
                     ' extension is stripped.
-                    FB_NoFilePath_NoExample = File.Replace(Feedbanks_Folder_Path & "\", "").Replace(".jalnenex_feedbank", "")
+                    FB_NoFilePath_NoExample = IO.Path.GetFileName(File).Replace(".jalnenex_feedbank", "")
                     Factory_FBs.Add(FB_NoFilePath_NoExample)
                 Next
 
@@ -290,7 +290,7 @@ Module mod_Reconciling_Feeds
                 Dim NewFile As String = File.Replace(".JALNENEX_FEEDBANK", "") & ".temp"
                 My.Computer.FileSystem.CopyFile(File, NewFile)
                 My.Computer.FileSystem.DeleteFile(File)
-                My.Computer.FileSystem.RenameFile(NewFile, NewFile.Replace(Feedbanks_Folder_Path & "\", "").Replace(".temp", ".jalnenex_feedbank"))
+                My.Computer.FileSystem.RenameFile(NewFile, IO.Path.GetFileName(NewFile).Replace(".temp", ".jalnenex_feedbank"))
                 File_Renamed = True
             End If
         Next
@@ -302,7 +302,7 @@ Module mod_Reconciling_Feeds
 
         ' get the factory feedbanks
         For Each File As String In Files
-            CFs.Add(File.Replace(Feedbanks_Folder_Path & "\", "").Replace(".jalnenex_feedbank", ""))
+            CFs.Add(IO.Path.GetFileName(File).Replace(".jalnenex_feedbank", ""))
         Next
 
         ' get information about each feedbank

@@ -22,7 +22,7 @@ Partial Module mod_RegionalSettingsCode
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(Resources_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.resources")
                 ' Only the bare file name is kept, and it must match a Case in Get_Language_Name
                 ' exactly or that file is left out of the list.
-                CultureFileList.Add(foundFile.Replace(Resources_Folder_Path & "\", ""))
+                CultureFileList.Add(IO.Path.GetFileName(foundFile))
             Next
         End If
 

@@ -1735,7 +1735,7 @@ Finish:
                 ' Strips the folder path and separator so only the file name is shown. This
                 ' depends on GetFiles returning paths that begin with the folder string exactly as
                 ' stored.
-                QFB_File_Names.Add(FB.Replace(Quarantined_Feedbanks_Folder_Path & "\", ""))
+                QFB_File_Names.Add(IO.Path.GetFileName(FB))
 
             Next
 
