@@ -1,6 +1,6 @@
 ' Stands in for the ADODB COM library (Microsoft ActiveX Data Objects): the Connection the program
 ' opens only to hand to an ADOX.Catalog. It runs no commands; Open checks that the database file
-' named by "Data Source=" is there and Close lets it go.
+' named by "Data Source=" is there.
 Imports System.Data.Common
 Imports System.IO
 
@@ -12,17 +12,13 @@ Namespace ADODB
 
     Public Class Connection
 
-        Private _DataSource As String
-
         Public Sub Open(ByVal ConnectionString As String, ByVal UserID As String, ByVal Password As String, ByVal Options As ConnectOptionEnum)
             Dim Builder As New DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
             Dim DataSource As String = CStr(Builder("Data Source"))
             If Not File.Exists(DataSource) Then Throw New FileNotFoundException("Could not find file '" & DataSource & "'.", DataSource)
-            _DataSource = DataSource
         End Sub
 
         Public Sub Close()
-            _DataSource = Nothing
         End Sub
 
     End Class

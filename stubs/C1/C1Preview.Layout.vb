@@ -9,7 +9,7 @@ Imports System.Drawing
 Namespace C1.C1Preview
 
     Friend Class DocLayout
-        Private Shared ReadOnly _g As Graphics = MakeGraphics()
+        Private Shared ReadOnly _g As Graphics = C1PrintDocument.MeasurementGraphics
         Private ReadOnly _doc As C1PrintDocument
         Private ReadOnly _layout As PageLayout
         Private ReadOnly _pages As New List(Of DocPage)
@@ -31,13 +31,6 @@ Namespace C1.C1Preview
         End Class
 
         Private Shared ReadOnly _worldFonts As New Dictionary(Of Font, Font)
-
-        ''' <summary>A measuring Graphics on which one unit is one point.</summary>
-        Private Shared Function MakeGraphics() As Graphics
-            Dim g As Graphics = Graphics.FromImage(New Bitmap(1, 1))
-            g.PageUnit = GraphicsUnit.Pixel
-            Return g
-        End Function
 
         ''' <summary>
         ''' The font sized in world units (one unit is one point), so that text scales with the
@@ -313,7 +306,7 @@ Namespace C1.C1Preview
             Dim sf As New StringFormat(StringFormatFlags.NoClip)
             If Not wrap Then sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
             sf.Alignment = If(ah = AlignHorzEnum.Center, StringAlignment.Center, If(ah = AlignHorzEnum.Right, StringAlignment.Far, StringAlignment.Near))
-            sf.LineAlignment = If(av = AlignVertEnum.Center, StringAlignment.Center, If(av = AlignVertEnum.Bottom, StringAlignment.Far, StringAlignment.Near))
+            sf.LineAlignment = If(av = AlignVertEnum.Center, StringAlignment.Center, StringAlignment.Near)
             Return sf
         End Function
 
@@ -523,8 +516,8 @@ Namespace C1.C1Preview
                     w *= k
                     h *= k
                 End If
-                Dim ix As Single = If(align.AlignHorz = ImageAlignHorzEnum.Left, box.Left, If(align.AlignHorz = ImageAlignHorzEnum.Right, box.Right - w, box.Left + (box.Width - w) / 2))
-                Dim iy As Single = If(align.AlignVert = ImageAlignVertEnum.Top, box.Top, If(align.AlignVert = ImageAlignVertEnum.Bottom, box.Bottom - h, box.Top + (box.Height - h) / 2))
+                Dim ix As Single = If(align.AlignHorz = ImageAlignHorzEnum.Left, box.Left, box.Left + (box.Width - w) / 2)
+                Dim iy As Single = If(align.AlignVert = ImageAlignVertEnum.Top, box.Top, box.Top + (box.Height - h) / 2)
                 AddImage(_page, img, New RectangleF(ix, iy, w, h))
             ElseIf TypeOf o Is RenderTable Then
                 DrawObject(o, box.X, box.Y, box.Width, box.Height)

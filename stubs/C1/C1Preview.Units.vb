@@ -8,10 +8,8 @@ Namespace C1.C1Preview
     Public Enum UnitTypeEnum
         Auto = 0
         Point
-        Pixel
         Inch
         InHs
-        Mm
         Cm
         Centimeter
         Character
@@ -22,7 +20,7 @@ Namespace C1.C1Preview
 
     ''' <summary>
     ''' A length: a value in a unit, Auto, or a percentage of the containing width. A string such
-    ''' as "0.025in", "48.5%" or "850inhs" converts to a Unit.
+    ''' as "0.025in", "48.5%" or "850inhs" (or a plain number of points) converts to a Unit.
     ''' </summary>
     Public Class Unit
         Public ReadOnly Property Value As Double
@@ -45,10 +43,8 @@ Namespace C1.C1Preview
         Friend Function ToPoints(Optional parentPt As Double = 0) As Double
             Select Case Units
                 Case UnitTypeEnum.Point : Return Value
-                Case UnitTypeEnum.Pixel : Return Value * 72 / 96
                 Case UnitTypeEnum.Inch : Return Value * 72
                 Case UnitTypeEnum.InHs : Return Value * 0.72
-                Case UnitTypeEnum.Mm : Return Value * 72 / 25.4
                 Case UnitTypeEnum.Cm, UnitTypeEnum.Centimeter : Return Value * 72 / 2.54
                 ' A character is a tenth of an inch wide and a line a sixth of an inch high.
                 Case UnitTypeEnum.Character, UnitTypeEnum.Char : Return Value * 7.2
@@ -61,8 +57,8 @@ Namespace C1.C1Preview
         Public Shared Widening Operator CType(text As String) As Unit
             Dim s As String = text.Trim().ToLowerInvariant()
             If s = "" OrElse s = "auto" Then Return Auto
-            Dim suffixes As String() = {"inhs", "in", "cm", "mm", "pt", "px", "%"}
-            Dim kinds As UnitTypeEnum() = {UnitTypeEnum.InHs, UnitTypeEnum.Inch, UnitTypeEnum.Cm, UnitTypeEnum.Mm, UnitTypeEnum.Point, UnitTypeEnum.Pixel, UnitTypeEnum.Percent}
+            Dim suffixes As String() = {"inhs", "in", "%"}
+            Dim kinds As UnitTypeEnum() = {UnitTypeEnum.InHs, UnitTypeEnum.Inch, UnitTypeEnum.Percent}
             For i As Integer = 0 To suffixes.Length - 1
                 If s.EndsWith(suffixes(i)) Then
                     Return New Unit(Double.Parse(s.Substring(0, s.Length - suffixes(i).Length).Trim(), CultureInfo.InvariantCulture), kinds(i))
@@ -70,10 +66,6 @@ Namespace C1.C1Preview
             Next
             Return New Unit(Double.Parse(s, CultureInfo.InvariantCulture), UnitTypeEnum.Point)
         End Operator
-
-        Public Overrides Function ToString() As String
-            Return If(IsAuto, "auto", Value.ToString(CultureInfo.InvariantCulture) & Units.ToString())
-        End Function
     End Class
 
     ''' <summary>A line's width and colour, for grid lines and borders.</summary>
@@ -95,7 +87,6 @@ Namespace C1.C1Preview
         Left = 0
         Center = 1
         Right = 2
-        Justify = 3
         Near = Left
         Far = Right
     End Enum
@@ -103,19 +94,16 @@ Namespace C1.C1Preview
     Public Enum AlignVertEnum
         Top = 0
         Center = 1
-        Bottom = 2
     End Enum
 
     Public Enum ImageAlignHorzEnum
         Left = 0
         Center = 1
-        Right = 2
     End Enum
 
     Public Enum ImageAlignVertEnum
         Top = 0
         Center = 1
-        Bottom = 2
     End Enum
 
     Public Enum FlowAlignEnum
@@ -127,8 +115,6 @@ Namespace C1.C1Preview
 
     Public Enum BreakEnum
         None = 0
-        Line = 1
-        Column = 2
         Page = 3
     End Enum
 
@@ -147,7 +133,6 @@ Namespace C1.C1Preview
     End Enum
 
     Public Enum TableSizingModeEnum
-        [Default] = 0
         Fixed = 1
         Auto = 2
         AutoSize = 3

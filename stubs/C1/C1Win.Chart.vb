@@ -1,6 +1,6 @@
 ' Stand-in for ComponentOne C1.Win.C1Chart (C1Chart): a Windows Forms chart that keeps its chart
-' groups, data series, labels, header, footer and legend and draws them with System.Drawing (bar,
-' stacked bar, pie and line charts). GetImage draws the chart on a bitmap; a metafile (Emf) can't
+' group, data series, labels, header, footer and legend and draws them with System.Drawing (bar,
+' stacked bar and pie charts). GetImage draws the chart on a bitmap; a metafile (Emf) can't
 ' be recorded here, so a bitmap is returned for every format.
 Imports System.ComponentModel
 Imports System.Drawing
@@ -13,76 +13,62 @@ Imports System.Windows.Forms
 Namespace C1.Win.C1Chart
 
     Public Enum Chart2DTypeEnum
-        XYPlot = 0
         Bar = 1
         Pie = 2
     End Enum
 
     Public Enum BorderStyleEnum
         None = 0
-        Solid = 1
         Etched = 2
     End Enum
 
+    ''' <summary>The legend's place: the legend is drawn on the right.</summary>
     Public Enum CompassEnum
-        North = 0
-        South = 1
         East = 2
-        West = 3
     End Enum
 
     Public Enum LabelCompassEnum
         East = 0
-        West = 1
-        North = 2
-        South = 3
         Radial = 4
     End Enum
 
     Public Enum AlignHorzEnum
         Near = 0
-        Center = 1
-        Far = 2
     End Enum
 
     Public Enum AttachMethodEnum
-        Coordinate = 0
-        DataCoordinate = 1
         DataIndex = 2
     End Enum
 
     Public Enum TickMarksEnum
         None = 0
-        Outside = 1
-        Inside = 2
-        Cross = 3
     End Enum
 
     Public Class ChartBorder
         Public Property BorderStyle As BorderStyleEnum
-        Public Property Thickness As Integer = 1
-        Public Property Color As Color = Color.Black
+        Public Property Thickness As Integer
+        Public Property Color As Color
     End Class
 
     Public Class ChartStyle
         Public Property BackColor As Color = Color.Transparent
         Public Property Font As Font
-        Public Property Autowrap As Boolean = True
-        Public Property HorizontalAlignment As AlignHorzEnum = AlignHorzEnum.Center
+        Public Property Autowrap As Boolean
+        Public Property HorizontalAlignment As AlignHorzEnum
         Public ReadOnly Property Border As New ChartBorder
     End Class
 
     Public Class ChartTitle
         Public Property Text As String = ""
         Public Property Visible As Boolean = True
-        Public Property LocationDefault As Point = New Point(-1, -1)
+        Public Property LocationDefault As Point
         Public ReadOnly Property Style As New ChartStyle
     End Class
 
     Public Class ChartLegend
-        Public Property Text As String = ""
+        Public Property Text As String
         Public Property Visible As Boolean
-        Public Property Compass As CompassEnum = CompassEnum.East
+        Public Property Compass As CompassEnum
         Public ReadOnly Property Style As New ChartStyle
     End Class
 
@@ -90,7 +76,7 @@ Namespace C1.Win.C1Chart
         Public Property Text As String = ""
         ''' <summary>The lowest value shown; NaN lets the data decide.</summary>
         Public Property Min As Double = Double.NaN
-        Public Property TickMinor As TickMarksEnum = TickMarksEnum.Outside
+        Public Property TickMinor As TickMarksEnum
     End Class
 
     Public Class ChartAreaInfo
@@ -190,8 +176,9 @@ Namespace C1.Win.C1Chart
         Public ReadOnly Property ChartData As New ChartData
     End Class
 
+    ''' <summary>The chart's one chart group, number 0 (the only one the callers use).</summary>
     Public Class ChartGroupsCollection
-        Private ReadOnly _groups As ChartGroup() = {New ChartGroup, New ChartGroup}
+        Private ReadOnly _groups As ChartGroup() = {New ChartGroup}
 
         Default Public ReadOnly Property Item(index As Integer) As ChartGroup
             Get
@@ -312,7 +299,7 @@ Namespace C1.Win.C1Chart
                 w = Math.Max(w, g.MeasureString(s.Label, f).Width)
             Next
             w += lineH + 8
-            Dim x As Single = If(Legend.Compass = CompassEnum.West, r.Left, r.Right - w)
+            Dim x As Single = r.Right - w
             Dim y As Single = r.Top + Math.Max(0, (r.Height - lineH * series.Count) / 2)
             For i As Integer = 0 To series.Count - 1
                 Using b As New SolidBrush(SeriesColor(series(i), i))
@@ -321,7 +308,7 @@ Namespace C1.Win.C1Chart
                 DrawString(g, series(i).Label, f, Color.Black, New RectangleF(x + lineH, y, w - lineH, lineH), StringAlignment.Near)
                 y += lineH
             Next
-            Return If(Legend.Compass = CompassEnum.West, RectangleF.FromLTRB(r.Left + w + 6, r.Top, r.Right, r.Bottom), RectangleF.FromLTRB(r.Left, r.Top, r.Right - w - 6, r.Bottom))
+            Return RectangleF.FromLTRB(r.Left, r.Top, r.Right - w - 6, r.Bottom)
         End Function
 
         ''' <summary>"{%YVAL:0.00%}" and the like: the value in the format given, a trailing % shown as it is.</summary>
@@ -371,6 +358,7 @@ Namespace C1.Win.C1Chart
             Next
         End Sub
 
+        ''' <summary>A bar chart (stacked when the group says so) with its value and category axes.</summary>
         Private Sub DrawAxes(g As Graphics, r As RectangleF, group As ChartGroup)
             Dim series As ChartDataSeriesCollection = group.ChartData.SeriesList
             Dim f As Font = Font
@@ -422,23 +410,19 @@ Namespace C1.Win.C1Chart
                 For j As Integer = 0 To data.Count - 1
                     If i >= data(j).Length Then Continue For
                     Dim v As Double = data(j)(i)
-                    Using b As New SolidBrush(SeriesColor(series(j), j)), p As New Pen(SeriesColor(series(j), j), 2)
-                        If group.ChartType = Chart2DTypeEnum.Bar Then
-                            Dim x As Single, w As Single, y1 As Single, y2 As Single
-                            If group.Stacked Then
-                                x = plot.Left + i * slot + slot * 0.15F : w = slot * 0.7F
-                                Dim baseV As Double = If(v >= 0, pos, neg)
-                                y1 = yOf(baseV) : y2 = yOf(baseV + v)
-                                If v >= 0 Then pos += v Else neg += v
-                            Else
-                                w = slot * 0.7F / data.Count
-                                x = plot.Left + i * slot + slot * 0.15F + j * w
-                                y1 = yOf(Math.Max(lo, 0)) : y2 = yOf(v)
-                            End If
-                            g.FillRectangle(b, x, Math.Min(y1, y2), w, Math.Abs(y1 - y2))
-                        ElseIf i > 0 AndAlso i - 1 < data(j).Length Then
-                            g.DrawLine(p, plot.Left + (i - 0.5F) * slot, yOf(data(j)(i - 1)), plot.Left + (i + 0.5F) * slot, yOf(v))
-                        End If
+                    Dim x As Single, w As Single, y1 As Single, y2 As Single
+                    If group.Stacked Then
+                        x = plot.Left + i * slot + slot * 0.15F : w = slot * 0.7F
+                        Dim baseV As Double = If(v >= 0, pos, neg)
+                        y1 = yOf(baseV) : y2 = yOf(baseV + v)
+                        If v >= 0 Then pos += v Else neg += v
+                    Else
+                        w = slot * 0.7F / data.Count
+                        x = plot.Left + i * slot + slot * 0.15F + j * w
+                        y1 = yOf(Math.Max(lo, 0)) : y2 = yOf(v)
+                    End If
+                    Using b As New SolidBrush(SeriesColor(series(j), j))
+                        g.FillRectangle(b, x, Math.Min(y1, y2), w, Math.Abs(y1 - y2))
                     End Using
                 Next
             Next

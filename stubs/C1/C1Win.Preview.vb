@@ -15,27 +15,21 @@ Namespace C1.Win.C1Preview
     End Enum
 
     Public Enum ZoomModeEnum
-        ActualSize = 0
         PageWidth = 1
         WholePage = 2
         Custom = 4
     End Enum
 
-    <Flags>
     Public Enum ShowRulersFlags
         None = 0
-        Horizontal = 1
-        Vertical = 2
     End Enum
 
-    ''' <summary>An export format offered by the Save button: its key and its options form's class name.</summary>
+    ''' <summary>An export format offered by the Save button, by its key.</summary>
     Public Class ExporterOptions
         Public ReadOnly Property FormatKey As String
-        Public ReadOnly Property OptionsFormClassName As String
 
         Public Sub New(formatKey As String, optionsFormClassName As String, option1 As Boolean, option2 As Boolean, option3 As Boolean)
             Me.FormatKey = formatKey
-            Me.OptionsFormClassName = optionsFormClassName
         End Sub
     End Class
 
@@ -56,6 +50,7 @@ Namespace C1.Win.C1Preview
         Implements ISupportInitialize
 
         Private Const Gap As Integer = 12
+        Private Const PixelsPerPoint As Double = 96 / 72
         Private _doc As C1PrintDocument
         Private _zoom As Double = 1
         Private _zoomMode As ZoomModeEnum = ZoomModeEnum.Custom
@@ -70,7 +65,7 @@ Namespace C1.Win.C1Preview
         End Sub
 
         Public Property ShowRulers As ShowRulersFlags
-        Public Property ShowPageOutline As Boolean = True
+        Public Property ShowPageOutline As Boolean
         Public Property IntegrateExternalTools As Boolean
         Public ReadOnly Property ExportOptions As New ExportOptions
 
@@ -118,18 +113,13 @@ Namespace C1.Win.C1Preview
             UpdateView()
         End Sub
 
-        Private Function PixelsPerPoint() As Double
-            Return 96 / 72.0
-        End Function
-
         Private Function EffectiveZoom() As Double
             If PageCount = 0 OrElse _zoomMode = ZoomModeEnum.Custom Then Return _zoom
             Dim p As DocPage = _doc.Pages(0)
-            Dim byWidth As Double = (ClientSize.Width - 2 * Gap - SystemInformation.VerticalScrollBarWidth) / (p.WidthPt * PixelsPerPoint())
+            Dim byWidth As Double = (ClientSize.Width - 2 * Gap - SystemInformation.VerticalScrollBarWidth) / (p.WidthPt * PixelsPerPoint)
             Select Case _zoomMode
                 Case ZoomModeEnum.PageWidth : Return Math.Max(0.05, byWidth)
-                Case ZoomModeEnum.WholePage : Return Math.Max(0.05, Math.Min(byWidth, (ClientSize.Height - 2 * Gap) / (p.HeightPt * PixelsPerPoint())))
-                Case Else : Return 1
+                Case Else : Return Math.Max(0.05, Math.Min(byWidth, (ClientSize.Height - 2 * Gap) / (p.HeightPt * PixelsPerPoint)))
             End Select
         End Function
 
@@ -137,7 +127,7 @@ Namespace C1.Win.C1Preview
         Private Function PageRects() As List(Of Rectangle)
             Dim list As New List(Of Rectangle)
             If PageCount = 0 Then Return list
-            Dim k As Double = EffectiveZoom() * PixelsPerPoint()
+            Dim k As Double = EffectiveZoom() * PixelsPerPoint
             Dim widest As Integer = 0
             For Each p As DocPage In _doc.Pages
                 widest = Math.Max(widest, CInt(p.WidthPt * k))
@@ -227,7 +217,7 @@ Namespace C1.Win.C1Preview
                 Dim state As Drawing2D.GraphicsState = g.Save()
                 g.SetClip(r)
                 g.TranslateTransform(r.X, r.Y)
-                g.ScaleTransform(CSng(zoom * PixelsPerPoint()), CSng(zoom * PixelsPerPoint()))
+                g.ScaleTransform(CSng(zoom * PixelsPerPoint), CSng(zoom * PixelsPerPoint))
                 g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                 _doc.DrawPage(g, i)
                 g.Restore(state)

@@ -12,32 +12,23 @@ Namespace EnterpriseDT.Net.Ftp
         BINARY
     End Enum
 
+    ''' <summary>Passive mode only (the framework's default), the one mode the callers set.</summary>
     Public Enum FTPConnectMode
-        ACTIVE
         PASV
     End Enum
 
     Public Class BytesTransferredEventArgs
         Inherits EventArgs
-
-        Public Sub New(ByVal RemoteFile As String, ByVal ByteCount As Long)
-            Me.RemoteFile = RemoteFile
-            Me.ByteCount = ByteCount
-        End Sub
-
-        Public ReadOnly Property RemoteFile As String
-        ''' <summary>Bytes transferred so far in this transfer.</summary>
-        Public ReadOnly Property ByteCount As Long
     End Class
 
     Public Class FTPConnection
 
         Public Property ServerAddress As String
         ''' <summary>Folder relative to the login folder that the file commands work in.</summary>
-        Public Property ServerDirectory As String = ""
+        Public Property ServerDirectory As String
         Public Property UserName As String
         Public Property Password As String
-        Public Property ConnectMode As FTPConnectMode = FTPConnectMode.PASV
+        Public Property ConnectMode As FTPConnectMode
         Public Property TransferType As FTPTransferType = FTPTransferType.BINARY
         ''' <summary>BytesTransferred is raised each time this many more bytes have moved (0: never).</summary>
         Public Property TransferNotifyInterval As Long
@@ -114,7 +105,7 @@ Namespace EnterpriseDT.Net.Ftp
                         Total += Count
                         If TransferNotifyInterval > 0 AndAlso Total >= NextNotice Then
                             NextNotice = Total + TransferNotifyInterval
-                            RaiseEvent BytesTransferred(Me, New BytesTransferredEventArgs(RemoteFile, Total))
+                            RaiseEvent BytesTransferred(Me, New BytesTransferredEventArgs)
                         End If
                         If _Cancelled Then Exit Do
                         Count = Source.Read(Buffer, 0, Buffer.Length)
@@ -134,12 +125,8 @@ Namespace EnterpriseDT.Net.Ftp
             If Active IsNot Nothing Then Active.Abort()
         End Sub
 
-        Public Sub Close()
-            Close(False)
-        End Sub
-
         ''' <summary>Closes the control connection; Abruptly also stops a running transfer.</summary>
-        Public Sub Close(ByVal Abruptly As Boolean)
+        Public Sub Close(Optional ByVal Abruptly As Boolean = False)
             If Abruptly Then CancelTransfer()
             If _Connected Then ServicePointManager.FindServicePoint(Address("")).CloseConnectionGroup(_Group)
             _Connected = False
@@ -155,7 +142,6 @@ Namespace EnterpriseDT.Net.Ftp
             Dim Request = CType(WebRequest.Create(Address(RemoteFile)), FtpWebRequest)
             Request.Method = Method
             Request.Credentials = New NetworkCredential(UserName, Password)
-            Request.UsePassive = (ConnectMode = FTPConnectMode.PASV)
             Request.UseBinary = (TransferType = FTPTransferType.BINARY)
             Request.KeepAlive = True
             Request.ConnectionGroupName = _Group

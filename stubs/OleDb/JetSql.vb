@@ -10,12 +10,12 @@ Namespace Global.System.Data.OleDb
     Friend NotInheritable Class JetSql
 
         ' Jet's column types that SQLite (through Mono.Data.Sqlite) would read back otherwise: text
-        ' compares without case as in Jet, SINGLE reads back as Single, INTEGER and LONG as Integer,
+        ' compares without case as in Jet, SINGLE reads back as Single, INTEGER as Integer,
         ' and a Yes/No (BIT) column is No where a row or an added column gives it no value.
         ' DATE, DATETIME, DOUBLE and CURRENCY are kept as they are.
         Private Shared ReadOnly Types As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
-            {"STRING", "TEXT COLLATE NOCASE"}, {"TEXT", "TEXT COLLATE NOCASE"}, {"MEMO", "TEXT COLLATE NOCASE"},
-            {"SINGLE", "REAL"}, {"INTEGER", "INT"}, {"LONG", "INT"}, {"BIT", "BIT DEFAULT 0"}}
+            {"STRING", "TEXT COLLATE NOCASE"}, {"MEMO", "TEXT COLLATE NOCASE"},
+            {"SINGLE", "REAL"}, {"INTEGER", "INT"}, {"BIT", "BIT DEFAULT 0"}}
 
         Private Const Options As RegexOptions = RegexOptions.IgnoreCase Or RegexOptions.Singleline
 

@@ -69,12 +69,10 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbParameter
 
-        Public Property ParameterName As String
         Public Property Value As Object
         Private ReadOnly Kind As OleDbType?
 
-        Friend Sub New(ByVal Name As String, ByVal Kind As OleDbType?, ByVal Value As Object)
-            ParameterName = Name
+        Friend Sub New(ByVal Kind As OleDbType?, ByVal Value As Object)
             Me.Kind = Kind
             Me.Value = Value
         End Sub
@@ -97,13 +95,13 @@ Namespace Global.System.Data.OleDb
         Friend ReadOnly Items As New List(Of OleDbParameter)
 
         Public Function Add(ByVal Name As String, ByVal Type As OleDbType) As OleDbParameter
-            Dim P As New OleDbParameter(Name, Type, Nothing)
+            Dim P As New OleDbParameter(Type, Nothing)
             Items.Add(P)
             Return P
         End Function
 
         Public Function AddWithValue(ByVal Name As String, ByVal Value As Object) As OleDbParameter
-            Dim P As New OleDbParameter(Name, Nothing, Value)
+            Dim P As New OleDbParameter(Nothing, Value)
             Items.Add(P)
             Return P
         End Function

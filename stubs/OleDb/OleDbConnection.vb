@@ -45,63 +45,33 @@ Namespace Global.System.Data.OleDb
             Sqlite.Dispose()
         End Sub
 
-        Public Function BeginTransaction() As OleDbTransaction
+        ''' <summary>SQLite's transactions are serializable, which covers the read-committed level asked for.</summary>
+        Public Function BeginTransaction(Optional ByVal Level As IsolationLevel = IsolationLevel.Unspecified) As OleDbTransaction
             Return New OleDbTransaction(Sqlite.BeginTransaction())
         End Function
 
-        Public Function BeginTransaction(ByVal Level As IsolationLevel) As OleDbTransaction
-            ' SQLite's transactions are serializable, which covers the read-committed level asked for.
-            Return New OleDbTransaction(Sqlite.BeginTransaction())
-        End Function
-
-        ''' <summary>The Columns collection: TABLE_NAME, COLUMN_NAME and ORDINAL_POSITION, restricted by
-        ''' (catalog, schema, table, column).</summary>
+        ''' <summary>The Columns collection of the table named by Restrictions(2) (catalog, schema, table,
+        ''' column), the one restriction the callers set: COLUMN_NAME, in column order.</summary>
         Public Function GetSchema(ByVal CollectionName As String, ByVal Restrictions As String()) As DataTable
-            If Not String.Equals(CollectionName, "Columns", StringComparison.OrdinalIgnoreCase) Then Throw New ArgumentException("Schema collection not kept: " & CollectionName)
-            Dim Result As New DataTable("Columns")
-            Result.Columns.Add("TABLE_NAME", GetType(String))
-            Result.Columns.Add("COLUMN_NAME", GetType(String))
-            Result.Columns.Add("ORDINAL_POSITION", GetType(Long))
-            For Each Row As DataRow In GetOleDbSchemaTable(OleDbSchemaGuid.Tables, {Nothing, Nothing, Restriction(Restrictions, 2), "TABLE"}).Rows
-                Dim TableName As String = CStr(Row("TABLE_NAME"))
-                Using Cmd As New SqliteCommand("PRAGMA table_info(" & JetSql.Quoted(TableName) & ")", Sqlite)
-                    Using Rdr As SqliteDataReader = Cmd.ExecuteReader()
-                        While Rdr.Read()
-                            Dim ColumnName As String = CStr(Rdr("name"))
-                            If Matches(Restriction(Restrictions, 3), ColumnName) Then Result.Rows.Add(TableName, ColumnName, CLng(Rdr("cid")) + 1)
-                        End While
-                    End Using
-                End Using
-            Next
-            Return Result
+            Return Names("PRAGMA table_info(" & JetSql.Quoted(Restrictions(2)) & ")", "COLUMN_NAME")
         End Function
 
-        ''' <summary>The Tables rowset: TABLE_NAME and TABLE_TYPE (TABLE, VIEW, or SYSTEM TABLE for
-        ''' SQLite's own), restricted by (catalog, schema, table, type).</summary>
+        ''' <summary>The Tables rowset restricted to TABLE_TYPE "TABLE", as the callers ask: TABLE_NAME of
+        ''' each table but SQLite's own.</summary>
         Public Function GetOleDbSchemaTable(ByVal Schema As Guid, ByVal Restrictions As Object()) As DataTable
-            If Schema <> OleDbSchemaGuid.Tables Then Throw New ArgumentException("Schema rowset not kept.")
-            Dim Result As New DataTable("Tables")
-            Result.Columns.Add("TABLE_NAME", GetType(String))
-            Result.Columns.Add("TABLE_TYPE", GetType(String))
-            Using Cmd As New SqliteCommand("SELECT name, type FROM sqlite_master WHERE type IN ('table', 'view') ORDER BY name", Sqlite)
-                Using Rdr As SqliteDataReader = Cmd.ExecuteReader()
-                    While Rdr.Read()
-                        Dim TableName As String = CStr(Rdr("name"))
-                        Dim TableType As String = If(TableName.StartsWith("sqlite_", StringComparison.OrdinalIgnoreCase), "SYSTEM TABLE", CStr(Rdr("type")).ToUpperInvariant)
-                        If Matches(Restriction(Restrictions, 2), TableName) AndAlso Matches(Restriction(Restrictions, 3), TableType) Then Result.Rows.Add(TableName, TableType)
-                    End While
-                End Using
+            Return Names("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite!_%' ESCAPE '!' ORDER BY name", "TABLE_NAME")
+        End Function
+
+        ''' <summary>The "name" column of a query's rows, as a table of one column.</summary>
+        Private Function Names(ByVal Query As String, ByVal ColumnName As String) As DataTable
+            Dim Result As New DataTable
+            Result.Columns.Add(ColumnName, GetType(String))
+            Using Cmd As New SqliteCommand(Query, Sqlite), Rdr As SqliteDataReader = Cmd.ExecuteReader()
+                While Rdr.Read()
+                    Result.Rows.Add(CStr(Rdr("name")))
+                End While
             End Using
             Return Result
-        End Function
-
-        Private Shared Function Restriction(ByVal Restrictions As Object(), ByVal Index As Integer) As String
-            If Restrictions Is Nothing OrElse Restrictions.Length <= Index OrElse Restrictions(Index) Is Nothing Then Return Nothing
-            Return CStr(Restrictions(Index))
-        End Function
-
-        Private Shared Function Matches(ByVal Wanted As String, ByVal Value As String) As Boolean
-            Return Wanted Is Nothing OrElse String.Equals(Wanted, Value, StringComparison.OrdinalIgnoreCase)
         End Function
 
     End Class

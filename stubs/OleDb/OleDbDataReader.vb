@@ -21,12 +21,6 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(ByVal Ordinal As Integer) As Object
-            Get
-                Return Sqlite.GetValue(Ordinal)
-            End Get
-        End Property
-
         Public ReadOnly Property HasRows As Boolean
             Get
                 Return Sqlite.HasRows

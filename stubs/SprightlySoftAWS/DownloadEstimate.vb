@@ -72,18 +72,16 @@ Namespace SprightlySoftAWS.S3
         End Function
 
         ''' <summary>
-        ''' Sends the request and writes the answer's body to LocalFile: when ResumeDownload, appended to
-        ''' what is there (asking only for the rest); otherwise into LocalFile.part, which replaces
-        ''' LocalFile once the whole body has arrived. True then; False on any failure or Abort, and a
-        ''' LocalFile that was there stays as it was.
+        ''' Sends the request and writes the answer's body into LocalFile.part, which replaces LocalFile
+        ''' once the whole body has arrived: True then; False on any failure or Abort, and a LocalFile
+        ''' that was there stays as it was. The callers never resume (ResumeDownload is always False).
         ''' </summary>
         Public Function DownloadFile(ByVal RequestURL As String, ByVal RequestMethod As String,
                                      ByVal ExtraRequestHeaders As Dictionary(Of String, String),
                                      ByVal LocalFile As String, ByVal ResumeDownload As Boolean) As Boolean
             _Aborted = False
             _BytesTotal = 0 : _BytesTransfered = 0 : _SecondsRemaining = 0
-            Dim Resumed As Boolean = ResumeDownload AndAlso File.Exists(LocalFile)
-            Dim TargetFile As String = If(ResumeDownload, LocalFile, LocalFile & ".part")
+            Dim TargetFile As String = LocalFile & ".part"
             Dim Done As Boolean = False
             Try
                 _Request = CType(WebRequest.Create(RequestURL), HttpWebRequest)
@@ -91,16 +89,12 @@ Namespace SprightlySoftAWS.S3
                 For Each Header In ExtraRequestHeaders
                     _Request.Headers.Add(Header.Key, Header.Value)
                 Next
-                If Resumed Then
-                    _BytesTransfered = New FileInfo(LocalFile).Length
-                    _Request.AddRange(_BytesTransfered)
-                End If
                 Using Response = CType(_Request.GetResponse(), HttpWebResponse),
                       Source = Response.GetResponseStream(),
-                      Target As New FileStream(TargetFile, If(Resumed, FileMode.Append, FileMode.Create), FileAccess.Write)
-                    _BytesTotal = _BytesTransfered + Math.Max(Response.ContentLength, 0)
+                      Target As New FileStream(TargetFile, FileMode.Create, FileAccess.Write)
+                    _BytesTotal = Math.Max(Response.ContentLength, 0)
                     SetState(State.Active)
-                    Dim Started = DateTime.UtcNow, LastUpdate = Started, StartBytes = _BytesTransfered
+                    Dim Started = DateTime.UtcNow, LastUpdate = Started
                     Dim LastPercent As Long = -1
                     Dim Buffer(65535) As Byte
                     Dim Count As Integer = Source.Read(Buffer, 0, Buffer.Length)
@@ -109,7 +103,7 @@ Namespace SprightlySoftAWS.S3
                         _BytesTransfered += Count
                         Dim Seconds As Double = (DateTime.UtcNow - Started).TotalSeconds
                         If Seconds > 0 AndAlso _BytesTotal > 0 Then
-                            _SecondsRemaining = CLng((_BytesTotal - _BytesTransfered) * Seconds / (_BytesTransfered - StartBytes))
+                            _SecondsRemaining = CLng((_BytesTotal - _BytesTransfered) * Seconds / _BytesTransfered)
                         End If
                         Dim Percent As Long = If(_BytesTotal > 0, _BytesTransfered * 100 \ _BytesTotal, 0)
                         If Percent <> LastPercent Then
@@ -130,13 +124,11 @@ Namespace SprightlySoftAWS.S3
                 _Request = Nothing
                 SetState(State.Inactive)
             End Try
-            If Not ResumeDownload Then
-                If Done Then
-                    If File.Exists(LocalFile) Then File.Delete(LocalFile)
-                    File.Move(TargetFile, LocalFile)
-                ElseIf File.Exists(TargetFile) Then
-                    File.Delete(TargetFile)
-                End If
+            If Done Then
+                If File.Exists(LocalFile) Then File.Delete(LocalFile)
+                File.Move(TargetFile, LocalFile)
+            ElseIf File.Exists(TargetFile) Then
+                File.Delete(TargetFile)
             End If
             Return Done
         End Function

@@ -1,9 +1,8 @@
 ' Stand-in for combit List & Label 25 (combit.ListLabel25.dll): ListLabel, ListLabelPreviewControl,
 ' the data providers and the enums that the custom report code uses. The List & Label report
-' designer and renderer are NOT rebuilt here: this plain stand-in keeps what the calling code hands
-' it (variables, data providers, project file, options) so that the code runs, and Design and Print
-' only show in the preview control that the List & Label engine is not available. Nothing is
-' written, printed or licensed.
+' designer and renderer are NOT rebuilt here: this plain stand-in takes what the calling code hands
+' it (variables, data providers, options) and drops it, and Design and Print only show in the preview
+' control that the List & Label engine is not available. Nothing is written, printed or licensed.
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -11,14 +10,11 @@ Imports System.Windows.Forms
 Namespace combit.ListLabel25
 
     Public Enum LlLanguage
-        [Default] = 0
         English = 1
     End Enum
 
     Public Enum LlProject
-        Label = 1
         List = 2
-        Card = 3
     End Enum
 
     Public Enum LlPrintMode
@@ -27,42 +23,29 @@ Namespace combit.ListLabel25
 
     Public Enum LlButtonState
         NativeDefault = 0
-        Enabled = 1
-        Disabled = 2
-        Invisible = 3
     End Enum
 
     Public Enum LlOptionString
         ExportsAllowed = 0
     End Enum
 
-    ''' <summary>Raised by Print when the user cancels a print job.</summary>
+    ''' <summary>The cancelled print job the callers catch around Print (never raised here).</summary>
     Public Class LL_User_Aborted_Exception
         Inherits Exception
-        Public Sub New()
-            MyBase.New("The print job was cancelled.")
-        End Sub
     End Class
 
-    ''' <summary>The report variables handed to List &amp; Label by name.</summary>
+    ''' <summary>The report variables handed to List &amp; Label by name (no renderer reads them).</summary>
     Public Class VariableCollection
-        Private ReadOnly _items As New Dictionary(Of String, Object)
-
         Public Sub Add(name As String, value As Object)
-            _items(name) = value
         End Sub
 
         Public Sub AddFromObject(name As String, value As Object)
-            _items(name) = value
         End Sub
     End Class
 
-    ''' <summary>The engine's option strings, kept as they are set.</summary>
+    ''' <summary>The engine's option strings (no renderer reads them).</summary>
     Public Class LlCore
-        Private ReadOnly _options As New Dictionary(Of LlOptionString, String)
-
         Public Sub LlSetOptionString(opt As LlOptionString, value As String)
-            _options(opt) = value
         End Sub
     End Class
 
@@ -72,36 +55,30 @@ Namespace combit.ListLabel25
         Public Event DefinePrintOptions As EventHandler
 
         Public Property Language As LlLanguage
-        Public Property AutoProjectFile As String = ""
-        Public Property AutoProjectType As LlProject = LlProject.List
-        Public Property LicensingInfo As String = ""
+        Public Property AutoProjectFile As String
+        Public Property AutoProjectType As LlProject
+        Public Property LicensingInfo As String
         Public Property DrilldownAvailable As Boolean
         Public Property PreviewControl As ListLabelPreviewControl
         Public Property AutoDestination As LlPrintMode
-        Public Property AutoShowPrintOptions As Boolean = True
-        Public Property AutoShowSelectFile As Boolean = True
+        Public Property AutoShowPrintOptions As Boolean
+        Public Property AutoShowSelectFile As Boolean
         Public ReadOnly Property Variables As New VariableCollection
         Public ReadOnly Property Core As New LlCore
-        Private _dataBinding As Object
 
         Public Sub SetDataBinding(dataSource As Object)
-            _dataBinding = dataSource
         End Sub
 
         ''' <summary>The List &amp; Label designer is not available here.</summary>
         Public Sub Design()
-            ShowNotAvailable("The List & Label report designer is not available in this build.")
+            PreviewControl?.ShowMessage("The List & Label report designer is not available in this build.")
         End Sub
 
         ''' <summary>The List &amp; Label renderer is not available here: the preview says so.</summary>
         Public Sub Print()
             RaiseEvent DefinePrintOptions(Me, EventArgs.Empty)
-            ShowNotAvailable("The List & Label report renderer is not available in this build; the report '" &
+            PreviewControl?.ShowMessage("The List & Label report renderer is not available in this build; the report '" &
                              IO.Path.GetFileName(AutoProjectFile) & "' was not rendered.")
-        End Sub
-
-        Private Sub ShowNotAvailable(message As String)
-            If PreviewControl IsNot Nothing Then PreviewControl.Message = message
         End Sub
     End Class
 
@@ -157,20 +134,16 @@ Namespace combit.ListLabel25
         Public Property SlideshowMode As Boolean
         Public ReadOnly Property ToolbarButtons As New ToolbarButtonStates
 
-        Private _message As String = ""
-        Public Property Message As String
-            Get
-                Return _message
-            End Get
-            Set(value As String)
-                _message = If(value, "")
-                Invalidate()
-            End Set
-        End Property
+        Private _message As String
+
+        Friend Sub ShowMessage(message As String)
+            _message = message
+            Invalidate()
+        End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
-            If _message <> "" Then
+            If _message IsNot Nothing Then
                 TextRenderer.DrawText(e.Graphics, _message, Font, ClientRectangle, ForeColor,
                                       TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
             End If
@@ -183,9 +156,7 @@ Namespace combit.ListLabel25.DataProviders
 
     ''' <summary>A data provider over an object or a list of objects.</summary>
     Public Class ObjectDataProvider
-        Public ReadOnly Property Source As Object
         Public Sub New(source As Object)
-            Me.Source = source
         End Sub
     End Class
 

@@ -11,25 +11,15 @@ Public Class lpsolve55
     Public Enum lpsolve_constr_types
         LE = 1
         GE = 2
-        EQ = 3
     End Enum
 
     Public Enum lpsolve_return
-        NOMEMORY = -2
-        NOTRUN = -1
         OPTIMAL = 0
         SUBOPTIMAL = 1
         INFEASIBLE = 2
         UNBOUNDED = 3
         DEGENERATE = 4
         NUMFAILURE = 5
-        USERABORT = 6
-        TIMEOUT = 7
-        PRESOLVED = 9
-        PROCFAIL = 10
-        PROCBREAK = 11
-        FEASFOUND = 12
-        NOFEASFOUND = 13
     End Enum
 
     Private Shared ReadOnly Models As New Dictionary(Of Integer, IntPtr)
