@@ -8,7 +8,7 @@ Partial Module CustomReport_Functions
 
         If IsNothing(CR) Then Return "EMPTY"
 
-        If IsFileNameValid(CR.Name) = False Then Return "INVALID NAME"
+        If Check_FileName_Validity(CR.Name) <> "OK" Then Return "INVALID NAME"
 
         If Custom_Reports_Folder_Path = "" Then Custom_Reports_Folder_Path = My.Settings.JALNENEX_dotCattle_FolderPath & "\Custom Reports"
 
@@ -21,15 +21,6 @@ Partial Module CustomReport_Functions
 
         Return "OK"
 
-    End Function
-
-    ''' <summary>
-    ''' True when Name can stand as a file name: not blank and without characters a file name may
-    ''' not hold.
-    ''' </summary>
-    Public Function IsFileNameValid(Name As String) As Boolean
-        If IsNothing(Name) OrElse Trim(Name) = "" Then Return False
-        Return Name.IndexOfAny(Path.GetInvalidFileNameChars()) < 0
     End Function
 
     Public Sub Copy_Custom_Report(org_CR_Name As String, new_CR_Name As String)

@@ -12,7 +12,7 @@ Module HistoricalReport_Functions
     Public Function Save_Historical_Report(ByVal CR As clsCustomReport) As String
 
         If IsNothing(CR) Then Return "EMPTY"
-        If IsFileNameValid(CR.Name) = False Then Return "INVALID NAME"
+        If Check_FileName_Validity(CR.Name) <> "OK" Then Return "INVALID NAME"
 
         If Captured_Data_Folder_Path = "" Then Captured_Data_Folder_Path = My.Settings.JALNENEX_dotCattle_FolderPath & "\Historical Reports"
 

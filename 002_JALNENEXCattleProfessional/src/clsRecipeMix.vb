@@ -1,8 +1,8 @@
 Imports JALNENEX.Cattle_Class_Library
 
 ''' <summary>
-''' A mix that was un-mixed in a recipe, kept with the dry matter and as-fed amounts it had in the
-''' ration when it was taken apart, so the recipe screen can re-mix it at the same amounts.
+''' A mix that was un-mixed in a recipe (the recipe screen's UnmixedMixes), kept with the dry
+''' matter and as-fed amounts it had in the ration when it was taken apart.
 ''' </summary>
 Public Class clsRecipeMix
     Public Comp As clsComposite
@@ -15,10 +15,4 @@ Public Class clsRecipeMix
         Me.DMamt = DMamt
         Me.AFamt = AFamt
     End Sub
-
-    Public ReadOnly Property CompID As String
-        Get
-            Return Comp.ID
-        End Get
-    End Property
 End Class

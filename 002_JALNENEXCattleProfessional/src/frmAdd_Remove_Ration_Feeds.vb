@@ -1,9 +1,10 @@
 ''' <summary>
 ''' Lists the farm's feeds with the recipe's feeds ticked. The user ticks feeds to add and
-''' clears feeds to remove; OK fills FeedIDs_Added and FeedIDs_Removed and raises
-''' Selections_Made.
+''' clears feeds to remove; OK fills FeedIDs_Added and FeedIDs_Removed, closes the window and
+''' raises Selections_Made when either holds a feed.
 ''' </summary>
 Public Class frmAdd_Remove_Ration_Feeds
+    Inherits frmTickFeeds
 
     Public Event Selections_Made(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -18,10 +19,8 @@ Public Class frmAdd_Remove_Ration_Feeds
     Private RecipeFeedIDs As New List(Of String)
 
     Public Sub SetUp()
-        Text = RM.GetString("Add/Remove Ration Feeds")
-        lblFeeds.Text = RM.GetString("Tick the feeds to include in this ration") & ":"
-        btnOK.Text = RM.GetString("OK")
-        btnCancel.Text = RM.GetString("Cancel")
+        Set_Texts(RM.GetString("Add/Remove Ration Feeds"), RM.GetString("Tick the feeds to include in this ration") & ":", RM.GetString("OK"))
+        AcceptButton = btnOK
 
         RecipeFeedIDs.Clear()
         For Each F As Fd In RecipeFds
@@ -38,7 +37,7 @@ Public Class frmAdd_Remove_Ration_Feeds
         Next
     End Sub
 
-    Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
+    Protected Overrides Sub Apply()
         FeedIDs_Added = New List(Of String)
         FeedIDs_Removed = New List(Of String)
         For i As Integer = 0 To FeedIDs.Count - 1
@@ -50,10 +49,6 @@ Public Class frmAdd_Remove_Ration_Feeds
         If FeedIDs_Added.Count > 0 OrElse FeedIDs_Removed.Count > 0 Then
             RaiseEvent Selections_Made(Me, EventArgs.Empty)
         End If
-    End Sub
-
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Close()
     End Sub
 
 End Class

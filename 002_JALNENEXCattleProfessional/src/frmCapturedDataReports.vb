@@ -9,7 +9,6 @@ Imports combit.ListLabel25
 ''' </summary>
 Public Class frmCapturedDataReports
 
-    Private LL As ListLabel
     Private Groups As New List(Of Cattle)
     Private Feeds As New List(Of Feed)
 
@@ -60,7 +59,6 @@ Public Class frmCapturedDataReports
         End While
         RDR.Close()
 
-        Dim Dates As New List(Of Date)
         CMD = New OleDbCommand("SELECT MIN(CaptureDate), MAX(CaptureDate) FROM Cattle_Inputs", Outputs_CN)
         RDR = CMD.ExecuteReader
         If RDR.Read() AndAlso Not IsDBNull(RDR(0)) Then
@@ -86,7 +84,7 @@ Public Class frmCapturedDataReports
             ProjectFile = Captured_Data_Folder_Path & "\" & CStr(lstReports.SelectedItem) & ".lst"
         ElseIf ShowDesigner Then
             Dim NewName As String = Trim(InputBox(RM.GetString("Report Name"), Me.Text))
-            If NewName = "" OrElse Not IsFileNameValid(NewName) Then Exit Sub
+            If Check_FileName_Validity(NewName) <> "OK" Then Exit Sub
             ProjectFile = Captured_Data_Folder_Path & "\" & NewName & ".lst"
         Else
             Exit Sub
@@ -104,7 +102,7 @@ Public Class frmCapturedDataReports
         Me.Cursor = Cursors.WaitCursor
         Dim DS As DataSet = Create_Historical_Report_DataSet(Outputs_CN, dtpFrom.Value.Date, dtpTo.Value.Date.AddDays(1).AddSeconds(-1), _
                                                              If(radRawData.Checked, 0, 1), SelGroups, SelFeeds)
-        LL = New ListLabel
+        Dim LL As New ListLabel
         LL.Language = LlLanguage.English
         LLPreviewControl.Language = LlLanguage.English
         LL.AutoProjectFile = ProjectFile

@@ -6,6 +6,7 @@ Imports JALNENEX.Cattle_Class_Library
 ''' Composite_Analysis_Report, which shows it in its own preview window.
 ''' </summary>
 Public Class frmCompositeAnalysisReport
+    Inherits frmReportOptions
 
     Private Comp As clsComposite
 
@@ -25,22 +26,7 @@ Public Class frmCompositeAnalysisReport
         lblDecimals.Text = RM.GetString("Decimal Places")
         lblSortBy.Text = RM.GetString("Sort By")
         lblOrderBy.Text = RM.GetString("Order")
-        btnCreate.Text = RM.GetString("Create")
-        btnCancel.Text = RM.GetString("Cancel")
-
-        ' The report compares these texts with the same RM strings, so the items are the
-        ' localized texts themselves.
-        cboSortBy.Items.Clear()
-        cboSortBy.Items.AddRange(New Object() {RM.GetString("None"), RM.GetString("Feed Name"), RM.GetString("Dry Matter Amount"), RM.GetString("As-Fed Amount")})
-        cboSortBy.SelectedIndex = 0
-        cboOrderBy.Items.Clear()
-        cboOrderBy.Items.AddRange(New Object() {RM.GetString("Descending"), RM.GetString("Ascending")})
-        cboOrderBy.SelectedIndex = 0
-        cboOrderBy.Enabled = False
-    End Sub
-
-    Private Sub cboSortBy_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSortBy.SelectedIndexChanged
-        cboOrderBy.Enabled = cboSortBy.SelectedIndex > 0
+        Fill_Sort(cboSortBy, cboOrderBy)
     End Sub
 
     Private Sub btnCreate_Click(sender As Object, e As EventArgs) Handles btnCreate.Click

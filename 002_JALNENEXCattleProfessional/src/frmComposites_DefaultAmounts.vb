@@ -42,15 +42,7 @@ Public Class frmComposites_DefaultAmounts
                 ' Action__Edit_Feed takes the amounts in display units.
                 Action__Edit_Feed("Farm", Comp.Name, Comp.Source, Comp.SourceID, Comp.Mill_ID, Variables(i), CSng(orgAmounts(i)), CSng(Amounts(i).Value),
                                   Action_Caller.Composites_Screen, 100, True, True)
-                Dim newAmt As Single = RetrieveWeight(CSng(Amounts(i).Value))
-                Select Case i
-                    Case 0 : Comp.LDC_DefaultAmt = newAmt
-                    Case 1 : Comp.LBC_DefaultAmt = newAmt
-                    Case 2 : Comp.DC_DefaultAmt = newAmt
-                    Case 3 : Comp.RH_DefaultAmt = newAmt
-                    Case 4 : Comp.GF_DefaultAmt = newAmt
-                    Case 5 : Comp.DP_DefaultAmt = newAmt
-                End Select
+                CallByName(Comp, Variables(i), CallType.Let, RetrieveWeight(CSng(Amounts(i).Value)))
             End If
         Next
         Close()

@@ -1,45 +1,11 @@
 ''' <summary>
-''' Exports the rations of the chosen animal groups in LMI format (a CSV file, one line per ration
-''' feed) to the LMI export folder.
+''' Exports the rations of the chosen animal groups in LMI format to the LMI export folder.
 ''' </summary>
 Public Class frmExport_LMI_Data
+    Inherits frmExport_Group_Rations
 
-    Private Sub frmExport_LMI_Data_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Text = RM.GetString("Export Data in LMI Format")
-        lblGroups.Text = RM.GetString("Animal Groups") & ":"
-        btnExport.Text = RM.GetString("Export")
-        btnClose.Text = RM.GetString("Close")
-        clbGroups.Items.Clear()
-        For Each Group_Name As String In Get_Farm_Group_Names()
-            clbGroups.Items.Add(Group_Name, True)
-        Next
-        btnExport.Enabled = clbGroups.Items.Count > 0
-    End Sub
-
-    Private Sub btnExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExport.Click
-        Dim Groups As New List(Of String)
-        For Each Item As Object In clbGroups.CheckedItems
-            Groups.Add(CStr(Item))
-        Next
-        If Groups.Count = 0 Then Exit Sub
-        With SaveFileDialog
-            .Title = Me.Text
-            If LMI_Export_Files_FolderPath <> "" Then .InitialDirectory = LMI_Export_Files_FolderPath
-            .FileName = curFarmName
-            .DefaultExt = ".csv"
-            .Filter = "LMI Export Files (*.csv)|*.csv"
-            If .ShowDialog <> DialogResult.OK Then Exit Sub
-            Try
-                Write_Group_Rations_CSV(Groups, .FileName)
-                MsgBox(RM.GetString("The file has been created:") & vbCrLf & vbCrLf & .FileName, MsgBoxStyle.Information, Me.Text)
-            Catch ex As Exception
-                MsgBox(ErrMsg(ex, Me.Text), MsgBoxStyle.Critical, RM.GetString("Error"))
-            End Try
-        End With
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
+    Public Sub New()
+        MyBase.New("Export Data in LMI Format", LMI_Export_Files_FolderPath, "LMI Export Files (*.csv)|*.csv")
     End Sub
 
 End Class

@@ -1,20 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmFeedAnalysisReport
-    Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
+    Inherits frmReportOptions
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -25,8 +11,6 @@ Partial Class frmFeedAnalysisReport
         Me.chkNotes = New System.Windows.Forms.CheckBox()
         Me.lblDecimals = New System.Windows.Forms.Label()
         Me.nudDecimals = New System.Windows.Forms.NumericUpDown()
-        Me.btnCreate = New System.Windows.Forms.Button()
-        Me.btnCancel = New System.Windows.Forms.Button()
         CType(Me.nudDecimals, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -86,22 +70,8 @@ Partial Class frmFeedAnalysisReport
         Me.nudDecimals.Maximum = 6D
         Me.nudDecimals.Value = 2D
         '
-        'btnCreate
-        '
-        Me.btnCreate.Location = New System.Drawing.Point(110, 205)
-        Me.btnCreate.Size = New System.Drawing.Size(100, 28)
-        Me.btnCreate.Name = "btnCreate"
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(220, 205)
-        Me.btnCancel.Size = New System.Drawing.Size(90, 28)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
         'frmFeedAnalysisReport
         '
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(330, 250)
         Me.Controls.Add(Me.chkNutrients)
         Me.Controls.Add(Me.chkMinerals)
@@ -110,15 +80,10 @@ Partial Class frmFeedAnalysisReport
         Me.Controls.Add(Me.chkNotes)
         Me.Controls.Add(Me.lblDecimals)
         Me.Controls.Add(Me.nudDecimals)
-        Me.Controls.Add(Me.btnCreate)
-        Me.Controls.Add(Me.btnCancel)
-        Me.AcceptButton = Me.btnCreate
-        Me.CancelButton = Me.btnCancel
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmFeedAnalysisReport"
-        Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Feed Analysis Report"
@@ -134,6 +99,4 @@ Partial Class frmFeedAnalysisReport
     Friend WithEvents chkNotes As System.Windows.Forms.CheckBox
     Friend WithEvents lblDecimals As System.Windows.Forms.Label
     Friend WithEvents nudDecimals As System.Windows.Forms.NumericUpDown
-    Friend WithEvents btnCreate As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

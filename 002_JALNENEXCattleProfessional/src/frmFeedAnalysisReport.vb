@@ -6,6 +6,7 @@ Imports C1.C1Preview
 ''' document and preview dialog; Create fills Doc with the report and shows it in ppdFeedAnalysis.
 ''' </summary>
 Public Class frmFeedAnalysisReport
+    Inherits frmReportOptions
 
     Public Feed As clsFeed
     Public Doc As C1PrintDocument
@@ -19,8 +20,6 @@ Public Class frmFeedAnalysisReport
         chkAsFed.Text = RM.GetString("Show As-Fed Values")
         chkNotes.Text = RM.GetString("Show Notes")
         lblDecimals.Text = RM.GetString("Decimal Places")
-        btnCreate.Text = RM.GetString("Create")
-        btnCancel.Text = RM.GetString("Cancel")
     End Sub
 
     Private Sub btnCreate_Click(sender As Object, e As EventArgs) Handles btnCreate.Click

@@ -1,7 +1,8 @@
 ''' <summary>
-''' Moves feeds between the feedbanks and the farm: the feeds of the chosen feedbank are listed on
-''' the left and the farm's feeds on the right; checked feeds are transferred either way (or
-''' deleted from the feedbank) through the feed transfer actions. A new, empty feedbank can be made.
+''' Moves feeds between the active feedbanks and the farm: the feeds of the chosen feedbank are
+''' listed on the left and the farm's feeds on the right; checked feeds are transferred either way
+''' (or deleted from the feedbank) through the feed transfer actions. A new, empty feedbank can be
+''' made.
 ''' </summary>
 Public Class frmFeedbankManager
 
@@ -24,11 +25,7 @@ Public Class frmFeedbankManager
         btnClose.Text = RM.GetString("Close")
         Dim Selected As String = CStr(cboFeedbank.SelectedItem)
         cboFeedbank.Items.Clear()
-        If IO.Directory.Exists(Feedbanks_Folder_Path) Then
-            For Each FB As String In IO.Directory.GetFiles(Feedbanks_Folder_Path, "*.jalnenex_feedbank")
-                cboFeedbank.Items.Add(IO.Path.GetFileNameWithoutExtension(FB))
-            Next
-        End If
+        cboFeedbank.Items.AddRange(Get_Feedbanks_List().ToArray())
         If Not IsNothing(Selected) AndAlso cboFeedbank.Items.Contains(Selected) Then
             cboFeedbank.SelectedItem = Selected
         ElseIf cboFeedbank.Items.Count > 0 Then
@@ -83,11 +80,15 @@ Public Class frmFeedbankManager
     Private Sub btnNewFeedbank_Click(sender As Object, e As EventArgs) Handles btnNewFeedbank.Click
         Dim Name As String = Trim(InputBox(RM.GetString("Enter the name of the new feedbank:"), RM.GetString("New Feedbank")))
         If Name = "" Then Exit Sub
-        If Not IsFileNameValid(Name) Then
-            MsgBox(RM.GetString("Invalid name"), MsgBoxStyle.Information, Me.Text)
+        Dim Valid As String = Check_FileName_Validity(Name)
+        If Valid <> "OK" Then
+            MsgBox(Valid, MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
         Create_Feedbank(Name)
+        ' The new feedbank is made active; Get_Active_Feedbanks keeps it only while it is valid.
+        If Not My.Settings.ActiveFeedbanks.Contains(Name) Then My.Settings.ActiveFeedbanks.Add(Name)
+        Get_Active_Feedbanks()
         SetUp()
         cboFeedbank.SelectedItem = Name
     End Sub

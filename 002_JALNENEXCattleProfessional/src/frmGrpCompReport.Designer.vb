@@ -1,20 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmGrpCompReport
-    Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
+    Inherits frmReportOptions
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -22,8 +8,6 @@ Partial Class frmGrpCompReport
         Me.clbGroups = New System.Windows.Forms.CheckedListBox()
         Me.ProgressBar = New System.Windows.Forms.ProgressBar()
         Me.btnAll = New System.Windows.Forms.Button()
-        Me.btnCreate = New System.Windows.Forms.Button()
-        Me.btnCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'lblGroups
@@ -56,35 +40,14 @@ Partial Class frmGrpCompReport
         Me.btnAll.Name = "btnAll"
         Me.btnAll.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
         '
-        'btnCreate
-        '
-        Me.btnCreate.Location = New System.Drawing.Point(170, 377)
-        Me.btnCreate.Size = New System.Drawing.Size(100, 28)
-        Me.btnCreate.Name = "btnCreate"
-        Me.btnCreate.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(280, 377)
-        Me.btnCancel.Size = New System.Drawing.Size(80, 28)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
         'frmGrpCompReport
         '
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(380, 420)
         Me.Controls.Add(Me.lblGroups)
         Me.Controls.Add(Me.clbGroups)
         Me.Controls.Add(Me.ProgressBar)
         Me.Controls.Add(Me.btnAll)
-        Me.Controls.Add(Me.btnCreate)
-        Me.Controls.Add(Me.btnCancel)
-        Me.AcceptButton = Me.btnCreate
-        Me.CancelButton = Me.btnCancel
         Me.Name = "frmGrpCompReport"
-        Me.ShowIcon = False
         Me.Text = "Group Ration Comparison Report"
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -94,6 +57,4 @@ Partial Class frmGrpCompReport
     Friend WithEvents clbGroups As System.Windows.Forms.CheckedListBox
     Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
     Friend WithEvents btnAll As System.Windows.Forms.Button
-    Friend WithEvents btnCreate As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

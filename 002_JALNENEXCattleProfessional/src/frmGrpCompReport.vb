@@ -3,6 +3,7 @@
 ''' Group_Ration_Comparison_Report with the locations and group names as two parallel lists.
 ''' </summary>
 Public Class frmGrpCompReport
+    Inherits frmReportOptions
 
     Private LocationNames As New List(Of String)
     Private CattleNames As New List(Of String)
@@ -12,8 +13,6 @@ Public Class frmGrpCompReport
         Me.Text = RM.GetString("Group Ration Comparison Report")
         lblGroups.Text = RM.GetString("Groups")
         btnAll.Text = RM.GetString("Select All")
-        btnCreate.Text = RM.GetString("Create")
-        btnCancel.Text = RM.GetString("Cancel")
         For L As Integer = 0 To Farm.Locations.Count - 1
             For G As Integer = 0 To Farm.Locations(L).Cattle_Groups.Count - 1
                 LocationNames.Add(Farm.Locations(L).Name)

@@ -12,27 +12,10 @@ Partial Public Class frmImportCPMFile
     Private Const Prot_B2_kd_MAX As Integer = 25
 
     ''' <summary>
-    ''' The optimizer constraint a feed of the imported group starts with: in the optimizer, at the
-    ''' farm feed's price (or Cost when above 0), within the feed's default limits for the group's
-    ''' animal type.
+    ''' The optimizer constraint a feed of the imported group starts with.
     ''' </summary>
     Private Function CreateDefaultOptFeedConstraint(ByVal C As clsCattle, ByVal FeedID As String, ByVal Cost As Single) As OptimizerFeedConstraint
-        Dim FC As New OptimizerFeedConstraint
-        FC.FeedID = FeedID
-        FC.Selected = True
-        FC.Cost = If(Cost > 0, Cost, Farm(FeedID).WorkingPrice)
-        Dim Feed As Object = FarmDB_Get_Feed(Farm(FeedID))
-        If Feed IsNot Nothing Then
-            Select Case C.AnimalType
-                Case "Lactating Dairy Cow" : FC.MinVal = Feed.LDC_Opt_Min : FC.MaxVal = Feed.LDC_Opt_Max
-                Case "Lactating Beef Cow" : FC.MinVal = Feed.LBC_Opt_Min : FC.MaxVal = Feed.LBC_Opt_Max
-                Case "Dry Cow" : FC.MinVal = Feed.DC_Opt_Min : FC.MaxVal = Feed.DC_Opt_Max
-                Case "Replacement Heifer" : FC.MinVal = Feed.RH_Opt_Min : FC.MaxVal = Feed.RH_Opt_Max
-                Case "Growing/Finishing" : FC.MinVal = Feed.GF_Opt_Min : FC.MaxVal = Feed.GF_Opt_Max
-                Case "Dual Purpose" : FC.MinVal = Feed.DP_Opt_Min : FC.MaxVal = Feed.DP_Opt_Max
-            End Select
-        End If
-        Return FC
+        Return Default_Opt_Feed_Constraint(C.AnimalType, FeedID, Cost)
     End Function
 
     ''' <summary>

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Imports feeds into the farm from a feedbank: the checked feeds of the chosen feedbank are
-''' transferred through Action__Transfer_Feeds. The main window's menus, turned off while this
+''' Imports feeds into the farm from an active feedbank: the checked feeds of the chosen feedbank
+''' are transferred through Action__Transfer_Feeds. The main window's menus, turned off while this
 ''' dialog is open, are turned on again when it closes.
 ''' </summary>
 Public Class frmImportFeeds
@@ -14,11 +14,7 @@ Public Class frmImportFeeds
         btnAll.Text = RM.GetString("Select All")
         btnImport.Text = RM.GetString("Import")
         btnClose.Text = RM.GetString("Close")
-        If IO.Directory.Exists(Feedbanks_Folder_Path) Then
-            For Each FB As String In IO.Directory.GetFiles(Feedbanks_Folder_Path, "*.jalnenex_feedbank")
-                cboFeedbank.Items.Add(IO.Path.GetFileNameWithoutExtension(FB))
-            Next
-        End If
+        cboFeedbank.Items.AddRange(Get_Feedbanks_List().ToArray())
         If cboFeedbank.Items.Count > 0 Then cboFeedbank.SelectedIndex = 0
     End Sub
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The licence screen: the user's registration details and the state of the subscription
-''' licence. CheckLicense asks the licence server (see mod_LicensingCode) and returns the days
+''' licence. CheckLicense asks the licence server (see mod_Licensing) and returns the days
 ''' remaining, 0 without a confirmed licence. OK raises UserInfoChanged when the details were
 ''' changed or a subscription was activated, and the caller then reads the details back.
 ''' </summary>
@@ -20,15 +20,6 @@ Public Class frmLicense
     Public Property CompanyName As String
     Public Property CompanyPhone As String
     Public Property DaysRemaining As Integer = 0
-
-    ' The mail settings the licence screen is given with the user's details.
-    Public Property Email_Host_Name As String
-    Public Property Email_Port_Number As Integer
-    Public Property Email_User_Name As String
-    Public Property Email_Pwd As String
-    Public Property Email_From_Address As String
-    Public Property Email_Enable_SSL As Boolean
-    Public Property Email_Use_Default_Credentials As Boolean
 
     Private License_Activated As Boolean = False
 
@@ -50,13 +41,6 @@ Public Class frmLicense
         Me.Phone = UserPhone
         Me.CompanyName = CompanyName
         Me.CompanyPhone = CompanyPhone
-        Me.Email_Host_Name = Email_Host_Name
-        Me.Email_Port_Number = Email_Port_Number
-        Me.Email_User_Name = Email_User_Name
-        Me.Email_Pwd = Email_Pwd
-        Me.Email_From_Address = Email_From_Address
-        Me.Email_Enable_SSL = Email_Enable_SSL
-        Me.Email_Use_Default_Credentials = Email_Use_Default_Credentials
     End Sub
 
     ''' <summary>

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The licence information screen. Check_License_on_Server confirms the licence held on this
 ''' computer with the licence server and returns the days remaining (0 without a confirmed
-''' licence, see mod_LicensingCode). When the licence is close to its end the screen shows it and
+''' licence, see mod_Licensing). When the licence is close to its end the screen shows it and
 ''' offers to renew the subscription or to release the licence from this computer.
 ''' </summary>
 Public Class frmLicenseInfo

@@ -1,20 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMixFormulationReport
-    Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
+    Inherits frmReportOptions
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -28,8 +14,6 @@ Partial Class frmMixFormulationReport
         Me.cboSortBy = New System.Windows.Forms.ComboBox()
         Me.lblOrderBy = New System.Windows.Forms.Label()
         Me.cboOrderBy = New System.Windows.Forms.ComboBox()
-        Me.btnCreate = New System.Windows.Forms.Button()
-        Me.btnCancel = New System.Windows.Forms.Button()
         CType(Me.nudDecimals, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -108,22 +92,8 @@ Partial Class frmMixFormulationReport
         Me.cboOrderBy.Name = "cboOrderBy"
         Me.cboOrderBy.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         '
-        'btnCreate
-        '
-        Me.btnCreate.Location = New System.Drawing.Point(140, 228)
-        Me.btnCreate.Size = New System.Drawing.Size(100, 28)
-        Me.btnCreate.Name = "btnCreate"
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(250, 228)
-        Me.btnCancel.Size = New System.Drawing.Size(90, 28)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        '
         'frmMixFormulationReport
         '
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(360, 270)
         Me.Controls.Add(Me.chkIngredients)
         Me.Controls.Add(Me.chkNutrients)
@@ -135,15 +105,10 @@ Partial Class frmMixFormulationReport
         Me.Controls.Add(Me.cboSortBy)
         Me.Controls.Add(Me.lblOrderBy)
         Me.Controls.Add(Me.cboOrderBy)
-        Me.Controls.Add(Me.btnCreate)
-        Me.Controls.Add(Me.btnCancel)
-        Me.AcceptButton = Me.btnCreate
-        Me.CancelButton = Me.btnCancel
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmMixFormulationReport"
-        Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Mix Formulation Report"
@@ -162,6 +127,4 @@ Partial Class frmMixFormulationReport
     Friend WithEvents cboSortBy As System.Windows.Forms.ComboBox
     Friend WithEvents lblOrderBy As System.Windows.Forms.Label
     Friend WithEvents cboOrderBy As System.Windows.Forms.ComboBox
-    Friend WithEvents btnCreate As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

@@ -6,6 +6,7 @@ Imports JALNENEX.Cattle_Class_Library
 ''' Formulation_Mix_Report, which shows it in its own preview window.
 ''' </summary>
 Public Class frmMixFormulationReport
+    Inherits frmReportOptions
 
     Private C As clsCattle
     Private Comp As clsComposite
@@ -26,21 +27,7 @@ Public Class frmMixFormulationReport
         lblDecimals.Text = RM.GetString("Decimal Places")
         lblSortBy.Text = RM.GetString("Sort By")
         lblOrderBy.Text = RM.GetString("Order")
-        btnCreate.Text = RM.GetString("Create")
-        btnCancel.Text = RM.GetString("Cancel")
-
-        ' The report maps these localized texts back to its own keys.
-        cboSortBy.Items.Clear()
-        cboSortBy.Items.AddRange(New Object() {RM.GetString("None"), RM.GetString("Feed Name"), RM.GetString("Dry Matter Amount"), RM.GetString("As-Fed Amount")})
-        cboSortBy.SelectedIndex = 0
-        cboOrderBy.Items.Clear()
-        cboOrderBy.Items.AddRange(New Object() {RM.GetString("Descending"), RM.GetString("Ascending")})
-        cboOrderBy.SelectedIndex = 0
-        cboOrderBy.Enabled = False
-    End Sub
-
-    Private Sub cboSortBy_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSortBy.SelectedIndexChanged
-        cboOrderBy.Enabled = cboSortBy.SelectedIndex > 0
+        Fill_Sort(cboSortBy, cboOrderBy)
     End Sub
 
     Private Sub chkIngredients_CheckedChanged(sender As Object, e As EventArgs) Handles chkIngredients.CheckedChanged

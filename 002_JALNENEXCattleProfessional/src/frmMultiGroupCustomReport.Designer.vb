@@ -1,20 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMultiGroupCustomReport
-    Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
+    Inherits frmReportOptions
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -24,8 +10,6 @@ Partial Class frmMultiGroupCustomReport
         Me.clbGroups = New System.Windows.Forms.CheckedListBox()
         Me.chkLandscape = New System.Windows.Forms.CheckBox()
         Me.ProgressBar = New DevComponents.DotNetBar.Controls.ProgressBarX()
-        Me.btnCreate = New System.Windows.Forms.Button()
-        Me.btnCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'lblReport
@@ -73,24 +57,8 @@ Partial Class frmMultiGroupCustomReport
         Me.ProgressBar.Visible = False
         Me.ProgressBar.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         '
-        'btnCreate
-        '
-        Me.btnCreate.Location = New System.Drawing.Point(170, 412)
-        Me.btnCreate.Size = New System.Drawing.Size(100, 28)
-        Me.btnCreate.Name = "btnCreate"
-        Me.btnCreate.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(280, 412)
-        Me.btnCancel.Size = New System.Drawing.Size(80, 28)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
         'frmMultiGroupCustomReport
         '
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(380, 450)
         Me.Controls.Add(Me.lblReport)
         Me.Controls.Add(Me.cboReport)
@@ -98,12 +66,7 @@ Partial Class frmMultiGroupCustomReport
         Me.Controls.Add(Me.clbGroups)
         Me.Controls.Add(Me.chkLandscape)
         Me.Controls.Add(Me.ProgressBar)
-        Me.Controls.Add(Me.btnCreate)
-        Me.Controls.Add(Me.btnCancel)
-        Me.AcceptButton = Me.btnCreate
-        Me.CancelButton = Me.btnCancel
         Me.Name = "frmMultiGroupCustomReport"
-        Me.ShowIcon = False
         Me.Text = "Multi-Group Custom Report"
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -115,6 +78,4 @@ Partial Class frmMultiGroupCustomReport
     Friend WithEvents clbGroups As System.Windows.Forms.CheckedListBox
     Friend WithEvents chkLandscape As System.Windows.Forms.CheckBox
     Friend WithEvents ProgressBar As DevComponents.DotNetBar.Controls.ProgressBarX
-    Friend WithEvents btnCreate As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

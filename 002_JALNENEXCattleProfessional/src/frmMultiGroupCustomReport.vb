@@ -4,6 +4,7 @@
 ''' Create_Multi_Group_Custom_Report, which advances ProgressBar while it builds.
 ''' </summary>
 Public Class frmMultiGroupCustomReport
+    Inherits frmReportOptions
 
     Private CR_Names As New List(Of String)
 
@@ -19,8 +20,6 @@ Public Class frmMultiGroupCustomReport
         lblReport.Text = RM.GetString("Custom Report")
         lblGroups.Text = RM.GetString("Groups")
         chkLandscape.Text = RM.GetString("Landscape")
-        btnCreate.Text = RM.GetString("Create")
-        btnCancel.Text = RM.GetString("Cancel")
 
         ' A company-specific report is offered only to that company.
         If IO.Directory.Exists(Custom_Reports_Folder_Path) Then
@@ -38,23 +37,13 @@ Public Class frmMultiGroupCustomReport
             MsgBox(RM.GetString("There are no custom reports available."), MsgBoxStyle.Information, Me.Text)
         End If
 
-        For L As Integer = 0 To Farm.Locations.Count - 1
-            For G As Integer = 0 To Farm.Locations(L).Cattle_Groups.Count - 1
-                clbGroups.Items.Add(Farm.Locations(L).Name & "." & Farm.Locations(L).Cattle_Groups(G).Name, True)
-            Next
-        Next
+        Fill_Groups(clbGroups)
     End Sub
 
     Private Sub btnCreate_Click(sender As Object, e As EventArgs) Handles btnCreate.Click
         If cboReport.SelectedIndex < 0 Then Exit Sub
-        Dim Groups As New List(Of String)
-        For Each G As Object In clbGroups.CheckedItems
-            Groups.Add(CStr(G))
-        Next
-        If Groups.Count = 0 Then
-            MsgBox(RM.GetString("Please select at least one group."), MsgBoxStyle.Information, Me.Text)
-            Exit Sub
-        End If
+        Dim Groups As List(Of String) = Checked_Groups(clbGroups)
+        If Groups.Count = 0 Then Exit Sub
         Dim CR As clsCustomReport = Get_Custom_Report(CR_Names(cboReport.SelectedIndex))
         If CR Is Nothing Then Exit Sub
         Me.Cursor = Cursors.WaitCursor

@@ -1,20 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMultiGroupReport
-    Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
+    Inherits frmReportOptions
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -35,8 +21,6 @@ Partial Class frmMultiGroupReport
         Me.chkShowCosts = New System.Windows.Forms.CheckBox()
         Me.chkOneAnimal = New System.Windows.Forms.CheckBox()
         Me.ProgressBar = New System.Windows.Forms.ProgressBar()
-        Me.btnCreate = New System.Windows.Forms.Button()
-        Me.btnCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'radFeedReqs
@@ -169,30 +153,14 @@ Partial Class frmMultiGroupReport
         '
         'ProgressBar
         '
-        Me.ProgressBar.Location = New System.Drawing.Point(20, 430)
-        Me.ProgressBar.Size = New System.Drawing.Size(300, 22)
+        Me.ProgressBar.Location = New System.Drawing.Point(20, 410)
+        Me.ProgressBar.Size = New System.Drawing.Size(300, 16)
         Me.ProgressBar.Name = "ProgressBar"
         Me.ProgressBar.Visible = False
         Me.ProgressBar.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
         '
-        'btnCreate
-        '
-        Me.btnCreate.Location = New System.Drawing.Point(340, 427)
-        Me.btnCreate.Size = New System.Drawing.Size(100, 28)
-        Me.btnCreate.Name = "btnCreate"
-        Me.btnCreate.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(450, 427)
-        Me.btnCancel.Size = New System.Drawing.Size(90, 28)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
         'frmMultiGroupReport
         '
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(560, 470)
         Me.Controls.Add(Me.radFeedReqs)
         Me.Controls.Add(Me.radExcretion)
@@ -211,12 +179,7 @@ Partial Class frmMultiGroupReport
         Me.Controls.Add(Me.chkShowCosts)
         Me.Controls.Add(Me.chkOneAnimal)
         Me.Controls.Add(Me.ProgressBar)
-        Me.Controls.Add(Me.btnCreate)
-        Me.Controls.Add(Me.btnCancel)
-        Me.AcceptButton = Me.btnCreate
-        Me.CancelButton = Me.btnCancel
         Me.Name = "frmMultiGroupReport"
-        Me.ShowIcon = False
         Me.Text = "Multi-Group Report"
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -239,6 +202,4 @@ Partial Class frmMultiGroupReport
     Friend WithEvents chkShowCosts As System.Windows.Forms.CheckBox
     Friend WithEvents chkOneAnimal As System.Windows.Forms.CheckBox
     Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
-    Friend WithEvents btnCreate As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

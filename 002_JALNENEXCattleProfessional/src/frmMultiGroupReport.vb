@@ -4,6 +4,7 @@
 ''' code while it builds.
 ''' </summary>
 Public Class frmMultiGroupReport
+    Inherits frmReportOptions
 
     ' The report code compares these untranslated keys; the combo boxes show their translations
     ' in the same order.
@@ -29,8 +30,6 @@ Public Class frmMultiGroupReport
         chkPerKG.Text = RM.GetString("Amounts in") & " " & kgORlbs() & " " & RM.GetString("instead of tons")
         chkShowCosts.Text = RM.GetString("Show Costs")
         chkOneAnimal.Text = RM.GetString("One Animal per Group")
-        btnCreate.Text = RM.GetString("Create")
-        btnCancel.Text = RM.GetString("Cancel")
 
         cboTimeIncr.Items.Clear()
         For Each T As String In TimeIncrs
@@ -43,13 +42,9 @@ Public Class frmMultiGroupReport
         Next
         cboFeedBasis.SelectedIndex = 0
 
-        clbGroups.Items.Clear()
-        clbLocations.Items.Clear()
-        For L As Integer = 0 To Farm.Locations.Count - 1
-            clbLocations.Items.Add(Farm.Locations(L).Name, True)
-            For G As Integer = 0 To Farm.Locations(L).Cattle_Groups.Count - 1
-                clbGroups.Items.Add(Farm.Locations(L).Name & "." & Farm.Locations(L).Cattle_Groups(G).Name, True)
-            Next
+        Fill_Groups(clbGroups)
+        For Each L As Loc In Farm.Locations
+            clbLocations.Items.Add(L.Name, True)
         Next
     End Sub
 
@@ -61,18 +56,9 @@ Public Class frmMultiGroupReport
     End Sub
 
     Private Sub btnCreate_Click(sender As Object, e As EventArgs) Handles btnCreate.Click
-        Dim Groups As New List(Of String)
-        Dim Locations As New List(Of String)
-        For Each G As Object In clbGroups.CheckedItems
-            Groups.Add(CStr(G))
-        Next
-        For Each L As Object In clbLocations.CheckedItems
-            Locations.Add(CStr(L))
-        Next
-        If Groups.Count = 0 Then
-            MsgBox(RM.GetString("Please select at least one group."), MsgBoxStyle.Information, Me.Text)
-            Exit Sub
-        End If
+        Dim Groups As List(Of String) = Checked_Groups(clbGroups)
+        If Groups.Count = 0 Then Exit Sub
+        Dim Locations As List(Of String) = clbLocations.CheckedItems.Cast(Of String).ToList()
         Dim ReportType As String = If(radFeedReqs.Checked, "Feed Requirements Report", "Excretion Report")
         Me.Cursor = Cursors.WaitCursor
         CreateMultiGroupReport(ReportType, chkByGroup.Checked, chkByLocation.Checked, chkByFarm.Checked, Groups, Locations, _

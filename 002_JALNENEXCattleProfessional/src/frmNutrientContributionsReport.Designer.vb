@@ -1,20 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmNutrientContributionsReport
-    Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
+    Inherits frmReportOptions
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -23,8 +9,6 @@ Partial Class frmNutrientContributionsReport
         Me.chkCharts = New System.Windows.Forms.CheckBox()
         Me.chkLandscape = New System.Windows.Forms.CheckBox()
         Me.ProgressBar = New System.Windows.Forms.ProgressBar()
-        Me.btnCreate = New System.Windows.Forms.Button()
-        Me.btnCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'lblNutrients
@@ -67,36 +51,15 @@ Partial Class frmNutrientContributionsReport
         Me.ProgressBar.Visible = False
         Me.ProgressBar.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         '
-        'btnCreate
-        '
-        Me.btnCreate.Location = New System.Drawing.Point(130, 432)
-        Me.btnCreate.Size = New System.Drawing.Size(100, 28)
-        Me.btnCreate.Name = "btnCreate"
-        Me.btnCreate.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(240, 432)
-        Me.btnCancel.Size = New System.Drawing.Size(80, 28)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
-        '
         'frmNutrientContributionsReport
         '
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(340, 470)
         Me.Controls.Add(Me.lblNutrients)
         Me.Controls.Add(Me.clbNutrients)
         Me.Controls.Add(Me.chkCharts)
         Me.Controls.Add(Me.chkLandscape)
         Me.Controls.Add(Me.ProgressBar)
-        Me.Controls.Add(Me.btnCreate)
-        Me.Controls.Add(Me.btnCancel)
-        Me.AcceptButton = Me.btnCreate
-        Me.CancelButton = Me.btnCancel
         Me.Name = "frmNutrientContributionsReport"
-        Me.ShowIcon = False
         Me.Text = "Nutrient Contributions Report"
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -107,6 +70,4 @@ Partial Class frmNutrientContributionsReport
     Friend WithEvents chkCharts As System.Windows.Forms.CheckBox
     Friend WithEvents chkLandscape As System.Windows.Forms.CheckBox
     Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
-    Friend WithEvents btnCreate As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

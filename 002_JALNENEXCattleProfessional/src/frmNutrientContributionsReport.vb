@@ -6,6 +6,7 @@ Imports JALNENEX.Cattle_Class_Library
 ''' Create_Nutrient_Contributions_Report, which advances ProgressBar while it builds.
 ''' </summary>
 Public Class frmNutrientContributionsReport
+    Inherits frmReportOptions
 
     Private C As clsCattle
 
@@ -20,8 +21,6 @@ Public Class frmNutrientContributionsReport
         lblNutrients.Text = RM.GetString("Nutrients")
         chkCharts.Text = RM.GetString("Add Charts")
         chkLandscape.Text = RM.GetString("Landscape")
-        btnCreate.Text = RM.GetString("Create")
-        btnCancel.Text = RM.GetString("Cancel")
         For Each N As String In NutrientNames
             clbNutrients.Items.Add(RM.GetString(N))
         Next

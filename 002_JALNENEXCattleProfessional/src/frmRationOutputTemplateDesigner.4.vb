@@ -29,14 +29,6 @@ Partial Public Class frmRationOutputTemplateDesigner
     End Sub
 
     ''' <summary>
-    ''' Writes a changed output back into the template and saves the template.
-    ''' </summary>
-    Private Sub Replace_Template_RO(ByVal Row As Integer, ByVal RO As RationOutput)
-        RO_Template.ROs(Row) = RO
-        Save_Ration_Outputs_Template(RO_Template)
-    End Sub
-
-    ''' <summary>
     ''' The arrow button adds the output of its row to the selected template (once).
     ''' </summary>
     Private Sub fpRationOutputs_ButtonClicked(ByVal sender As Object, ByVal e As EditorNotifyEventArgs) Handles fpRationOutputs.ButtonClicked
@@ -76,7 +68,8 @@ Partial Public Class frmRationOutputTemplateDesigner
             Case Else
                 Exit Sub
         End Select
-        Replace_Template_RO(e.Row, RO)
+        RO_Template.Replace_RO(RO)
+        Save_Ration_Outputs_Template(RO_Template)
         SetUp_RO_Template_Row(e.Row)
     End Sub
 
@@ -104,7 +97,8 @@ Partial Public Class frmRationOutputTemplateDesigner
             Case 2 : RO.MaxVal = V
             Case 3 : RO.SafeMaxVal = V
         End Select
-        Replace_Template_RO(e.Row, RO)
+        RO_Template.Replace_RO(RO)
+        Save_Ration_Outputs_Template(RO_Template)
     End Sub
 
 End Class

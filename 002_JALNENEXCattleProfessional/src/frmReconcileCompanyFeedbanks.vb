@@ -4,26 +4,17 @@
 ''' Reconcile_Farm_Feeds, which steps the progress bar through Add_Progress.
 ''' </summary>
 Public Class frmReconcileCompanyFeedbanks
+    Inherits frmFeedChecklist
 
     Private Feeds As List(Of clsFeedbankFeed)
 
     Public Sub New(ByVal Feeds As List(Of clsFeedbankFeed))
         InitializeComponent()
         Me.Feeds = Feeds
-        Me.Text = RM.GetString("Reconcile Company Feedbanks")
-        lblInfo.Text = RM.GetString("These farm feeds have newer versions in your company's feedbanks. Check the ones to update.")
-        btnAll.Text = RM.GetString("Select All")
-        btnReconcile.Text = RM.GetString("Reconcile")
-        btnCancel.Text = RM.GetString("Cancel")
-        dgvFeeds.Columns.Add(New DataGridViewCheckBoxColumn With {.HeaderText = "", .Width = 30})
-        dgvFeeds.Columns.Add("Feed", RM.GetString("Feed"))
-        dgvFeeds.Columns.Add("Feedbank", RM.GetString("Feedbank"))
-        dgvFeeds.Columns.Add("Changes", RM.GetString("Newer in Feedbank"))
-        dgvFeeds.Columns(1).Width = 250
+        Start_List("Reconcile Company Feedbanks", "These farm feeds have newer versions in your company's feedbanks. Check the ones to update.", _
+                   "Reconcile", "Cancel", "Feed", "Feedbank", "Newer in Feedbank")
+        btnAll.Visible = True
         dgvFeeds.Columns(3).Width = 250
-        For c As Integer = 1 To 3
-            dgvFeeds.Columns(c).ReadOnly = True
-        Next
         For Each F As clsFeedbankFeed In Feeds
             dgvFeeds.Rows.Add(True, GetSimplestFeedID(GetFeedID(F.Name, F.Source, F.SourceID, F.Mill_ID)), F.Feedbank, Context_Text(F.Farm_Context))
         Next
@@ -49,18 +40,8 @@ Public Class frmReconcileCompanyFeedbanks
         prgReconcile.Refresh()
     End Sub
 
-    Private Sub btnAll_Click(sender As Object, e As EventArgs) Handles btnAll.Click
-        For Each Row As DataGridViewRow In dgvFeeds.Rows
-            Row.Cells(0).Value = True
-        Next
-    End Sub
-
-    Private Sub btnReconcile_Click(sender As Object, e As EventArgs) Handles btnReconcile.Click
-        dgvFeeds.EndEdit()
-        Dim Selected As New List(Of clsFeedbankFeed)
-        For r As Integer = 0 To Feeds.Count - 1
-            If CBool(dgvFeeds.Rows(r).Cells(0).Value) Then Selected.Add(Feeds(r))
-        Next
+    Private Sub btnReconcile_Click(sender As Object, e As EventArgs) Handles btnOK.Click
+        Dim Selected As List(Of clsFeedbankFeed) = Checked_Rows().Select(Function(R) Feeds(R.Index)).ToList()
         If Selected.Count > 0 Then
             prgReconcile.Maximum = Selected.Count
             prgReconcile.Value = 0

@@ -5,26 +5,16 @@
 ''' by their feedbank versions through Action__Transfer_Feed.
 ''' </summary>
 Public Class frmReconcileFarmFeeds
+    Inherits frmFeedChecklist
 
     Private FeedID As String
 
     Public Sub New(ByVal FeedID As String, ByVal ShowAll As Boolean)
         InitializeComponent()
         Me.FeedID = FeedID
-        Me.Text = RM.GetString("Reconcile Farm Feeds")
-        lblInfo.Text = RM.GetString("Farm feeds that the active feedbanks also hold. Check the ones to replace with the feedbank version.")
+        Start_List("Reconcile Farm Feeds", "Farm feeds that the active feedbanks also hold. Check the ones to replace with the feedbank version.", _
+                   "Update", "Close", "Feed", "Feedbank", "Farm Feed Updated", "Feedbank Feed Updated")
         chkShowAll.Text = RM.GetString("Show feeds that are up to date")
-        btnUpdate.Text = RM.GetString("Update")
-        btnClose.Text = RM.GetString("Close")
-        dgvFeeds.Columns.Add(New DataGridViewCheckBoxColumn With {.HeaderText = "", .Width = 30})
-        dgvFeeds.Columns.Add("Feed", RM.GetString("Feed"))
-        dgvFeeds.Columns.Add("Feedbank", RM.GetString("Feedbank"))
-        dgvFeeds.Columns.Add("FarmDate", RM.GetString("Farm Feed Updated"))
-        dgvFeeds.Columns.Add("FeedbankDate", RM.GetString("Feedbank Feed Updated"))
-        For c As Integer = 1 To 4
-            dgvFeeds.Columns(c).ReadOnly = True
-        Next
-        dgvFeeds.Columns(1).Width = 250
         dgvFeeds.Columns(2).Width = 150
         chkShowAll.Checked = ShowAll
         Fill_Feeds()
@@ -47,25 +37,21 @@ Public Class frmReconcileFarmFeeds
                 dgvFeeds.Rows(r).Tag = ID
             Next
         Next
-        btnUpdate.Enabled = dgvFeeds.Rows.Count > 0
+        btnOK.Enabled = dgvFeeds.Rows.Count > 0
     End Sub
 
     Private Sub chkShowAll_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowAll.CheckedChanged
         If Not IsNothing(dgvFeeds) AndAlso dgvFeeds.Columns.Count > 0 Then Fill_Feeds()
     End Sub
 
-    Private Sub btnUpdate_Click(sender As Object, e As EventArgs) Handles btnUpdate.Click
-        dgvFeeds.EndEdit()
-        Dim Count As Integer = 0
-        For Each Row As DataGridViewRow In dgvFeeds.Rows
-            If CBool(Row.Cells(0).Value) Then
-                Dim ID As String = CStr(Row.Tag)
-                Action__Transfer_Feed(CStr(Row.Cells(2).Value), "Farm", GetFeedName(ID), GetSource(ID), GetSourceID(ID), GetMill_ID(ID), Action_Caller.Components_Reconcile, True)
-                Count += 1
-            End If
+    Private Sub btnUpdate_Click(sender As Object, e As EventArgs) Handles btnOK.Click
+        Dim Rows As List(Of DataGridViewRow) = Checked_Rows()
+        For Each Row As DataGridViewRow In Rows
+            Dim ID As String = CStr(Row.Tag)
+            Action__Transfer_Feed(CStr(Row.Cells(2).Value), "Farm", GetFeedName(ID), GetSource(ID), GetSourceID(ID), GetMill_ID(ID), Action_Caller.Components_Reconcile, True)
         Next
-        If Count > 0 Then
-            MsgBox(Count & " " & RM.GetString("farm feeds have been updated."), MsgBoxStyle.Information, Me.Text)
+        If Rows.Count > 0 Then
+            MsgBox(Rows.Count & " " & RM.GetString("farm feeds have been updated."), MsgBoxStyle.Information, Me.Text)
             Fill_Feeds()
         End If
     End Sub

@@ -4,6 +4,7 @@
 ''' and closes this window when that succeeds.
 ''' </summary>
 Public Class frmRemoveFeeds
+    Inherits frmTickFeeds
 
     Public Event FeedsRemoved(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -12,13 +13,8 @@ Public Class frmRemoveFeeds
     Private FeedIDs As List(Of String)
 
     Public Sub New(ByVal FeedIDs As List(Of String), ByVal FeedTypes As List(Of String))
-        InitializeComponent()
         Me.FeedIDs = FeedIDs
-
-        Text = RM.GetString("Remove Feeds")
-        lblFeeds.Text = RM.GetString("Tick the feeds to remove") & ":"
-        btnRemove.Text = RM.GetString("Remove")
-        btnCancel.Text = RM.GetString("Cancel")
+        Set_Texts(RM.GetString("Remove Feeds"), RM.GetString("Tick the feeds to remove") & ":", RM.GetString("Remove"))
 
         For i As Integer = 0 To FeedIDs.Count - 1
             If i < FeedTypes.Count Then
@@ -29,7 +25,7 @@ Public Class frmRemoveFeeds
         Next
     End Sub
 
-    Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
+    Protected Overrides Sub Apply()
         selected_FeedIDs = New List(Of String)
         For Each i As Integer In clbFeeds.CheckedIndices
             selected_FeedIDs.Add(FeedIDs(i))
@@ -39,10 +35,6 @@ Public Class frmRemoveFeeds
             Exit Sub
         End If
         RaiseEvent FeedsRemoved(Me, EventArgs.Empty)
-    End Sub
-
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Close()
     End Sub
 
 End Class

@@ -3,8 +3,8 @@
 ''' percentage and whether it is left off the sheet. The caller fills FeedIDs, AFamts,
 ''' perTopdress and Excluded (one entry per feed) and RecipeFeedIDs (the recipe's own order).
 ''' OK leaves the new order in Ordered_FeedIDs, with New_perTopdress and New_Excluded in the
-''' same order; perTopdress and Excluded are moved along too, so entry N of each list belongs to
-''' the same feed. Then Feeds_Edited is raised.
+''' same order; perTopdress and Excluded are put in that order too, so entry N of each list
+''' belongs to the same feed. Then Feeds_Edited is raised.
 ''' </summary>
 Public Class frmReorderFeedingSheetFeeds
 
@@ -95,24 +95,15 @@ Public Class frmReorderFeedingSheetFeeds
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         If Not dgvFeeds.EndEdit() Then Exit Sub
-        Dim orgFeedIDs As New List(Of String)(FeedIDs)
-        Dim orgAFamts As New List(Of Single)(AFamts)
         Dim orgTopdress As New List(Of Single)(perTopdress)
         Dim orgExcluded As New List(Of Boolean)(Excluded)
-        FeedIDs = New List(Of String)
-        AFamts = New List(Of Single)
         perTopdress = New List(Of Single)
         Excluded = New List(Of Boolean)
-        Ordered_FeedIDs = New List(Of String)
-        New_perTopdress = New List(Of Single)
-        New_Excluded = New List(Of Boolean)
         For Each Row As DataGridViewRow In dgvFeeds.Rows
             Dim N As Integer = CInt(Row.Tag)
-            FeedIDs.Add(orgFeedIDs(N))
-            AFamts.Add(orgAFamts(N))
             perTopdress.Add(orgTopdress(N))
             Excluded.Add(orgExcluded(N))
-            Ordered_FeedIDs.Add(orgFeedIDs(N))
+            Ordered_FeedIDs.Add(FeedIDs(N))
             New_perTopdress.Add(CSng(Row.Cells(ciTopdress).Value))
             New_Excluded.Add(CBool(Row.Cells(ciExclude).Value))
         Next

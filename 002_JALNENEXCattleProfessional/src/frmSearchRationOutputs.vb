@@ -4,68 +4,26 @@
 ''' output's row on the outputs grid).
 ''' </summary>
 Public Class frmSearchRationOutputs
+    Inherits frmSearchList
 
     Public Event RO_Selected(ByVal sender As Object, ByVal e As EventArgs)
 
     Public Selected_RO As String = ""
     Public Selected_RO_Index As Integer = -1
 
-    Private RO_Labels As List(Of String)
-    ' Positions in RO_Labels of the entries now listed.
-    Private Listed_Indices As New List(Of Integer)
-
     Public Sub New(ByVal RO_Labels As List(Of String), ByVal X As Integer, ByVal Y As Integer)
-        InitializeComponent()
-        Me.RO_Labels = RO_Labels
-        Location = New Point(X, Y)
+        Labels = RO_Labels
+        Set_Position(X, Y)
     End Sub
 
     Public Sub SetUp()
-        Text = RM.GetString("Search Ration Outputs")
-        lblSearch.Text = RM.GetString("Search for:")
-        btnSelect.Text = RM.GetString("Select")
-        btnCancel.Text = RM.GetString("Cancel")
-        txtSearch.Text = ""
-        Fill_List()
+        Start_Search(RM.GetString("Search Ration Outputs"), RM.GetString("Select"))
     End Sub
 
-    Private Sub Fill_List()
-        Dim SearchText As String = txtSearch.Text.Trim.ToUpper
-        lstResults.BeginUpdate()
-        lstResults.Items.Clear()
-        Listed_Indices.Clear()
-        For i As Integer = 0 To RO_Labels.Count - 1
-            If SearchText = "" OrElse RO_Labels(i).ToUpper.Contains(SearchText) Then
-                lstResults.Items.Add(RO_Labels(i))
-                Listed_Indices.Add(i)
-            End If
-        Next
-        lstResults.EndUpdate()
-        If lstResults.Items.Count > 0 Then lstResults.SelectedIndex = 0
-    End Sub
-
-    Private Sub txtSearch_TextChanged(sender As Object, e As EventArgs) Handles txtSearch.TextChanged
-        Fill_List()
-    End Sub
-
-    Private Sub Select_Output()
-        If lstResults.SelectedIndex < 0 Then Exit Sub
-        Selected_RO_Index = Listed_Indices(lstResults.SelectedIndex)
-        Selected_RO = RO_Labels(Selected_RO_Index)
+    Protected Overrides Sub Picked(ByVal i As Integer)
+        Selected_RO_Index = i
+        Selected_RO = Labels(i)
         RaiseEvent RO_Selected(Me, EventArgs.Empty)
-        Close()
-    End Sub
-
-    Private Sub btnSelect_Click(sender As Object, e As EventArgs) Handles btnSelect.Click
-        Select_Output()
-    End Sub
-
-    Private Sub lstResults_DoubleClick(sender As Object, e As EventArgs) Handles lstResults.DoubleClick
-        Select_Output()
-    End Sub
-
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Close()
     End Sub
 
 End Class

@@ -7,6 +7,7 @@ Imports JALNENEX.Cattle_Class_Library
 ''' </summary>
 Public Class frmWaterSources
 
+    ' The names of the sample's fields, one column each.
     Private ReadOnly Minerals() As String = {"Cl", "S", "Ca", "Mg", "Na", "K", "Fe", "Zn", "Cu", "Mn", "Mo", "TDS"}
     Private SettingUp As Boolean = False
 
@@ -62,7 +63,7 @@ Public Class frmWaterSources
                 dgvSamples.Rows(r).Tag = S
                 dgvSamples.Rows(r).Cells(0).Value = S.SampleDate.ToShortDateString
                 For m As Integer = 0 To Minerals.Length - 1
-                    dgvSamples.Rows(r).Cells(m + 1).Value = Mineral_Value(S, Minerals(m))
+                    dgvSamples.Rows(r).Cells(m + 1).Value = GetType(clsWaterSource_Sample).GetField(Minerals(m)).GetValue(S)
                 Next
             Next
         End If
@@ -70,40 +71,6 @@ Public Class frmWaterSources
         btnAddSample.Enabled = Not IsNothing(WS)
         btnDeleteSample.Enabled = dgvSamples.Rows.Count > 1
         SettingUp = False
-    End Sub
-
-    Private Function Mineral_Value(ByVal S As clsWaterSource_Sample, ByVal Mineral As String) As Single
-        Select Case Mineral
-            Case "Cl" : Return S.Cl
-            Case "S" : Return S.S
-            Case "Ca" : Return S.Ca
-            Case "Mg" : Return S.Mg
-            Case "Na" : Return S.Na
-            Case "K" : Return S.K
-            Case "Fe" : Return S.Fe
-            Case "Zn" : Return S.Zn
-            Case "Cu" : Return S.Cu
-            Case "Mn" : Return S.Mn
-            Case "Mo" : Return S.Mo
-            Case Else : Return S.TDS
-        End Select
-    End Function
-
-    Private Sub Set_Mineral_Value(ByVal S As clsWaterSource_Sample, ByVal Mineral As String, ByVal Value As Single)
-        Select Case Mineral
-            Case "Cl" : S.Cl = Value
-            Case "S" : S.S = Value
-            Case "Ca" : S.Ca = Value
-            Case "Mg" : S.Mg = Value
-            Case "Na" : S.Na = Value
-            Case "K" : S.K = Value
-            Case "Fe" : S.Fe = Value
-            Case "Zn" : S.Zn = Value
-            Case "Cu" : S.Cu = Value
-            Case "Mn" : S.Mn = Value
-            Case "Mo" : S.Mo = Value
-            Case Else : S.TDS = Value
-        End Select
     End Sub
 
     Private Sub lstSources_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstSources.SelectedIndexChanged
@@ -158,7 +125,7 @@ Public Class frmWaterSources
         Dim Cell As DataGridViewCell = dgvSamples.Rows(e.RowIndex).Cells(e.ColumnIndex)
         Dim S As New clsWaterSource_Sample(CType(dgvSamples.Rows(e.RowIndex).Tag, clsWaterSource_Sample))
         If IsNumeric(Cell.Value) AndAlso CSng(Cell.Value) >= 0 Then
-            Set_Mineral_Value(S, Minerals(e.ColumnIndex - 1), CSng(Cell.Value))
+            GetType(clsWaterSource_Sample).GetField(Minerals(e.ColumnIndex - 1)).SetValue(S, CSng(Cell.Value))
             ' The water's feed values are worked out from the minerals as shares of the dissolved
             ' solids, so a value the feed can't take is refused here.
             Try

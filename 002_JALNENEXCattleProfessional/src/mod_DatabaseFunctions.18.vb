@@ -27,14 +27,7 @@ Partial Module mod_DatabaseFunctions
             Cat.Create(DB_Provider & "Data Source=" & RefPath & "; Jet OLEDB:Engine Type=5; Jet OLEDB:Database Password=" & Feedbanks_PWD)
             Cat = Nothing
             Create_Feedbank_Tables(RefPath)
-            Dim RefCN As New OleDbConnection(DB_Provider & "Data Source=" & RefPath & ";Jet OLEDB:Database Password=" & Feedbanks_PWD)
-            RefCN.Open()
-            Try
-                Add_Missing_Tables_And_Columns(CN, RefCN)
-            Finally
-                RefCN.Close()
-                Try : IO.File.Delete(RefPath) : Catch ex As Exception : End Try
-            End Try
+            Add_Missing_Tables_And_Columns(CN, RefPath, Feedbanks_PWD)
             Dim CMD As New OleDbCommand("UPDATE Feedbank_Properties SET Feedbank_Version = ?", CN)
             CMD.Parameters.AddWithValue("@Feedbank_Version", CurrentFeedbankFileVersion)
             CMD.ExecuteNonQuery()
@@ -44,46 +37,54 @@ Partial Module mod_DatabaseFunctions
 
     ''' <summary>
     ''' Adds to the database on CN every table, and every column of a shared table, that the
-    ''' reference database has and CN lacks. Rows are left as they are.
+    ''' reference database (a new file at RefPath, deleted afterwards) has and CN lacks. Rows are
+    ''' left as they are.
     ''' </summary>
-    Friend Sub Add_Missing_Tables_And_Columns(ByVal CN As OleDbConnection, ByVal Reference_CN As OleDbConnection)
-        Dim Criteria(3) As Object
-        Criteria(3) = "TABLE"
-        Dim Have As New List(Of String)
-        For Each Row As DataRow In CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Criteria).Rows
-            Have.Add(Row.Item("Table_Name").ToString.ToUpperInvariant)
-        Next
-        For Each Row As DataRow In Reference_CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Criteria).Rows
-            Dim T As String = Row.Item("Table_Name").ToString
-            Dim RefCols As List(Of String()) = Table_Columns(Reference_CN, T)
-            If Not Have.Contains(T.ToUpperInvariant) Then
-                Dim Defs As New List(Of String)
-                For Each C As String() In RefCols
-                    Defs.Add(C(0) & " " & C(1))
-                Next
-                Call New OleDbCommand("CREATE TABLE " & T & "(" & String.Join(", ", Defs) & ")", CN).ExecuteNonQuery()
-            Else
-                Dim CurCols As New List(Of String)
-                For Each C As String() In Table_Columns(CN, T)
-                    CurCols.Add(C(0).ToUpperInvariant)
-                Next
-                For Each C As String() In RefCols
-                    If Not CurCols.Contains(C(0).ToUpperInvariant) Then
-                        Call New OleDbCommand("ALTER TABLE " & T & " ADD COLUMN " & C(0) & " " & C(1), CN).ExecuteNonQuery()
-                        ' The rows already there get the column's empty value, which the readers
-                        ' take as they take it from a new row (a Null would not convert).
-                        Dim Fill As New OleDbCommand("UPDATE " & T & " SET " & C(0) & " = ?", CN)
-                        Select Case C(1)
-                            Case "STRING" : Fill.Parameters.AddWithValue("@" & C(0), "")
-                            Case "DATE" : Fill.Parameters.AddWithValue("@" & C(0), #1/1/1900#)
-                            Case "BIT" : Fill.Parameters.AddWithValue("@" & C(0), False)
-                            Case Else : Fill.Parameters.AddWithValue("@" & C(0), 0)
-                        End Select
-                        Fill.ExecuteNonQuery()
-                    End If
-                Next
-            End If
-        Next
+    Friend Sub Add_Missing_Tables_And_Columns(ByVal CN As OleDbConnection, ByVal RefPath As String, ByVal Pwd As String)
+        Dim Reference_CN As New OleDbConnection(DB_Provider & "Data Source=" & RefPath & ";Jet OLEDB:Database Password=" & Pwd)
+        Reference_CN.Open()
+        Try
+            Dim Criteria(3) As Object
+            Criteria(3) = "TABLE"
+            Dim Have As New List(Of String)
+            For Each Row As DataRow In CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Criteria).Rows
+                Have.Add(Row.Item("Table_Name").ToString.ToUpperInvariant)
+            Next
+            For Each Row As DataRow In Reference_CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Criteria).Rows
+                Dim T As String = Row.Item("Table_Name").ToString
+                Dim RefCols As List(Of String()) = Table_Columns(Reference_CN, T)
+                If Not Have.Contains(T.ToUpperInvariant) Then
+                    Dim Defs As New List(Of String)
+                    For Each C As String() In RefCols
+                        Defs.Add(C(0) & " " & C(1))
+                    Next
+                    Call New OleDbCommand("CREATE TABLE " & T & "(" & String.Join(", ", Defs) & ")", CN).ExecuteNonQuery()
+                Else
+                    Dim CurCols As New List(Of String)
+                    For Each C As String() In Table_Columns(CN, T)
+                        CurCols.Add(C(0).ToUpperInvariant)
+                    Next
+                    For Each C As String() In RefCols
+                        If Not CurCols.Contains(C(0).ToUpperInvariant) Then
+                            Call New OleDbCommand("ALTER TABLE " & T & " ADD COLUMN " & C(0) & " " & C(1), CN).ExecuteNonQuery()
+                            ' The rows already there get the column's empty value, which the readers
+                            ' take as they take it from a new row (a Null would not convert).
+                            Dim Fill As New OleDbCommand("UPDATE " & T & " SET " & C(0) & " = ?", CN)
+                            Select Case C(1)
+                                Case "STRING" : Fill.Parameters.AddWithValue("@" & C(0), "")
+                                Case "DATE" : Fill.Parameters.AddWithValue("@" & C(0), #1/1/1900#)
+                                Case "BIT" : Fill.Parameters.AddWithValue("@" & C(0), False)
+                                Case Else : Fill.Parameters.AddWithValue("@" & C(0), 0)
+                            End Select
+                            Fill.ExecuteNonQuery()
+                        End If
+                    Next
+                End If
+            Next
+        Finally
+            Reference_CN.Close()
+            Try : IO.File.Delete(RefPath) : Catch ex As Exception : End Try
+        End Try
     End Sub
 
     ''' <summary>

@@ -94,12 +94,9 @@ Partial Module mod_Farm_DB_Functions
     Public Function FarmDB_Get_CompIDs_That_Contain(ByVal FeedID As String, ByVal CN As OleDbConnection) As List(Of String)
         If CN.State = ConnectionState.Closed Then CN.Open()
         Dim IDs As New List(Of String)
-        Dim CMD As New OleDbCommand("SELECT DISTINCT CompositeName, Source, SourceID, Mill_ID FROM CompositeFeeds " & _
-                                    "WHERE FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND FeedMill_ID = ?", CN)
-        CMD.Parameters.AddWithValue("@FeedName", If(GetFeedName(FeedID), ""))
-        CMD.Parameters.AddWithValue("@FeedSource", If(GetSource(FeedID), ""))
-        CMD.Parameters.AddWithValue("@FeedSourceID", If(GetSourceID(FeedID), ""))
-        CMD.Parameters.AddWithValue("@FeedMill_ID", If(GetMill_ID(FeedID), ""))
+        Dim CMD As OleDbCommand = Feed_Key_Command("SELECT DISTINCT CompositeName, Source, SourceID, Mill_ID FROM CompositeFeeds " & _
+                                                   "WHERE FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND FeedMill_ID = ?", FeedID)
+        CMD.Connection = CN
         Dim RDR As OleDbDataReader = CMD.ExecuteReader
         While RDR.Read
             IDs.Add(GetFeedID(RDR("CompositeName"), RDR("Source"), RDR("SourceID"), RDR("Mill_ID")))
@@ -633,10 +630,6 @@ Partial Module mod_Farm_DB_Functions
 
 #End Region
 
-End Module
-
-Partial Module mod_Farm_DB_Functions
-
     ''' <summary>
     ''' Brings the open farm file (Sim_CN) to the current structure. A file at the current version
     ''' is left as it is; an older file (a CNCPS file being imported included) gets the tables and
@@ -659,14 +652,7 @@ Partial Module mod_Farm_DB_Functions
 
         Dim RefPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "JALNENEX_Reference_Farm.jalnenex_cattle_pro")
         Create_Farm_DB(RefPath)
-        Dim RefCN As New OleDbConnection(DB_Provider & "Data Source=" & RefPath & ";Jet OLEDB:Database Password=" & FarmFilePwd)
-        RefCN.Open()
-        Try
-            Add_Missing_Tables_And_Columns(Sim_CN, RefCN)
-        Finally
-            RefCN.Close()
-            Try : IO.File.Delete(RefPath) : Catch ex As Exception : End Try
-        End Try
+        Add_Missing_Tables_And_Columns(Sim_CN, RefPath, FarmFilePwd)
         Dim CMD As New OleDbCommand("UPDATE Farm SET FarmFileVersion = ?", Sim_CN)
         CMD.Parameters.AddWithValue("@FarmFileVersion", CurrentFarmFileVersion)
         CMD.ExecuteNonQuery()

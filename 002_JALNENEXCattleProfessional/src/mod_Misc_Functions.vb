@@ -12,15 +12,6 @@ Module mod_Misc_Functions
     End Function
 
     ''' <summary>
-    ''' The text shown in the current language for a stored (English) value; anything that is not
-    ''' text is returned as it is. CultureNeutralVal turns it back.
-    ''' </summary>
-    Public Function CultureSpecificVal(ByVal Value As Object) As Object
-        If TypeOf Value Is String AndAlso Not IsNothing(RM) Then Return RM.GetString(CStr(Value))
-        Return Value
-    End Function
-
-    ''' <summary>
     ''' "OK" when FileName can stand as a file name, else the reason it can't.
     ''' </summary>
     Public Function Check_FileName_Validity(ByVal FileName As String) As String

@@ -2461,7 +2461,7 @@ PASS_1:         MainForm.StartProgress("Saving", 100)
         Do
             Dim FarmName As String = Trim(InputBox(RM.GetString("Please enter a name for the new farm:"), RM.GetString("Create Farm")))
             If FarmName = "" Then Return ""
-            If FarmName.IndexOfAny(System.IO.Path.GetInvalidFileNameChars) = -1 AndAlso IsNameValid(FarmName, True) Then Return FarmName
+            If IsNameValid(FarmName, True) Then Return FarmName
             MsgBox(RM.GetString("Farm_Name_Reqs_Msg"), MsgBoxStyle.Information, RM.GetString("Invalid Farm Name"))
         Loop
     End Function

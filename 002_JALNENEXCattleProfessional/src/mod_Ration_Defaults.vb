@@ -8,8 +8,8 @@ Imports JALNENEX.Cattle_Class_Library
 Module mod_Ration_Defaults
 
     ''' <summary>
-    ''' The class prefix of the feed settings that apply to an animal type, or "" for animal types
-    ''' that have none (sheep and goats).
+    ''' The class prefix of the feed settings (LDC_DefaultAmt, LDC_Opt_Min, ...) that apply to an
+    ''' animal type, or "" for animal types that have none (sheep and goats).
     ''' </summary>
     Private Function Class_Prefix(ByVal AnimalType As String) As String
         Select Case AnimalType
@@ -28,25 +28,29 @@ Module mod_Ration_Defaults
     ''' </summary>
     Public Function Get_Default_Ration_DM_Amount(ByVal AnimalType As String, ByVal FeedID As String) As Single
         Dim Feed As Object = FarmDB_Get_Feed(Farm(FeedID))
-        If Feed Is Nothing Then Return 0
-        Select Case Class_Prefix(AnimalType)
-            Case "LDC" : Return Feed.LDC_DefaultAmt
-            Case "LBC" : Return Feed.LBC_DefaultAmt
-            Case "DC" : Return Feed.DC_DefaultAmt
-            Case "RH" : Return Feed.RH_DefaultAmt
-            Case "GF" : Return Feed.GF_DefaultAmt
-            Case "DP" : Return Feed.DP_DefaultAmt
-            Case Else : Return 0
-        End Select
+        Dim Prefix As String = Class_Prefix(AnimalType)
+        If Feed Is Nothing OrElse Prefix = "" Then Return 0
+        Return CallByName(Feed, Prefix & "_DefaultAmt", CallType.Get)
     End Function
 
     ''' <summary>
-    ''' A new optimizer constraint for a feed in a group's ration: the feed is selected, its
-    ''' limits are the feed's optimizer min and max for the group's animal type, and its cost is
-    ''' Cost, or the feed's working price when no cost is given.
+    ''' Default_Opt_Feed_Constraint for a feed of the farm's group CattleName in LocationName.
     ''' </summary>
     Public Function Create_Default_Opt_Feed_Constraint(ByVal LocationName As String, ByVal CattleName As String, ByVal FeedID As String,
                                                        Optional ByVal Cost As Single = 0) As OptimizerFeedConstraint
+        Dim AnimalType As String = ""
+        If Farm.Locations(LocationName) IsNot Nothing AndAlso Farm.Locations(LocationName).Cattle(CattleName) IsNot Nothing Then
+            AnimalType = Farm.Locations(LocationName).Cattle(CattleName).AnimalType
+        End If
+        Return Default_Opt_Feed_Constraint(AnimalType, FeedID, Cost)
+    End Function
+
+    ''' <summary>
+    ''' A new optimizer constraint for a feed in a ration: the feed is selected, its limits are
+    ''' the feed's optimizer min and max for the animal type, and its cost is Cost, or the feed's
+    ''' working price when no cost is given.
+    ''' </summary>
+    Public Function Default_Opt_Feed_Constraint(ByVal AnimalType As String, ByVal FeedID As String, ByVal Cost As Single) As OptimizerFeedConstraint
         Dim FC As New OptimizerFeedConstraint
         FC.FeedID = FeedID
         FC.Selected = True
@@ -61,19 +65,10 @@ Module mod_Ration_Defaults
             FC.Cost = Farm(FeedID).WorkingPrice
         End If
 
-        Dim AnimalType As String = ""
-        If Farm.Locations(LocationName) IsNot Nothing AndAlso Farm.Locations(LocationName).Cattle(CattleName) IsNot Nothing Then
-            AnimalType = Farm.Locations(LocationName).Cattle(CattleName).AnimalType
-        End If
-        If Feed IsNot Nothing Then
-            Select Case Class_Prefix(AnimalType)
-                Case "LDC" : FC.MinVal = Feed.LDC_Opt_Min : FC.MaxVal = Feed.LDC_Opt_Max
-                Case "LBC" : FC.MinVal = Feed.LBC_Opt_Min : FC.MaxVal = Feed.LBC_Opt_Max
-                Case "DC" : FC.MinVal = Feed.DC_Opt_Min : FC.MaxVal = Feed.DC_Opt_Max
-                Case "RH" : FC.MinVal = Feed.RH_Opt_Min : FC.MaxVal = Feed.RH_Opt_Max
-                Case "GF" : FC.MinVal = Feed.GF_Opt_Min : FC.MaxVal = Feed.GF_Opt_Max
-                Case "DP" : FC.MinVal = Feed.DP_Opt_Min : FC.MaxVal = Feed.DP_Opt_Max
-            End Select
+        Dim Prefix As String = Class_Prefix(AnimalType)
+        If Feed IsNot Nothing AndAlso Prefix <> "" Then
+            FC.MinVal = CallByName(Feed, Prefix & "_Opt_Min", CallType.Get)
+            FC.MaxVal = CallByName(Feed, Prefix & "_Opt_Max", CallType.Get)
         End If
         Return FC
     End Function

@@ -239,6 +239,15 @@ Partial Module mod_RegionalSettingsCode
     End Sub
 
     ''' <summary>
+    ''' The text shown in the current language for a stored (English) value; anything that is not
+    ''' text is returned as it is. CultureNeutralVal turns it back.
+    ''' </summary>
+    Public Function CultureSpecificVal(ByVal Value As Object) As Object
+        If TypeOf Value Is String AndAlso Not IsNothing(RM) Then Return RM.GetString(CStr(Value))
+        Return Value
+    End Function
+
+    ''' <summary>
     ''' The neutral (English) key of a text shown in the current language: the name whose
     ''' translation in the loaded language file is Value. A value that is no translation, or is
     ''' not text, is returned as it is.

@@ -297,7 +297,6 @@ Namespace DevComponents.DotNetBar
     ''' <summary>The space around an item, set side by side.</summary>
     Public Class ItemMargin
         Public Property Left As Integer
-        Public Property Top As Integer
         Public Property Right As Integer
         Public Property Bottom As Integer
     End Class

@@ -21,13 +21,11 @@ Namespace DevComponents.DotNetBar
     End Enum
 
     Public Enum eButtonStyle
-        [Default] = 0
         ImageAndText = 1
         TextOnlyAlways = 2
     End Enum
 
     Public Enum eImagePosition
-        Left = 0
         Top = 1
         Bottom = 2
     End Enum
@@ -48,7 +46,6 @@ Namespace DevComponents.DotNetBar
     End Enum
 
     Public Enum eColorSchemePart
-        None = 0
         PanelBackground = 1
         PanelBackground2 = 2
         PanelBorder = 3
@@ -58,12 +55,10 @@ Namespace DevComponents.DotNetBar
     End Enum
 
     Public Enum eBarImageSize
-        [Default] = 0
         Medium = 1
     End Enum
 
     Public Enum eOrientation
-        Horizontal = 0
         Vertical = 1
     End Enum
 
@@ -76,7 +71,6 @@ Namespace DevComponents.DotNetBar
     End Enum
 
     Public Enum eTabStripAlignment
-        Top = 0
         Left = 1
     End Enum
 
@@ -105,7 +99,6 @@ Namespace DevComponents.DotNetBar
     End Enum
 
     Public Enum eCollapseDirection
-        TopToBottom = 0
         RightToLeft = 1
     End Enum
 

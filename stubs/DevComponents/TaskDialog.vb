@@ -43,7 +43,6 @@ Namespace DevComponents.DotNetBar
             Me.Header = If(header, "")
             Me.Text = If(text, "")
             Me.DialogButtons = dialogButtons
-            Me.DialogColor = dialogColor
             Me.CheckBoxCommand = checkBoxCommand
             Me.FooterText = If(footerText, "")
         End Sub
@@ -53,7 +52,6 @@ Namespace DevComponents.DotNetBar
         Public ReadOnly Property Header As String
         Public ReadOnly Property Text As String
         Public ReadOnly Property DialogButtons As eTaskDialogButton
-        Public ReadOnly Property DialogColor As eTaskDialogBackgroundColor
         ''' <summary>When set, the dialog shows a check box bound to this command.</summary>
         Public ReadOnly Property CheckBoxCommand As Command
         Public ReadOnly Property FooterText As String

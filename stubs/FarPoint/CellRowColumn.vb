@@ -22,9 +22,6 @@ Namespace FarPoint.Win.Spread
                 Return New Cell(mSheet, mArea, row, column, row2, column2)
             End Get
         End Property
-        Public Function [Get](row As Integer, column As Integer) As Cell
-            Return Item(row, column)
-        End Function
     End Class
 
     ''' <summary>A cell, or a block of cells, of a sheet.</summary>
@@ -380,49 +377,42 @@ Namespace FarPoint.Win.Spread
         End Function
     End Class
 
-    ''' <summary>A row, or a run of rows, of one area of a sheet.</summary>
-    Public Class Row
-        Private ReadOnly mSheet As SheetView, mArea As SheetArea, mIndex, mIndex2 As Integer
+    ''' <summary>What a Row and a Column share: a row or column, or a run of them, of one area of a sheet.</summary>
+    Public MustInherit Class SheetLine
+        Friend ReadOnly mSheet As SheetView, mArea As SheetArea, mIndex, mIndex2 As Integer
 
         Friend Sub New(sheet As SheetView, area As SheetArea, index As Integer, index2 As Integer)
             mSheet = sheet : mArea = area : mIndex = index : mIndex2 = Math.Max(index, index2)
         End Sub
 
-        Private Function Line(i As Integer) As LineData
-            If i < 0 Then
-                Return If(mArea = SheetArea.ColumnHeader, mSheet.HdrRowDefault, If(mArea = SheetArea.ColumnFooter, mSheet.FooterRowDefault, mSheet.RowDefault))
-            End If
-            Return If(mArea = SheetArea.ColumnHeader, mSheet.HdrRows(i), mSheet.RowList(i))
-        End Function
+        ''' <summary>Line i of the area; -1 gives the area's default line.</summary>
+        Friend MustOverride Function Line(i As Integer) As LineData
 
-        ''' <summary>The style of the row in its area: the row header's own for the row header.</summary>
-        Private Function Style(i As Integer) As StyleInfo
-            Return If(mArea = SheetArea.RowHeader, Line(i).HeaderStyle, Line(i).Style)
-        End Function
+        ''' <summary>The style of line i in its area: the header's own for the header that runs along the lines.</summary>
+        Friend MustOverride Function Style(i As Integer) As StyleInfo
 
-        Private Sub ForAll(action As Action(Of LineData))
+        Friend Sub ForAll(action As Action(Of LineData))
             For i As Integer = mIndex To mIndex2 : action(Line(i)) : Next
             mSheet.Invalidate()
         End Sub
+
+        Friend Sub ForAllStyles(action As Action(Of StyleInfo))
+            For i As Integer = mIndex To mIndex2 : action(Style(i)) : Next
+            mSheet.Invalidate()
+        End Sub
+
+        ''' <summary>The row's height or the column's width: its own, else the area's default.</summary>
+        Friend ReadOnly Property Size As Single
+            Get
+                Return If(Line(mIndex).Size >= 0, Line(mIndex).Size, Line(-1).Size)
+            End Get
+        End Property
 
         Public ReadOnly Property Index As Integer
             Get
                 Return mIndex
             End Get
         End Property
-
-        Public Property Height As Single
-            Get
-                Return If(Line(mIndex).Size >= 0, Line(mIndex).Size, Line(-1).Size)
-            End Get
-            Set(value As Single)
-                ForAll(Sub(l) l.Size = value)
-            End Set
-        End Property
-
-        Public Function GetPreferredHeight() As Single
-            Return mSheet.PreferredHeight(mArea, mIndex)
-        End Function
 
         Public Property Visible As Boolean
             Get
@@ -459,6 +449,93 @@ Namespace FarPoint.Win.Spread
                 ForAll(Sub(l) l.VisualStyles = value)
             End Set
         End Property
+
+        Public Property CellType As BaseCellType
+            Get
+                Return Style(mIndex).CellType
+            End Get
+            Set(value As BaseCellType)
+                ForAllStyles(Sub(s) s.CellType = value)
+            End Set
+        End Property
+
+        Public Property Locked As Boolean
+            Get
+                Return Style(mIndex).Locked
+            End Get
+            Set(value As Boolean)
+                ForAllStyles(Sub(s) s.Locked = value)
+            End Set
+        End Property
+
+        Public Property BackColor As Color
+            Get
+                Return Style(mIndex).BackColor
+            End Get
+            Set(value As Color)
+                ForAllStyles(Sub(s) s.BackColor = value)
+            End Set
+        End Property
+
+        Public Property ForeColor As Color
+            Get
+                Return Style(mIndex).ForeColor
+            End Get
+            Set(value As Color)
+                ForAllStyles(Sub(s) s.ForeColor = value)
+            End Set
+        End Property
+
+        Public Property HorizontalAlignment As CellHorizontalAlignment
+            Get
+                Return Style(mIndex).HorizontalAlignment
+            End Get
+            Set(value As CellHorizontalAlignment)
+                ForAllStyles(Sub(s) s.HorizontalAlignment = value)
+            End Set
+        End Property
+
+        Public Property VerticalAlignment As CellVerticalAlignment
+            Get
+                Return Style(mIndex).VerticalAlignment
+            End Get
+            Set(value As CellVerticalAlignment)
+                ForAllStyles(Sub(s) s.VerticalAlignment = value)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A row, or a run of rows, of one area of a sheet.</summary>
+    Public Class Row
+        Inherits SheetLine
+
+        Friend Sub New(sheet As SheetView, area As SheetArea, index As Integer, index2 As Integer)
+            MyBase.New(sheet, area, index, index2)
+        End Sub
+
+        Friend Overrides Function Line(i As Integer) As LineData
+            If i < 0 Then
+                Return If(mArea = SheetArea.ColumnHeader, mSheet.HdrRowDefault, If(mArea = SheetArea.ColumnFooter, mSheet.FooterRowDefault, mSheet.RowDefault))
+            End If
+            Return If(mArea = SheetArea.ColumnHeader, mSheet.HdrRows(i), mSheet.RowList(i))
+        End Function
+
+        Friend Overrides Function Style(i As Integer) As StyleInfo
+            Return If(mArea = SheetArea.RowHeader, Line(i).HeaderStyle, Line(i).Style)
+        End Function
+
+        Public Property Height As Single
+            Get
+                Return Size
+            End Get
+            Set(value As Single)
+                ForAll(Sub(l) l.Size = value)
+            End Set
+        End Property
+
+        Public Function GetPreferredHeight() As Single
+            Return mSheet.PreferredHeight(mArea, mIndex)
+        End Function
 
         ''' <summary>The text of the row's header cell next to the data.</summary>
         Public Property Label As String
@@ -473,115 +550,42 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
 
-        Public Property CellType As BaseCellType
-            Get
-                Return Style(mIndex).CellType
-            End Get
-            Set(value As BaseCellType)
-                For i As Integer = mIndex To mIndex2 : Style(i).CellType = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property Locked As Boolean
-            Get
-                Return Style(mIndex).Locked
-            End Get
-            Set(value As Boolean)
-                For i As Integer = mIndex To mIndex2 : Style(i).Locked = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property BackColor As Color
-            Get
-                Return Style(mIndex).BackColor
-            End Get
-            Set(value As Color)
-                For i As Integer = mIndex To mIndex2 : Style(i).BackColor = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
         Public Sub ResetBackColor()
             BackColor = Color.Empty
         End Sub
-
-        Public Property ForeColor As Color
-            Get
-                Return Style(mIndex).ForeColor
-            End Get
-            Set(value As Color)
-                For i As Integer = mIndex To mIndex2 : Style(i).ForeColor = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
 
         Public Property Font As Font
             Get
                 Return If(Style(mIndex).Font, mSheet.EffFont(SheetArea.Data, -1, -1))
             End Get
             Set(value As Font)
-                For i As Integer = mIndex To mIndex2 : Style(i).Font = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property HorizontalAlignment As CellHorizontalAlignment
-            Get
-                Return Style(mIndex).HorizontalAlignment
-            End Get
-            Set(value As CellHorizontalAlignment)
-                For i As Integer = mIndex To mIndex2 : Style(i).HorizontalAlignment = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property VerticalAlignment As CellVerticalAlignment
-            Get
-                Return Style(mIndex).VerticalAlignment
-            End Get
-            Set(value As CellVerticalAlignment)
-                For i As Integer = mIndex To mIndex2 : Style(i).VerticalAlignment = value : Next
-                mSheet.Invalidate()
+                ForAllStyles(Sub(s) s.Font = value)
             End Set
         End Property
     End Class
 
     ''' <summary>A column, or a run of columns, of one area of a sheet.</summary>
     Public Class Column
-        Private ReadOnly mSheet As SheetView, mArea As SheetArea, mIndex, mIndex2 As Integer
+        Inherits SheetLine
 
         Friend Sub New(sheet As SheetView, area As SheetArea, index As Integer, index2 As Integer)
-            mSheet = sheet : mArea = area : mIndex = index : mIndex2 = Math.Max(index, index2)
+            MyBase.New(sheet, area, index, index2)
         End Sub
 
-        Private Function Line(i As Integer) As LineData
+        Friend Overrides Function Line(i As Integer) As LineData
             If i < 0 Then
                 Return If(mArea = SheetArea.RowHeader, mSheet.HdrColDefault, If(mArea = SheetArea.ColumnFooter, mSheet.FooterColDefault, mSheet.ColDefault))
             End If
             Return If(mArea = SheetArea.RowHeader, mSheet.HdrCols(i), mSheet.ColList(i))
         End Function
 
-        ''' <summary>The style of the column in its area: the column header's own for the column header.</summary>
-        Private Function Style(i As Integer) As StyleInfo
+        Friend Overrides Function Style(i As Integer) As StyleInfo
             Return If(mArea = SheetArea.ColumnHeader, Line(i).HeaderStyle, Line(i).Style)
         End Function
 
-        Private Sub ForAll(action As Action(Of LineData))
-            For i As Integer = mIndex To mIndex2 : action(Line(i)) : Next
-            mSheet.Invalidate()
-        End Sub
-
-        Public ReadOnly Property Index As Integer
-            Get
-                Return mIndex
-            End Get
-        End Property
-
         Public Property Width As Single
             Get
-                Return If(Line(mIndex).Size >= 0, Line(mIndex).Size, Line(-1).Size)
+                Return Size
             End Get
             Set(value As Single)
                 ForAll(Sub(l) l.Size = Math.Max(0, value))
@@ -590,44 +594,8 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>The width the widest text of the column needs, headers included.</summary>
         Public Function GetPreferredWidth() As Single
-            Return mSheet.PreferredWidth(mArea, mIndex, False, False, False)
+            Return mSheet.PreferredWidth(mArea, mIndex, False)
         End Function
-
-        Public Property Visible As Boolean
-            Get
-                Return Line(mIndex).Visible
-            End Get
-            Set(value As Boolean)
-                ForAll(Sub(l) l.Visible = value)
-            End Set
-        End Property
-
-        Public Property Resizable As Boolean
-            Get
-                Return Line(mIndex).Resizable
-            End Get
-            Set(value As Boolean)
-                ForAll(Sub(l) l.Resizable = value)
-            End Set
-        End Property
-
-        Public Property Tag As Object
-            Get
-                Return Line(mIndex).Tag
-            End Get
-            Set(value As Object)
-                ForAll(Sub(l) l.Tag = value)
-            End Set
-        End Property
-
-        Public Property VisualStyles As FarPoint.Win.VisualStyles
-            Get
-                Return Line(mIndex).VisualStyles
-            End Get
-            Set(value As FarPoint.Win.VisualStyles)
-                ForAll(Sub(l) l.VisualStyles = value)
-            End Set
-        End Property
 
         ''' <summary>A click on the column's header sorts the sheet by it.</summary>
         Public Property AllowAutoSort As Boolean
@@ -664,66 +632,6 @@ Namespace FarPoint.Win.Spread
         Public Sub Remove()
             mSheet.RemoveColumns(mIndex, mIndex2 - mIndex + 1)
         End Sub
-
-        Public Property CellType As BaseCellType
-            Get
-                Return Style(mIndex).CellType
-            End Get
-            Set(value As BaseCellType)
-                For i As Integer = mIndex To mIndex2 : Style(i).CellType = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property Locked As Boolean
-            Get
-                Return Style(mIndex).Locked
-            End Get
-            Set(value As Boolean)
-                For i As Integer = mIndex To mIndex2 : Style(i).Locked = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property BackColor As Color
-            Get
-                Return Style(mIndex).BackColor
-            End Get
-            Set(value As Color)
-                For i As Integer = mIndex To mIndex2 : Style(i).BackColor = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property ForeColor As Color
-            Get
-                Return Style(mIndex).ForeColor
-            End Get
-            Set(value As Color)
-                For i As Integer = mIndex To mIndex2 : Style(i).ForeColor = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property HorizontalAlignment As CellHorizontalAlignment
-            Get
-                Return Style(mIndex).HorizontalAlignment
-            End Get
-            Set(value As CellHorizontalAlignment)
-                For i As Integer = mIndex To mIndex2 : Style(i).HorizontalAlignment = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
-
-        Public Property VerticalAlignment As CellVerticalAlignment
-            Get
-                Return Style(mIndex).VerticalAlignment
-            End Get
-            Set(value As CellVerticalAlignment)
-                For i As Integer = mIndex To mIndex2 : Style(i).VerticalAlignment = value : Next
-                mSheet.Invalidate()
-            End Set
-        End Property
     End Class
 
     ''' <summary>The sheets of a spread.</summary>

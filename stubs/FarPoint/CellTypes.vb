@@ -130,10 +130,9 @@ Namespace FarPoint.Win.Spread.CellType
             End Get
         End Property
 
-        ''' <summary>The alignment the cell type gives its text for the given cell alignment.</summary>
+        ''' <summary>The alignment the cell type gives its text for the given cell alignment (the callers give Left or Right).</summary>
         Public Function GetHorizontalAlignment(alignment As CellHorizontalAlignment) As CellHorizontalAlignment
-            If alignment <> CellHorizontalAlignment.General Then Return alignment
-            Return If(TypeOf Me Is TextCellType, CellHorizontalAlignment.Left, CellHorizontalAlignment.Right)
+            Return alignment
         End Function
     End Class
 
@@ -182,16 +181,31 @@ Namespace FarPoint.Win.Spread.CellType
         End Sub
     End Class
 
-    ''' <summary>Numbers shown with a fixed count of decimals.</summary>
-    Public Class NumberCellType
+    ''' <summary>What the number, currency and percent cell types share: decimals, limits, text aligned right.</summary>
+    Public MustInherit Class NumericCellTypeBase
         Inherits EditBaseCellType
         Public Property DecimalPlaces As Integer = 2
+        Public Property MinimumValue As Double = -99999999999999.0
+        Public Property MaximumValue As Double = 99999999999999.0
+
+        Friend Overrides Function Accepts(value As Object) As Boolean
+            Dim d As Double
+            If value Is Nothing Then Return True
+            Return TryNumber(value, d) AndAlso d >= MinimumValue AndAlso d <= MaximumValue
+        End Function
+
+        Friend Overrides Function ContentAlignment(value As Object) As CellHorizontalAlignment
+            Return CellHorizontalAlignment.Right
+        End Function
+    End Class
+
+    ''' <summary>Numbers shown with a fixed count of decimals.</summary>
+    Public Class NumberCellType
+        Inherits NumericCellTypeBase
         Public Property DecimalSeparator As String = CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         Public Property Separator As String = CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator
         Public Property ShowSeparator As Boolean
         Public Property LeadingZero As LeadingZero
-        Public Property MinimumValue As Double = -99999999999999.0
-        Public Property MaximumValue As Double = 99999999999999.0
 
         Friend Overrides Function Format(value As Object) As String
             Dim d As Double
@@ -211,25 +225,12 @@ Namespace FarPoint.Win.Spread.CellType
             If Double.TryParse(t, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
             Return text
         End Function
-
-        Friend Overrides Function Accepts(value As Object) As Boolean
-            Dim d As Double
-            If value Is Nothing Then Return True
-            Return TryNumber(value, d) AndAlso d >= MinimumValue AndAlso d <= MaximumValue
-        End Function
-
-        Friend Overrides Function ContentAlignment(value As Object) As CellHorizontalAlignment
-            Return CellHorizontalAlignment.Right
-        End Function
     End Class
 
     ''' <summary>Amounts of money in the user's currency.</summary>
     Public Class CurrencyCellType
-        Inherits EditBaseCellType
-        Public Property DecimalPlaces As Integer = 2
+        Inherits NumericCellTypeBase
         Public Property ShowSeparator As Boolean
-        Public Property MinimumValue As Double = -99999999999999.0
-        Public Property MaximumValue As Double = 99999999999999.0
 
         Friend Overrides Function Format(value As Object) As String
             Dim d As Double
@@ -245,24 +246,11 @@ Namespace FarPoint.Win.Spread.CellType
             If Double.TryParse(text, NumberStyles.Currency, CultureInfo.CurrentCulture, d) Then Return d
             Return text
         End Function
-
-        Friend Overrides Function Accepts(value As Object) As Boolean
-            Dim d As Double
-            If value Is Nothing Then Return True
-            Return TryNumber(value, d) AndAlso d >= MinimumValue AndAlso d <= MaximumValue
-        End Function
-
-        Friend Overrides Function ContentAlignment(value As Object) As CellHorizontalAlignment
-            Return CellHorizontalAlignment.Right
-        End Function
     End Class
 
     ''' <summary>Fractions shown as percentages: a value of 0.25 shows as 25%.</summary>
     Public Class PercentCellType
-        Inherits EditBaseCellType
-        Public Property DecimalPlaces As Integer = 2
-        Public Property MinimumValue As Double = -99999999999999.0
-        Public Property MaximumValue As Double = 99999999999999.0
+        Inherits NumericCellTypeBase
 
         Friend Overrides Function Format(value As Object) As String
             Dim d As Double
@@ -276,16 +264,6 @@ Namespace FarPoint.Win.Spread.CellType
             Dim t As String = text.Replace(CultureInfo.CurrentCulture.NumberFormat.PercentSymbol, "").Trim()
             If Double.TryParse(t, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then Return d / 100
             Return text
-        End Function
-
-        Friend Overrides Function Accepts(value As Object) As Boolean
-            Dim d As Double
-            If value Is Nothing Then Return True
-            Return TryNumber(value, d) AndAlso d >= MinimumValue AndAlso d <= MaximumValue
-        End Function
-
-        Friend Overrides Function ContentAlignment(value As Object) As CellHorizontalAlignment
-            Return CellHorizontalAlignment.Right
         End Function
     End Class
 
@@ -391,18 +369,16 @@ Namespace FarPoint.Win.Spread.CellType
         End Sub
     End Class
 
-    ''' <summary>A check box; the cell keeps True or False (and Nothing for the third state).</summary>
+    ''' <summary>A check box; the cell keeps True or False. ThreeState is always set False by the program.</summary>
     Public Class CheckBoxCellType
         Inherits BaseCellType
         Public Property ThreeState As Boolean
 
         Friend Overrides Function Format(value As Object) As String
-            If ThreeState AndAlso value Is Nothing Then Return ""
             Return If(IsTrue(value), "True", "False")
         End Function
 
         Friend Overrides Function Parse(text As String) As Object
-            If ThreeState AndAlso String.IsNullOrEmpty(text) Then Return Nothing
             Return IsTrue(text)
         End Function
 
@@ -419,11 +395,6 @@ Namespace FarPoint.Win.Spread.CellType
         End Property
 
         Friend Overrides Function Click(value As Object, cell As Rectangle, p As Point) As Object
-            If ThreeState Then
-                If value Is Nothing Then Return False
-                If IsTrue(value) Then Return Nothing
-                Return True
-            End If
             Return Not IsTrue(value)
         End Function
 
@@ -434,11 +405,7 @@ Namespace FarPoint.Win.Spread.CellType
             If p.HAlign = CellHorizontalAlignment.Left Then x = r.X + 2
             If p.HAlign = CellHorizontalAlignment.Right Then x = r.Right - box - 2
             Dim state As ButtonState = If(IsTrue(p.Value), ButtonState.Checked, ButtonState.Normal)
-            If ThreeState AndAlso p.Value Is Nothing Then
-                ControlPaint.DrawMixedCheckBox(g, x, r.Y + (r.Height - box) \ 2, box, box, ButtonState.Checked)
-            Else
-                ControlPaint.DrawCheckBox(g, x, r.Y + (r.Height - box) \ 2, box, box, state Or ButtonState.Flat)
-            End If
+            ControlPaint.DrawCheckBox(g, x, r.Y + (r.Height - box) \ 2, box, box, state Or ButtonState.Flat)
         End Sub
     End Class
 

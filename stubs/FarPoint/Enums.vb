@@ -16,7 +16,6 @@ Namespace FarPoint.Win
     End Enum
 
     Public Enum RadioOrientation
-        Vertical = 0
         Horizontal = 1
     End Enum
 
@@ -25,7 +24,6 @@ Namespace FarPoint.Win
     End Enum
 
     Public Enum ProgressOrientation
-        Horizontal = 0
         Vertical = 1
     End Enum
 
@@ -79,7 +77,6 @@ Namespace FarPoint.Win.Spread
     End Enum
 
     Public Enum GridLines
-        None = 0
         Horizontal = 1
         Vertical = 2
         Both = 3
@@ -146,17 +143,14 @@ Namespace FarPoint.Win.Spread
     End Enum
 
     Public Enum PrintOrientation
-        Portrait = 0
         Landscape = 1
     End Enum
 
     Public Enum PrintType
-        All = 0
         CellRange = 1
     End Enum
 
     Public Enum Centering
-        None = 0
         Horizontal = 1
     End Enum
 

@@ -660,9 +660,7 @@ Namespace FarPoint.Win.Spread
             If h.Area = HitArea.Tab Then
                 ChangeSheetByUser(h.Row) : mDown = Nothing : Return
             End If
-            If mEditSheet IsNot Nothing AndAlso Not (h.Area = HitArea.Data AndAlso h.Row = mEditRow AndAlso h.Col = mEditCol) Then
-                If Not CommitEdit() Then mDown = Nothing : Return
-            End If
+            If mEditSheet IsNot Nothing AndAlso Not (h.Area = HitArea.Data AndAlso h.Row = mEditRow AndAlso h.Col = mEditCol) Then CommitEdit()
             Dim ev As New CellClickEventArgs(h.Row, h.Col, h.Area = HitArea.RowHeader OrElse h.Area = HitArea.Corner, h.Area = HitArea.ColumnHeader OrElse h.Area = HitArea.Corner)
             RaiseEvent CellClick(Me, ev)
             If ev.Cancel OrElse ActiveSheet IsNot S Then mDown = Nothing : Return
@@ -837,7 +835,7 @@ Namespace FarPoint.Win.Spread
 
         Private Sub ChangeSheetByUser(index As Integer)
             If index = ActiveSheetIndex Then Return
-            If mEditSheet IsNot Nothing AndAlso Not CommitEdit() Then Return
+            CommitEdit()
             Dim ev As New ActiveSheetChangingEventArgs
             RaiseEvent ActiveSheetChanging(Me, ev)
             If Not ev.Cancel Then ActiveSheetIndex = index
@@ -1016,8 +1014,8 @@ Namespace FarPoint.Win.Spread
             If EditingSpread IsNot Nothing AndAlso EditingSpread.mEditType Is ct Then EditingSpread.StopCellEditing()
         End Sub
 
-        Private Function CommitEdit() As Boolean
-            If mEditSheet Is Nothing OrElse mEnding Then Return True
+        Private Sub CommitEdit()
+            If mEditSheet Is Nothing OrElse mEnding Then Return
             Dim S As SheetView = mEditSheet, r As Integer = mEditRow, c As Integer = mEditCol
             Dim cd As CellData = S.GetCellData(SheetArea.Data, r, c, True)
             Dim before As Object = cd.Value
@@ -1029,8 +1027,7 @@ Namespace FarPoint.Win.Spread
             End If
             EndEdit()
             If Not Object.Equals(before, cd.Value) Then RaiseEvent Change(Me, New ChangeEventArgs(r, c))
-            Return True
-        End Function
+        End Sub
 
         Private Sub SetComboValue(cd As CellData)
             Dim cb As ComboBoxCellType = CType(mEditType, ComboBoxCellType)
@@ -1041,10 +1038,7 @@ Namespace FarPoint.Win.Spread
             End If
         End Sub
 
-        Private Sub CancelEdit()
-            EndEdit()
-        End Sub
-
+        ''' <summary>Closes the editor; alone (Escape) it drops what was typed.</summary>
         Private Sub EndEdit()
             If mEditSheet Is Nothing Then Return
             mEnding = True
@@ -1066,7 +1060,7 @@ Namespace FarPoint.Win.Spread
             Dim action As SpreadActions
             Select Case e.KeyCode
                 Case Keys.Escape
-                    CancelEdit() : e.Handled = True
+                    EndEdit() : e.Handled = True
                 Case Keys.Enter
                     If mText.Multiline AndAlso e.Modifiers = Keys.Shift Then Return
                     e.Handled = True : e.SuppressKeyPress = True
@@ -1125,7 +1119,7 @@ Namespace FarPoint.Win.Spread
         End Sub
 
         Private Sub mCombo_KeyDown(sender As Object, e As KeyEventArgs) Handles mCombo.KeyDown
-            If e.KeyCode = Keys.Escape Then CancelEdit() : e.Handled = True
+            If e.KeyCode = Keys.Escape Then EndEdit() : e.Handled = True
             If e.KeyCode = Keys.Enter Then e.Handled = True : CommitEdit()
         End Sub
 
@@ -1135,27 +1129,16 @@ Namespace FarPoint.Win.Spread
 #End Region
 
 #Region "Search and printing"
-        ''' <summary>Finds the first cell, from (rowStart, columnStart) on, whose text matches; row and column stay -1 when none does.</summary>
+        ''' <summary>Finds the first cell, from (rowStart, columnStart) on, whose text equals searchString in any case (what the
+        ''' callers ask for: exact, case-insensitive, no regular expression, not in notes); row and column stay -1 when none does.</summary>
         Public Sub Search(sheetIndex As Integer, searchString As String, matchCase As Boolean, exactMatch As Boolean,
                           useRegularExpression As Boolean, searchNotes As Boolean, rowStart As Integer, columnStart As Integer,
                           ByRef rowFound As Integer, ByRef columnFound As Integer)
             rowFound = -1 : columnFound = -1
             Dim S As SheetView = mSheets(sheetIndex)
-            Dim cmp As StringComparison = If(matchCase, StringComparison.Ordinal, StringComparison.OrdinalIgnoreCase)
             For r As Integer = Math.Max(0, rowStart) To S.RowCount - 1
                 For c As Integer = Math.Max(0, columnStart) To S.ColumnCount - 1
-                    Dim cd As CellData = S.GetCellData(SheetArea.Data, r, c, False)
-                    Dim t As String = If(searchNotes, If(cd Is Nothing, Nothing, cd.Note), S.GetText(SheetArea.Data, r, c))
-                    If t Is Nothing Then Continue For
-                    Dim hit As Boolean
-                    If useRegularExpression Then
-                        hit = System.Text.RegularExpressions.Regex.IsMatch(t, searchString, If(matchCase, System.Text.RegularExpressions.RegexOptions.None, System.Text.RegularExpressions.RegexOptions.IgnoreCase))
-                    ElseIf exactMatch Then
-                        hit = String.Equals(t, searchString, cmp)
-                    Else
-                        hit = t.IndexOf(searchString, cmp) >= 0
-                    End If
-                    If hit Then rowFound = r : columnFound = c : Return
+                    If String.Equals(S.GetText(SheetArea.Data, r, c), searchString, StringComparison.OrdinalIgnoreCase) Then rowFound = r : columnFound = c : Return
                 Next
             Next
         End Sub

@@ -556,19 +556,17 @@ Namespace FarPoint.Win.Spread
             Return CInt(If(l.Size >= 0, l.Size, def.Size))
         End Function
 
-        ''' <summary>The width the widest text of a column needs.</summary>
+        ''' <summary>The width the widest text of a column needs. Every row counts: the callers pass False for
+        ''' ignoreSpans and ignoreHiddenRows.</summary>
         Public Function GetPreferredColumnWidth(column As Integer, Optional ignoreHeaders As Boolean = False,
                                                 Optional ignoreSpans As Boolean = False, Optional ignoreHiddenRows As Boolean = False) As Single
-            Return PreferredWidth(SheetArea.Data, column, ignoreHeaders, ignoreSpans, ignoreHiddenRows)
+            Return PreferredWidth(SheetArea.Data, column, ignoreHeaders)
         End Function
 
-        Friend Function PreferredWidth(area As SheetArea, column As Integer, ignoreHeaders As Boolean, ignoreSpans As Boolean, ignoreHidden As Boolean) As Single
+        Friend Function PreferredWidth(area As SheetArea, column As Integer, ignoreHeaders As Boolean) As Single
             Dim w As Integer = 0
             Dim cellArea As SheetArea = If(area = SheetArea.RowHeader, SheetArea.RowHeader, SheetArea.Data)
             For r As Integer = 0 To RowList.Count - 1
-                If ignoreHidden AndAlso Not RowList(r).Visible Then Continue For
-                Dim cd As CellData = If(cellArea = SheetArea.Data, GetCellData(cellArea, r, column, False), Nothing)
-                If ignoreSpans AndAlso cd IsNot Nothing AndAlso cd.ColumnSpan > 1 Then Continue For
                 w = Math.Max(w, MeasureCell(cellArea, r, column).Width)
             Next
             If Not ignoreHeaders AndAlso area <> SheetArea.RowHeader Then
@@ -632,10 +630,10 @@ Namespace FarPoint.Win.Spread
         End Sub
 
         ''' <summary>Sorts the rows by one column, leaving the frozen trailing rows at the bottom, and marks the column as sorted.</summary>
-        Public Sub AutoSortColumn(column As Integer, ascending As Boolean, Optional showIndicator As Boolean = True)
+        Public Sub AutoSortColumn(column As Integer, ascending As Boolean)
             SortForAutoSort(column, ascending, False)
             For Each cd In ColList : cd.SortAscending = Nothing : Next
-            If showIndicator Then ColList(column).SortAscending = ascending
+            ColList(column).SortAscending = ascending
             Invalidate()
         End Sub
 

@@ -162,7 +162,7 @@ Namespace FarPoint.Win.Spread
 
     ''' <summary>A set of colours and grid lines applied to a whole sheet at once.</summary>
     Public Class SheetSkin
-        Friend ReadOnly Name As String, BackColor As Color, CellBackColor As Color, CellForeColor As Color,
+        Friend ReadOnly BackColor As Color, CellBackColor As Color, CellForeColor As Color,
             GridLineColor As Color, GridLines As GridLines, HeaderBackColor As Color, HeaderForeColor As Color
         Public Sub New(name As String, backColor As Color, cellBackColor As Color, cellForeColor As Color, gridLineColor As Color,
                        gridLines As GridLines, headerBackColor As Color, headerForeColor As Color,
@@ -170,7 +170,7 @@ Namespace FarPoint.Win.Spread
                        option1 As Boolean, option2 As Boolean, option3 As Boolean, option4 As Boolean,
                        option5 As Boolean, option6 As Boolean, option7 As Boolean, option8 As Boolean,
                        style1 As String, style2 As String, style3 As String, style4 As String, style5 As String)
-            Me.Name = name : Me.BackColor = backColor : Me.CellBackColor = cellBackColor : Me.CellForeColor = cellForeColor
+            Me.BackColor = backColor : Me.CellBackColor = cellBackColor : Me.CellForeColor = cellForeColor
             Me.GridLineColor = gridLineColor : Me.GridLines = gridLines
             Me.HeaderBackColor = headerBackColor : Me.HeaderForeColor = headerForeColor
         End Sub

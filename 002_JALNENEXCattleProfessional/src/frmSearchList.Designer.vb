@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmSearchMixOutputs
+Partial Class frmSearchList
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -73,7 +73,7 @@ Partial Class frmSearchMixOutputs
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.TabIndex = 4
         '
-        'frmSearchMixOutputs
+        'frmSearchList
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -91,8 +91,8 @@ Partial Class frmSearchMixOutputs
         Me.AcceptButton = Me.btnSelect
         Me.CancelButton = Me.btnCancel
         Me.MinimumSize = New System.Drawing.Size(240, 200)
-        Me.Name = "frmSearchMixOutputs"
-        Me.Text = "Search Mix Outputs"
+        Me.Name = "frmSearchList"
+        Me.Text = "Search"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

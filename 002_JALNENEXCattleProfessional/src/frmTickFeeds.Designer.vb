@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmRemoveFeeds
+Partial Class frmTickFeeds
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -21,7 +21,7 @@ Partial Class frmRemoveFeeds
     Private Sub InitializeComponent()
         Me.lblFeeds = New System.Windows.Forms.Label()
         Me.clbFeeds = New System.Windows.Forms.CheckedListBox()
-        Me.btnRemove = New System.Windows.Forms.Button()
+        Me.btnOK = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -29,7 +29,7 @@ Partial Class frmRemoveFeeds
         '
         Me.lblFeeds.Location = New System.Drawing.Point(12, 9)
         Me.lblFeeds.Size = New System.Drawing.Size(340, 17)
-        Me.lblFeeds.Text = "Tick the feeds to remove:"
+        Me.lblFeeds.Text = "Tick the feeds:"
         Me.lblFeeds.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblFeeds.Name = "lblFeeds"
         Me.lblFeeds.TabIndex = 0
@@ -37,7 +37,7 @@ Partial Class frmRemoveFeeds
         'clbFeeds
         '
         Me.clbFeeds.Location = New System.Drawing.Point(12, 29)
-        Me.clbFeeds.Size = New System.Drawing.Size(340, 300)
+        Me.clbFeeds.Size = New System.Drawing.Size(340, 340)
         Me.clbFeeds.CheckOnClick = True
         Me.clbFeeds.FormattingEnabled = True
         Me.clbFeeds.IntegralHeight = False
@@ -45,19 +45,19 @@ Partial Class frmRemoveFeeds
         Me.clbFeeds.Name = "clbFeeds"
         Me.clbFeeds.TabIndex = 1
         '
-        'btnRemove
+        'btnOK
         '
-        Me.btnRemove.Location = New System.Drawing.Point(196, 337)
-        Me.btnRemove.Size = New System.Drawing.Size(75, 25)
-        Me.btnRemove.Text = "Remove"
-        Me.btnRemove.UseVisualStyleBackColor = True
-        Me.btnRemove.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnRemove.Name = "btnRemove"
-        Me.btnRemove.TabIndex = 2
+        Me.btnOK.Location = New System.Drawing.Point(196, 377)
+        Me.btnOK.Size = New System.Drawing.Size(75, 25)
+        Me.btnOK.Text = "OK"
+        Me.btnOK.UseVisualStyleBackColor = True
+        Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.TabIndex = 2
         '
         'btnCancel
         '
-        Me.btnCancel.Location = New System.Drawing.Point(277, 337)
+        Me.btnCancel.Location = New System.Drawing.Point(277, 377)
         Me.btnCancel.Size = New System.Drawing.Size(75, 25)
         Me.btnCancel.Text = "Cancel"
         Me.btnCancel.UseVisualStyleBackColor = True
@@ -65,21 +65,21 @@ Partial Class frmRemoveFeeds
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.TabIndex = 3
         '
-        'frmRemoveFeeds
+        'frmTickFeeds
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(364, 372)
+        Me.ClientSize = New System.Drawing.Size(364, 412)
         Me.Controls.Add(Me.lblFeeds)
         Me.Controls.Add(Me.clbFeeds)
-        Me.Controls.Add(Me.btnRemove)
+        Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.btnCancel)
         Me.MinimizeBox = False
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.CancelButton = Me.btnCancel
-        Me.Name = "frmRemoveFeeds"
-        Me.Text = "Remove Feeds"
+        Me.Name = "frmTickFeeds"
+        Me.Text = "Feeds"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -87,6 +87,6 @@ Partial Class frmRemoveFeeds
 
     Friend WithEvents lblFeeds As System.Windows.Forms.Label
     Friend WithEvents clbFeeds As System.Windows.Forms.CheckedListBox
-    Friend WithEvents btnRemove As System.Windows.Forms.Button
+    Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmFeedNotes
+Partial Class frmNotes
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -19,7 +19,7 @@ Partial Class frmFeedNotes
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.lblList = New System.Windows.Forms.Label()
-        Me.lstFeeds = New System.Windows.Forms.ListBox()
+        Me.lstItems = New System.Windows.Forms.ListBox()
         Me.lblNotes = New System.Windows.Forms.Label()
         Me.txtNotes = New System.Windows.Forms.TextBox()
         Me.btnSave = New System.Windows.Forms.Button()
@@ -33,13 +33,13 @@ Partial Class frmFeedNotes
         Me.lblList.Name = "lblList"
         Me.lblList.AutoSize = True
         '
-        'lstFeeds
+        'lstItems
         '
-        Me.lstFeeds.Location = New System.Drawing.Point(12, 30)
-        Me.lstFeeds.Size = New System.Drawing.Size(250, 340)
-        Me.lstFeeds.Name = "lstFeeds"
-        Me.lstFeeds.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Bottom, System.Windows.Forms.AnchorStyles)
-        Me.lstFeeds.IntegralHeight = False
+        Me.lstItems.Location = New System.Drawing.Point(12, 30)
+        Me.lstItems.Size = New System.Drawing.Size(250, 340)
+        Me.lstItems.Name = "lstItems"
+        Me.lstItems.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Bottom, System.Windows.Forms.AnchorStyles)
+        Me.lstItems.IntegralHeight = False
         '
         'lblNotes
         '
@@ -73,26 +73,25 @@ Partial Class frmFeedNotes
         Me.btnClose.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
         '
-        'frmFeedNotes
+        'frmNotes
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(640, 420)
         Me.Controls.Add(Me.lblList)
-        Me.Controls.Add(Me.lstFeeds)
+        Me.Controls.Add(Me.lstItems)
         Me.Controls.Add(Me.lblNotes)
         Me.Controls.Add(Me.txtNotes)
         Me.Controls.Add(Me.btnSave)
         Me.Controls.Add(Me.btnClose)
         Me.CancelButton = Me.btnClose
-        Me.Name = "frmFeedNotes"
+        Me.Name = "frmNotes"
         Me.ShowIcon = False
-        Me.Text = "Feed Notes"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
     Friend WithEvents lblList As System.Windows.Forms.Label
-    Friend WithEvents lstFeeds As System.Windows.Forms.ListBox
+    Friend WithEvents lstItems As System.Windows.Forms.ListBox
     Friend WithEvents lblNotes As System.Windows.Forms.Label
     Friend WithEvents txtNotes As System.Windows.Forms.TextBox
     Friend WithEvents btnSave As System.Windows.Forms.Button

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmReorderFarmFeeds
+Partial Class frmReorderList
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -86,7 +86,7 @@ Partial Class frmReorderFarmFeeds
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.TabIndex = 5
         '
-        'frmReorderFarmFeeds
+        'frmReorderList
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -103,8 +103,8 @@ Partial Class frmReorderFarmFeeds
         Me.AcceptButton = Me.btnOK
         Me.CancelButton = Me.btnCancel
         Me.MinimumSize = New System.Drawing.Size(340, 260)
-        Me.Name = "frmReorderFarmFeeds"
-        Me.Text = "Reorder Farm Feeds"
+        Me.Name = "frmReorderList"
+        Me.Text = "Reorder"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmCreate_CTF_ExportFile
+Partial Class frmExport_Group_Rations
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -58,7 +58,7 @@ Partial Class frmCreate_CTF_ExportFile
         Me.btnClose.TabIndex = 3
         Me.btnClose.Text = "Close"
         '
-        'frmCreate_CTF_ExportFile
+        'frmExport_Group_Rations
         '
         Me.AcceptButton = Me.btnExport
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -72,7 +72,7 @@ Partial Class frmCreate_CTF_ExportFile
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "frmCreate_CTF_ExportFile"
+        Me.Name = "frmExport_Group_Rations"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.ResumeLayout(False)
