@@ -153,6 +153,38 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Ration_report_saved_as_pictures_keeps_the_summary_on_the_page()
+        Dim C = MakeGroup("Saved Report Farm")
+        Create_Report(New List(Of String) From {"Ration Report"}, C, False)
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        Dim Png = IO.Path.Combine(ProgramStart.DataFolder, "Ration Report.png")
+        Try
+            ' The preview's Save button, answered as a user answers the file dialog.
+            With_Modals(Sub() X.PrintPreview.ToolBars.File.Save.PerformClick(), Function(G) Save_As(G, Png))
+        Finally
+            X.Close()
+        End Try
+        ' The summary block, wider than the page, is laid onto it: nothing reaches the right margin.
+        Using Page As New Drawing.Bitmap(IO.Path.ChangeExtension(Png, Nothing) & "_1.png")
+            Dim Margin = CInt(0.635 / 2.54 * 150) - 2
+            Dim Ink = From px In Enumerable.Range(Page.Width - Margin, Margin), py In Enumerable.Range(0, Page.Height)
+                      Where Page.GetPixel(px, py).GetBrightness() < 0.8
+            Assert.Empty(Ink)
+        End Using
+    End Sub
+
+    ''' <summary>Answers a save dialog with the file name Path.</summary>
+    Private Shared Function Save_As(G As Windows.Forms.Form, Path As String) As Boolean
+        Dim All As Func(Of Windows.Forms.Control, IEnumerable(Of Windows.Forms.Control)) = Nothing
+        All = Function(Ctl) Ctl.Controls.Cast(Of Windows.Forms.Control)().SelectMany(Function(x) {x}.Concat(All(x)))
+        Dim Name = All(G).OfType(Of Windows.Forms.ComboBox)().FirstOrDefault(Function(x) x.GetType() Is GetType(Windows.Forms.ComboBox) AndAlso x.DropDownStyle <> Windows.Forms.ComboBoxStyle.DropDownList)
+        If Name Is Nothing Then Return False
+        Name.Text = Path
+        All(G).OfType(Of Windows.Forms.Button)().First(Function(x) x.Text.Replace("&", "") = "Save").PerformClick()
+        Return True
+    End Function
+
+    <Fact>
     Public Sub Ration_output_template_sets_the_groups_outputs_and_their_order()
         Dim C = MakeGroup("Template Farm")
         Dim Count = C.RecipeOutputs.Count
@@ -254,6 +286,33 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Nutrient_contributions_report_totals_each_nutrient_ticked()
+        Dim C = MakeGroup("Contributions Farm")
+        ' Three nutrients ticked on the report's options, as the recipe screen's menu opens them.
+        With_Modals(Sub() Show_Nutrient_Contributions_Report(C),
+                    Function(G)
+                        Dim F = TryCast(G, frmNutrientContributionsReport)
+                        If F Is Nothing Then Return False
+                        For Each N In {"MP", "NDF", "Ca (g)"}
+                            F.clbNutrients.SetItemChecked(F.clbNutrients.Items.IndexOf(RM.GetString(N)), True)
+                        Next
+                        F.chkCharts.Checked = False
+                        F.btnCreate.PerformClick()
+                        Return True
+                    End Function)
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        X.Close()
+        Dim T = Tables(X.Doc).Last()
+        Dim Total = Column(T, 0).IndexOf(RM.GetString("Total"))
+        Assert.Equal(FeedNames.Length + 2, Total)
+        For col = 1 To 3
+            Dim Sum = Enumerable.Range(1, FeedNames.Length).Sum(Function(r) If(IsNumeric(T.Cells(r, col).Text), CSng(T.Cells(r, col).Text), 0))
+            Assert.True(Sum > 0)
+            Assert.Equal(Format(Sum, "0.000"), T.Cells(Total, col).Text)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Custom_report_is_saved_read_back_and_pulls_the_groups_values()
         Dim C = MakeGroup("Custom Report Farm")
         Dim CR As New clsCustomReport("Intake Check", New List(Of String) From {"DMI", "", "Milk Production", "Name", "", ""}, True)
@@ -318,6 +377,22 @@ Public Class ReportsTests
         Assert.Equal("OK", Save_Historical_Report(New clsCustomReport("Milk History", New List(Of String) From {"Milk Production"}, False)))
         Assert.Contains("Milk History", Get_Historical_Reports())
         Assert.Equal({"Milk Production"}, Get_Historical_Report("Milk History").Outputs)
+    End Sub
+
+    <Fact>
+    Public Sub Captured_data_reports_screen_opens_on_the_captured_groups_and_dates()
+        Dim C = MakeGroup("Captured Screen Farm")
+        Capture_Outputs(C, Outputs_CN)
+        ' The Tools menu item's own handler.
+        Run(MainForm, "mnuBtnHistorical_Reports_Click", MainForm, EventArgs.Empty)
+        Dim F = Captured_Data_Reports_Screen
+        Try
+            Assert.Equal({"Barn - Fresh Cows"}, F.clbGroups.Items.Cast(Of String)())
+            Assert.Equal(Today, F.dtpFrom.Value)
+            Assert.Equal(Today, F.dtpTo.Value)
+        Finally
+            Close_Screen(F)
+        End Try
     End Sub
 
 End Class

@@ -366,17 +366,9 @@ Partial Module mod_ReportsCode
 
             Next i
 
-            'Sum total for the first column
+            'Sum total for each nutrient's column
             'Skip a row
             TotalRows = TotalRows + 2
-            ColumnTotal = 0
-            ' The total adds the formatted text of column 1, so it sums the three-decimal rounded
-            ' values and skips "-" cells. Only the first nutrient's column is totaled.
-            For j = 1 To Feeds.Count
-                If IsNumeric(.Cells(j, 1).Text) Then
-                    ColumnTotal += CSng(.Cells(j, 1).Text)
-                End If
-            Next
             .Cells(TotalRows, 0).Text = RM.GetString("Total")
             If OutType = "Feed" Then
                 .Cells(TotalRows, 0).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Left
@@ -387,15 +379,28 @@ Partial Module mod_ReportsCode
             .Cells(TotalRows, 0).Style.Padding.Left = New C1.C1Preview.Unit(0.1, C1.C1Preview.UnitTypeEnum.Cm)
             .Cells(TotalRows, 0).Style.Padding.Right = New C1.C1Preview.Unit(0.3, C1.C1Preview.UnitTypeEnum.Cm)
 
-            .Cells(TotalRows, 1).Text = Format(ColumnTotal, "0.000")
-            .Cells(TotalRows, 1).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
-            .Cells(TotalRows, 1).Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
-            .Cells(TotalRows, 1).Style.Padding.Right = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
+            ' The total adds the formatted text of each nutrient's column, so it sums the
+            ' three-decimal rounded values and skips "-" cells.
+            For ColNum = 1 To NutrientNames.Count
+                ColumnTotal = 0
+                For j = 1 To Feeds.Count
+                    If IsNumeric(.Cells(j, ColNum).Text) Then
+                        ColumnTotal += CSng(.Cells(j, ColNum).Text)
+                    End If
+                Next
+                .Cells(TotalRows, ColNum).Text = Format(ColumnTotal, "0.000")
+                .Cells(TotalRows, ColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
+                .Cells(TotalRows, ColNum).Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
+                .Cells(TotalRows, ColNum).Style.Padding.Right = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
+            Next
 
-            .Cells(TotalRows, 2).Text = Format(100, "0.00")
-            .Cells(TotalRows, 2).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
-            .Cells(TotalRows, 2).Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
-            .Cells(TotalRows, 2).Style.Padding.Right = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
+            ' A single nutrient's second column is its "% of Total".
+            If SingleOutput Then
+                .Cells(TotalRows, 2).Text = Format(100, "0.00")
+                .Cells(TotalRows, 2).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
+                .Cells(TotalRows, 2).Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
+                .Cells(TotalRows, 2).Style.Padding.Right = New C1.C1Preview.Unit(1, C1.C1Preview.UnitTypeEnum.Cm)
+            End If
 
             ' Row 0 repeats as the header on every page.
             .RowGroups(0, 1).Header = C1.C1Preview.TableHeaderEnum.Page

@@ -2,8 +2,8 @@
 ' C1PrintDocument.Generate runs. Body objects are stacked top to bottom (or left to right when the
 ' document's Stacking says so); an object with X or Y set is placed there, measured from the
 ' paper's top left corner. Tables split between rows onto further pages and repeat their header
-' rows. Every page gets the page layout's watermark, header and footer. The result is a list of
-' drawing steps per page, in points.
+' rows; a table wider than the page is narrowed to fit it. Every page gets the page layout's
+' watermark, header and footer. The result is a list of drawing steps per page, in points.
 Imports System.Drawing
 
 Namespace C1.C1Preview
@@ -353,6 +353,11 @@ Namespace C1.C1Preview
                 For Each c As Integer In autoCols
                     geo.ColW(c) = If(width >= 0 AndAlso share > 0, share, NaturalColWidth(t, geo, c))
                 Next
+            End If
+            ' A table wider than the page is fitted to it: its columns narrowed in proportion.
+            Dim fit As Single = BodyWidth / Math.Max(geo.ColW.Sum(), 1)
+            If fit < 1 Then
+                For c As Integer = 0 To nC - 1 : geo.ColW(c) *= fit : Next
             End If
             For r As Integer = 0 To nR - 1
                 Dim row As TableRow = t.Rows.Find(r)

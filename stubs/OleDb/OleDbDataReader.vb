@@ -21,6 +21,13 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
+        ''' <summary>The value of the column at the given position in the current row.</summary>
+        Default Public ReadOnly Property Item(ByVal Ordinal As Integer) As Object
+            Get
+                Return Sqlite.GetValue(Ordinal)
+            End Get
+        End Property
+
         Public ReadOnly Property HasRows As Boolean
             Get
                 Return Sqlite.HasRows
