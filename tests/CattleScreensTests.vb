@@ -53,6 +53,25 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Cattle_screen_keeps_each_value_on_its_row_when_a_weight_is_typed()
+        New_Farm("Rows Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        ' The edit writes the group's column again, which must keep to the sheet's rows.
+        Type_In(Screen.fpCattleInputs, "Barn", "Cows", "Mean FBW (kg)", "620")
+        Dim S As SheetView = Screen.fpCattleInputs.ActiveSheet
+        Dim Shown = Function(Tag As String) S.Cells(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = Tag), S.ActiveColumnIndex).Value
+        Dim Cows = Farm.Locations("Barn").Get_Group("Cows")
+        Assert.Equal(CultureSpecificVal(Cows.CoatCondition), Shown("Coat Condition"))
+        Assert.Equal(CultureSpecificVal(Cows.HowToComputeGain), Shown("How To Compute Gain?"))
+        Assert.Equal(620.0F, Stored("Barn", "Cows").MeanFBW)
+        Close_Screen(Screen)
+    End Sub
+
+    <Fact>
     Public Sub Cattle_screen_refuses_values_outside_the_animal_type_limits_and_keeps_the_group()
         New_Farm("Limits Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))

@@ -450,9 +450,7 @@ Partial Public Class frmCattleInputs
                 .Cells(row, col).CellType = cboAdditive
                 .Cells(row, col).Value = CultureSpecificVal(Cattle.Additive)
                 .Cells(row, col).Locked = False
-                ' Each additive branch advances row once here, and the HairDepth step advances it
-                ' again, so one sheet row is always skipped between Additive and HairDepth. Keep
-                ' both increments if the row layout below depends on it.
+                ' Each additive branch advances row to the HairDepth row.
                 row += 1
             Else
                 Select Case AnimalType
@@ -470,7 +468,6 @@ Partial Public Class frmCattleInputs
             End If
 
             'Row ??? HairDepth
-            row += 1
             ' The metric display uses one decimal place and the other display uses two.
             If My.Settings.Metric = True Then
                 .Cells(row, col).CellType = Decimal1Cell
