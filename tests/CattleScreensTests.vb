@@ -13,6 +13,34 @@ Public Class CattleScreensTests
     End Function
 
     <Fact>
+    Public Sub Barns_screen_adds_a_new_farms_first_barn_and_deletes_it()
+        New_Farm("Barns Farm")
+        Run(MainForm, "mnuBtnLocations_Click", MainForm, EventArgs.Empty)
+        Dim Screen As frmLocations = Locations_Screen
+        ' The main window stays hidden, so its child screen's buttons are clicked by their Click event.
+        Dim Press = Sub(Text As String) Run(Screen.Controls.OfType(Of Button).Single(Function(B) B.Text = RM.GetString(Text)), "OnClick", EventArgs.Empty)
+        With_Modals(Sub() Press("New"),
+                    Function(D)
+                        If Not D.Controls.OfType(Of TextBox).Any Then Return False
+                        D.Controls.OfType(Of TextBox).Single.Text = "North Barn"
+                        D.AcceptButton.PerformClick()
+                        Return True
+                    End Function)
+        Assert.Equal({"North Barn"}, Farm.Location_Names)
+        Assert.Equal({"North Barn"}, FarmDB_Get_Locations.Select(Function(L) L.Name))
+        Assert.Equal("North Barn", Screen.fpLocations.ActiveSheet.ColumnHeader.Cells(0, 0).Text)
+
+        ' Delete takes the barn of the selected column, once the user says Yes.
+        Screen.fpLocations.ActiveSheet.SetActiveCell(1, 0)
+        Dim Titles = With_Modals(Sub() Press("Delete"))
+        Assert.Equal({Screen.Text}, Titles)
+        Assert.Empty(Farm.Location_Names)
+        Assert.Empty(FarmDB_Get_Locations)
+        Assert.Equal(0, Screen.fpLocations.ActiveSheet.ColumnCount)
+        Close_Screen(Screen)
+    End Sub
+
+    <Fact>
     Public Sub Inputs_typed_on_the_cattle_and_sheep_screens_reach_the_group_the_farm_file_and_its_requirements()
         New_Farm("Inputs Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))

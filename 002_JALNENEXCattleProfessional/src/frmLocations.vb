@@ -3,7 +3,8 @@ Imports FarPoint.Win.Spread
 ''' <summary>
 ''' The barns/lots screen: one column per location, one row per location value, edited in place
 ''' through Action__Edit_Location (names through Action__Rename_Location). Values are shown in the
-''' units the settings choose and stored in metric units.
+''' units the settings choose and stored in metric units. Barns are added and deleted through
+''' Action__Create_Location and Action__Delete_Location.
 ''' </summary>
 Public Class frmLocations
 
@@ -19,6 +20,8 @@ Public Class frmLocations
 
     Public Sub New()
         InitializeComponent()
+        btnNewLocation.Text = RM.GetString("New")
+        btnDeleteLocation.Text = RM.GetString("Delete")
         SetUp()
     End Sub
 
@@ -120,6 +123,27 @@ Public Class frmLocations
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
         SetUp_Locations_Spread()
+    End Sub
+
+    Private Sub btnNewLocation_Click(sender As Object, e As EventArgs) Handles btnNewLocation.Click
+        Dim Name As String = Trim(InputBox(RM.GetString("Enter the name of the new barn/lot:"), RM.GetString("New Barn/Lot")))
+        If Name = "" Then Exit Sub
+        If Farm.Location_Names.Contains(Name) Then
+            MsgBox(RM.GetString("A barn/lot with this name already exists."), MsgBoxStyle.Information, Me.Text)
+        Else
+            Action__Create_Location(Name)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the barn/lot of the selected column, with its groups.
+    ''' </summary>
+    Private Sub btnDeleteLocation_Click(sender As Object, e As EventArgs) Handles btnDeleteLocation.Click
+        Dim c As Integer = fpLocations.ActiveSheet.ActiveColumnIndex
+        If c < 0 OrElse c >= Farm.Locations.Count Then Exit Sub
+        Dim Name As String = Farm.Locations(c).Name
+        If MsgBox(RM.GetString("Delete the barn/lot") & " " & Name & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Me.Text) <> MsgBoxResult.Yes Then Exit Sub
+        Action__Delete_Location(Name)
     End Sub
 
     Private Sub frmLocations_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
