@@ -134,6 +134,32 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub ADG_calculator_leaves_the_worked_out_gain_as_the_groups_ADG()
+        New_Farm("ADG Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("Use Target SWG", Farm.Locations("Barn").Get_Group("Cows").HowToComputeGain)
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        Screen.fpCattleInputs.ActiveSheet = Screen.fpCattleInputs.Sheets.Cast(Of SheetView).First(Function(x) x.SheetName = "Barn")
+        Dim Item = Screen.tbtnADGCalculator.SubItems.First(Function(G) G.Text = "Cows")
+        With_Modals(Sub() Run(Item, "OnClick", EventArgs.Empty),
+                    Function(D)
+                        If TypeOf D IsNot frmADG_Calculator Then Return False
+                        Dim C = CType(D, frmADG_Calculator)
+                        C.nudStartWeight.Value = 600
+                        C.nudEndWeight.Value = 630
+                        C.nudDays.Value = 60
+                        C.btnApply.PerformClick()
+                        Return True
+                    End Function)
+        Close_Screen(Screen)
+        Near(0.5, Farm.Locations("Barn").Get_Group("Cows").ADG)
+        Near(0.5, Stored("Barn", "Cows").ADG)
+    End Sub
+
+    <Fact>
     Public Sub Settings_file_written_by_the_generator_reads_back_and_is_applied_unless_expired()
         New_Farm("Settings Farm")
         Dim S = MySettings.Default

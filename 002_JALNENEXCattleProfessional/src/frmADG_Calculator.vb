@@ -3,7 +3,8 @@ Imports JALNENEX.Cattle_Class_Library
 ''' <summary>
 ''' Works out a group's average daily gain from a start weight, an end weight and the days between
 ''' them (by default the group's period-in and period-out weights and days in period), and on
-''' Apply stores it as the group's ADG through Action__Edit_Cattle.
+''' Apply stores it as the group's ADG through Action__Edit_Cattle, with the gain method set to
+''' Use Inputted ADG as the cattle screen asks before ADG can be typed.
 ''' </summary>
 Public Class frmADG_Calculator
 
@@ -44,6 +45,7 @@ Public Class frmADG_Calculator
             MsgBox(RM.GetString("The end weight must not be below the start weight."), MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
+        If C.HowToComputeGain <> "Use Inputted ADG" Then Action__Edit_Cattle(C.Location, C.Name, "How To Compute Gain?", C.HowToComputeGain, "Use Inputted ADG", Action_Caller.ADG_Calculator)
         Action__Edit_Cattle(C.Location, C.Name, "ADG", C.ADG, ADG(), Action_Caller.ADG_Calculator)
         Me.DialogResult = DialogResult.OK
         Me.Close()
