@@ -160,6 +160,30 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Reorder_cattle_stores_the_moved_groups_order()
+        New_Farm("Reorder Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Fresh", "Lactating Dairy Cow"))
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        With_Modals(Sub() Run(Screen.tbtnReorderCattle, "OnClick", EventArgs.Empty),
+                    Function(D)
+                        If TypeOf D IsNot frmReorderCattle Then Return False
+                        Dim R = CType(D, frmReorderCattle)
+                        R.fpCattle.Sheets(0).SetActiveCell(0, 1)
+                        R.btnDown.PerformClick()
+                        R.btnOK.PerformClick()
+                        Return True
+                    End Function)
+        Assert.Equal({"Fresh", "Cows"}, FarmDB_Get_Ordered_Cattle_List("Barn", "CATTLE").Select(Function(G) G.Name))
+        Dim S As SheetView = Screen.fpCattleInputs.Sheets.Cast(Of SheetView).First(Function(x) x.SheetName = "Barn")
+        Assert.Equal({"Fresh", "Cows"}, {S.ColumnHeader.Columns(0).Label, S.ColumnHeader.Columns(1).Label})
+        Close_Screen(Screen)
+    End Sub
+
+    <Fact>
     Public Sub Settings_file_written_by_the_generator_reads_back_and_is_applied_unless_expired()
         New_Farm("Settings Farm")
         Dim S = MySettings.Default

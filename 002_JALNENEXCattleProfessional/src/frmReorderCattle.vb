@@ -60,7 +60,7 @@ Public Class frmReorderCattle
         Dim All As List(Of Cattle_Group) = FarmDB_Get_Ordered_Cattle_List("", "NONE")
         Dim Next_Group As Integer = 0
         For i As Integer = 0 To All.Count - 1
-            If Groups.Contains(All(i)) Then
+            If Groups.Exists(Function(G) G.Location = All(i).Location AndAlso G.Name = All(i).Name) Then
                 All(i) = Groups(Next_Group)
                 Next_Group += 1
             End If
