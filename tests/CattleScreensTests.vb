@@ -13,6 +13,34 @@ Public Class CattleScreensTests
     End Function
 
     <Fact>
+    Public Sub Barns_screen_adds_a_new_farms_first_barn_and_deletes_it()
+        New_Farm("Barns Farm")
+        Run(MainForm, "mnuBtnLocations_Click", MainForm, EventArgs.Empty)
+        Dim Screen As frmLocations = Locations_Screen
+        ' The main window stays hidden, so its child screen's buttons are clicked by their Click event.
+        Dim Press = Sub(Text As String) Run(Screen.Controls.OfType(Of Button).Single(Function(B) B.Text = RM.GetString(Text)), "OnClick", EventArgs.Empty)
+        With_Modals(Sub() Press("New"),
+                    Function(D)
+                        If Not D.Controls.OfType(Of TextBox).Any Then Return False
+                        D.Controls.OfType(Of TextBox).Single.Text = "North Barn"
+                        D.AcceptButton.PerformClick()
+                        Return True
+                    End Function)
+        Assert.Equal({"North Barn"}, Farm.Location_Names)
+        Assert.Equal({"North Barn"}, FarmDB_Get_Locations.Select(Function(L) L.Name))
+        Assert.Equal("North Barn", Screen.fpLocations.ActiveSheet.ColumnHeader.Cells(0, 0).Text)
+
+        ' Delete takes the barn of the selected column, once the user says Yes.
+        Screen.fpLocations.ActiveSheet.SetActiveCell(1, 0)
+        Dim Titles = With_Modals(Sub() Press("Delete"))
+        Assert.Equal({Screen.Text}, Titles)
+        Assert.Empty(Farm.Location_Names)
+        Assert.Empty(FarmDB_Get_Locations)
+        Assert.Equal(0, Screen.fpLocations.ActiveSheet.ColumnCount)
+        Close_Screen(Screen)
+    End Sub
+
+    <Fact>
     Public Sub Inputs_typed_on_the_cattle_and_sheep_screens_reach_the_group_the_farm_file_and_its_requirements()
         New_Farm("Inputs Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))
@@ -53,6 +81,25 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Cattle_screen_keeps_each_value_on_its_row_when_a_weight_is_typed()
+        New_Farm("Rows Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        ' The edit writes the group's column again, which must keep to the sheet's rows.
+        Type_In(Screen.fpCattleInputs, "Barn", "Cows", "Mean FBW (kg)", "620")
+        Dim S As SheetView = Screen.fpCattleInputs.ActiveSheet
+        Dim Shown = Function(Tag As String) S.Cells(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = Tag), S.ActiveColumnIndex).Value
+        Dim Cows = Farm.Locations("Barn").Get_Group("Cows")
+        Assert.Equal(CultureSpecificVal(Cows.CoatCondition), Shown("Coat Condition"))
+        Assert.Equal(CultureSpecificVal(Cows.HowToComputeGain), Shown("How To Compute Gain?"))
+        Assert.Equal(620.0F, Stored("Barn", "Cows").MeanFBW)
+        Close_Screen(Screen)
+    End Sub
+
+    <Fact>
     Public Sub Cattle_screen_refuses_values_outside_the_animal_type_limits_and_keeps_the_group()
         New_Farm("Limits Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))
@@ -84,6 +131,56 @@ Public Class CattleScreensTests
         Assert.Equal("Invalid input", Action__Edit_Cattle("Barn", "", "Milk Production (kg/day)", Milk, 30))
         Assert.Equal("Invalid input", Action__Edit_Cattle("Barn", "Cows", "Milk Production (kg/day)", Milk, Nothing))
         Assert.Equal(Milk, Stored("Barn", "Cows").MilkProduction)
+    End Sub
+
+    <Fact>
+    Public Sub ADG_calculator_leaves_the_worked_out_gain_as_the_groups_ADG()
+        New_Farm("ADG Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("Use Target SWG", Farm.Locations("Barn").Get_Group("Cows").HowToComputeGain)
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        Screen.fpCattleInputs.ActiveSheet = Screen.fpCattleInputs.Sheets.Cast(Of SheetView).First(Function(x) x.SheetName = "Barn")
+        Dim Item = Screen.tbtnADGCalculator.SubItems.First(Function(G) G.Text = "Cows")
+        With_Modals(Sub() Run(Item, "OnClick", EventArgs.Empty),
+                    Function(D)
+                        If TypeOf D IsNot frmADG_Calculator Then Return False
+                        Dim C = CType(D, frmADG_Calculator)
+                        C.nudStartWeight.Value = 600
+                        C.nudEndWeight.Value = 630
+                        C.nudDays.Value = 60
+                        C.btnApply.PerformClick()
+                        Return True
+                    End Function)
+        Close_Screen(Screen)
+        Near(0.5, Farm.Locations("Barn").Get_Group("Cows").ADG)
+        Near(0.5, Stored("Barn", "Cows").ADG)
+    End Sub
+
+    <Fact>
+    Public Sub Reorder_cattle_stores_the_moved_groups_order()
+        New_Farm("Reorder Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Fresh", "Lactating Dairy Cow"))
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        With_Modals(Sub() Run(Screen.tbtnReorderCattle, "OnClick", EventArgs.Empty),
+                    Function(D)
+                        If TypeOf D IsNot frmReorderCattle Then Return False
+                        Dim R = CType(D, frmReorderCattle)
+                        R.fpCattle.Sheets(0).SetActiveCell(0, 1)
+                        R.btnDown.PerformClick()
+                        R.btnOK.PerformClick()
+                        Return True
+                    End Function)
+        Assert.Equal({"Fresh", "Cows"}, FarmDB_Get_Ordered_Cattle_List("Barn", "CATTLE").Select(Function(G) G.Name))
+        Dim S As SheetView = Screen.fpCattleInputs.Sheets.Cast(Of SheetView).First(Function(x) x.SheetName = "Barn")
+        Assert.Equal({"Fresh", "Cows"}, {S.ColumnHeader.Columns(0).Label, S.ColumnHeader.Columns(1).Label})
+        Close_Screen(Screen)
     End Sub
 
     <Fact>
