@@ -594,8 +594,14 @@ Partial Public Class frmFarmFeeds
         ' cancelled conversion skips the full SetUp.
         AA_Values_Converted = False
 
-        Convert_AA_Values = New frmAminoAcidConversion_v_6_5("Farm", "", False, True)
-        Convert_AA_Values.SetUp()
+        ' The tool's set-up fetches the AA Conversion feedbank; without it the tool can't open.
+        Try
+            Convert_AA_Values = New frmAminoAcidConversion_v_6_5("Farm", "", False, True)
+            Convert_AA_Values.SetUp()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, RM.GetString("Amino Acid Conversion Tool"))
+            Exit Sub
+        End Try
         Convert_AA_Values.ShowDialog()
         If AA_Values_Converted Then
             SetUp()

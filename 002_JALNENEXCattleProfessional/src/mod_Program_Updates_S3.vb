@@ -348,6 +348,11 @@ Module mod_Program_Updates_S3
         If CDate(FB_Last_Modified.ToShortDateString) > CDate(My_File_Modified.ToShortDateString) Then
             Dim Download As New clsJALNENEX_Download_S3(JALNENEX_Downloads_Enum.AA_Conversion_Feedbank)
             Dim DLG As New frmDownload_Dialog(Download)
+            ' The tool reads this feedbank as soon as this returns, so the download is waited for.
+            Do While DLG.Download_Result = ""
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
         End If
 
     End Sub
@@ -418,15 +423,17 @@ Module mod_Program_Updates_S3
 
     ''' <summary>
     ''' The date the file on the JALNENEX server was last changed. Throws when the server can't be
-    ''' reached or the file isn't there.
+    ''' reached or the file isn't there. Where the address is a file (a server folder on this
+    ''' machine), it is that file's date.
     ''' </summary>
     Public Function S3_Get_File_Last_Modified_Date(ByVal S3_Folder As String, ByVal FileName As String, ByVal BucketName As String) As Date
         Dim DL As New SprightlySoftAWS.S3.DownloadEstimate
-        Dim Request As Net.HttpWebRequest = CType(Net.WebRequest.Create(DL.BuildS3RequestURL(True, "s3.amazonaws.com", BucketName, S3_Folder & "/" & FileName, "")), Net.HttpWebRequest)
+        Dim Request As Net.WebRequest = Net.WebRequest.Create(DL.BuildS3RequestURL(True, "s3.amazonaws.com", BucketName, S3_Folder & "/" & FileName, ""))
         Request.Method = "HEAD"
         Request.Timeout = 15000
-        Using Response As Net.HttpWebResponse = CType(Request.GetResponse(), Net.HttpWebResponse)
-            Return Response.LastModified
+        Using Response As Net.WebResponse = Request.GetResponse()
+            If Request.RequestUri.IsFile Then Return IO.File.GetLastWriteTime(Request.RequestUri.LocalPath)
+            Return CType(Response, Net.HttpWebResponse).LastModified
         End Using
     End Function
 

@@ -1,7 +1,9 @@
 ' Stands in for EnterpriseDT edtFTPnet (EnterpriseDT.Net.Ftp.FTPConnection and its enums and event
 ' arguments), which can't be had here. The calls go to a real FTP server through the framework's own
 ' FtpWebRequest, one request per command; where the framework keeps the control connection open
-' between them (in this FTPConnection's own connection group), Close ends it.
+' between them (in this FTPConnection's own connection group), Close ends it. With the environment
+' variable JALNENEX_SERVER_FOLDER set to a folder on this machine, that folder stands in for whatever
+' server is named: ServerDirectory is a folder in it, and its files are listed and fetched from there.
 Imports System.IO
 Imports System.Net
 
@@ -43,7 +45,9 @@ Namespace EnterpriseDT.Net.Ftp
 
         ''' <summary>Logs in; throws when the server can't be reached or refuses the login.</summary>
         Public Sub Connect()
+            If Served() AndAlso Not Directory.Exists(Local("")) Then Throw New IOException("550 " & ServerDirectory & ": No such directory.")
             _Connected = True
+            If Served() Then Return
             Try
                 Using Response = Send(WebRequestMethods.Ftp.PrintWorkingDirectory, "")
                 End Using
@@ -55,6 +59,10 @@ Namespace EnterpriseDT.Net.Ftp
 
         ''' <summary>One entry per name in ServerDirectory, with the server's modification time.</summary>
         Public Function GetFileInfos() As FTPFile()
+            If Served() Then
+                Return Array.ConvertAll(New DirectoryInfo(Local("")).GetFileSystemInfos(),
+                                        Function(Entry) New FTPFile(Entry.Name, If(TypeOf Entry Is FileInfo, Entry.LastWriteTime, Date.MinValue)))
+            End If
             Dim Names As New List(Of String)
             Using Response = Send(WebRequestMethods.Ftp.ListDirectory, ""),
                   Reader As New StreamReader(Response.GetResponseStream())
@@ -82,6 +90,7 @@ Namespace EnterpriseDT.Net.Ftp
         End Function
 
         Public Function GetSize(ByVal RemoteFile As String) As Long
+            If Served() Then Return New FileInfo(Local(RemoteFile)).Length
             Using Response = Send(WebRequestMethods.Ftp.GetFileSize, RemoteFile)
                 Return Response.ContentLength
             End Using
@@ -94,8 +103,7 @@ Namespace EnterpriseDT.Net.Ftp
         Public Sub DownloadFile(ByVal LocalPath As String, ByVal RemoteFile As String)
             _Cancelled = False
             Try
-                Using Response = Send(WebRequestMethods.Ftp.DownloadFile, RemoteFile),
-                      Source = Response.GetResponseStream(),
+                Using Source As Stream = If(Served(), File.OpenRead(Local(RemoteFile)), Send(WebRequestMethods.Ftp.DownloadFile, RemoteFile).GetResponseStream()),
                       Target As New FileStream(LocalPath, FileMode.Create, FileAccess.Write)
                     Dim Buffer(65535) As Byte
                     Dim Total As Long = 0, NextNotice As Long = TransferNotifyInterval
@@ -128,9 +136,19 @@ Namespace EnterpriseDT.Net.Ftp
         ''' <summary>Closes the control connection; Abruptly also stops a running transfer.</summary>
         Public Sub Close(Optional ByVal Abruptly As Boolean = False)
             If Abruptly Then CancelTransfer()
-            If _Connected Then ServicePointManager.FindServicePoint(Address("")).CloseConnectionGroup(_Group)
+            If _Connected AndAlso Not Served() Then ServicePointManager.FindServicePoint(Address("")).CloseConnectionGroup(_Group)
             _Connected = False
         End Sub
+
+        Private Shared Function Served() As Boolean
+            Return Not String.IsNullOrEmpty(Environment.GetEnvironmentVariable("JALNENEX_SERVER_FOLDER"))
+        End Function
+
+        ''' <summary>The path of RemoteFile in ServerDirectory under JALNENEX_SERVER_FOLDER.</summary>
+        Private Function Local(ByVal RemoteFile As String) As String
+            Dim Folder As String = If(ServerDirectory, "").Replace("\"c, "/"c).Trim("/"c)
+            Return Path.Combine(Environment.GetEnvironmentVariable("JALNENEX_SERVER_FOLDER"), Folder, RemoteFile)
+        End Function
 
         Private Function Address(ByVal RemoteFile As String) As Uri
             Dim Folder As String = If(ServerDirectory, "").Replace("\"c, "/"c).Trim("/"c)

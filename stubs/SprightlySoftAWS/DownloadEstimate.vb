@@ -1,7 +1,10 @@
 ' Stands in for SprightlySoftAWS (SprightlySoftAWS.S3.DownloadEstimate and its State), which can't be
 ' had here: builds Amazon S3 request addresses, signs them (S3 signature version 2, HMAC-SHA1) and
-' downloads an object to a local file through the framework's own HttpWebRequest, reporting its
-' progress and an estimate of the time left.
+' downloads an object to a local file through the framework's own WebRequest, reporting its
+' progress and an estimate of the time left. With the environment variable JALNENEX_SERVER_FOLDER set
+' to a folder on this machine, that folder stands in for the S3 host: a bucket is a folder in it and
+' a key a file there, addressed by a file URI, so a download copies the file and a missing file fails
+' as a missing object does.
 Imports System.IO
 Imports System.Net
 Imports System.Security.Cryptography
@@ -29,14 +32,17 @@ Namespace SprightlySoftAWS.S3
         Public ReadOnly Property SecondsRemaining As Long
 
         Private _Aborted As Boolean
-        Private _Request As HttpWebRequest
+        Private _Request As WebRequest
 
         ''' <summary>
         ''' Path-style address of an object: for example (True, "s3.amazonaws.com", "bucket", "PDFs/A B.pdf", "")
-        ''' gives https://s3.amazonaws.com/bucket/PDFs/A%20B.pdf.
+        ''' gives https://s3.amazonaws.com/bucket/PDFs/A%20B.pdf; with JALNENEX_SERVER_FOLDER set, the
+        ''' file URI of Folder/bucket/PDFs/A B.pdf.
         ''' </summary>
         Public Function BuildS3RequestURL(ByVal UseSSL As Boolean, ByVal RequestEndpoint As String, ByVal BucketName As String,
                                           ByVal KeyName As String, ByVal QueryString As String) As String
+            Dim Folder As String = Environment.GetEnvironmentVariable("JALNENEX_SERVER_FOLDER")
+            If Not String.IsNullOrEmpty(Folder) Then Return New Uri(Path.GetFullPath(Path.Combine(Folder, BucketName, KeyName))).AbsoluteUri
             Dim Url As String = If(UseSSL, "https://", "http://") & RequestEndpoint & "/" & Uri.EscapeDataString(BucketName)
             If KeyName <> "" Then
                 Url &= "/" & String.Join("/", Array.ConvertAll(KeyName.Split("/"c), Function(Part) Uri.EscapeDataString(Part)))
@@ -84,12 +90,12 @@ Namespace SprightlySoftAWS.S3
             Dim TargetFile As String = LocalFile & ".part"
             Dim Done As Boolean = False
             Try
-                _Request = CType(WebRequest.Create(RequestURL), HttpWebRequest)
+                _Request = WebRequest.Create(RequestURL)
                 _Request.Method = RequestMethod
                 For Each Header In ExtraRequestHeaders
                     _Request.Headers.Add(Header.Key, Header.Value)
                 Next
-                Using Response = CType(_Request.GetResponse(), HttpWebResponse),
+                Using Response = _Request.GetResponse(),
                       Source = Response.GetResponseStream(),
                       Target As New FileStream(TargetFile, FileMode.Create, FileAccess.Write)
                     _BytesTotal = Math.Max(Response.ContentLength, 0)
@@ -136,7 +142,7 @@ Namespace SprightlySoftAWS.S3
         ''' <summary>Stops a running DownloadFile (may be called from another thread); it then returns False.</summary>
         Public Sub Abort()
             _Aborted = True
-            Dim Request As HttpWebRequest = _Request
+            Dim Request As WebRequest = _Request
             If Request IsNot Nothing Then Request.Abort()
         End Sub
 

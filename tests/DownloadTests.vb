@@ -1,0 +1,122 @@
+Imports System.Windows.Forms
+Imports JALNENEX.Cattle.Professional.My
+
+''' <summary>
+''' The downloads, the amino acid conversion tool and the feed price reconcile, run against a
+''' server folder on this machine (JALNENEX_SERVER_FOLDER) that the tests fill with copies of the
+''' shipped feed library and a price file.
+''' </summary>
+Public Class DownloadTests
+
+    Private Shared ReadOnly Shipped As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Feedbanks", "JALNENEX Feeds.jalnenex_feedbank")
+
+    ''' <summary>Runs Body with a new, empty server folder served; the setting is cleared after.</summary>
+    Private Shared Sub Served(Body As Action(Of String))
+        Dim Folder = IO.Path.Combine(DataFolder, "Server " & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        Environment.SetEnvironmentVariable("JALNENEX_SERVER_FOLDER", Folder)
+        Try
+            Body(Folder)
+        Finally
+            Environment.SetEnvironmentVariable("JALNENEX_SERVER_FOLDER", Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>Puts a copy of the shipped feed library into the server folder as Bucket/Key.</summary>
+    Private Shared Sub Put(Folder As String, Bucket As String, Key As String)
+        Dim Target = IO.Path.Combine(Folder, Bucket, Key)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Target))
+        IO.File.Copy(Shipped, Target, True)
+    End Sub
+
+    <Fact>
+    Public Sub Help_Downloads_fetches_a_served_feedbank_that_then_is_in_the_feedbank_list()
+        ProgramStart.Start()
+        Served(Sub(Folder)
+                   Put(Folder, "cdn.downloads.example", "Feedbanks/JALNENEX Commercial.jalnenex_feedbank")
+                   Try
+                       With_Modals(Sub() Run(MainForm, "mnuBtnJALNENEXDownloads_Click", Nothing, EventArgs.Empty),
+                                   Function(F)
+                                       Dim D = TryCast(F, frmJALNENEX_Downloads)
+                                       If D Is Nothing Then
+                                           ' The message that ends the download also ends this try.
+                                           Dim Open = Application.OpenForms.OfType(Of frmJALNENEX_Downloads).Single
+                                           Open.BeginInvoke(Sub() Open.Close())
+                                           Return False
+                                       End If
+                                       D.lstDownloads.SelectedItem = RM.GetString("JALNENEX Commercial Feeds Feedbank")
+                                       D.btnDownload.PerformClick()
+                                       Return True
+                                   End Function)
+                       Assert.Contains("JALNENEX Commercial", Get_Feedbanks_List())
+                   Finally
+                       IO.File.Delete(IO.Path.Combine(Feedbanks_Folder_Path, "JALNENEX Commercial.jalnenex_feedbank"))
+                       MySettings.Default.ActiveFeedbanks.Remove("JALNENEX Commercial")
+                       Get_Active_Feedbanks()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AA_conversion_tool_opens_on_the_served_feedbank_and_Continue_brings_its_values_into_the_farm_feed()
+        New_Farm("AA Farm")
+        UserID = MySettings.Default.UserID
+        Dim Org = CType(Get_Feed_From_Feedbank(Shipped, Feedbanks_PWD, "Corn Silage", "JALNENEX", "JAL001", "JALNENEX"), clsFeed)
+        ' A feed the tool shows (an unlockable one), its methionine set apart from the library's.
+        Dim Mine As New clsFeed(Org, "My Silage", UserID, Org.SourceID, Org.Mill_ID)
+        Mine.Unlockable = True
+        Mine.Met = Org.Met + 1
+        Dim ID = Action__Transfer_Feed_To_Farm(Mine, Action_Caller.Farm_Feeds_Screen, False, True)
+        Show_Farm_Feeds_Screen()
+
+        ' Offline the tool ends in a message.
+        Assert.Equal(New String() {RM.GetString("Amino Acid Conversion Tool")}, With_Modals(Sub() Run(Farm_Feeds_Screen, "tbtnAA_Conversion_Tool_Click", Nothing, EventArgs.Empty)).ToArray)
+
+        Served(Sub(Folder)
+                   ' The update check reads the date from one bucket, the download fetches from the other.
+                   Put(Folder, "files.vendor.example", "Feedbanks/AA Conversion.jalnenex_feedbank")
+                   Put(Folder, "cdn.downloads.example", "Feedbanks/AA Conversion.jalnenex_feedbank")
+                   With_Modals(Sub() Run(Farm_Feeds_Screen, "tbtnAA_Conversion_Tool_Click", Nothing, EventArgs.Empty),
+                               Function(F)
+                                   Dim T = TryCast(F, frmAminoAcidConversion_v_6_5)
+                                   If T Is Nothing Then Return False
+                                   Run(T, "btnSearch_Click", Nothing, EventArgs.Empty)
+                                   T.chkAcknowledgement.Checked = True
+                                   T.btnContinue.PerformClick()
+                                   Return True
+                               End Function)
+               End Sub)
+        Assert.Equal(Org.Met, FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).Met, 3)
+        Close_Screen(Farm_Feeds_Screen)
+    End Sub
+
+    <Fact>
+    Public Sub Reconcile_farm_feed_prices_reads_the_price_file_the_FTP_server_serves()
+        New_Farm("Price Farm")
+        Dim ID = Action__Transfer_Feed("JALNENEX Feeds.jalnenex_feedbank", "Farm", "Corn Grain Ground", "JALNENEX", "JAL004", "JALNENEX", Action_Caller.Farm_Feeds_Screen, False, True)
+        ' The FTP server as the settings screen names it.
+        Dim S As New frmSet_FTP_Server_Info("Feed Pricing")
+        S.Show()
+        S.txtServerAddress.Text = "ftp.prices.example"
+        S.txtDirectory.Text = "Prices"
+        S.txtUserName.Text = "buyer"
+        S.txtPassword.Text = "secret"
+        S.txtFiles.Text = "prices.csv"
+        S.btnSave.PerformClick()
+
+        Dim Present = Internet_Connection_Present
+        Served(Sub(Folder)
+                   IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "Prices"))
+                   IO.File.WriteAllText(IO.Path.Combine(Folder, "Prices", "prices.csv"), "Corn Grain Ground,JALNENEX,JAL004,JALNENEX,234.5" & vbLf)
+                   ' As Main finds it on a connected machine.
+                   Internet_Connection_Present = True
+                   Try
+                       Assert.Contains(RM.GetString("Download New Feed Pricing File?"), With_Modals(Sub() Run(MainForm, "mnuBtnReconcileFarmFeedPrices_Click", Nothing, EventArgs.Empty)))
+                   Finally
+                       Internet_Connection_Present = Present
+                   End Try
+               End Sub)
+        Assert.Equal(234.5, Farm(ID).WorkingPrice, 2)
+    End Sub
+
+End Class
