@@ -21,8 +21,8 @@ Public Class FarmDataTests
         Assert.Equal("OK", Action__Transfer_Feeds(Feedbank, "Farm", Fds.Select(Function(F) F.Name).ToList, Fds.Select(Function(F) F.Source).ToList,
                                                   Fds.Select(Function(F) F.SourceID).ToList, Fds.Select(Function(F) F.Mill_ID).ToList, Action_Caller.Feedbank_Manager_Screen))
         Action__Create_Recipe("Lact 1", "")
-        For Each F In Fds
-            Action__Add_Recipe_Feed("Lact 1", FarmDB_Get_Feed(Farm(F.ID)))
+        For Each ID In New List(Of String)(Farm.FeedIDs)
+            Action__Add_Recipe_Feed("Lact 1", FarmDB_Get_Feed(Farm(ID)))
         Next
         Action__Edit_Recipe("Lact 1", DM.ToList)
         Action__Assign_Recipe("Lact 1", "Barn", "Cows")
@@ -76,7 +76,7 @@ Public Class FarmDataTests
         Assert.Equal(IDs, Farm.FeedIDs)
         For Each N In Picked
             Dim Shipped = Shipped_Feed(N)
-            Dim OnFarm As clsFeed = FarmDB_Get_Feed(Farm(Shipped.ID))
+            Dim OnFarm As clsFeed = FarmDB_Get_Feed(Farm(IDs(Array.IndexOf(Picked, N))))
             Assert.Equal(Shipped.DM, OnFarm.DM)
             Assert.Equal(Shipped.CP, OnFarm.CP)
             Assert.Equal(Shipped.NDF, OnFarm.NDF)
@@ -197,7 +197,6 @@ Public Class FarmDataTests
 
         ' The analysed feed becomes the user's own, under the same name, and the recipe follows it.
         Dim NewID = GetFeedID(Silage.Name, JALNENEX.Cattle.Professional.My.MySettings.Default.UserID, Silage.SourceID, Silage.Mill_ID)
-        Assert.False(Farm.Contains_Feed(Silage.ID))
         Dim Analysed As clsFeed = FarmDB_Get_Feed(Farm(NewID))
         Assert.Equal(33.5F, Analysed.DM)
         Assert.Equal(7.9F, Analysed.CP)

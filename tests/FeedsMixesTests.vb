@@ -1,3 +1,5 @@
+Imports System.Windows.Forms
+Imports FarPoint.Win.Spread
 Imports JALNENEX.Cattle.Professional.My
 
 ''' <summary>
@@ -6,8 +8,14 @@ Imports JALNENEX.Cattle.Professional.My
 ''' with feeds from the shipped feedbank.
 ''' </summary>
 Public Class FeedsMixesTests
+    Implements IDisposable
 
     Private Const Bank As String = "JALNENEX Feeds.jalnenex_feedbank"
+
+    ''' <summary>A Feeds screen left open is closed after each test.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Close_Screen(Farm_Feeds_Screen)
+    End Sub
 
     ''' <summary>A new farm (the name keeps farms of one run apart) with the user set as at sign-in.</summary>
     Private Shared Sub NewFarm(Name As String)
@@ -41,7 +49,7 @@ Public Class FeedsMixesTests
         NewFarm("Feeds Job")
         Dim Org = Bring("Corn Silage", "JAL001")
         Assert.Contains(Org.ID, Farm.FeedIDs)
-        ' The shipped feed is padlocked, so the Feeds screen edits a copy the user owns.
+        ' The Feeds screen edits a copy the user owns.
         Action__Copy_Feed("Farm", Org.Name, Org.Source, Org.SourceID, Org.Mill_ID, "My Silage", UserID, Org.SourceID, Org.Mill_ID, Action_Caller.Farm_Feeds_Screen, True)
         Dim CopyID = GetFeedID("My Silage", UserID, Org.SourceID, Org.Mill_ID)
 
@@ -58,6 +66,68 @@ Public Class FeedsMixesTests
         Dim After = FarmDB_Get_Singleton_Feed(Farm(Org.ID), Nothing)
         Assert.Equal(Org.CP, After.CP, 3)
         Assert.Equal(Org.WorkingPrice, After.WorkingPrice, 2)
+    End Sub
+
+    ''' <summary>A new farm holding Corn Silage, with the Feeds screen opened from the main window's menu at a user's size.</summary>
+    Private Shared Function On_Feeds_Screen(FarmName As String) As clsFeed
+        New_Farm(FarmName)
+        UserID = MySettings.Default.UserID
+        Dim F = Bring("Corn Silage", "JAL001")
+        Run(MainForm, "mnuBtnFeeds_Click", Nothing, EventArgs.Empty)
+        Farm_Feeds_Screen.Size = New Drawing.Size(1400, 800)
+        Return F
+    End Function
+
+    ''' <summary>The row of the farm feeds grid that shows a feed, or -1.</summary>
+    Private Shared Function Grid_Row(ID As String) As Integer
+        Dim S = Farm_Feeds_Screen.fpFeeds_Simple.Sheets(0)
+        Return Enumerable.Range(0, S.RowCount).Where(Function(r) S.Cells(r, 4).Text = ID).DefaultIfEmpty(-1).First
+    End Function
+
+    <Fact>
+    Public Sub Feeds_screen_opens_the_feedbank_grid_beside_the_farm_feeds()
+        MySettings.Default.FarmFeeds_Import_Feeds_Open = True
+        On_Feeds_Screen("Feedbank Panel")
+        Dim FF = Farm_Feeds_Screen
+        Assert.InRange(FF.fpFeedbankFeeds.Width, FF.Width \ 3, FF.Width)
+    End Sub
+
+    <Fact>
+    Public Sub Feeds_screen_copy_shows_the_copy_in_the_farm_feeds_grid()
+        Dim F = On_Feeds_Screen("Copy On Screen")
+        Dim Item = Farm_Feeds_Screen.tbtnCopyFeed.SubItems.Cast(Of DevComponents.DotNetBar.BaseItem).First(Function(x) CStr(x.Tag) = F.ID)
+        ' The new name is typed into the name prompt.
+        With_Modals(Sub() Run(Item, "PerformClick"),
+                    Function(G)
+                        Dim T = G.Controls.OfType(Of TextBox).FirstOrDefault
+                        If T Is Nothing Then Return False
+                        T.Text = "Silage Copy"
+                        G.Controls.OfType(Of Button).First(Function(x) x.Text = "OK").PerformClick()
+                        Return True
+                    End Function)
+        Assert.True(Grid_Row(GetFeedID("Silage Copy", UserID, F.SourceID, F.Mill_ID)) >= 0)
+    End Sub
+
+    <Fact>
+    Public Sub Feeds_screen_offers_a_feedbank_feed_for_editing()
+        Dim F = On_Feeds_Screen("Editable Feeds")
+        Assert.False(Farm_Feeds_Screen.fpFeeds_Simple.Sheets(0).Cells(Grid_Row(F.ID), 1).Locked)
+    End Sub
+
+    <Fact>
+    Public Sub Edit_feed_dialog_keeps_a_typed_value()
+        Dim F = On_Feeds_Screen("Edit CP")
+        Dim FF = Farm_Feeds_Screen, Row = Grid_Row(F.ID)
+        Run(FF, "fpFeeds_Simple_CellClick", FF.fpFeeds_Simple, Activator.CreateInstance(GetType(CellClickEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {Row, 1, False, False}, Nothing))
+        With_Modals(Sub() Run(FF, "fpFeeds_Simple_ButtonClicked", FF.fpFeeds_Simple, Cell_Event(Row, 1)),
+                    Function(G)
+                        If Not TypeOf G Is frmEditFeed Then Return False
+                        Dim E = CType(G, frmEditFeed), S = E.fpFeed.Sheets(0)
+                        Type_In(E.fpFeed, Enumerable.Range(0, S.RowCount).First(Function(r) CStr(S.Rows(r).Tag) = "CP"), 2, "47.5")
+                        E.btnOK.PerformClick()
+                        Return True
+                    End Function)
+        Assert.Equal(47.5, FarmDB_Get_Singleton_Feed(Farm(F.ID), Nothing).CP, 3)
     End Sub
 
     <Fact>
@@ -206,6 +276,8 @@ Public Class FeedsMixesTests
     <Fact>
     Public Sub Transfer_and_delete_branches_keep_one_copy_of_a_feed()
         NewFarm("Transfer Branches")
+        ' Brought again, the feed keeps the feedbank's source beside the user's own copy.
+        Bring("Corn Silage", "JAL001")
         Dim A = Bring("Corn Silage", "JAL001")
         Dim Count = Farm.Feeds.Count
         Dim OnFarm = Function() FarmDB_Get_Feeds_By_FeedType("ALL").Cast(Of Object).Count(Function(F) CStr(F.ID) = A.ID)
@@ -224,6 +296,22 @@ Public Class FeedsMixesTests
         Action__Delete_Feed("Farm", A.Name, A.Source, A.SourceID, A.Mill_ID, Action_Caller.Farm_Feeds_Screen)
         Assert.DoesNotContain(A.ID, Farm.FeedIDs)
         Assert.Equal(0, OnFarm())
+    End Sub
+
+    <Fact>
+    Public Sub CPM_session_file_names_the_group_recipe_and_barn_after_the_file()
+        New_Farm("CPM Names")
+        Dim Ssn = IO.Path.Combine(DataFolder, "CPM Files", "Fresh Cows.ssn")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Ssn))
+        IO.File.WriteAllText(Ssn, "<?xml version=""1.0""?><Session><AnimalType>Lactating Dairy Cow</AnimalType></Session>")
+        Dim F As frmImportCPMFile = Nothing
+        With_Modals(Sub()
+                        F = New frmImportCPMFile
+                        F.Show()
+                    End Sub)
+        Run(F, "Load_CPM_File", Ssn)
+        Assert.Equal({"Fresh Cows", "Fresh Cows", "Fresh Cows"}, {F.txtCattleName.Text, F.txtRecipeName.Text, F.txtNewLocationName.Text})
+        With_Modals(Sub() F.Close())
     End Sub
 
 End Class

@@ -310,7 +310,7 @@ Public Class ReportsTests
         Assert.Equal(0, Create_Historical_Report_DataSet(Outputs_CN, Before.AddDays(-2), Before, 0, Groups, New List(Of P.Feed)).Tables("Cattle_Inputs").Rows.Count)
 
         ' The diet report: only the chosen feeds.
-        Dim Silage As New P.Feed(GetFeedID(FeedNames(0), "JALNENEX", SourceIDs(0), DefaultMillID))
+        Dim Silage As New P.Feed(Farm.FeedIDs(0))
         Dim Diet = Create_Historical_Report_DataSet(Outputs_CN, Before, Now.AddDays(1), 1, Groups, New List(Of P.Feed) From {Silage})
         Assert.Equal({FeedNames(0)}, Diet.Tables("FarmFeeds").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("FeedName"))))
 

@@ -127,7 +127,7 @@ Partial Public Class frmEditFeed
 
     ' EditModeOff checks and keeps an edit only while this is the current screen; the callers
     ' set their own screen again once the dialog closes.
-    Private Sub frmEditFeed_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
+    Private Sub frmEditFeed_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated, Me.Shown
         curScreen = "Edit Feed"
     End Sub
 

@@ -696,7 +696,7 @@ Partial Class frmFarmFeeds
         Me.tlpFarmFeeds.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.tlpFarmFeeds.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
         Me.tlpFarmFeeds.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.tlpFarmFeeds.Controls.Add(Me.btnImportFeeds, 0, 0)
+        Me.tlpFarmFeeds.Controls.Add(Me.btnImportFeeds, 1, 0)
         Me.tlpFarmFeeds.Controls.Add(Me.tlpImportFeeds, 0, 0)
         Me.tlpFarmFeeds.Controls.Add(Me.tlpFeeds, 2, 0)
         Me.tlpFarmFeeds.Dock = System.Windows.Forms.DockStyle.Fill

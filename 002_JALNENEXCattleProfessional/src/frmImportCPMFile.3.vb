@@ -279,7 +279,7 @@ Partial Public Class frmImportCPMFile
         CleanGroupName = CPMFileName.Replace(".ssn", "")
 
         'remove folder path
-        Dim fileNameList() As String = CleanGroupName.Split("\"c)
+        Dim fileNameList() As String = IO.Path.GetFileName(CleanGroupName).Split("\"c)
 
         ' Only the last path segment is kept, then everything from the first "(" or ")" onward is
         ' dropped. For example, "C:\Files\Heifers (2).ssn" becomes "Heifers".

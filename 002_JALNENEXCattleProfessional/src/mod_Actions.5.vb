@@ -149,8 +149,7 @@ Partial Module mod_Actions
         Next
 
         If Not Farm_Feeds_Screen Is Nothing Then
-            ' The farm feeds screen is not notified when it started the copy.
-            If Caller <> Action_Caller.Farm_Feeds_Screen Then Farm_Feeds_Screen.Feed_Added("Farm", newID)
+            Farm_Feeds_Screen.Feed_Added("Farm", newID)
         End If
         If Not Feed_CT Is Nothing Then Feed_CT.SetUp_Available_Feeds_Grid()
         ' Farm(newID) is only valid after Farm.Copy_Feed above has added the copy.

@@ -152,15 +152,15 @@ CREATE TABLE CompositeFeeds_DefaultJalnenex(
 INSERT INTO Feedbank_Properties (Feedbank_Version, Created_By, Creation_Date, Company, Company_Specific, Expiration_Date, Read_Only)
     VALUES (16, 'JALNENEX', '2024-01-01 00:00:00', '', 0, '3000-01-01 00:00:00', 0);
 
-INSERT INTO Feeds (FeedName, Source, SourceID, Mill_ID, JALNENEX_Name, JALNENEX_SourceID, JALNENEX_CreateDate, FeedType, LastUpdateDate, EditedBy, BasePrice, WorkingPrice, Purchased, Price_LastUpdateDate) VALUES
-    ('Corn Silage', 'JALNENEX', 'JAL001', 'JALNENEX', 'Corn Silage', 'JAL001', '2024-01-01 00:00:00', 'Grain Type Forage', '2024-01-01 00:00:00', 'JALNENEX', 55, 55, 0, '2024-01-01 00:00:00'),
-    ('Alfalfa Hay Mid Maturity', 'JALNENEX', 'JAL002', 'JALNENEX', 'Alfalfa Hay Mid Maturity', 'JAL002', '2024-01-01 00:00:00', 'Hay Crop Forage', '2024-01-01 00:00:00', 'JALNENEX', 220, 220, 1, '2024-01-01 00:00:00'),
-    ('Grass Hay Mid Maturity', 'JALNENEX', 'JAL003', 'JALNENEX', 'Grass Hay Mid Maturity', 'JAL003', '2024-01-01 00:00:00', 'Hay Crop Forage', '2024-01-01 00:00:00', 'JALNENEX', 160, 160, 1, '2024-01-01 00:00:00'),
-    ('Corn Grain Ground', 'JALNENEX', 'JAL004', 'JALNENEX', 'Corn Grain Ground', 'JAL004', '2024-01-01 00:00:00', 'Energy', '2024-01-01 00:00:00', 'JALNENEX', 200, 200, 1, '2024-01-01 00:00:00'),
-    ('Barley Grain Rolled', 'JALNENEX', 'JAL005', 'JALNENEX', 'Barley Grain Rolled', 'JAL005', '2024-01-01 00:00:00', 'Energy', '2024-01-01 00:00:00', 'JALNENEX', 210, 210, 1, '2024-01-01 00:00:00'),
-    ('Soybean Meal 48 Solvent', 'JALNENEX', 'JAL006', 'JALNENEX', 'Soybean Meal 48 Solvent', 'JAL006', '2024-01-01 00:00:00', 'Plant Protein', '2024-01-01 00:00:00', 'JALNENEX', 420, 420, 1, '2024-01-01 00:00:00'),
-    ('Limestone', 'JALNENEX', 'JAL007', 'JALNENEX', 'Limestone', 'JAL007', '2024-01-01 00:00:00', 'Min/Vit', '2024-01-01 00:00:00', 'JALNENEX', 60, 60, 1, '2024-01-01 00:00:00'),
-    ('Dicalcium Phosphate', 'JALNENEX', 'JAL008', 'JALNENEX', 'Dicalcium Phosphate', 'JAL008', '2024-01-01 00:00:00', 'Min/Vit', '2024-01-01 00:00:00', 'JALNENEX', 700, 700, 1, '2024-01-01 00:00:00');
+INSERT INTO Feeds (FeedName, Source, SourceID, Mill_ID, JALNENEX_Name, JALNENEX_SourceID, JALNENEX_CreateDate, FeedType, LastUpdateDate, EditedBy, BasePrice, WorkingPrice, Purchased, Unlockable, Price_LastUpdateDate) VALUES
+    ('Corn Silage', 'JALNENEX', 'JAL001', 'JALNENEX', 'Corn Silage', 'JAL001', '2024-01-01 00:00:00', 'Grain Type Forage', '2024-01-01 00:00:00', 'JALNENEX', 55, 55, 0, 1, '2024-01-01 00:00:00'),
+    ('Alfalfa Hay Mid Maturity', 'JALNENEX', 'JAL002', 'JALNENEX', 'Alfalfa Hay Mid Maturity', 'JAL002', '2024-01-01 00:00:00', 'Hay Crop Forage', '2024-01-01 00:00:00', 'JALNENEX', 220, 220, 1, 1, '2024-01-01 00:00:00'),
+    ('Grass Hay Mid Maturity', 'JALNENEX', 'JAL003', 'JALNENEX', 'Grass Hay Mid Maturity', 'JAL003', '2024-01-01 00:00:00', 'Hay Crop Forage', '2024-01-01 00:00:00', 'JALNENEX', 160, 160, 1, 1, '2024-01-01 00:00:00'),
+    ('Corn Grain Ground', 'JALNENEX', 'JAL004', 'JALNENEX', 'Corn Grain Ground', 'JAL004', '2024-01-01 00:00:00', 'Energy', '2024-01-01 00:00:00', 'JALNENEX', 200, 200, 1, 1, '2024-01-01 00:00:00'),
+    ('Barley Grain Rolled', 'JALNENEX', 'JAL005', 'JALNENEX', 'Barley Grain Rolled', 'JAL005', '2024-01-01 00:00:00', 'Energy', '2024-01-01 00:00:00', 'JALNENEX', 210, 210, 1, 1, '2024-01-01 00:00:00'),
+    ('Soybean Meal 48 Solvent', 'JALNENEX', 'JAL006', 'JALNENEX', 'Soybean Meal 48 Solvent', 'JAL006', '2024-01-01 00:00:00', 'Plant Protein', '2024-01-01 00:00:00', 'JALNENEX', 420, 420, 1, 1, '2024-01-01 00:00:00'),
+    ('Limestone', 'JALNENEX', 'JAL007', 'JALNENEX', 'Limestone', 'JAL007', '2024-01-01 00:00:00', 'Min/Vit', '2024-01-01 00:00:00', 'JALNENEX', 60, 60, 1, 1, '2024-01-01 00:00:00'),
+    ('Dicalcium Phosphate', 'JALNENEX', 'JAL008', 'JALNENEX', 'Dicalcium Phosphate', 'JAL008', '2024-01-01 00:00:00', 'Min/Vit', '2024-01-01 00:00:00', 'JALNENEX', 700, 700, 1, 1, '2024-01-01 00:00:00');
 
 -- Feeds_Chemical: Corn Silage, Alfalfa Hay Mid Maturity, Grass Hay Mid Maturity, Corn Grain Ground, Barley Grain Rolled, Soybean Meal 48 Solvent, Limestone, Dicalcium Phosphate
 INSERT INTO Feeds_Chemical (FeedName, Source, SourceID, Mill_ID,
