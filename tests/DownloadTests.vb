@@ -60,7 +60,6 @@ Public Class DownloadTests
     <Fact>
     Public Sub AA_conversion_tool_opens_on_the_served_feedbank_and_Continue_brings_its_values_into_the_farm_feed()
         New_Farm("AA Farm")
-        UserID = MySettings.Default.UserID
         Dim Org = CType(Get_Feed_From_Feedbank(Shipped, Feedbanks_PWD, "Corn Silage", "JALNENEX", "JAL001", "JALNENEX"), clsFeed)
         ' A feed the tool shows (an unlockable one), its methionine set apart from the library's.
         Dim Mine As New clsFeed(Org, "My Silage", UserID, Org.SourceID, Org.Mill_ID)
@@ -93,7 +92,10 @@ Public Class DownloadTests
     <Fact>
     Public Sub Reconcile_farm_feed_prices_reads_the_price_file_the_FTP_server_serves()
         New_Farm("Price Farm")
-        Dim ID = Action__Transfer_Feed("JALNENEX Feeds.jalnenex_feedbank", "Farm", "Corn Grain Ground", "JALNENEX", "JAL004", "JALNENEX", Action_Caller.Farm_Feeds_Screen, False, True)
+        ' A locked feed keeps its library source and price date, as company-priced feeds do.
+        Dim Fd = CType(Get_Feed_From_Feedbank(Shipped, Feedbanks_PWD, "Corn Grain Ground", "JALNENEX", "JAL004", "JALNENEX"), clsFeed)
+        Fd.Unlockable = False
+        Dim ID = Action__Transfer_Feed_To_Farm(Fd, Action_Caller.Farm_Feeds_Screen, False, True)
         ' The FTP server as the settings screen names it.
         Dim S As New frmSet_FTP_Server_Info("Feed Pricing")
         S.Show()

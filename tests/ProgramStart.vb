@@ -20,6 +20,8 @@ Public Module ProgramStart
         Dim S = MySettings.Default
         S.JALNENEX_dotCattle_FolderPath = DataFolder
         S.UserID = "tester"
+        ' As frmMain's Load sets it before the licence check.
+        UserID = S.UserID
         S.Default_Ration_Output_Templates_Created = False
         S.Default_Mix_Output_Templates_Created = False
 
