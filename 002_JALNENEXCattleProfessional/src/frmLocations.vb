@@ -64,7 +64,7 @@ Public Class frmLocations
             Case "Wind Speed (kph)", "Previous Wind Speed (kph)" : Return RetrieveWindSpeed(CSng(Value))
             Case "Flat Distance Walked (m)", "Sloped Distance Walked (m)" : Return RetrieveDistance(CSng(Value))
             Case "Mud Depth (cm)" : Return RetrieveSmDepth(CSng(Value))
-            Case "Location Type", "Animal Type" : Return CultureNeutralVal(Value)
+            Case "Animal Type" : Return CultureNeutralVal(Value)
         End Select
         Return Value
     End Function

@@ -112,14 +112,18 @@ Partial Public Class frmMain
                 SubAct.ShowDialog()
 
                 'Check on License Status...
+                ' Before End the main form is disposed: left alive, it and the message boxes it
+                ' owns are finalized after the display has closed, which ends the run in an error.
                 If Not IsNothing(LicInfo) Then
                     ' With LicInfo present its own day count decides. Otherwise the count from
                     ' above is used, and 0 or less ends the program.
                     If LicInfo.NumLicenseDaysRemaining <= 0 Then
+                        Me.Dispose()
                         End
                     End If
                 Else
                     If License_Days_Remaining <= 0 Then
+                        Me.Dispose()
                         End
                     End If
                 End If

@@ -1287,10 +1287,10 @@ Module mod_Screen_Calls
 			If MainForm.HorizontalScroll.Visible Then ScreenHeight -= SystemInformation.HorizontalScrollBarHeight
 			
 			'Ensure that the Program_Settings_Screen is never displayed any taller than 675
-			Program_Settings_Screen.Height = Min(ScreenHeight, 675)
+			Program_Settings_Screen.Height = Max(Min(ScreenHeight, 675), Program_Settings_Screen.MinimumSize.Height)
 			
 			'Now, determine the width based on the final height
-			Program_Settings_Screen.Width = (9 / 8) * Program_Settings_Screen.Height
+			Program_Settings_Screen.Width = Max((9 / 8) * Program_Settings_Screen.Height, Program_Settings_Screen.MinimumSize.Width)
 			Program_Settings_Screen.Show()
 			
 			Program_Settings_Screen.Location = Acceptable_Location(Program_Settings_Screen.Size, My.Settings.Program_Settings_Screen_Location)

@@ -226,7 +226,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("900, 440")>  _
         Public Property Water_Sources_Screen_Size() As Global.System.Drawing.Size
             Get
                 Dim value As Object = CType(Me("Water_Sources_Screen_Size"),Object)

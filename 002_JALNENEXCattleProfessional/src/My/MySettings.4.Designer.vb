@@ -70,7 +70,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("1777, 555")>  _
         Public Property FarmFeeds_Screen_Size() As Global.System.Drawing.Size
             Get
                 Dim e As Object = Me("FarmFeeds_Screen_Size")
@@ -128,7 +128,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("900, 520")>  _
         Public Property FeedbankMgr_Screen_Size() As Global.System.Drawing.Size
             Get
                 Dim e As Object = Me("FeedbankMgr_Screen_Size")

@@ -800,7 +800,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("860, 520")>  _
         Public Property Farm_Screen_Size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("Farm_Screen_Size"),Global.System.Drawing.Size)
@@ -824,7 +824,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("900, 600")>  _
         Public Property Farm_Tree_Screen_Size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("Farm_Tree_Screen_Size"),Global.System.Drawing.Size)
@@ -1997,7 +1997,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("1284, 591")>  _
         Public Property SheepGoats_Screen_Size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("SheepGoats_Screen_Size"),Global.System.Drawing.Size)
@@ -2573,7 +2573,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("760, 460")>  _
         Public Property TagAltIDs_Screen_Size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("TagAltIDs_Screen_Size"),Global.System.Drawing.Size)
