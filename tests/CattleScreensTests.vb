@@ -310,7 +310,8 @@ Public Class CattleScreensTests
                               "</kg_AsFed><DM>50</DM><CP>12</CP><NDF>35</NDF><ADF>20</ADF><Ash>5</Ash><EE>3</EE><Starch_NFC>60</Starch_NFC><CostPerTonAsFed>150</CostPerTonAsFed>" &
                               "<JALNENEX_FeedName>" & JAL & "</JALNENEX_FeedName><JALNENEX_SourceID>" & JALID & "</JALNENEX_SourceID></Feed>"
                    End Function
-        Dim Ssn = Folder & "\Cows (1).ssn"
+        ' The path as the open-file dialog hands it on here.
+        Dim Ssn = IO.Path.Combine(Folder, "Cows (1).ssn")
         IO.File.WriteAllText(Ssn, "<?xml version=""1.0""?><Session><AnimalType>Lactating Dairy Cow</AnimalType><Age>40</Age><AOFC>24</AOFC>" &
                              "<DaysPreg>90</DaysPreg><CI>13</CI><FBW>650</FBW><MatureWeight>700</MatureWeight><CBW>43</CBW><BCS9>5</BCS9>" &
                              "<MilkProd>40</MilkProd><MilkFat>3.8</MilkFat><MilkTrueProtein>3.1</MilkTrueProtein><DaysInMilk>120</DaysInMilk>" &

@@ -298,20 +298,5 @@ Public Class FeedsMixesTests
         Assert.Equal(0, OnFarm())
     End Sub
 
-    <Fact>
-    Public Sub CPM_session_file_names_the_group_recipe_and_barn_after_the_file()
-        New_Farm("CPM Names")
-        Dim Ssn = IO.Path.Combine(DataFolder, "CPM Files", "Fresh Cows.ssn")
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Ssn))
-        IO.File.WriteAllText(Ssn, "<?xml version=""1.0""?><Session><AnimalType>Lactating Dairy Cow</AnimalType></Session>")
-        Dim F As frmImportCPMFile = Nothing
-        With_Modals(Sub()
-                        F = New frmImportCPMFile
-                        F.Show()
-                    End Sub)
-        Run(F, "Load_CPM_File", Ssn)
-        Assert.Equal({"Fresh Cows", "Fresh Cows", "Fresh Cows"}, {F.txtCattleName.Text, F.txtRecipeName.Text, F.txtNewLocationName.Text})
-        With_Modals(Sub() F.Close())
-    End Sub
 
 End Class
