@@ -200,9 +200,13 @@ Partial Public Class frmMixes
     End Sub
 
     Private Sub dlgReorderFeeds_FeedsReordered(ByVal FeedIDs As List(Of String), ByVal Ranks As List(Of Integer)) Handles dlgReorderFeeds.FeedsReordered
-        ' The grid is reordered first, then the mix itself, using the same IDs and ranks.
+        ' The grid is reordered first, then the mix itself, using the same IDs and ranks. The new
+        ' order is stored through Save Changes, as any other edit of the mix.
         Reorder_Mix_Feeds(FeedIDs, Ranks)
         Mix.ReOrderFeeds(FeedIDs, Ranks)
+        Edits_Made = True
+        btnSaveChanges.Enabled = True
+        btnReset.Enabled = True
     End Sub
 
     Private Sub tbtnRemoveMixFeeds_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbtnRemoveMixFeeds.Click, tsmRemoveMultipleFeeds.Click

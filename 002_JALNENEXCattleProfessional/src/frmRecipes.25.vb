@@ -258,6 +258,15 @@ Partial Public Class frmRecipes
             ' kg DM, removing the 1 kg feed gives a total of 9, with shares of 67% and 33%.
             NewTotalDMFed = workingC.Ration.Recipe.Define_with_DM_Amounts(newDMamts)
 
+            ' The recipe without the removed feeds is stored as an addition stores it below: the
+            ' user and date recorded, the feeding sheet order kept across the replace.
+            workingC.Ration.Recipe.Formulator = My.Settings.UserID
+            workingC.Ration.Recipe.DateLastEdited = Now.ToShortDateString
+            Dim holdOrder As List(Of String) = New List(Of String)
+            FarmDB_Recipe_FeedingSheet_Get_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
+            Action__Replace_Recipe(workingC.Ration.Recipe, Action_Caller.Recipe_Screen, True)
+            FarmDB_Recipe_FeedingSheet_Set_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
+
             ' The change in total DM fed is recorded as a cattle edit, so it goes through the same
             ' action processing as other edits.
             Action__Edit_Cattle(LocationName, CattleName, "TotalDMFed", OrgTotalDMFed, NewTotalDMFed, Action_Caller.Recipe_Screen, True)

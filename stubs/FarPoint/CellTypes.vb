@@ -539,7 +539,8 @@ Namespace FarPoint.Win.Spread.CellType
             If br.Width <= 0 OrElse br.Height <= 0 Then Return
             Dim d As Double
             TryNumber(p.Value, d)
-            Dim f As Double = If(Maximum > Minimum, Math.Max(0, Math.Min(1, (d - Minimum) / (Maximum - Minimum))), 0)
+            ' A value that is not a number (NaN) fills nothing.
+            Dim f As Double = If(Maximum > Minimum AndAlso Not Double.IsNaN(d), Math.Max(0, Math.Min(1, (d - Minimum) / (Maximum - Minimum))), 0)
             Dim fill As Rectangle = If(Orientation = FarPoint.Win.ProgressOrientation.Vertical,
                 New Rectangle(br.X, br.Bottom - CInt(br.Height * f), br.Width, CInt(br.Height * f)),
                 New Rectangle(br.X, br.Y, CInt(br.Width * f), br.Height))

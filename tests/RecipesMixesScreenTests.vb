@@ -1,0 +1,185 @@
+Imports System.ComponentModel
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports JALNENEX.Cattle.Professional.My
+
+''' <summary>
+''' The recipes and mixes screens as a user drives them in a main window that is really shown:
+''' the Add/Remove Feeds dialog, the Adv. Optimizer tab, the magnifier on an output row and the
+''' Reorder Mix Feeds dialog.
+''' </summary>
+Public Class RecipesMixesScreenTests
+
+    Private Shared ReadOnly Feeds() As String = {"Corn Silage", "Alfalfa Hay Mid Maturity", "Soybean Meal 48 Solvent"}
+
+    ' A new farm with three feeds brought in from the shipped feedbank.
+    Private Shared Function New_Farm_With_Feeds(Farm_Name As String) As List(Of String)
+        New_Farm(Farm_Name)
+        Dim IDs As New List(Of String)
+        For Each N In Feeds
+            Dim F = Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\JALNENEX Feeds.jalnenex_feedbank", Feedbanks_PWD).Find(Function(x) x.Name = N)
+            IDs.Add(Action__Transfer_Feed("JALNENEX Feeds", "Farm", F.Name, F.Source, F.SourceID, F.Mill_ID, Action_Caller.Feeds_Screen))
+        Next
+        Return IDs
+    End Function
+
+    ' Such a farm with one lactating group fed recipe R1 of the three feeds, and a second recipe R2.
+    Private Shared Function New_Recipe_Farm(Farm_Name As String) As List(Of String)
+        Dim IDs = New_Farm_With_Feeds(Farm_Name)
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Recipe("R1", ""))
+        Assert.Equal("OK", Action__Create_Recipe("R2", ""))
+        Assert.Equal("OK", Action__Assign_Recipe("R1", "Barn", "Cows"))
+        For Each ID In IDs
+            Assert.Equal("OK", Action__Add_Recipe_Feed("R1", FarmDB_Get_Feed(Farm(ID))))
+        Next
+        Return IDs
+    End Function
+
+    ' Runs Body with a main window really shown, as after the licence check: a second frmMain
+    ' whose Load (User-ID prompt and licence check) is taken out of its own event list stands in
+    ' for the started one, which is put back afterwards.
+    Private Shared Sub With_Main_Shown(Body As System.Action)
+        Dim Started = MainForm
+        MainForm = New frmMain
+        Dim Key = GetType(Form).GetFields(BindingFlags.Static Or BindingFlags.NonPublic).First(Function(f) f.Name.ToLower.Contains("load")).GetValue(Nothing)
+        Dim Events = CType(GetType(Component).GetProperty("Events", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(MainForm), EventHandlerList)
+        Events.RemoveHandler(Key, Events(Key))
+        MainForm.Size = New Drawing.Size(1200, 900)
+        MainForm.Show()
+        Try
+            Body()
+        Finally
+            For Each F In MainForm.MdiChildren
+                Close_Screen(F)
+            Next
+            MainForm.Dispose()
+            MainForm = Started
+        End Try
+    End Sub
+
+    ' The recipes screen opened on the group, DM amounts (kg) typed into its ration grid.
+    Private Shared Function Open_Recipes(IDs As List(Of String)) As frmRecipes
+        Show_Recipes_Screen("", "Barn", "Cows")
+        Dim Screen = MainForm.MdiChildren.OfType(Of frmRecipes).Single
+        For i = 0 To IDs.Count - 1
+            Type_In(Screen.fpRecipe, i, 2, CStr(6 - i * 2))
+        Next
+        Application.DoEvents()
+        Return Screen
+    End Function
+
+    <Fact>
+    Public Sub A_feed_unticked_in_Add_Remove_Feeds_stays_out_after_switching_recipes()
+        Dim IDs = New_Recipe_Farm("Untick Farm")
+        With_Main_Shown(
+            Sub()
+                Dim Screen = Open_Recipes(IDs)
+                With_Modals(Sub() Run(Screen.cbtnAddRemoveFeeds, "PerformClick"),
+                            Function(F)
+                                Dim D = TryCast(F, frmAdd_Remove_Ration_Feeds)
+                                If D Is Nothing Then Return False
+                                D.clbFeeds.SetItemChecked(D.clbFeeds.Items.IndexOf(GetSimplestFeedID(IDs(1))), False)
+                                D.btnOK.PerformClick()
+                                Return True
+                            End Function)
+                Assert.Equal(2, Screen.workingC.Ration.Recipe.Feeds.Count)
+                ' Another recipe, then back.
+                Screen.cboRecipe.SelectedItem = Screen.cboRecipe.Items.Cast(Of String).First(Function(x) x.StartsWith("R2"))
+                Screen.cboRecipe.SelectedItem = "R1"
+                Dim R = Screen.workingC.Ration.Recipe
+                Assert.Equal({IDs(0), IDs(2)}, Enumerable.Range(0, R.Feeds.Count).Select(Function(i) R.FeedID(i)))
+                ' The kept feeds keep their 6 and 2 kg DM.
+                Assert.Equal(6, Screen.workingC.Ration.DMFed(IDs(0)), 3)
+                Assert.Equal(2, Screen.workingC.Ration.DMFed(IDs(2)), 3)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Magnifier_on_an_output_row_opens_its_nutrient_contributions()
+        Dim IDs = New_Recipe_Farm("Magnifier Farm")
+        With_Main_Shown(
+            Sub()
+                Dim Screen = Open_Recipes(IDs)
+                Dim S = Screen.fpOutputs.Sheets(0)
+                Dim Row = Enumerable.Range(0, S.RowCount).First(Function(i) Get_Ration_Output_Variable(S.Rows(i).Label) = "CP (%)")
+                Dim Magnify = Function() As frmNutrientContributions
+                                  Run(Screen, "fpOutputs_ButtonClicked", Screen.fpOutputs, Cell_Event(Row, 0))
+                                  Application.DoEvents()
+                                  Return Field(Screen, "_NutContribs")
+                              End Function
+                ' It opens with a row per feed, and closes when the recipe screen takes the focus back.
+                Dim N = Magnify()
+                Assert.True(N.Visible)
+                Assert.Equal(IDs.Count, N.fpNutrient.Sheets(0).RowCount)
+                Screen.fpOutputs.Focus()
+                Application.DoEvents()
+                Assert.True(N.IsDisposed)
+                ' Or by its close box.
+                N = Magnify()
+                N.Close()
+                Assert.True(N.IsDisposed)
+                Assert.Null(Field(Screen, "_NutContribs"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Feeds_reordered_on_the_mixes_screen_are_saved_in_their_new_order()
+        Dim IDs = New_Farm_With_Feeds("Reorder Farm")
+        UserID = MySettings.Default.UserID
+        ' A mix of the three feeds, 5, 3 and 2 kg DM, made as Create Mix and the amounts make one.
+        Dim MixID = Action__Transfer_Feed_To_Farm(New clsComposite("Mix A", UserID, "C010101", DefaultMillID), Action_Caller.Mixes_Screen, False, True)
+        Dim M = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Action__Edit_Farm_Composite(M.Name, M.Source, M.SourceID, M.Mill_ID, New ArrayList(IDs.Select(Function(x) FarmDB_Get_Feed(Farm(x))).ToList), New List(Of Single) From {5, 3, 2}, "", Action_Caller.Mixes_Screen)
+        MySettings.Default.Mixes_Screen_New_Version = True
+        Try
+            With_Main_Shown(
+                Sub()
+                    Show_Mixes_Screen(MixID)
+                    Dim Screen = Mixes_Screen
+                    ' Reorder Mix Feeds: the first feed moved down one place, then OK.
+                    With_Modals(Sub() Run(Screen.tbtnReorderMixFeeds, "PerformClick"),
+                                Function(F)
+                                    Dim D = TryCast(F, frmReorderMixFeeds)
+                                    If D Is Nothing Then Return False
+                                    D.lstItems.SelectedIndex = 0
+                                    D.btnDown.PerformClick()
+                                    D.btnOK.PerformClick()
+                                    Return True
+                                End Function)
+                    Assert.True(Screen.btnSaveChanges.Enabled)
+                    With_Modals(Sub() Screen.btnSaveChanges.PerformClick())
+                    Dim Saved = FarmDB_Get_Composite(Farm(MixID), Nothing)
+                    Assert.Equal({IDs(1), IDs(0), IDs(2)}, {Saved.FeedID(0), Saved.FeedID(1), Saved.FeedID(2)})
+                    Assert.Equal(50, Saved.DMper(1), 3)
+                End Sub)
+        Finally
+            MySettings.Default.Mixes_Screen_New_Version = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Adv_Optimizer_tab_paints_its_violation_bars()
+        Dim IDs = New_Recipe_Farm("Adv Opt Farm")
+        ' The option as a confirmed licence sets it.
+        Advanced_Optimizer = True
+        Try
+            With_Main_Shown(
+                Sub()
+                    Dim Screen = Open_Recipes(IDs)
+                    ' The tab selected and painted; no trial has run, so the violation shares are NaN.
+                    With_Modals(Sub()
+                                    Screen.tabGroup.SelectedTab = Screen.tabGroup.TabPages.Cast(Of TabPage).Single(Function(t) CStr(t.Tag) = "Adv. Optimizer")
+                                    Screen.Refresh()
+                                End Sub)
+                    Assert.True(Double.IsNaN(CDbl(Screen.fpAdvOpt_NCs.Sheets(0).Cells(1, 0).Value)))
+                    Assert.False(Screen.IsDisposed)
+                    Assert.True(Screen.fpAdvOpt_NCs.Visible)
+                End Sub)
+        Finally
+            Advanced_Optimizer = False
+        End Try
+    End Sub
+
+End Class
