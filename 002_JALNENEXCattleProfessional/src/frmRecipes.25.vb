@@ -258,14 +258,8 @@ Partial Public Class frmRecipes
             ' kg DM, removing the 1 kg feed gives a total of 9, with shares of 67% and 33%.
             NewTotalDMFed = workingC.Ration.Recipe.Define_with_DM_Amounts(newDMamts)
 
-            ' The recipe without the removed feeds is stored as an addition stores it below: the
-            ' user and date recorded, the feeding sheet order kept across the replace.
-            workingC.Ration.Recipe.Formulator = My.Settings.UserID
-            workingC.Ration.Recipe.DateLastEdited = Now.ToShortDateString
-            Dim holdOrder As List(Of String) = New List(Of String)
-            FarmDB_Recipe_FeedingSheet_Get_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
-            Action__Replace_Recipe(workingC.Ration.Recipe, Action_Caller.Recipe_Screen, True)
-            FarmDB_Recipe_FeedingSheet_Set_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
+            ' The recipe without the removed feeds is stored as an addition stores it below.
+            Store_Working_Recipe()
 
             ' The change in total DM fed is recorded as a cattle edit, so it goes through the same
             ' action processing as other edits.
@@ -358,18 +352,7 @@ Partial Public Class frmRecipes
 
                 End If
             End If
-            ' Records the current user and today's date on the recipe before it is replaced.
-            workingC.Ration.Recipe.Formulator = My.Settings.UserID 'And record who is working on it, when they are
-            workingC.Ration.Recipe.DateLastEdited = Now.ToShortDateString
-
-            ' The feeding sheet order is read before the recipe is replaced and written back
-            ' afterwards, so the order stored before the replace is the order stored after it.
-            Dim holdOrder As List(Of String) = New List(Of String)
-            FarmDB_Recipe_FeedingSheet_Get_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
-
-            Action__Replace_Recipe(workingC.Ration.Recipe, Action_Caller.Recipe_Screen, True)
-
-            FarmDB_Recipe_FeedingSheet_Set_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
+            Store_Working_Recipe()
 
             ' Set default DM amount for recipes if the current DM amount for the recipe is zero
             If workingC.Ration.Recipe.Feeds.Count > 0 AndAlso workingC.Ration.TotalDMFed = 0 AndAlso Not emptyMixesToNotAdd.Contains(workingC.Ration.Recipe.Feeds(0).FeedID) Then
@@ -379,6 +362,22 @@ Partial Public Class frmRecipes
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Stores the working recipe: records the current user and today's date on it, then replaces it,
+    ''' reading the feeding sheet order before the replace and writing it back afterwards, so the
+    ''' order stored before the replace is the order stored after it.
+    ''' </summary>
+    Private Sub Store_Working_Recipe()
+        workingC.Ration.Recipe.Formulator = My.Settings.UserID 'And record who is working on it, when they are
+        workingC.Ration.Recipe.DateLastEdited = Now.ToShortDateString
+        Dim holdOrder As List(Of String) = New List(Of String)
+        FarmDB_Recipe_FeedingSheet_Get_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
+
+        Action__Replace_Recipe(workingC.Ration.Recipe, Action_Caller.Recipe_Screen, True)
+
+        FarmDB_Recipe_FeedingSheet_Set_Feeds_Order(workingC.Ration.Recipe.Name, holdOrder)
     End Sub
 
     Private Sub tsmCreateComposite_Click(sender As Object, e As EventArgs) Handles tsmCreateComposite.Click, con_tsmCreateComposite.Click, tbtnCreateComposite.Click
