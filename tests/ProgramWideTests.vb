@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Program-wide gaps: the messages read from the language file, the screens' opening sizes and
-''' the program's name and version.
+''' the program's name and version, and the Settings screen's language list.
 ''' </summary>
 Public Class ProgramWideTests
 
@@ -28,6 +28,14 @@ Public Class ProgramWideTests
             Assert.StartsWith(RM.GetString("Version") & " 4.14.4.0 ", About.lblVersion.Text)
             Assert.Equal("JALNENEX", About.lblCompanyName.Text)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub The_Settings_screens_language_list_holds_English_once()
+        ProgramStart.Start()
+        Show_Program_Settings_Screen()
+        Assert.Single(Program_Settings_Screen.cboLanguage.Items.Cast(Of String).Where(Function(x) x = RM.GetString("English")))
+        Close_Screen(Program_Settings_Screen)
     End Sub
 
 End Class

@@ -62,6 +62,7 @@ Partial Public Class frmMain
                     My.Settings.Save()
                 Else
                     MsgBox(RM.GetString("The date setting for this system has been set to an earlier date than the last time this program was run.") & " (" & My.Settings.DateLastOpened.ToShortDateString & ")." & vbCrLf & vbCrLf & RM.GetString("Please set your system date to the correct date and run the program again."), MsgBoxStyle.Information, RM.GetString("System Date Set Back"))
+                    Me.Dispose()
                     End
                 End If
 
@@ -93,6 +94,7 @@ Partial Public Class frmMain
                     Catch ex As Exception
                     End Try
 
+                    Me.Dispose()
                     End
                 End If
             End If

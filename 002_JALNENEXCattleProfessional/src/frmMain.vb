@@ -58,6 +58,7 @@ Partial Public Class frmMain
             UserID = My.Settings.UserID
             If UserID = "" Then
                 If MsgBox(RM.GetString("UserID_Msg3") & vbCrLf & vbCrLf & RM.GetString("UserID_Msg4"), vbCritical + vbYesNo, RM.GetString("UserID_Msg5")) = vbNo Then
+                    Me.Dispose()
                     End
                 End If
 
@@ -84,6 +85,7 @@ Partial Public Class frmMain
         ' the updates run.
         If Now < Version_Creation_Date Then
             MsgBox(RM.GetString("The date setting for this system has been set to a earlier date than the current date.") & vbCrLf & vbCrLf & RM.GetString("Please set your system date to the correct date and run the program again."), MsgBoxStyle.Information, RM.GetString("System Date Set Back"))
+            Me.Dispose()
             End
         End If
 

@@ -49,7 +49,7 @@ Partial Module mod_RegionalSettingsCode
         'the following code removes English from the language list, then moves it to the beginning. 
         'This causes English to always be first in the list. While not strictly necessary, it simplifies the final installers, 
         'so that English is always the default language and localized languages are added to the installer.
-        If foundindex > 0 Then
+        If foundindex >= 0 Then
             Language_List.RemoveAt(foundindex)
             Language_List.Insert(0, RM.GetString("English"))
         Else
