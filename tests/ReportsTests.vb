@@ -313,6 +313,40 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Nutrient_contributions_report_of_nine_nutrients_stays_on_the_page_and_in_its_rows()
+        Dim C = MakeGroup("Wide Contributions Farm")
+        With_Modals(Sub() Show_Nutrient_Contributions_Report(C),
+                    Function(G)
+                        Dim F = TryCast(G, frmNutrientContributionsReport)
+                        If F Is Nothing Then Return False
+                        For i = 0 To 8 : F.clbNutrients.SetItemChecked(i, True) : Next
+                        F.chkCharts.Checked = False
+                        F.btnCreate.PerformClick()
+                        Return True
+                    End Function)
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        X.Close()
+        ' Each drawing step of the laid-out pages, read from what it draws: no box or line passes the
+        ' body's right edge, and no text of the table is taller than the box it is drawn in.
+        Dim BodyRight = 612 - CSng(0.635 / 2.54 * 72)
+        Dim T = Tables(X.Doc).Last()
+        Dim Texts = Enumerable.Range(0, T.Rows.Count).SelectMany(Function(r) Enumerable.Range(0, T.Cols.Count).Select(Function(k) T.Cells(r, k).Text)).ToList()
+        Dim Gr = C1PrintDocument.MeasurementGraphics
+        For Each Pg In CType(Field(X.Doc, "Pages"), IEnumerable)
+            For Each Op As [Delegate] In CType(Field(Pg, "Ops"), IEnumerable)
+                Dim Vals = Op.Target.GetType.GetFields().Select(Function(f) f.GetValue(Op.Target)).ToList()
+                Dim Box = Vals.OfType(Of Drawing.RectangleF).SingleOrDefault()
+                Dim Ends = Vals.OfType(Of Drawing.PointF).Select(Function(pt) pt.X).Concat({Box.Right})
+                Assert.True(Ends.Max() <= BodyRight + 0.5, "right edge " & Ends.Max())
+                Dim Text = Vals.OfType(Of String).SingleOrDefault()
+                If Not Texts.Contains(Text) Then Continue For
+                Dim H = Gr.MeasureString(Text, Vals.OfType(Of Drawing.Font).Single(), New Drawing.SizeF(Box.Width, 100000), Vals.OfType(Of Drawing.StringFormat).Single()).Height
+                Assert.True(H <= Box.Height + 0.5, Text & " is " & H & " high in a box " & Box.Height & " high")
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Custom_report_is_saved_read_back_and_pulls_the_groups_values()
         Dim C = MakeGroup("Custom Report Farm")
         Dim CR As New clsCustomReport("Intake Check", New List(Of String) From {"DMI", "", "Milk Production", "Name", "", ""}, True)

@@ -354,8 +354,8 @@ Namespace C1.C1Preview
                     geo.ColW(c) = If(width >= 0 AndAlso share > 0, share, NaturalColWidth(t, geo, c))
                 Next
             End If
-            ' A table wider than the page is fitted to it: its columns narrowed in proportion.
-            Dim fit As Single = BodyWidth / Math.Max(geo.ColW.Sum(), 1)
+            ' A table wider than the page is fitted from where it starts to the body's right edge: its columns narrowed in proportion.
+            Dim fit As Single = (_right - If(t.X.IsAuto, _left, CSng(t.X.ToPoints(_pageW)))) / Math.Max(geo.ColW.Sum(), 1)
             If fit < 1 Then
                 For c As Integer = 0 To nC - 1 : geo.ColW(c) *= fit : Next
             End If
@@ -363,6 +363,8 @@ Namespace C1.C1Preview
                 Dim row As TableRow = t.Rows.Find(r)
                 If row IsNot Nothing AndAlso Not row.Height.IsAuto Then
                     geo.RowH(r) = CSng(row.Height.ToPoints(_bottom - _top))
+                    ' A narrowed table's row grows to hold the text that wraps in its narrowed cells.
+                    If fit < 1 Then geo.RowH(r) = Math.Max(geo.RowH(r), MeasuredRowHeight(t, geo, r))
                 Else
                     geo.RowH(r) = MeasuredRowHeight(t, geo, r)
                 End If
