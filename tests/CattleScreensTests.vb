@@ -100,6 +100,29 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Cattle_screen_stores_an_item_picked_from_a_list_cell()
+        New_Farm("Pick Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Dim Screen As frmCattleInputs = Cattle_Screen
+        Dim fp As FpSpread = Screen.fpCattleInputs
+        Dim S As SheetView = fp.Sheets.Cast(Of SheetView).First(Function(x) x.SheetName = "Barn")
+        fp.ActiveSheet = S
+        S.SetActiveCell(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = "Panting"), 0)
+        ' The user opens the cell's list and picks an item from it.
+        fp.EditMode = True
+        Dim List As ComboBox = fp.Controls.OfType(Of ComboBox).Single
+        List.SelectedIndex = List.Items.IndexOf(RM.GetString("Rapid/Shallow"))
+        Run(List, "OnSelectionChangeCommitted", EventArgs.Empty)
+        fp.EditMode = False
+        Close_Screen(Screen)
+        Assert.Equal("Rapid/Shallow", Farm.Locations("Barn").Get_Group("Cows").Panting)
+        Assert.Equal("Rapid/Shallow", Stored("Barn", "Cows").Panting)
+    End Sub
+
+    <Fact>
     Public Sub Cattle_screen_refuses_values_outside_the_animal_type_limits_and_keeps_the_group()
         New_Farm("Limits Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))

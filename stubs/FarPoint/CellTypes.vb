@@ -409,11 +409,11 @@ Namespace FarPoint.Win.Spread.CellType
         End Sub
     End Class
 
-    ''' <summary>A list to choose from; the cell keeps the chosen item's index, or its text (EditorValue).</summary>
+    ''' <summary>A list to choose from; the cell keeps the chosen item's text, or its index where EditorValue asks for it.</summary>
     Public Class ComboBoxCellType
         Inherits BaseCellType
         Public Property Items As String() = New String() {}
-        Public Property EditorValue As EditorValue
+        Public Property EditorValue As EditorValue = EditorValue.String
         ''' <summary>When True, text that is not in the list may be typed.</summary>
         Public Property Editable As Boolean
         ''' <summary>How many items the open list shows.</summary>
