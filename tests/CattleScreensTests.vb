@@ -110,16 +110,19 @@ Public Class CattleScreensTests
         Dim fp As FpSpread = Screen.fpCattleInputs
         Dim S As SheetView = fp.Sheets.Cast(Of SheetView).First(Function(x) x.SheetName = "Barn")
         fp.ActiveSheet = S
-        S.SetActiveCell(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = "Panting"), 0)
-        ' The user opens the cell's list and picks an item from it.
-        fp.EditMode = True
-        Dim List As ComboBox = fp.Controls.OfType(Of ComboBox).Single
-        List.SelectedIndex = List.Items.IndexOf(RM.GetString("Rapid/Shallow"))
-        Run(List, "OnSelectionChangeCommitted", EventArgs.Empty)
-        fp.EditMode = False
+        ' The user opens a cell's list and picks an item from it: a text list and a true/false one.
+        For Each Pick In {({"Panting", "Rapid/Shallow"}), ({"Scale Weight?", "True"})}
+            S.SetActiveCell(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = Pick(0)), 0)
+            fp.EditMode = True
+            Dim List As ComboBox = fp.Controls.OfType(Of ComboBox).Single
+            List.SelectedIndex = List.Items.IndexOf(RM.GetString(Pick(1)))
+            Run(List, "OnSelectionChangeCommitted", EventArgs.Empty)
+            fp.EditMode = False
+        Next
         Close_Screen(Screen)
         Assert.Equal("Rapid/Shallow", Farm.Locations("Barn").Get_Group("Cows").Panting)
         Assert.Equal("Rapid/Shallow", Stored("Barn", "Cows").Panting)
+        Assert.True(Stored("Barn", "Cows").Scale_Weight)
     End Sub
 
     <Fact>

@@ -239,11 +239,12 @@ Partial Module mod_RegionalSettingsCode
     End Sub
 
     ''' <summary>
-    ''' The text shown in the current language for a stored (English) value; anything that is not
-    ''' text is returned as it is. CultureNeutralVal turns it back.
+    ''' The text shown in the current language for a stored (English) value or a true/false value,
+    ''' as the lists of the screens' list cells hold them; anything else is returned as it is.
+    ''' CultureNeutralVal turns text back.
     ''' </summary>
     Public Function CultureSpecificVal(ByVal Value As Object) As Object
-        If TypeOf Value Is String AndAlso Not IsNothing(RM) Then Return RM.GetString(CStr(Value))
+        If (TypeOf Value Is String OrElse TypeOf Value Is Boolean) AndAlso Not IsNothing(RM) Then Return RM.GetString(CStr(Value))
         Return Value
     End Function
 
