@@ -425,9 +425,9 @@ Partial Public Class clsAdvOpt
                 sumMax += FCs(i).Max
             Next
         End If
-        ' If the feed maximums cannot reach the lowest allowed intake, the constraints have no
-        ' solution.
-        If DMIidx >= 0 AndAlso sumMax < NCs(DMIidx).Min Then
+        ' If the feed maximums cannot rise above the lowest allowed intake, the constraints have no
+        ' solution: with DMI sensitivity the optimizer keeps only trials whose intake is above it.
+        If DMIidx >= 0 AndAlso sumMax <= NCs(DMIidx).Min Then
             msg = mod_RegionalSettingsCode.RM.GetString("The sum of your maximum feed amount constraints is less than your minimum Dry Matter Intake constraint.")
             Conflicts.Add(msg)
         End If
