@@ -236,24 +236,14 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
-    Public Sub Advanced_optimizer_with_feed_limits_0_to_0_as_they_come_ends_in_the_DMI_conflict()
+    Public Sub Advanced_optimizer_with_feed_limits_0_to_0_as_they_come_is_a_conflict_and_not_started()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)
         Try
-            ' Feed limits 0 to 0 and DMI 0..100 as they come, DMI sensitivity on at 50 %: the
-            ' screen's conflict check, then the run only when there is no conflict, on a thread so
-            ' that a run that never returns fails the test.
-            Dim AdvC As New clsCattle(Screen.workingC, "N/A", True), Conflicts As New List(Of String)
-            Dim NCs = clsAdvOpt.Get_Opt_NCs(AdvC), FCs = clsAdvOpt.Get_Opt_FCs(AdvC)
-            Dim Run As New Threading.Thread(Sub()
-                                                clsAdvOpt.Get_AdvOpt_Conflicts(Screen.workingC, FCs, NCs, Conflicts)
-                                                If Conflicts.Count > 0 Then Return
-                                                Dim Adv As New clsAdvOpt(AdvC, FCs, NCs, True, 20, 4, 30, 50, 20, 123, 3, 0, True, 50, New List(Of List(Of Double)), True, Nothing)
-                                                Adv.Optimize(AdvC, FCs, NCs, True, 20, 4, 30, 50, 20, 123, 3)
-                                            End Sub) With {.IsBackground = True}
-            Run.Start()
-            Assert.True(Run.Join(30000), "The advanced optimizer never returned.")
-            Assert.Contains(RM.GetString("The sum of your maximum feed amount constraints is less than your minimum Dry Matter Intake constraint."), Conflicts)
+            ' Feed limits 0 to 0 and DMI from 0 as they come: no trial can lie above the DMI minimum.
+            Dim Seen = With_Modals(Sub() Screen.SetUp_AdvOpt())
+            Assert.Contains(RM.GetString("Constraint Conflicts Present"), Seen)
+            Assert.False(Screen.btnAdvOpt_Optimize.Enabled)
         Finally
             Screen.Close()
         End Try

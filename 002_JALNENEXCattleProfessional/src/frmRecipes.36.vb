@@ -261,12 +261,12 @@ Partial Public Class frmRecipes
         ' enabled. Conflicts take precedence, so warnings are not shown when conflicts exist.
         If HasConflicts = True Then
             MsgBox(ConflictStr, vbInformation, RM.GetString("Constraint Conflicts Present"))
-            btnOptimize.Enabled = False
+            btnAdvOpt_Optimize.Enabled = False
         ElseIf HasWarnings = True Then
             MsgBox(WarningStr, vbInformation, RM.GetString("Possible Constraint Conflicts Present"))
-            btnOptimize.Enabled = True
+            btnAdvOpt_Optimize.Enabled = True
         Else
-            btnOptimize.Enabled = True
+            btnAdvOpt_Optimize.Enabled = True
         End If
 
 
