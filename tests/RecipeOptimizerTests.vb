@@ -235,4 +235,18 @@ Public Class RecipeOptimizerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Advanced_optimizer_with_feed_limits_0_to_0_as_they_come_is_a_conflict_and_not_started()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            ' Feed limits 0 to 0 and DMI from 0 as they come: no trial can lie above the DMI minimum.
+            Dim Seen = With_Modals(Sub() Screen.SetUp_AdvOpt())
+            Assert.Contains(RM.GetString("Constraint Conflicts Present"), Seen)
+            Assert.False(Screen.btnAdvOpt_Optimize.Enabled)
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
 End Class
