@@ -34,7 +34,6 @@ Partial Class frmNutrientContributions
         Me.fpNutrient.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.fpNutrient.Name = "fpNutrient"
         Me.fpNutrient.TabIndex = 0
-        Me.fpNutrient.Enabled = False
         '
         'fpNutrient_Sheet1
         '

@@ -206,10 +206,11 @@ Partial Public Class frmRecipes
     End Sub
 
     ''' <summary>
-    ''' Losing focus closes the pop-up, so each magnifying glass click creates a fresh one. A pop-up
-    ''' closed another way (its close box) loses the focus as it is hidden, and is not closed again.
+    ''' Losing focus to another window closes the pop-up, so each magnifying glass click creates a fresh
+    ''' one; focus that moves into its own list keeps it open. A pop-up closed another way (its close
+    ''' box) is deactivated as it is hidden, and is not closed again.
     ''' </summary>
-    Private Sub NutContribs_LostFocus(sender As Object, e As EventArgs) Handles NutContribs.LostFocus
+    Private Sub NutContribs_Deactivate(sender As Object, e As EventArgs) Handles NutContribs.Deactivate
         If NutContribs.Visible Then NutContribs.Close()
         NutContribs = Nothing
     End Sub
