@@ -121,4 +121,42 @@ Public Class DownloadTests
         Assert.Equal(234.5, Farm(ID).WorkingPrice, 2)
     End Sub
 
+    <Fact>
+    Public Sub CPM_import_screen_AA_tool_offline_ends_in_a_message()
+        New_Farm("CPM AA Farm")
+        Dim F As frmImportCPMFile = Nothing
+        With_Modals(Sub()
+                        F = New frmImportCPMFile
+                        F.Show()
+                    End Sub)
+        Assert.Equal(New String() {RM.GetString("Amino Acid Conversion Tool")}, With_Modals(Sub() F.btnExit_with_AA_ConversionTool.PerformClick()).ToArray)
+        With_Modals(Sub() F.Close())
+    End Sub
+
+    <Fact>
+    Public Sub Reconcile_Feedbanks_makes_a_feedbank_fetched_for_the_first_time_active()
+        ProgramStart.Start()
+        With MySettings.Default
+            .Feedbanks_Server_Address = "ftp.feedbanks.example"
+            .Feedbanks_Directory = "Shared"
+            .Feedbanks_User_Name = "buyer"
+            .Feedbanks_FTP_List = "JALNENEX Company"
+        End With
+        Dim Present = Internet_Connection_Present
+        Served(Sub(Folder)
+                   Put(Folder, "Shared", "JALNENEX Company.jalnenex_feedbank")
+                   Internet_Connection_Present = True
+                   Try
+                       With_Modals(Sub() Run(MainForm, "mnuBtnReconcileFeedbanks_Click", Nothing, EventArgs.Empty))
+                       Assert.Contains("JALNENEX Company", Get_Feedbanks_List())
+                   Finally
+                       Internet_Connection_Present = Present
+                       MySettings.Default.Feedbanks_Server_Address = ""
+                       IO.File.Delete(IO.Path.Combine(Feedbanks_Folder_Path, "JALNENEX Company.jalnenex_feedbank"))
+                       MySettings.Default.ActiveFeedbanks.Remove("JALNENEX Company")
+                       Get_Active_Feedbanks()
+                   End Try
+               End Sub)
+    End Sub
+
 End Class

@@ -143,8 +143,14 @@ Partial Public Class frmImportCPMFile
         ' Reset the flag so that only an acceptance raised during this run of the tool lets the
         ' screen close without the prompt.
         AA_Values_Converted = False
-        Convert_AA_Values = New frmAminoAcidConversion_v_6_5("Farm", "", False, True)
-        Convert_AA_Values.SetUp()
+        ' The tool's set-up fetches the AA Conversion feedbank; without it the tool can't open.
+        Try
+            Convert_AA_Values = New frmAminoAcidConversion_v_6_5("Farm", "", False, True)
+            Convert_AA_Values.SetUp()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, RM.GetString("Amino Acid Conversion Tool"))
+            Exit Sub
+        End Try
         ' The dialog is modal, so the flag is read only after the tool has closed.
         Convert_AA_Values.ShowDialog()
 
