@@ -440,4 +440,34 @@ Public Class CattleScreensTests
         Assert.All(Fed, Sub(C) Assert.True(C.TotalDMFed > 0))
     End Sub
 
+    <Fact>
+    Public Sub Farm_overview_stores_a_meat_breed_picked_for_a_sheep_group()
+        New_Farm("Tree Farm")
+        Dim Fold As New Loc("Fold")
+        Fold.AnimalType = "Lactating Sheep"
+        Assert.Equal("OK", Action__Create_Location("Fold", Fold))
+        Assert.Equal("OK", Action__Create_Cattle("Fold", "Ewes", "Lactating Sheep"))
+        Assert.False(Farm.Locations("Fold").Cattle("Ewes").Meat_Breed)
+        ' The user opens the farm overview (its sheep/goat part is on, as a licence with it sets),
+        ' selects the group and picks its Meat Breed: True against the column filled on selection,
+        ' then False against the column filled again after that edit.
+        SheepGoats = True
+        Run(MainForm, "tbtnTree_Click", MainForm, EventArgs.Empty)
+        Dim Tree As frmFarmOverview = FarmTree
+        Tree.tvFarm.SelectedNode = Tree.tvFarm.SelectedNode.Nodes.Cast(Of DevComponents.AdvTree.Node).Single(Function(N) N.Text = "Ewes")
+        Dim fp As FpSpread = Tree.fpData
+        Dim S As SheetView = fp.ActiveSheet
+        For Each Pick In {True, False}
+            S.SetActiveCell(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = "Meat_Breed"), 0)
+            fp.EditMode = True
+            Dim List As ComboBox = fp.Controls.OfType(Of ComboBox).Single
+            List.SelectedIndex = List.Items.IndexOf(RM.GetString(CStr(Pick)))
+            Run(List, "OnSelectionChangeCommitted", EventArgs.Empty)
+            fp.EditMode = False
+            Assert.Equal(Pick, Farm.Locations("Fold").Cattle("Ewes").Meat_Breed)
+        Next
+        Close_Screen(Tree)
+        SheepGoats = False
+    End Sub
+
 End Class

@@ -748,8 +748,7 @@ Partial Public Class frmFarmOverview
             ACT_SHEET.Cells(row, col).Value = CultureSpecificVal(C.AnimalType)
             row += 1
             ACT_SHEET.Cells(row, col).CellType = CB_TF
-            ' Meat breed goes straight into the true/false dropdown without CultureSpecificVal.
-            ACT_SHEET.Cells(row, col).Value = C.Meat_Breed
+            ACT_SHEET.Cells(row, col).Value = CultureSpecificVal(C.Meat_Breed)
             row += 1
             ACT_SHEET.Cells(row, col).CellType = Decimal0Cell
             ACT_SHEET.Cells(row, col).Value = C.NumAnimals

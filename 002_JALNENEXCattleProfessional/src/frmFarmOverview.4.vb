@@ -958,7 +958,7 @@ Partial Public Class frmFarmOverview
                 End If
                 rr += 1
                 .Cells(rr, rc).CellType = AT : .Cells(rr, rc).Value = CultureSpecificVal(C.AnimalType) : rr += 1
-                .Cells(rr, rc).CellType = AGCT : .Cells(rr, rc).Value = C.Meat_Breed : rr += 1
+                .Cells(rr, rc).CellType = AGCT : .Cells(rr, rc).Value = CultureSpecificVal(C.Meat_Breed) : rr += 1
                 .Cells(rr, rc).CellType = Decimal0Cell : .Cells(rr, rc).Value = C.NumAnimals : rr += 1
                 .Cells(rr, rc).CellType = Decimal2Cell : .Cells(rr, rc).Value = C.Age : rr += 1
                 .Cells(rr, rc).CellType = Decimal0Cell : .Cells(rr, rc).Value = C.DaysPreg
