@@ -465,6 +465,7 @@ Public Class CattleScreensTests
             Run(List, "OnSelectionChangeCommitted", EventArgs.Empty)
             fp.EditMode = False
             Assert.Equal(Pick, Farm.Locations("Fold").Cattle("Ewes").Meat_Breed)
+            Assert.Equal(Pick, Stored("Fold", "Ewes").Meat_Breed)
         Next
         Close_Screen(Tree)
         SheepGoats = False

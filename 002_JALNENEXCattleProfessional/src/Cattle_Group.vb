@@ -292,6 +292,7 @@ Public Class Cattle_Group
             Me.NumAnimals = .NumAnimals
             Me.DaysInCycle = .DaysInCycle
             Me.AnimalType = .AnimalType
+            Me.Meat_Breed = .Meat_Breed
             Me.Age = .Age
             Me.DaysPreg = .DaysPreg
             Me.DaysSinceCalving = .DaysSinceCalving
@@ -416,6 +417,7 @@ Public Class Cattle_Group
             Me.NumAnimals = .NumAnimals
             Me.DaysInCycle = .DaysInCycle
             Me.AnimalType = .AnimalType
+            Me.Meat_Breed = .Meat_Breed
             Me.Age = .Age
             Me.DaysPreg = .DaysPreg
             Me.DaysSinceCalving = .DaysSinceCalving
