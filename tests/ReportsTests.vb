@@ -395,4 +395,54 @@ Public Class ReportsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Nutrient_contributions_report_is_made_with_ten_nutrients_ticked()
+        Dim C = MakeGroup("Many Contributions Farm")
+        Dim Names = {"ME", "MP", "CP (%)", "RDP", "NDF", "ADF", "Starch", "Ca (g)", "P (g)", "MET (g)"}
+        Dim Err As Exception = Nothing
+        With_Modals(Sub() Show_Nutrient_Contributions_Report(C),
+                    Function(G)
+                        Dim F = TryCast(G, frmNutrientContributionsReport)
+                        If F Is Nothing Then Return False
+                        For Each N In Names
+                            F.clbNutrients.SetItemChecked(F.clbNutrients.Items.IndexOf(RM.GetString(N)), True)
+                        Next
+                        Try
+                            F.btnCreate.PerformClick()
+                        Catch ex As Exception
+                            Err = ex
+                            F.Close()
+                        End Try
+                        Return True
+                    End Function)
+        Assert.Null(Err)
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        X.Close()
+        Assert.Equal(Names.Length + 1, Tables(X.Doc).Last().Cols.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Captured_data_reports_ask_for_a_group_or_feed_when_none_is_ticked()
+        Dim C = MakeGroup("Captured Unticked Farm")
+        Capture_Outputs(C, Outputs_CN)
+        Dim Lst = Captured_Data_Folder_Path & "\Unticked.lst"
+        IO.File.WriteAllText(Lst, "")
+        Run(MainForm, "mnuBtnHistorical_Reports_Click", MainForm, EventArgs.Empty)
+        Dim F = Captured_Data_Reports_Screen
+        Try
+            F.clbGroups.SetItemChecked(0, False)
+            Dim Texts As New List(Of String)
+            Dim Titles = With_Modals(Sub() Run(F, "btnDesign_Click", F.btnDesign, EventArgs.Empty),
+                                     Function(G)
+                                         Texts.Add(CStr(Field(G, "msgbox_text")))
+                                         Return False
+                                     End Function)
+            Assert.Equal({F.Text}, Titles)
+            Assert.Equal({"Please select at least one group."}, Texts)
+        Finally
+            Close_Screen(F)
+            IO.File.Delete(Lst)
+        End Try
+    End Sub
+
 End Class

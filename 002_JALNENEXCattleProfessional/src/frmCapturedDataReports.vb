@@ -79,6 +79,13 @@ Public Class frmCapturedDataReports
     ''' (a new project name is asked for when none is selected and the designer is wanted).
     ''' </summary>
     Private Sub Run_Report(ByVal ShowDesigner As Boolean)
+        If radRawData.Checked AndAlso clbGroups.CheckedIndices.Count = 0 Then
+            MsgBox(RM.GetString("Please select at least one group."), MsgBoxStyle.Information, Me.Text)
+            Exit Sub
+        ElseIf Not radRawData.Checked AndAlso clbFeeds.CheckedIndices.Count = 0 Then
+            MsgBox(RM.GetString("Please select at least one feed."), MsgBoxStyle.Information, Me.Text)
+            Exit Sub
+        End If
         Dim ProjectFile As String = ""
         If lstReports.SelectedIndex >= 0 Then
             ProjectFile = Captured_Data_Folder_Path & "\" & CStr(lstReports.SelectedItem) & ".lst"
