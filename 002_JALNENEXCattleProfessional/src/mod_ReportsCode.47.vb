@@ -34,10 +34,10 @@ Partial Module mod_ReportsCode
 
             Dim BegY As Single
 
-            ' Progress total counts the table's steps: one per row (each feed and the water source)
-            ' and one per nutrient, for each label plus one. For example, 5 feeds and 2 labels give
-            ' 21, and the 15 added below for the report's own steps makes the maximum 36.
-            Dim MaxValue As Integer = (C.Ration.Recipe.NumFeeds + 2) * (OutputLabels.Count + 1)
+            ' Progress total counts the table's steps: for each label plus one, one per row (each
+            ' feed and the water source, or the ten amino acids of EAA alone) and one more. For
+            ' example, 5 feeds and 2 labels give 33, and the 15 added below makes the maximum 48.
+            Dim MaxValue As Integer = (Math.Max(C.Ration.Recipe.NumFeeds + 1, 10) + 1) * (OutputLabels.Count + 1)
 
             ' With no work counted, the bar is neither reset nor shown, but the steps below still
             ' advance it if the form exists.
