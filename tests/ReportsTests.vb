@@ -285,23 +285,36 @@ Public Class ReportsTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub Nutrient_contributions_report_totals_each_nutrient_ticked()
-        Dim C = MakeGroup("Contributions Farm")
-        ' Three nutrients ticked on the report's options, as the recipe screen's menu opens them.
+    ' The contributions report made with these nutrients ticked on its options window, as the
+    ' recipe screen's menu opens it; an error of Create fails the test instead of hanging it.
+    Private Function Contributions_Report(C As clsCattle, Names() As String) As frmReport
+        Dim Err As Exception = Nothing
         With_Modals(Sub() Show_Nutrient_Contributions_Report(C),
                     Function(G)
                         Dim F = TryCast(G, frmNutrientContributionsReport)
                         If F Is Nothing Then Return False
-                        For Each N In {"MP", "NDF", "Ca (g)"}
+                        For Each N In Names
                             F.clbNutrients.SetItemChecked(F.clbNutrients.Items.IndexOf(RM.GetString(N)), True)
                         Next
                         F.chkCharts.Checked = False
-                        F.btnCreate.PerformClick()
+                        Try
+                            F.btnCreate.PerformClick()
+                        Catch ex As Exception
+                            Err = ex
+                            F.Close()
+                        End Try
                         Return True
                     End Function)
+        Assert.Null(Err)
         Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
         X.Close()
+        Return X
+    End Function
+
+    <Fact>
+    Public Sub Nutrient_contributions_report_totals_each_nutrient_ticked()
+        Dim C = MakeGroup("Contributions Farm")
+        Dim X = Contributions_Report(C, {"MP", "NDF", "Ca (g)"})
         Dim T = Tables(X.Doc).Last()
         Dim Total = Column(T, 0).IndexOf(RM.GetString("Total"))
         Assert.Equal(FeedNames.Length + 2, Total)
@@ -315,17 +328,7 @@ Public Class ReportsTests
     <Fact>
     Public Sub Nutrient_contributions_report_of_nine_nutrients_stays_on_the_page_and_in_its_rows()
         Dim C = MakeGroup("Wide Contributions Farm")
-        With_Modals(Sub() Show_Nutrient_Contributions_Report(C),
-                    Function(G)
-                        Dim F = TryCast(G, frmNutrientContributionsReport)
-                        If F Is Nothing Then Return False
-                        For i = 0 To 8 : F.clbNutrients.SetItemChecked(i, True) : Next
-                        F.chkCharts.Checked = False
-                        F.btnCreate.PerformClick()
-                        Return True
-                    End Function)
-        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
-        X.Close()
+        Dim X = Contributions_Report(C, {"ME", "MP", "CP (%)", "RDP", "NDF", "ADF", "Starch", "Ca (g)", "P (g)"})
         ' Each drawing step of the laid-out pages, read from what it draws: no box or line passes the
         ' body's right edge, and no text of the table is taller than the box it is drawn in.
         Dim BodyRight = 612 - CSng(0.635 / 2.54 * 72)
@@ -433,25 +436,7 @@ Public Class ReportsTests
     Public Sub Nutrient_contributions_report_is_made_with_ten_nutrients_ticked()
         Dim C = MakeGroup("Many Contributions Farm")
         Dim Names = {"ME", "MP", "CP (%)", "RDP", "NDF", "ADF", "Starch", "Ca (g)", "P (g)", "MET (g)"}
-        Dim Err As Exception = Nothing
-        With_Modals(Sub() Show_Nutrient_Contributions_Report(C),
-                    Function(G)
-                        Dim F = TryCast(G, frmNutrientContributionsReport)
-                        If F Is Nothing Then Return False
-                        For Each N In Names
-                            F.clbNutrients.SetItemChecked(F.clbNutrients.Items.IndexOf(RM.GetString(N)), True)
-                        Next
-                        Try
-                            F.btnCreate.PerformClick()
-                        Catch ex As Exception
-                            Err = ex
-                            F.Close()
-                        End Try
-                        Return True
-                    End Function)
-        Assert.Null(Err)
-        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
-        X.Close()
+        Dim X = Contributions_Report(C, Names)
         Assert.Equal(Names.Length + 1, Tables(X.Doc).Last().Cols.Count)
     End Sub
 
