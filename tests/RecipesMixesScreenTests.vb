@@ -109,10 +109,22 @@ Public Class RecipesMixesScreenTests
                                   Application.DoEvents()
                                   Return Field(Screen, "_NutContribs")
                               End Function
-                ' It opens with a row per feed, and closes when the recipe screen is activated again.
+                ' It opens with a row per feed, scrolls and stays open, and closes when the recipe
+                ' screen is activated again.
                 Dim N = Magnify()
                 Assert.True(N.Visible)
                 Assert.Equal(IDs.Count, N.fpNutrient.Sheets(0).RowCount)
+                ' Made so small that its grid shows fewer than its feeds' rows, it is scrolled by a
+                ' click on the down arrow of the grid's scroll bar.
+                N.ClientSize = New Drawing.Size(464, 90)
+                Application.DoEvents()
+                Dim Bar = N.fpNutrient.VerticalScrollBar.Controls(0)
+                For Each Msg In {&H201, &H202}
+                    Run(Bar, "WndProc", Message.Create(Bar.Handle, Msg, New IntPtr(1), New IntPtr((Bar.Height - 5) << 16 Or Bar.Width \ 2)))
+                    Application.DoEvents()
+                Next
+                Assert.False(N.IsDisposed)
+                Assert.Equal(1, CInt(Field(N.fpNutrient.Sheets(0), "TopRow")))
                 Screen.Activate()
                 Application.DoEvents()
                 Assert.True(N.IsDisposed)
@@ -121,29 +133,6 @@ Public Class RecipesMixesScreenTests
                 N.Close()
                 Assert.True(N.IsDisposed)
                 Assert.Null(Field(Screen, "_NutContribs"))
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Nutrient_contributions_pop_up_scrolls_by_its_scroll_bar_and_stays_open()
-        Dim IDs = New_Recipe_Farm("Scroll Farm")
-        With_Main_Shown(
-            Sub()
-                Dim Screen = Open_Recipes(IDs)
-                Dim S = Screen.fpOutputs.Sheets(0)
-                Run(Screen, "fpOutputs_ButtonClicked", Screen.fpOutputs, Cell_Event(Enumerable.Range(0, S.RowCount).First(Function(i) Get_Ration_Output_Variable(S.Rows(i).Label) = "CP (%)"), 0))
-                Dim N As frmNutrientContributions = Field(Screen, "_NutContribs")
-                ' Made so small that its grid shows fewer than its three feeds' rows.
-                N.ClientSize = New Drawing.Size(464, 90)
-                Application.DoEvents()
-                ' A click on the down arrow of the grid's scroll bar.
-                Dim Bar = N.fpNutrient.VerticalScrollBar.Controls(0)
-                For Each Msg In {&H201, &H202}
-                    Run(Bar, "WndProc", Message.Create(Bar.Handle, Msg, New IntPtr(1), New IntPtr((Bar.Height - 5) << 16 Or Bar.Width \ 2)))
-                    Application.DoEvents()
-                Next
-                Assert.False(N.IsDisposed)
-                Assert.Equal(1, CInt(Field(N.fpNutrient.Sheets(0), "TopRow")))
             End Sub)
     End Sub
 

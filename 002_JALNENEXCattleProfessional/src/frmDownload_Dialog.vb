@@ -37,9 +37,7 @@ Public Class frmDownload_Dialog
         If e.Error Is Nothing Then Download_Result = CStr(e.Result) Else Download_Result = "ERROR"
         ' A feedbank that has come in is made active, as a new one is, so it is in the feedbank list.
         If Download_Result = "OK" AndAlso Specs.Download_Location = Feedbanks_Folder_Path Then
-            Dim Name As String = IO.Path.GetFileNameWithoutExtension(Specs.FileName)
-            If Not My.Settings.ActiveFeedbanks.Contains(Name) Then My.Settings.ActiveFeedbanks.Add(Name)
-            Get_Active_Feedbanks()
+            Activate_Feedbank(IO.Path.GetFileNameWithoutExtension(Specs.FileName))
         End If
         RaiseEvent Download_Complete(Me, EventArgs.Empty)
         If Not Me.IsDisposed Then Me.Close()

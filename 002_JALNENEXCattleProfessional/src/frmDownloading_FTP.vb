@@ -21,11 +21,7 @@ Public Class frmDownloading_FTP
         Try
             Download.Download_File_From_FTP()
             ' A feedbank that has come in is made active, as a new one is, so it is in the feedbank list.
-            If Download.Download_Location = Feedbanks_Folder_Path Then
-                Dim Name As String = IO.Path.GetFileNameWithoutExtension(Download.Download_Name)
-                If Not My.Settings.ActiveFeedbanks.Contains(Name) Then My.Settings.ActiveFeedbanks.Add(Name)
-                Get_Active_Feedbanks()
-            End If
+            If Download.Download_Location = Feedbanks_Folder_Path Then Activate_Feedbank(IO.Path.GetFileNameWithoutExtension(Download.Download_Name))
             If Download.Show_Download_Finished Then
                 MsgBox(Download.Title & "  " & RM.GetString("has been downloaded."), MsgBoxStyle.Information, RM.GetString("Download Finished"))
             End If

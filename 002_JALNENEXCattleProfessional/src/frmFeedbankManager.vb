@@ -86,9 +86,7 @@ Public Class frmFeedbankManager
             Exit Sub
         End If
         Create_Feedbank(Name)
-        ' The new feedbank is made active; Get_Active_Feedbanks keeps it only while it is valid.
-        If Not My.Settings.ActiveFeedbanks.Contains(Name) Then My.Settings.ActiveFeedbanks.Add(Name)
-        Get_Active_Feedbanks()
+        Activate_Feedbank(Name)
         SetUp()
         cboFeedbank.SelectedItem = Name
     End Sub

@@ -1025,6 +1025,14 @@ Module mod_Main
     End Sub
 
     ''' <summary>
+    ''' Makes a feedbank active and rebuilds ActiveFeedbanks, which keeps it only while it is valid.
+    ''' </summary>
+    Public Sub Activate_Feedbank(ByVal Name As String)
+        If Not My.Settings.ActiveFeedbanks.Contains(Name) Then My.Settings.ActiveFeedbanks.Add(Name)
+        Get_Active_Feedbanks()
+    End Sub
+
+    ''' <summary>
     ''' Rebuilds ActiveFeedbanks from the feedbank files at the top of the Feedbanks folder and the
     ''' saved My.Settings.ActiveFeedbanks list. Evaluate_Feedbanks sorts out expired, other-company
     ''' and corrupted feedbanks, and they are described in Expired_Feedbanks_Msg.
