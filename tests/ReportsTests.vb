@@ -326,16 +326,20 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
-    Public Sub Nutrient_contributions_report_of_nine_nutrients_stays_on_the_page_and_in_its_rows()
+    Public Sub Nutrient_contributions_report_of_ten_nutrients_splits_across_pages_with_each_number_on_one_line_in_its_cell()
         Dim C = MakeGroup("Wide Contributions Farm")
-        Dim X = Contributions_Report(C, {"ME", "MP", "CP (%)", "RDP", "NDF", "ADF", "Starch", "Ca (g)", "P (g)"})
-        ' Each drawing step of the laid-out pages, read from what it draws: no box or line passes the
-        ' body's right edge, and no text of the table is taller than the box it is drawn in.
-        Dim BodyRight = 612 - CSng(0.635 / 2.54 * 72)
+        Dim Names = {"ME", "MP", "CP (%)", "RDP", "NDF", "ADF", "Starch", "Ca (g)", "P (g)", "MET (g)"}
+        Dim X = Contributions_Report(C, Names)
         Dim T = Tables(X.Doc).Last()
+        Assert.Equal(Names.Length + 1, T.Cols.Count)
+        ' Each drawing step of the laid-out pages, read from what it draws: no box or line passes the
+        ' body's right edge, and each text of the table is drawn on one line inside its box.
+        Dim BodyRight = 612 - CSng(0.635 / 2.54 * 72)
         Dim Texts = Enumerable.Range(0, T.Rows.Count).SelectMany(Function(r) Enumerable.Range(0, T.Cols.Count).Select(Function(k) T.Cells(r, k).Text)).ToList()
         Dim Gr = C1PrintDocument.MeasurementGraphics
+        Dim Parts As New List(Of List(Of String))
         For Each Pg In CType(Field(X.Doc, "Pages"), IEnumerable)
+            Dim Drawn As New List(Of String)
             For Each Op As [Delegate] In CType(Field(Pg, "Ops"), IEnumerable)
                 Dim Vals = Op.Target.GetType.GetFields().Select(Function(f) f.GetValue(Op.Target)).ToList()
                 Dim Box = Vals.OfType(Of Drawing.RectangleF).SingleOrDefault()
@@ -343,9 +347,23 @@ Public Class ReportsTests
                 Assert.True(Ends.Max() <= BodyRight + 0.5, "right edge " & Ends.Max())
                 Dim Text = Vals.OfType(Of String).SingleOrDefault()
                 If Not Texts.Contains(Text) Then Continue For
-                Dim H = Gr.MeasureString(Text, Vals.OfType(Of Drawing.Font).Single(), New Drawing.SizeF(Box.Width, 100000), Vals.OfType(Of Drawing.StringFormat).Single()).Height
-                Assert.True(H <= Box.Height + 0.5, Text & " is " & H & " high in a box " & Box.Height & " high")
+                Dim Line = Gr.MeasureString(Text, Vals.OfType(Of Drawing.Font).Single())
+                Assert.True(Line.Width <= Box.Width + 0.5 AndAlso Line.Height <= Box.Height + 0.5, Text & " is " & Line.ToString() & " in a box " & Box.Size.ToString())
+                Drawn.Add(Text)
             Next
+            If Drawn.Count > 0 Then Parts.Add(Drawn)
+        Next
+        ' The table fits the page's height, so each page holding it is one part: every part holds
+        ' the label column down to the Total, and each nutrient column with its total stands in one.
+        Assert.True(Parts.Count > 1)
+        For Each Part In Parts
+            Assert.Empty(Column(T, 0).Where(Function(s) s <> "").Except(Part))
+        Next
+        Dim Total = Column(T, 0).IndexOf(RM.GetString("Total"))
+        For k = 1 To Names.Length
+            Dim Head = T.Cells(0, k).Text, Sum = T.Cells(Total, k).Text
+            Assert.Single(Parts, Function(Part) Part.Contains(Head))
+            Assert.Contains(Sum, Parts.Single(Function(Part) Part.Contains(Head)))
         Next
     End Sub
 
@@ -430,14 +448,6 @@ Public Class ReportsTests
         Finally
             Close_Screen(F)
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub Nutrient_contributions_report_is_made_with_ten_nutrients_ticked()
-        Dim C = MakeGroup("Many Contributions Farm")
-        Dim Names = {"ME", "MP", "CP (%)", "RDP", "NDF", "ADF", "Starch", "Ca (g)", "P (g)", "MET (g)"}
-        Dim X = Contributions_Report(C, Names)
-        Assert.Equal(Names.Length + 1, Tables(X.Doc).Last().Cols.Count)
     End Sub
 
     <Fact>

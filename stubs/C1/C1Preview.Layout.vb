@@ -2,8 +2,9 @@
 ' C1PrintDocument.Generate runs. Body objects are stacked top to bottom (or left to right when the
 ' document's Stacking says so); an object with X or Y set is placed there, measured from the
 ' paper's top left corner. Tables split between rows onto further pages and repeat their header
-' rows; a table wider than the page is narrowed to fit it. Every page gets the page layout's
-' watermark, header and footer. The result is a list of drawing steps per page, in points.
+' rows; a table wider than the page is split between columns into parts on further pages when it
+' asks to be, each part led by its header columns, and is otherwise narrowed to fit the page. Every
+' page gets the page layout's watermark, header and footer. The result is a list of drawing steps per page, in points.
 Imports System.Drawing
 
 Namespace C1.C1Preview
@@ -156,39 +157,79 @@ Namespace C1.C1Preview
                 End If
             End If
             Dim hdr As Integer = Math.Min(t.HeaderRowCount, t.RowCount)
-            Dim rows As New List(Of Integer)
-            Dim hdrInSeg As Integer = 0
-            Dim segTop As Single = y
-            Dim cy As Single = y
             Dim startPages As Integer = _pages.Count
-            For r As Integer = 0 To t.RowCount - 1
-                If cy + geo.RowH(r) > _bottom Then
-                    If rows.Count > hdrInSeg Then
-                        DrawTableRows(t, geo, rows, x, segTop)
-                        NewPage()
-                        rows = New List(Of Integer)
-                        segTop = _top
-                        cy = _top
-                        hdrInSeg = 0
-                        If r >= hdr Then
-                            For h As Integer = 0 To hdr - 1
-                                rows.Add(h)
-                                cy += geo.RowH(h)
-                            Next
-                            hdrInSeg = hdr
-                        End If
-                    ElseIf rows.Count = 0 AndAlso cy > _top + 0.5F Then
-                        NewPage()
-                        segTop = _top
-                        cy = _top
-                    End If
+            Dim cy As Single = y
+            Dim parts As List(Of TableGeo) = ColumnParts(t, geo, x)
+            For Each part As TableGeo In parts
+                ' Each part after the first starts on a page of its own.
+                If part IsNot parts(0) Then
+                    NewPage()
+                    y = _top
                 End If
-                rows.Add(r)
-                cy += geo.RowH(r)
+                Dim rows As New List(Of Integer)
+                Dim hdrInSeg As Integer = 0
+                Dim segTop As Single = y
+                cy = y
+                For r As Integer = 0 To t.RowCount - 1
+                    If cy + part.RowH(r) > _bottom Then
+                        If rows.Count > hdrInSeg Then
+                            DrawTableRows(t, part, rows, x, segTop)
+                            NewPage()
+                            rows = New List(Of Integer)
+                            segTop = _top
+                            cy = _top
+                            hdrInSeg = 0
+                            If r >= hdr Then
+                                For h As Integer = 0 To hdr - 1
+                                    rows.Add(h)
+                                    cy += part.RowH(h)
+                                Next
+                                hdrInSeg = hdr
+                            End If
+                        ElseIf rows.Count = 0 AndAlso cy > _top + 0.5F Then
+                            NewPage()
+                            segTop = _top
+                            cy = _top
+                        End If
+                    End If
+                    rows.Add(r)
+                    cy += part.RowH(r)
+                Next
+                DrawTableRows(t, part, rows, x, segTop)
             Next
-            DrawTableRows(t, geo, rows, x, segTop)
             If _pages.Count = startPages AndAlso Not t.Height.IsAuto Then cy = Math.Max(cy, y + CSng(t.Height.ToPoints(bodyH)))
             Return cy
+        End Function
+
+        ''' <summary>
+        ''' A table that asks to split across pages, and is wider than the room from
+        ''' <paramref name="x"/> to the body's right edge, is laid out in parts: each holds its header
+        ''' columns and the next columns that fit (at least one), the others standing at width 0.
+        ''' Any other table is one part.
+        ''' </summary>
+        Private Function ColumnParts(t As RenderTable, geo As TableGeo, x As Single) As List(Of TableGeo)
+            Dim room As Single = _right - x + 0.5F
+            Dim hdr As Integer = Math.Min(t.HeaderColCount, t.ColCount)
+            If Not SplitsHorz(t) OrElse geo.ColW.Sum() <= room OrElse hdr = t.ColCount Then Return New List(Of TableGeo) From {geo}
+            Dim hdrW As Single = geo.ColW.Take(hdr).Sum()
+            Dim parts As New List(Of TableGeo)
+            Dim part As TableGeo = Nothing
+            Dim used As Single
+            For c As Integer = hdr To t.ColCount - 1
+                If part Is Nothing OrElse (used + geo.ColW(c) > room AndAlso used > hdrW) Then
+                    part = New TableGeo With {.ColW = New Single(t.ColCount - 1) {}, .RowH = geo.RowH, .Covered = geo.Covered}
+                    Array.Copy(geo.ColW, part.ColW, hdr)
+                    parts.Add(part)
+                    used = hdrW
+                End If
+                part.ColW(c) = geo.ColW(c)
+                used += geo.ColW(c)
+            Next
+            Return parts
+        End Function
+
+        Private Shared Function SplitsHorz(t As RenderTable) As Boolean
+            Return t.SplitHorzBehavior = SplitBehaviorEnum.SplitIfNeeded OrElse t.SplitHorzBehavior = SplitBehaviorEnum.Always
         End Function
 
         ' ---- sizes ----
@@ -354,8 +395,8 @@ Namespace C1.C1Preview
                     geo.ColW(c) = If(width >= 0 AndAlso share > 0, share, NaturalColWidth(t, geo, c))
                 Next
             End If
-            ' A table wider than the page is fitted from where it starts to the body's right edge: its columns narrowed in proportion.
-            Dim fit As Single = (_right - If(t.X.IsAuto, _left, CSng(t.X.ToPoints(_pageW)))) / Math.Max(geo.ColW.Sum(), 1)
+            ' A table wider than the page that does not ask to split is fitted from where it starts to the body's right edge: its columns narrowed in proportion.
+            Dim fit As Single = If(SplitsHorz(t), 1, (_right - If(t.X.IsAuto, _left, CSng(t.X.ToPoints(_pageW)))) / Math.Max(geo.ColW.Sum(), 1))
             If fit < 1 Then
                 For c As Integer = 0 To nC - 1 : geo.ColW(c) *= fit : Next
             End If

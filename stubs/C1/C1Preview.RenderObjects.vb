@@ -269,13 +269,24 @@ Namespace C1.C1Preview
         ''' <summary>The number of leading rows that repeat at the top of every page.</summary>
         Friend ReadOnly Property HeaderRowCount As Integer
             Get
-                Dim n As Integer = 0
-                For Each g As TableVectorGroup In RowGroups.Groups
-                    If g.Start = 0 AndAlso g.Header <> TableHeaderEnum.None Then n = Math.Max(n, g.Count)
-                Next
-                Return n
+                Return Leading(RowGroups)
             End Get
         End Property
+
+        ''' <summary>The number of leading columns that repeat at the left of every part of a table split across pages.</summary>
+        Friend ReadOnly Property HeaderColCount As Integer
+            Get
+                Return Leading(ColGroups)
+            End Get
+        End Property
+
+        Private Shared Function Leading(groups As TableVectorGroupCollection) As Integer
+            Dim n As Integer = 0
+            For Each g As TableVectorGroup In groups.Groups
+                If g.Start = 0 AndAlso g.Header <> TableHeaderEnum.None Then n = Math.Max(n, g.Count)
+            Next
+            Return n
+        End Function
     End Class
 
 End Namespace
