@@ -6,7 +6,7 @@ Imports JALNENEX.Cattle.Professional.My
 ''' <summary>
 ''' The recipes and mixes screens as a user drives them in a main window that is really shown:
 ''' the Add/Remove Feeds dialog, the Adv. Optimizer tab, the magnifier on an output row and the
-''' Reorder Mix Feeds dialog.
+''' Reorder Mix Feeds dialog; and the Feed Pricing screen's print.
 ''' </summary>
 Public Class RecipesMixesScreenTests
 
@@ -192,6 +192,56 @@ Public Class RecipesMixesScreenTests
         Finally
             Advanced_Optimizer = False
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Feed_pricing_print_wider_than_the_page_is_split_with_each_text_whole()
+        New_Farm("Pricing Print Farm")
+        ' Every shipped feed, priced at 50 + 10 x CP a ton of DM.
+        Dim Names As New List(Of String)
+        For Each Fd In Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\JALNENEX Feeds.jalnenex_feedbank", Feedbanks_PWD)
+            Dim F = FarmDB_Get_Singleton_Feed(Farm(Action__Transfer_Feed("JALNENEX Feeds", "Farm", Fd.Name, Fd.Source, Fd.SourceID, Fd.Mill_ID, Action_Caller.Feeds_Screen)), Nothing)
+            Action__Edit_Feed("Farm", F.Name, F.Source, F.SourceID, F.Mill_ID, "Working Price", DisplayPerTon(F.WorkingPrice), DisplayPerTon((50 + 10 * F.CP) * F.DM / 100), Action_Caller.Feeds_Screen)
+            Names.Add(F.Name)
+        Next
+        With_Main_Shown(
+            Sub()
+                Show_Feed_Pricing_Form()
+                Dim S = FeedPricingAnalysisForm
+                Application.DoEvents()
+                S.cboResultsDisplayType.SelectedIndex = S.cboResultsDisplayType.Items.IndexOf(RM.GetString("Both"))
+                For Each N In {"SP", "NFC", "Sugar"}
+                    S.clbNutrientsSelector.SetItemChecked(S.clbNutrientsSelector.Items.IndexOf(N), True)
+                    S.clbNutrientsSelector.SelectedIndex = S.clbNutrientsSelector.Items.IndexOf(N)
+                Next
+                S.btnAnalyzeFeeds.PerformClick()
+                S.btnPrint.PerformClick()
+                Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Single()
+                ' The 17-column table is split into parts, each led by the feed names, with the basis
+                ' heading over its columns; at the resolution of the report's pictures no text of it
+                ' breaks inside its cell.
+                Dim T = X.Doc.Body.Children.OfType(Of C1.C1Preview.RenderTable)().Single(Function(Tb) Tb.Cols.Count = 17)
+                Dim Texts = Enumerable.Range(0, T.Rows.Count).SelectMany(Function(r) Enumerable.Range(0, T.Cols.Count).Select(Function(k) T.Cells(r, k).Text)).ToList()
+                Dim G = Drawing.Graphics.FromImage(New Drawing.Bitmap(1, 1))
+                G.PageUnit = Drawing.GraphicsUnit.Pixel
+                G.ScaleTransform(150 / 72.0F, 150 / 72.0F)
+                Dim Parts = 0
+                For Each Pg In CType(Field(X.Doc, "Pages"), IEnumerable)
+                    Dim Drawn As New List(Of String)
+                    For Each Op As [Delegate] In CType(Field(Pg, "Ops"), IEnumerable)
+                        Dim Vals = Op.Target.GetType.GetFields().Select(Function(f) f.GetValue(Op.Target)).ToList()
+                        Dim Text = Vals.OfType(Of String).SingleOrDefault()
+                        If Not Texts.Contains(Text) Then Continue For
+                        Dim Box = Vals.OfType(Of Drawing.RectangleF).Single()
+                        Dim Font = Vals.OfType(Of Drawing.Font).Single()
+                        Dim H = G.MeasureString(Text, Font, New Drawing.SizeF(Box.Width, 100000), Vals.OfType(Of Drawing.StringFormat).Single()).Height
+                        Assert.True(H <= G.MeasureString(Text, Font).Height, Text & " is broken in a box " & Box.Width & " wide")
+                        Drawn.Add(Text)
+                    Next
+                    If Names.All(Function(N) Drawn.Contains(N)) AndAlso Drawn.Contains(RM.GetString("As Fed Basis")) Then Parts += 1
+                Next
+                Assert.Equal(2, Parts)
+            End Sub)
     End Sub
 
 End Class

@@ -420,9 +420,11 @@ Namespace C1.C1Preview
                 If cell Is Nothing OrElse cell.SpanCols > 1 Then Continue For
                 Dim styles As List(Of Style) = CellStyles(t, r, c)
                 Dim pad As RectangleF = Padding(styles, 1)
-                Dim w As Single = MeasureText(cell.Text, FontOf(styles), -1, False).Width
+                Dim f As Font = FontOf(styles)
+                Dim w As Single = MeasureText(cell.Text, f, -1, False).Width
                 If cell.RenderObject IsNot Nothing Then w = Math.Max(w, WidthOf(cell.RenderObject, 0))
-                best = Math.Max(best, w + pad.Left + pad.Right + 1)
+                ' Half an em to spare: text drawn at the preview's, the pictures' or the printer's resolution runs up to that much wider than measured.
+                best = Math.Max(best, w + pad.Left + pad.Right + f.SizeInPoints / 2)
             Next
             Return best
         End Function
@@ -469,6 +471,14 @@ Namespace C1.C1Preview
             Return found
         End Function
 
+        ''' <summary>The cell of row <paramref name="r"/> that spans over column <paramref name="c"/> from a column before it, or Nothing.</summary>
+        Private Shared Function SpanOver(t As RenderTable, r As Integer, c As Integer) As TableCell
+            For Each o As TableCell In t.Cells.All
+                If o.Row = r AndAlso o.Col < c AndAlso o.Col + o.SpanCols > c Then Return o
+            Next
+            Return Nothing
+        End Function
+
         ''' <summary>Draws the given rows of a table (in order) from the top <paramref name="y"/>.</summary>
         Private Sub DrawTableRows(t As RenderTable, geo As TableGeo, rows As List(Of Integer), x As Single, y As Single)
             If rows.Count = 0 Then Return
@@ -485,15 +495,20 @@ Namespace C1.C1Preview
             Dim boxes As New List(Of Tuple(Of Integer, Integer, Integer, Integer, RectangleF))
             For Each r As Integer In rows
                 For c As Integer = 0 To t.ColCount - 1
-                    If geo.Covered.Contains(Key(r, c)) OrElse geo.ColW(c) <= 0 Then Continue For
+                    If geo.ColW(c) <= 0 Then Continue For
                     Dim cell As TableCell = t.Cells.Find(r, c)
+                    If geo.Covered.Contains(Key(r, c)) Then
+                        ' A cell spanning from columns that another part holds is drawn from its first column in this one.
+                        cell = SpanOver(t, r, c)
+                        If cell Is Nothing OrElse geo.ColW.Skip(cell.Col).Take(c - cell.Col).Sum() > 0 Then Continue For
+                    End If
                     Dim r2 As Integer = r + If(cell Is Nothing, 1, cell.SpanRows) - 1
-                    Dim c2 As Integer = Math.Min(c + If(cell Is Nothing, 1, cell.SpanCols) - 1, t.ColCount - 1)
+                    Dim c2 As Integer = Math.Min(If(cell Is Nothing, c, cell.Col + cell.SpanCols - 1), t.ColCount - 1)
                     Dim h As Single = 0
                     For k As Integer = r To r2
                         If rowY.ContainsKey(k) Then h += geo.RowH(k)
                     Next
-                    boxes.Add(Tuple.Create(r, c, r2, c2, New RectangleF(x + colX(c), rowY(r), colX(c2 + 1) - colX(c), h)))
+                    boxes.Add(Tuple.Create(r, If(cell Is Nothing, c, cell.Col), r2, c2, New RectangleF(x + colX(c), rowY(r), colX(c2 + 1) - colX(c), h)))
                 Next
             Next
             For Each b In boxes
