@@ -221,15 +221,14 @@ Public Class RecipesMixesScreenTests
                 ' heading over its columns; at the resolution of the report's pictures no text of it
                 ' breaks inside its cell.
                 Dim T = X.Doc.Body.Children.OfType(Of C1.C1Preview.RenderTable)().Single(Function(Tb) Tb.Cols.Count = 17)
-                Dim Texts = Enumerable.Range(0, T.Rows.Count).SelectMany(Function(r) Enumerable.Range(0, T.Cols.Count).Select(Function(k) T.Cells(r, k).Text)).ToList()
+                Dim Texts = Cell_Texts(T)
                 Dim G = Drawing.Graphics.FromImage(New Drawing.Bitmap(1, 1))
                 G.PageUnit = Drawing.GraphicsUnit.Pixel
                 G.ScaleTransform(150 / 72.0F, 150 / 72.0F)
                 Dim Parts = 0
-                For Each Pg In CType(Field(X.Doc, "Pages"), IEnumerable)
+                For Each Pg In Drawing_Steps(X.Doc)
                     Dim Drawn As New List(Of String)
-                    For Each Op As [Delegate] In CType(Field(Pg, "Ops"), IEnumerable)
-                        Dim Vals = Op.Target.GetType.GetFields().Select(Function(f) f.GetValue(Op.Target)).ToList()
+                    For Each Vals In Pg
                         Dim Text = Vals.OfType(Of String).SingleOrDefault()
                         If Not Texts.Contains(Text) Then Continue For
                         Dim Box = Vals.OfType(Of Drawing.RectangleF).Single()

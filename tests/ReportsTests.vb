@@ -335,13 +335,12 @@ Public Class ReportsTests
         ' Each drawing step of the laid-out pages, read from what it draws: no box or line passes the
         ' body's right edge, and each text of the table is drawn on one line inside its box.
         Dim BodyRight = 612 - CSng(0.635 / 2.54 * 72)
-        Dim Texts = Enumerable.Range(0, T.Rows.Count).SelectMany(Function(r) Enumerable.Range(0, T.Cols.Count).Select(Function(k) T.Cells(r, k).Text)).ToList()
+        Dim Texts = Cell_Texts(T)
         Dim Gr = C1PrintDocument.MeasurementGraphics
         Dim Parts As New List(Of List(Of String))
-        For Each Pg In CType(Field(X.Doc, "Pages"), IEnumerable)
+        For Each Pg In Drawing_Steps(X.Doc)
             Dim Drawn As New List(Of String)
-            For Each Op As [Delegate] In CType(Field(Pg, "Ops"), IEnumerable)
-                Dim Vals = Op.Target.GetType.GetFields().Select(Function(f) f.GetValue(Op.Target)).ToList()
+            For Each Vals In Pg
                 Dim Box = Vals.OfType(Of Drawing.RectangleF).SingleOrDefault()
                 Dim Ends = Vals.OfType(Of Drawing.PointF).Select(Function(pt) pt.X).Concat({Box.Right})
                 Assert.True(Ends.Max() <= BodyRight + 0.5, "right edge " & Ends.Max())

@@ -64,6 +64,20 @@ Public Module ScreenHelpers
         Return Target.GetType.GetField(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Target)
     End Function
 
+    ''' <summary>Each page of a laid-out print document as its drawing steps, each step as the values it draws with.</summary>
+    Public Function Drawing_Steps(Doc As Object) As List(Of List(Of List(Of Object)))
+        Dim Pages As New List(Of List(Of List(Of Object)))
+        For Each Pg In CType(Field(Doc, "Pages"), IEnumerable)
+            Pages.Add(CType(Field(Pg, "Ops"), IEnumerable).Cast(Of [Delegate]).Select(Function(Op) Op.Target.GetType.GetFields().Select(Function(f) f.GetValue(Op.Target)).ToList()).ToList())
+        Next
+        Return Pages
+    End Function
+
+    ''' <summary>The texts of a print table's cells, row by row.</summary>
+    Public Function Cell_Texts(T As C1.C1Preview.RenderTable) As List(Of String)
+        Return Enumerable.Range(0, T.Rows.Count).SelectMany(Function(r) Enumerable.Range(0, T.Cols.Count).Select(Function(k) T.Cells(r, k).Text)).ToList()
+    End Function
+
     ''' <summary>The cell a grid's ComboCloseUp event reports.</summary>
     Public Function Cell_Event(Row As Integer, Column As Integer) As EditorNotifyEventArgs
         Return CType(Activator.CreateInstance(GetType(EditorNotifyEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {Row, Column}, Nothing), EditorNotifyEventArgs)

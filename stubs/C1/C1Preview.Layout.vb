@@ -158,7 +158,7 @@ Namespace C1.C1Preview
             End If
             Dim hdr As Integer = Math.Min(t.HeaderRowCount, t.RowCount)
             Dim startPages As Integer = _pages.Count
-            Dim cy As Single = y
+            Dim cy As Single
             Dim parts As List(Of TableGeo) = ColumnParts(t, geo, x)
             For Each part As TableGeo In parts
                 ' Each part after the first starts on a page of its own.
