@@ -478,7 +478,7 @@ Partial Public Class clsCattle
         Me.FlatDistance = FlatDistance
         Me.SlopedDistance = SlopedDistance
         Me.MudDepth = MudDepth
-        Rainfall = RainFall
+        Me.Rainfall = RainFall
         Me.CleanWool = CleanWool
         Me.Scale_Weight = Scale_Weight
         Me.HowToComputeGain = HowToComputeGain
