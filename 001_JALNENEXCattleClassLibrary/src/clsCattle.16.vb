@@ -564,7 +564,7 @@ Partial Public Class clsCattle
             Else : _Target_SWG = 0
             End If
         ElseIf _LactNum = 0 Then
-            If _AOFC_Days - _Age_Days > 0 Then
+            If _AOFC_Days - 30 - _Age_Days > 0 Then
                 _Target_SWG = (_Target_SBW - _SBW) / (_AOFC_Days - 30 - _Age_Days)
             Else : _Target_SWG = 0
             End If
