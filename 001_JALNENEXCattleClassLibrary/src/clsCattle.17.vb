@@ -200,9 +200,9 @@ Partial Public Class clsCattle
             _L1_NEg(Key) = L1_NEg
         Next
 
-        _Diet_Conc = _Ration.TotalDMFed
         'added if statement to avoid divide by zero error.
         If Not IsNothing(_Ration) Then
+            _Diet_Conc = _Ration.TotalDMFed
             If _Ration.TotalDMFed > 0 Then
                 _Total_DE_Conc = _L1_Total_DE / _Diet_Conc
                 _Total_MEng_Conc = _L1_Total_MEng / _Diet_Conc
@@ -607,10 +607,16 @@ Partial Public Class clsCattle
         ' Scales the entered milk by the MP left for lactation over the lactation requirement; the
         ' /1000 on both sides cancels. For example, milk 30, lactation requirement 1200 and 1000
         ' left gives 30 / 1.2 * 1.0 = 25.
-        _MP_AllowableMilk = MG.MilkProduction / (_MP_Lact_Req / 1000) * ((_MP_Total_Supply - _MP_Maint_Req - _MP_Preg_Req - Me.MP_Growth_Req - _MP_Des_Reserves_Req) / 1000)
-        _MP_AllowableECM = MG.Energy_Corrected_Milk / (_MP_Lact_Req / 1000) * ((_MP_Total_Supply - _MP_Maint_Req - _MP_Preg_Req - Me.MP_Growth_Req - _MP_Des_Reserves_Req) / 1000)
-        'converted 'MP Growth Req'to 'Me.MP_Growth_Req', on 6th June 2017, to correct the bug on 'Allowable Milk Prod (growing animal)'
-        _MP_AllowableMilk_wo_Reserves = MG.MilkProduction / (_MP_Lact_Req / 1000) * ((OriginalMP_Total_Supply - _MP_Maint_Req - _MP_Preg_Req - Me.MP_Growth_Req) / 1000)
+        If _MP_Lact_Req > 0.0# Then
+            _MP_AllowableMilk = MG.MilkProduction / (_MP_Lact_Req / 1000) * ((_MP_Total_Supply - _MP_Maint_Req - _MP_Preg_Req - Me.MP_Growth_Req - _MP_Des_Reserves_Req) / 1000)
+            _MP_AllowableECM = MG.Energy_Corrected_Milk / (_MP_Lact_Req / 1000) * ((_MP_Total_Supply - _MP_Maint_Req - _MP_Preg_Req - Me.MP_Growth_Req - _MP_Des_Reserves_Req) / 1000)
+            'converted 'MP Growth Req'to 'Me.MP_Growth_Req', on 6th June 2017, to correct the bug on 'Allowable Milk Prod (growing animal)'
+            _MP_AllowableMilk_wo_Reserves = MG.MilkProduction / (_MP_Lact_Req / 1000) * ((OriginalMP_Total_Supply - _MP_Maint_Req - _MP_Preg_Req - Me.MP_Growth_Req) / 1000)
+        Else
+            _MP_AllowableMilk = 0.0#
+            _MP_AllowableECM = 0.0#
+            _MP_AllowableMilk_wo_Reserves = 0.0#
+        End If
     End Sub
 
 End Class
