@@ -63,7 +63,6 @@ Partial Public Class clsCattle
         Else
             _Adjust_Body_Comp = 0
         End If
-        _Adjust_Body_Comp = 0
         ' Adding 1 means a zero adjustment leaves the breed NEm unchanged.
         _Basal_NE_Req_BC_Adjusted = _MetabolicBW * ((_Adjust_Body_Comp + 1) * _Breed_NEm)
 
@@ -430,11 +429,17 @@ Partial Public Class clsCattle
 
         ' Scales current milk by the energy left after every need except lactation. Example: 20 kg
         ' milk costing 20 Mcal with 15 Mcal left gives 15 kg.
-        _ME_AllowableMilk = MG.MilkProduction / MG.MEng_Req * (_MEng_Total_Supply - _MEng_Maint_Req - _MEng_Preg_Req - _MEng_Growth_Req - _MEng_Des_Reserves_Req)
-        _ME_AllowableECM = MG.Energy_Corrected_Milk / MG.MEng_Req * (_MEng_Total_Supply - _MEng_Maint_Req - _MEng_Preg_Req - _MEng_Growth_Req - _MEng_Des_Reserves_Req)
-        ' Uses diet ME only and leaves out the desired-reserves requirement, so reserve gain or
-        ' loss plays no part.
-        _ME_AllowableMilk_wo_Reserves = MG.MilkProduction / MG.MEng_Req * (_Diet_MEng - _MEng_Maint_Req - _MEng_Preg_Req - _MEng_Growth_Req)
+        If MG.MEng_Req > 0 Then
+            _ME_AllowableMilk = MG.MilkProduction / MG.MEng_Req * (_MEng_Total_Supply - _MEng_Maint_Req - _MEng_Preg_Req - _MEng_Growth_Req - _MEng_Des_Reserves_Req)
+            _ME_AllowableECM = MG.Energy_Corrected_Milk / MG.MEng_Req * (_MEng_Total_Supply - _MEng_Maint_Req - _MEng_Preg_Req - _MEng_Growth_Req - _MEng_Des_Reserves_Req)
+            ' Uses diet ME only and leaves out the desired-reserves requirement, so reserve gain or
+            ' loss plays no part.
+            _ME_AllowableMilk_wo_Reserves = MG.MilkProduction / MG.MEng_Req * (_Diet_MEng - _MEng_Maint_Req - _MEng_Preg_Req - _MEng_Growth_Req)
+        Else
+            _ME_AllowableMilk = 0
+            _ME_AllowableECM = 0
+            _ME_AllowableMilk_wo_Reserves = 0
+        End If
 
         Dim Retained_Energy As Single
         Dim Is_Dairy As Boolean
