@@ -10,8 +10,8 @@ Partial Public Class clsCattle
     Public Sub MineralReqsAndBalances()
         If Species = "Cattle" Then
             ' Always_Use_Dairy_Min_Req_and_Supply sends non-dairy cattle through the dairy
-            ' maintenance formulas. The total and balance blocks below test _BreedType alone, so
-            ' such an animal still gets beef totals for every mineral except Ca and P.
+            ' maintenance formulas. The total and balance blocks below test the same flag, so
+            ' such an animal also gets dairy totals and balances.
             If _BreedType = "Dairy" Or Always_Use_Dairy_Min_Req_and_Supply Then
 
                 'Established requirements are for Holsteins in the NRC (2001). The assumption is that requirement is related to animal size
@@ -389,9 +389,9 @@ Partial Public Class clsCattle
             'Also, probably not as accurate but more complete, including maint uterine, pre-partum uterine, and post-partum uterine requirements)
             _Total_Ca_Req = _Ca_Maint_Req + _Uterus.Ca_Req + _MG.Ca_Req + _Growth.Ca_Req
             _Total_P_Req = _P_Maint_Req + _Uterus.P_Req + _MG.P_Req + _Growth.P_Req
-            ' Only _BreedType decides between the dairy and beef totals here, not the flag tested
-            ' at the top. Ca and P above use the same sum for both.
-            If _BreedType = "Dairy" Then
+            ' _BreedType and the flag tested at the top decide between the dairy and beef totals
+            ' here. Ca and P above use the same sum for both.
+            If _BreedType = "Dairy" Or Always_Use_Dairy_Min_Req_and_Supply Then
                 _Total_Mg_Req = _Mg_Maint_Req + _Uterus.Mg_Req + _MG.Mg_Req + _Growth.Mg_Req
                 _Total_K_Req = _K_Maint_Req + _Uterus.K_Req + _MG.K_Req + _Growth.K_Req
                 _Total_Na_Req = _Na_Maint_Req + _Uterus.Na_Req + _MG.Na_Req + _Growth.Na_Req
@@ -575,10 +575,11 @@ Partial Public Class clsCattle
 
         'Total Balances
         If Species = "Cattle" Then
-            ' Dairy cattle balances subtract from the _Avail supply, as sheep and goat balances
-            ' do, while beef balances subtract from the raw _GIT totals. The ratios at the end use
+            ' Dairy cattle, and any cattle under the flag tested at the top, subtract from the
+            ' _Avail supply, as sheep and goat balances do, while beef balances subtract from the
+            ' raw _GIT totals. The ratios at the end use
             ' _Avail for every animal, so a beef balance and its ratio rest on different supplies.
-            If _BreedType = "Dairy" Then
+            If _BreedType = "Dairy" Or Always_Use_Dairy_Min_Req_and_Supply Then
                 _Ca_Balance = _GIT.Ca_Total_Avail - _Total_Ca_Req
                 _P_Balance = _GIT.P_Total_Avail - _Total_P_Req
                 _Mg_Balance = _GIT.Mg_Total_Avail - _Total_Mg_Req
