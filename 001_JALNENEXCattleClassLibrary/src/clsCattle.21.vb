@@ -197,16 +197,16 @@ Partial Public Class clsCattle
                 _PredDMI_DairyHeifers_LT_210_Corrected = _PredDMI_DairyHeifers_LT_210_Base * _PredDMI_LT_20_Factor * _PredDMI_GT_20_wo_NightCooling_Factor * _PredDMI_GT_20_w_NightCooling_Factor * _PredDMI_MudDepth_Factor
 
                 If int_Days_Preg < 210 Then
-                    _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Corrected
+                    _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Base
                 ElseIf _Misc_Settings.Contains("TPT") = False Then
                     If int_Days_Preg < 259 Then
-                        _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Corrected * (1 + (210 - int_Days_Preg) * 0.0025)
+                        _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Base * (1 + (210 - int_Days_Preg) * 0.0025)
                     Else
                         'Late gestation uses the NRC (2000) equation.
                         _PredDMI_DairyHeifers_GT_210_Base = ((1.71 - 0.69 * Math.Exp(0.35 * (int_Days_Preg - 280))) / 100) * FBW_for_DMI 'chosen over "SBW_for_DMI" b/c FBW includes predicted fetal and other conceptus tissue mass growth.
                     End If
                 Else
-                    _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Corrected * (1 + (210 - int_Days_Preg) * 0.0025)
+                    _PredDMI_DairyHeifers_GT_210_Base = _PredDMI_DairyHeifers_LT_210_Base * (1 + (210 - int_Days_Preg) * 0.0025)
                 End If
 
                 _PredDMI_DairyHeifers_GT_210_Corrected = _PredDMI_DairyHeifers_GT_210_Base * _PredDMI_LT_20_Factor * _PredDMI_GT_20_wo_NightCooling_Factor * _PredDMI_GT_20_w_NightCooling_Factor * _PredDMI_MudDepth_Factor
@@ -219,7 +219,7 @@ Partial Public Class clsCattle
                 ' The lag factor is about 0.53 at week 0 (1 - e^(-0.3212 * 2.36)) and about 0.98
                 ' by week 10.
                 _PredDMI_LactDairy_Corrected = _PredDMI_LactDairy_Base * _PredDMI_Lact_Dairy_Lag_Factor * _PredDMI_LT_20_Factor * _PredDMI_GT_20_wo_NightCooling_Factor * _PredDMI_GT_20_w_NightCooling_Factor * _PredDMI_MudDepth_Factor
-                _PredDMI_LactDairy_NRC_Corrected = _PredDMI_LactDairy_NRC_Base * _PredDMI_Lact_Dairy_Lag_Factor * _PredDMI_LT_20_Factor * _PredDMI_GT_20_wo_NightCooling_Factor * _PredDMI_GT_20_w_NightCooling_Factor * _PredDMI_MudDepth_Factor
+                _PredDMI_LactDairy_NRC_Corrected = _PredDMI_LactDairy_NRC_Base * _PredDMI_LT_20_Factor * _PredDMI_GT_20_wo_NightCooling_Factor * _PredDMI_GT_20_w_NightCooling_Factor * _PredDMI_MudDepth_Factor
 
                 'Dry cow equation based on NRC (2000).
                 _PredDMI_LactDry_Base = ((1.97 - 0.75 * Math.Exp(0.16 * (int_Days_Preg - 280))) / 100) * FBW_for_DMI 'chosen over "SBW_for_DMI" b/c FBW includes predicted fetal and other conceptus tissue mass growth.
@@ -561,7 +561,7 @@ Partial Public Class clsCattle
         _CO2_Milk = _CO2 / Math.Min(ME_AllowableECM, MP_AllowableECM)
 
         'CO2 equivalents: methane is weighted by a factor of 25.
-        _CO2_Equiv = _CO2_Milk / 1000.0! + (_CH4_L / 1498.6) * 25.0!
+        _CO2_Equiv = _CO2 / 1000.0! + (_CH4_L / 1498.6) * 25.0!
         _CO2_Milk_Equiv = _CO2_Equiv / Math.Min(ME_AllowableECM, MP_AllowableECM)
 
     End Sub 'Predicted_Methane_and_CO2
