@@ -167,9 +167,9 @@ Partial Public Class clsCattle
 
 						Production_Premiums = Milk_Production * TotalPremiums_perKG
 						Production_Deductions = Milk_Production * TotalDeductions_perKG
-						Gain_kg_perDay = CSng(ppd / 100 / 2.205)
+						Gain_kg_perDay = CSng(ppd / 100 * 2.205)
 
-						MilkValue = Protein_Value + Fat_Value + Other_Solids_Value + Production_Premiums - Production_Deductions + Gain_kg_perDay
+						MilkValue = Protein_Value + Fat_Value + Other_Solids_Value + Production_Premiums - Production_Deductions + Milk_Production * Gain_kg_perDay
 					End If
 
 				Case "Replacement Heifer", "Growing/Finishing", "Growing Sheep", "Growing Goat"
