@@ -678,6 +678,7 @@ Partial Public Class clsCattle
                 End If
             Case ""
                 NutConts = Nothing
+                Exit Sub
             Case Else
                 ' Composites are gathered first so that each plain feed can be checked against all
                 ' of them in the loop below.
