@@ -58,11 +58,11 @@ Partial Public Class clsCattle
                         ' still check that feed.
                         If nutrientValue <> 0.0F Then
                             Dim directDM As Single = _Ration.Recipe.perDM(feedID)
-                            Dim compDM As Single = _Ration.Recipe.perDM(compID) * (Get_Percent_Contribution_Of_Feed_In_Comp(Comp, feedID) / 100.0F)
+                            Dim compDM As Single = If(IsNothing(ParentComp), _Ration.Recipe.perDM(compID), perDM) * (Get_Percent_Contribution_Of_Feed_In_Comp(Comp, feedID) / 100.0F)
                             Dim otherCompsDM As Single = 0.0F
                             If Comps.Count > 0 Then
                                 For compIndex As Integer = 0 To Comps.Count - 1
-                                    otherCompsDM += perDM * (Get_Percent_Contribution_Of_Feed_In_Comp(Comps(compIndex), feedID) / 100.0F)
+                                    otherCompsDM += _Ration.Recipe.perDM(CompIDs(compIndex)) * (Get_Percent_Contribution_Of_Feed_In_Comp(Comps(compIndex), feedID) / 100.0F)
                                 Next
                             End If
                             ' Credits this mix only its share of the feed's total dry matter
@@ -75,9 +75,9 @@ Partial Public Class clsCattle
                 Else
                     Dim subComp As clsComposite = New clsComposite(DirectCast(Comp(feedIndex), clsComposite))
                     Dim subDMper As Single = Comp.DMper(feedIndex)
-                    ' subDMper is the sub-mix's percent within its parent and is passed as
-                    ' perDM.
-                    total += Get_Composite_Nutrient_Contribution(Nutrient, subComp, subDMper, Comp, Comps, CompIDs, CheckedFeedIDs)
+                    ' subDMper is the sub-mix's percent within its parent; scaled by this
+                    ' mix's share of the ration, it is passed as perDM.
+                    total += Get_Composite_Nutrient_Contribution(Nutrient, subComp, If(IsNothing(ParentComp), _Ration.Recipe.perDM(compID), perDM) * (subDMper / 100.0F), Comp, Comps, CompIDs, CheckedFeedIDs)
                 End If
             Next
         End If
