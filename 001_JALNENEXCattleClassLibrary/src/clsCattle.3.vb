@@ -212,23 +212,23 @@ Partial Public Class clsCattle
         ' Optigen".
         _Misc_Settings &= " | " & value
 
-        ' The phrase test runs on the whole accumulated string, not only on value, and
+        ' The phrase test runs only on value, not on the whole accumulated string, and
         ' String.Contains is case-sensitive. The ElseIf chain stops at the first phrase found, so
         ' one call applies at most one adjustment. A phrase higher in this list takes precedence
         ' over any phrase further down.
-        If _Misc_Settings.Contains("Decrease soluble protein kd by 15%") = True Then
+        If value.Contains("Decrease soluble protein kd by 15%") = True Then
             Apply_Feed_Adjustment("Decrease soluble protein kd by 15%", True)
-        ElseIf _Misc_Settings.Contains("Increase forage NDF kd by 5%") = True Then
+        ElseIf value.Contains("Increase forage NDF kd by 5%") = True Then
             Apply_Feed_Adjustment("Increase forage NDF kd by 5%", True)
-        ElseIf _Misc_Settings.Contains("Decrease all protein kds by 5%") = True Then
+        ElseIf value.Contains("Decrease all protein kds by 5%") = True Then
             Apply_Feed_Adjustment("Decrease all protein kds by 5%", True)
-        ElseIf _Misc_Settings.Contains("Optigen") = True Then
+        ElseIf value.Contains("Optigen") = True Then
             Apply_Feed_Adjustment("Optigen", True)
-        ElseIf _Misc_Settings.Contains("AAlphaTek") = True Then
+        ElseIf value.Contains("AAlphaTek") = True Then
             Apply_Feed_Adjustment("AAlphaTek", True)
-        ElseIf _Misc_Settings.Contains("Fermenten") = True Then
+        ElseIf value.Contains("Fermenten") = True Then
             Apply_Feed_Adjustment("Fermenten", True)
-        ElseIf _Misc_Settings.Contains("BioChlor") = True Then
+        ElseIf value.Contains("BioChlor") = True Then
             Apply_Feed_Adjustment("BioChlor", True)
         End If
 
