@@ -706,9 +706,8 @@ Partial Public Class clsComposite
           ElseIf TypeOf _Feeds(i) Is clsComposite Then
             If CType(_Feeds(i), clsComposite).ID = FeedID Then Return True
             If CheckInsideComposites Then
-              ' The nested call uses the default False. The search therefore reaches the children
-              ' of direct sub-composites but goes no deeper.
-              If CType(_Feeds(i), clsComposite).ContainsFeed(FeedID) Then Return True
+              ' The nested call passes the flag on, so the search reaches every level of nesting.
+              If CType(_Feeds(i), clsComposite).ContainsFeed(FeedID, CheckInsideComposites) Then Return True
             End If
           End If
         Next
@@ -727,7 +726,7 @@ Partial Public Class clsComposite
                 Return True
               End If
             ElseIf TypeOf (Me(i)) Is clsComposite Then
-              ' Unlike ContainsFeed, this recurses through every level of nesting. The FeedType
+              ' Like ContainsFeed with CheckInsideComposites set, this recurses through every level of nesting. The FeedType
               ' match is exact and case-sensitive.
               If CType(Me(i), clsComposite).Has_Calf_Liquid_Feed = True Then Return True
             End If
@@ -911,6 +910,11 @@ Partial Public Class clsComposite
     ' The base constructor creates _Feeds, _DMper, _AFper and _OptFCs, which SetFeeds_DM needs.
     ' The price is read only after the ingredients are set.
     Me.New(Name, Source, SourceID, Mill_ID)
+    If OptFCs IsNot Nothing Then
+      For Each key As Object In OptFCs.Keys
+        _OptFCs(key) = OptFCs(key)
+      Next
+    End If
     SetFeeds_DM(Fds, DMamts)
     _WorkingPrice = BasePrice
     _IndependentWorkingPrice = False
@@ -1183,6 +1187,7 @@ Partial Public Class clsComposite
     Dim DM As Single
     Dim tempDM, tempAF As Single
     Dim AFamts As New List(Of Single)
+    Dim FeedDMamts As New List(Of Single)
     Dim Total_DM, Total_AF As Single
     Total_DM = 0.0F
     Total_AF = 0.0F
@@ -1208,17 +1213,17 @@ Partial Public Class clsComposite
                   tempDM = DMamts(n)
                   tempAF = (DMamts(n) / (DM / 100.0F))
                   AFamts.Add(tempAF)
+                  FeedDMamts.Add(tempDM)
                   Total_DM += tempDM
                   Total_AF += tempAF
                 End If
               Next
             Next
 
-            ' DMamts(i) and AFamts(i) are paired by position, but AFamts was filled in _Feeds
-            ' order. The pairs only match when FeedIDs lists the IDs in the same order as the
-            ' mix's ingredients.
+            ' FeedDMamts(i) and AFamts(i) are paired by position, and both were filled in _Feeds
+            ' order, so each pair belongs to the same ingredient.
             For i As Integer = 0 To FeedIDs.Count - 1
-              tempDM = DMamts(i)
+              tempDM = FeedDMamts(i)
               tempAF = AFamts(i)
               ' No zero guard here. All-zero amounts give 0/0, so every percentage comes out NaN.
               tempDMp = tempDM / Total_DM * 100.0F
@@ -1228,11 +1233,11 @@ Partial Public Class clsComposite
 
               Dim perval As MixFeedConstraint
               perval = New MixFeedConstraint
-              perval.FeedID = tempID
+              perval.FeedID = FeedIDs(i)
               perval.Selected = False
               perval.MinVal = 0
               perval.MaxVal = 1000
-              If Not _OptFCs.ContainsKey(tempID) Then _OptFCs.Add(tempID, perval)
+              If Not _OptFCs.ContainsKey(FeedIDs(i)) Then _OptFCs.Add(FeedIDs(i), perval)
             Next
           End If
           ComputeWeightedAverages()
@@ -1249,6 +1254,7 @@ Partial Public Class clsComposite
     Dim DM As Single
     Dim tempDM As Single
     Dim DMamts As New List(Of Single)
+    Dim FeedAFamts As New List(Of Single)
     Dim Total_DM, Total_AF As Single
     Total_DM = 0.0F
     Total_AF = 0.0F
@@ -1277,16 +1283,17 @@ Partial Public Class clsComposite
                   ' Worked: 100 as-fed of a 60% DM feed gives 60 DM.
                   tempDM = AFamts(n) * (DM / 100.0F)
                   DMamts.Add(tempDM)
+                  FeedAFamts.Add(AFamts(n))
                   Total_DM += tempDM
                 End If
               Next
             Next
 
-            ' DMamts was filled in _Feeds order while AFamts(i) follows FeedIDs order. Both lists
-            ' must follow the ingredient order for each pair to belong together.
+            ' DMamts(i) and FeedAFamts(i) are paired by position, and both were filled in _Feeds
+            ' order, so each pair belongs to the same ingredient.
             For i As Integer = 0 To FeedIDs.Count - 1
               tempDM = DMamts(i)
-              Dim tempAF As Single = AFamts(i)
+              Dim tempAF As Single = FeedAFamts(i)
               tempDMp = tempDM / Total_DM * 100.0F
               tempAFp = tempAF / Total_AF * 100.0F
               _DMper.Add(tempDMp)
@@ -1294,11 +1301,11 @@ Partial Public Class clsComposite
 
               Dim perval As MixFeedConstraint
               perval = New MixFeedConstraint
-              perval.FeedID = tempID
+              perval.FeedID = FeedIDs(i)
               perval.Selected = False
               perval.MinVal = 0
               perval.MaxVal = 1000
-              If Not _OptFCs.ContainsKey(tempID) Then _OptFCs.Add(tempID, perval)
+              If Not _OptFCs.ContainsKey(FeedIDs(i)) Then _OptFCs.Add(FeedIDs(i), perval)
             Next
           End If
           ComputeWeightedAverages()
