@@ -34,7 +34,7 @@ Partial Public Class clsComposite
                 If TypeOf (.Item(i)) Is clsFeed Then
                     Dim Fd As New clsFeed(CType(.Item(i), clsFeed))
                     Fd.CompositeID = ""
-                    Call Fds.Add(New clsFeed(CType(.Item(i), clsFeed)))
+                    Call Fds.Add(Fd)
                     ' The share is scaled by the composite's own percentage. For example,
                     ' Comp_DMper 50 and an item at 20% give 10. Fds and perDMs stay parallel by
                     ' index.
@@ -76,7 +76,7 @@ Partial Public Class clsComposite
                 If TypeOf (.Item(i)) Is clsFeed Then
                     Dim Fd As New clsFeed(CType(.Item(i), clsFeed))
                     Fd.CompositeID = ""
-                    Call Fds.Add(New clsFeed(CType(.Item(i), clsFeed)))
+                    Call Fds.Add(Fd)
                     Call perDMs.Add(.DMper(i))
                 ElseIf TypeOf (.Item(i)) Is clsComposite Then
                     Dim Comp As New clsComposite(CType(.Item(i), clsComposite))
