@@ -235,6 +235,8 @@ Partial Public Class clsComposite
 				' each sum is in the ingredient's own units on a DM basis.
 				TempWt = _DMper(i) / 100
 				Dim DMIFraction As Single = _AFper(i) / 100
+				Dim IsFeed As Boolean = TypeOf _Feeds(i) Is clsFeed
+				If Not IsFeed Then CType(_Feeds(i), clsComposite).ComputeWeightedAverages()
 				' Price is the only value weighted by the as-fed share _AFper. Everything else in
 				' this loop uses the DM share.
 				WtBasePrice += (DMIFraction * Me.Item(i).WorkingPrice)
@@ -280,7 +282,7 @@ Partial Public Class clsComposite
 				WtIsoleucine += TempWt * Me.Item(i).Isoleucine
 				WtValine += TempWt * Me.Item(i).Valine
 				WtEE += TempWt * Me.Item(i).EE
-				WtTFA_EE += TempWt * (Me.Item(i).TFA_EE / 100) * Me.Item(i).EE
+				WtTFA_EE += TempWt * If(IsFeed, (Me.Item(i).TFA_EE / 100) * Me.Item(i).EE, Me.Item(i).TFA_EE)
 				WtTFA_DM += TempWt * Me.Item(i).TFA_DM
 				WtGlycerol += TempWt * Me.Item(i).Glycerol
 				WtPigment += TempWt * Me.Item(i).Pigment
@@ -389,11 +391,8 @@ Partial Public Class clsComposite
 					' Any entry that is not a clsFeed is cast to clsComposite, so _Feeds may hold
 					' only these two types.
 					Dim CompositeFeed As clsComposite = CType(_Feeds(i), clsComposite)
-					' The nested composite is recomputed here. Its Org_* and *_Added totals, and
-					' every sum after this branch, read the refreshed values. The sums earlier in
-					' the loop body have already read its values from before this call, so moving
-					' the call changes which values those sums see.
-					CompositeFeed.ComputeWeightedAverages()
+					' The nested composite was recomputed at the top of this iteration, so every
+					' sum in the loop body reads its refreshed values.
 					' A composite stores its Org_* values as organic amounts on a DM basis, not as
 					' a percent of the mineral, so they are weighted directly. A clsFeed goes
 					' through the percent conversion in the branch above.
@@ -426,9 +425,9 @@ Partial Public Class clsComposite
 				End If
 				WtInputted_RUP += TempWt * Me.Item(i).Inputted_RUP
 				WtUrea += TempWt * Me.Item(i).Urea
-				WtVegetable_Fat += TempWt * (Me.Item(i).Vegetable_Fat / 100) * Me.Item(i).EE
+				WtVegetable_Fat += TempWt * If(IsFeed, (Me.Item(i).Vegetable_Fat / 100) * Me.Item(i).EE, Me.Item(i).Vegetable_Fat)
 				' Visual Basic names are case-insensitive, so cp here is the same member as CP.
-				WtAnimal_Protein += TempWt * (Me.Item(i).Animal_Protein / 100) * Me.Item(i).cp
+				WtAnimal_Protein += TempWt * If(IsFeed, (Me.Item(i).Animal_Protein / 100) * Me.Item(i).cp, Me.Item(i).Animal_Protein)
 				WtInputted_NEg += TempWt * Me.Item(i).Inputted_NEg
 				WtInputted_NEm += TempWt * Me.Item(i).Inputted_NEm
 				WtInputted_TDN += TempWt * Me.Item(i).Inputted_TDN
@@ -450,7 +449,7 @@ Partial Public Class clsComposite
 				WtAltosid += TempWt * Me.Item(i).Altosid
 				WtClarifly += TempWt * Me.Item(i).Clarifly
 				WtZilpaterol += TempWt * Me.Item(i).Zilpaterol
-				WtNatural_Vit_E += TempWt * (Me.Item(i).Natural_Vit_E / 100) * Me.Item(i).VitE
+				WtNatural_Vit_E += TempWt * If(IsFeed, (Me.Item(i).Natural_Vit_E / 100) * Me.Item(i).VitE, Me.Item(i).Natural_Vit_E)
 				WtTSI += TempWt * Me.Item(i).TSI
 				WtGosypol += TempWt * Me.Item(i).Gosypol
 				WtDHA += TempWt * Me.Item(i).DHA
@@ -477,14 +476,14 @@ Partial Public Class clsComposite
 				WtCitrinin += TempWt * Me.Item(i).Citrinin
 				WtP_Avail += TempWt * Me.Item(i).P_Avail
 				WtuNDF += TempWt * Me.Item(i).uNDF
-				WtdNDF_x += TempWt * (Me.Item(i).dNDF_x / 100) * Me.Item(i).NDF
-				WtdStarch2 += TempWt * (Me.Item(i).dStarch2 / 100) * Me.Item(i).Starch
-				WtdStarch7 += TempWt * (Me.Item(i).dStarch7 / 100) * Me.Item(i).Starch
-				WtdNDF_12HR += TempWt * (Me.Item(i).dNDF_12HR / 100) * Me.Item(i).NDF
-				WtdNDF_30HR += TempWt * (Me.Item(i).dNDF_30HR / 100) * Me.Item(i).NDF
-				WtdNDF_72HR += TempWt * (Me.Item(i).dNDF_72HR / 100) * Me.Item(i).NDF
-				WtdNDF_120HR += TempWt * (Me.Item(i).dNDF_120HR / 100) * Me.Item(i).NDF
-				WtdNDF_240HR += TempWt * (Me.Item(i).dNDF_240HR / 100) * Me.Item(i).NDF
+				WtdNDF_x += TempWt * If(IsFeed, (Me.Item(i).dNDF_x / 100) * Me.Item(i).NDF, Me.Item(i).dNDF_x)
+				WtdStarch2 += TempWt * If(IsFeed, (Me.Item(i).dStarch2 / 100) * Me.Item(i).Starch, Me.Item(i).dStarch2)
+				WtdStarch7 += TempWt * If(IsFeed, (Me.Item(i).dStarch7 / 100) * Me.Item(i).Starch, Me.Item(i).dStarch7)
+				WtdNDF_12HR += TempWt * If(IsFeed, (Me.Item(i).dNDF_12HR / 100) * Me.Item(i).NDF, Me.Item(i).dNDF_12HR)
+				WtdNDF_30HR += TempWt * If(IsFeed, (Me.Item(i).dNDF_30HR / 100) * Me.Item(i).NDF, Me.Item(i).dNDF_30HR)
+				WtdNDF_72HR += TempWt * If(IsFeed, (Me.Item(i).dNDF_72HR / 100) * Me.Item(i).NDF, Me.Item(i).dNDF_72HR)
+				WtdNDF_120HR += TempWt * If(IsFeed, (Me.Item(i).dNDF_120HR / 100) * Me.Item(i).NDF, Me.Item(i).dNDF_120HR)
+				WtdNDF_240HR += TempWt * If(IsFeed, (Me.Item(i).dNDF_240HR / 100) * Me.Item(i).NDF, Me.Item(i).dNDF_240HR)
 				WtRUN_Ross += TempWt * Me.Item(i).RUN_Ross
 				WtIUN_Ross += TempWt * Me.Item(i).IUN_Ross
 				WtCHO_C += TempWt * Me.Item(i).CHO_C
