@@ -411,7 +411,7 @@ Partial Public Class clsFecal
 		_Ash_BAA_FeedFecal = _Feed_Fecal_Ash
 		_Ash_BAA_MicroFecal = _Bacterial_Fecal_Ash
 
-		_Ash_BAA_Balance_w_Micro = _Ash_BAA_Intake - _Ash_BAA_RumDegFeed - _Ash_BAA_FeedAbs - _Ash_BAA_FeedFecal
+		_Ash_BAA_Balance_w_Micro = _Ash_BAA_Intake - _Ash_BAA_RumDegFeed - _Ash_BAA_FeedAbs - _Ash_BAA_MicroAbs - _Ash_BAA_FeedFecal - _Ash_BAA_MicroFecal
 		If _CHO_RumDegFeed > 0 Then
 			' Microbial EE is added to the microbial carbohydrate, but the divisor stays the
 			' rumen-degraded carbohydrate.
