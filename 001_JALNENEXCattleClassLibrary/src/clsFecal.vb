@@ -666,6 +666,7 @@ Partial Public Class clsFecal
             ' Clears and refills the existing list instead of swapping in Value. Any reference
             ' obtained earlier from the getter therefore sees the new contents. Value must not be
             ' Nothing: For Each over Nothing throws after the list has already been cleared.
+            If Value Is _Feeds Then Exit Property
             _Feeds.Clear()
             Dim F As clsFeed
             For Each F In Value
