@@ -314,9 +314,12 @@ Partial Public Class clsFeed
             ' stored.
             If value >= 0 And value <= 100 Then
                 ' CP must already be set, because the stored %CP is derived from the current CP.
-                ' With CP 20, passing 4 stores 4 / 0.2 = 20 %CP. With CP zero, the divisor is
-                ' zero.
-                _NDIP = value / (_CP / 100)
+                ' With CP 20, passing 4 stores 4 / 0.2 = 20 %CP. With CP zero, 0 is stored.
+                If _CP > 0 Then
+                    _NDIP = value / (_CP / 100)
+                Else
+                    _NDIP = 0
+                End If
             Else
                 Throw New ApplicationException("Invalid NDIP Value")
             End If
@@ -335,7 +338,11 @@ Partial Public Class clsFeed
             ' The range is checked on the %DM value given, not on the %CP result.
             If value >= 0 And value <= 100 Then
                 ' This depends on CP being set first. With CP 18, passing 1.8 stores 10 %CP.
-                _ADIP = value / (_CP / 100)
+                If _CP > 0 Then
+                    _ADIP = value / (_CP / 100)
+                Else
+                    _ADIP = 0
+                End If
             Else
                 Throw New ApplicationException("Invalid ADIP Value")
             End If
@@ -362,8 +369,12 @@ Partial Public Class clsFeed
         Set(ByVal value As Single)
             If value >= 0 And value <= 100 Then
                 ' NDF must be set before this. With NDF 40, passing 4 stores 4 / 0.4 = 10 in the
-                ' shared lignin field. With NDF zero, the divisor is zero.
-                _Lignin = value / (_NDF / 100)
+                ' shared lignin field. With NDF zero, 0 is stored.
+                If _NDF > 0 Then
+                    _Lignin = value / (_NDF / 100)
+                Else
+                    _Lignin = 0
+                End If
             Else
                 Throw New ApplicationException("Invalid Lignin Value")
             End If
