@@ -5,6 +5,9 @@ Partial Public Class clsFeed
 
     Public Sub New(ByVal FeedName As String, ByVal Source As String, ByVal SourceID As String, ByVal Mill_ID As String)
         Name = FeedName
+        Me.Source = Source
+        Me.SourceID = SourceID
+        Me.Mill_ID = Mill_ID
 
     End Sub
 
