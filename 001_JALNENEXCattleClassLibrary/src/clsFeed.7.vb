@@ -370,6 +370,9 @@ Partial Public Class clsFeed
         If EditedBy <> "" Then
             LastEditedBy = EditedBy
         End If
+        If LUD <> #1/1/1900# Then
+            LastUpdateDate = LUD
+        End If
 
         ' Success is always reported as "OK". Failures surface only as exceptions, never through
         ' this return value.
