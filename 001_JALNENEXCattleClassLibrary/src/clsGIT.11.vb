@@ -11,6 +11,7 @@ Partial Public Class clsGIT
     'Drinking Water Pools
 
     'Private Calculated Variables
+    Private _WaterSource_DM_Added As Single
 
 
 
@@ -224,12 +225,13 @@ Partial Public Class clsGIT
         Dim TotalMybpDM As Single
         Dim TotalMyNa As Single
 
-        If Not IsNothing(WaterSource) AndAlso _Use_WaterSource Then
-            ' The water DM added on the previous run is taken off first, using the previous
-            ' prediction, so repeated calls do not keep piling water DM onto _TotalDMFed. This
-            ' only balances if WaterSource and _Use_WaterSource stay unchanged between calls.
-            ' Before any prediction the field is 0, so nothing is removed.
-            _TotalDMFed -= _Predicted_Free_Water_Intake * (WaterSource.DM / 100)
+        If _WaterSource_DM_Added <> 0 Then
+            ' The water DM added on the previous run is taken off first, using the amount
+            ' recorded when it was added, so repeated calls do not keep piling water DM onto
+            ' _TotalDMFed.
+            ' Before any water DM is added the field is 0, so nothing is removed.
+            _TotalDMFed -= _WaterSource_DM_Added
+            _WaterSource_DM_Added = 0
         End If
 
         'Recalculate Ration DM % with added free water
@@ -275,7 +277,8 @@ Partial Public Class clsGIT
         End If
 
         If Not IsNothing(WaterSource) AndAlso _Use_WaterSource Then
-            _TotalDMFed += (_Predicted_Free_Water_Intake * (WaterSource.DM / 100))
+            _WaterSource_DM_Added = (_Predicted_Free_Water_Intake * (WaterSource.DM / 100))
+            _TotalDMFed += _WaterSource_DM_Added
             ' Percent-of-DM minerals are the % of the water's DM intake × 1000. The ppm minerals
             ' below multiply that DM amount directly, giving mg when the amount is in kg.
             _WaterSource_Cl = WaterSource.Cl_perDM / 100 * (_Predicted_Free_Water_Intake * (WaterSource.DM / 100)) * 1000
