@@ -226,7 +226,7 @@ Partial Public Class clsGIT
             ''''ForageADFConc
             _ForageADFConc = _Total_ForageADF_Intake / _TotalDMFed
             ''''per_Forage_of_NDF
-            _per_Forage_of_NDF = _Total_ForageNDF_Intake / _Total_NDF_Intake
+            If _Total_NDF_Intake > 0 Then _per_Forage_of_NDF = _Total_ForageNDF_Intake / _Total_NDF_Intake Else _per_Forage_of_NDF = 0
             ''''per_Forage_of_BW
             _per_Forage_of_BW = _Total_ForageNDF_Intake / _FBW
             ''''LigninConc
@@ -284,6 +284,26 @@ Partial Public Class clsGIT
             _peNDFConc = 0
             '''ForageConc
             _ForageConc = 0
+            _ConcConc = 0
+            _DietSPConc = 0
+            _per_SP_of_CP = 0
+            _ADFConc = 0
+            _NDFConc = 0
+            _ForageNDFConc = 0
+            _ForageADFConc = 0
+            _per_Forage_of_NDF = 0
+            _per_Forage_of_BW = 0
+            _LigninConc = 0
+            _Lignin_perDM_Conc = 0
+            _LacticConc = 0
+            _ButyricConc = 0
+            _SilAcidConc = 0
+            _OtherOAsConc = 0
+            _SugarConc = 0
+            _StarchConc = 0
+            _SolFiberConc = 0
+            _LCFAConc = 0
+            _AshConc = 0
             ''''DietCPConc
             _DietCPConc = 0
             ''''EEConc
