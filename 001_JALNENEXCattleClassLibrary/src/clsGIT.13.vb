@@ -78,7 +78,9 @@ Partial Public Class clsGIT
                                  )
         Catch ex As System.ApplicationException
             Dim ErrString As String = "Error creating Rumen object:" & vbCrLf & vbTab & ex.Message
+            Throw New System.ApplicationException(ErrString, ex)
         Catch ex As Exception
+            Throw
         End Try
         ' The rumen must be evaluated before the lower tract is built, because the lower tract's
         ' constructor reads the rumen's results.
@@ -105,7 +107,9 @@ Partial Public Class clsGIT
                                            _Misc_Settings)
         Catch ex As System.ApplicationException
             Dim ErrString As String = "Error creating Lower Tract object:" & vbCrLf & vbTab & ex.Message
+            Throw New System.ApplicationException(ErrString, ex)
         Catch ex As Exception
+            Throw
         End Try
         ' The lower tract must be evaluated before the fecal object is built from its flows and
         ' absorptions.
@@ -147,7 +151,9 @@ Partial Public Class clsGIT
                                  _Misc_Settings)
         Catch ex As System.ApplicationException
             Dim ErrString As String = "Error creating Fecal object:" & vbCrLf & vbTab & ex.Message
+            Throw New System.ApplicationException(ErrString, ex)
         Catch ex As Exception
+            Throw
         End Try
         ' The fecal totals read below exist only after this evaluation.
         _Fecal.Evaluate()
@@ -176,7 +182,7 @@ Partial Public Class clsGIT
         Dim CHODiff_NonCalf As Single = _Total_CHO_Intake_NonCalf * 1000.0! - _FecalCHO 'digestable intake of CHO in g
         Dim Fat_Intake_NonCalf As Single = _Total_EE_Intake_NonCalf
         Dim FecalFat_NonCalf As Single = _FecalFat
-        Dim AdjustedFatDiff_NonCalf As Single = _Fat_TDN_Constant * _FatDiff
+        Dim AdjustedFatDiff_NonCalf As Single = _Fat_TDN_Constant * (Fat_Intake_NonCalf - FecalFat_NonCalf)
 
         _TotalAppTDN = ProteinDiff_NonCalf + CHODiff_NonCalf + AdjustedFatDiff_NonCalf 'total TDN in g, but do not allow TDN to be negative
 
@@ -678,7 +684,7 @@ Partial Public Class clsGIT
             _Natural_Vit_E.Item(FeedID) = Feed.Natural_Vit_E / 100.0! * Feed.VitE * FeedDMFed
             _Molybdenum.Item(FeedID) = Feed.Molybdenum / 100.0! * FeedDMFed
             _RUP_Inputted.Item(FeedID) = Feed.Inputted_RUP / 100.0! * FeedDMFed * 1000.0!
-            _RDP_Inputted.Item(FeedID) = (100.0! - Feed.Inputted_RUP) / 100.0! * FeedDMFed * 1000.0!
+            _RDP_Inputted.Item(FeedID) = (Feed.CP - Feed.Inputted_RUP) / 100.0! * FeedDMFed * 1000.0!
             _Urea.Item(FeedID) = Feed.Urea / 100.0! * FeedDMFed * 1000.0!
             ' Vegetable fat is a percent of EE, and EE is a percent of DM, so both are scaled
             ' before converting kg to g.
@@ -720,9 +726,9 @@ Partial Public Class clsGIT
             _dNDF_240HR.Item(FeedID) = Feed.dNDF_240HR / 100.0! * (Feed.NDF / 100.0!) * FeedDMFed * 1000.0!
             _TSI.Item(FeedID) = Feed.TSI / 100.0! * FeedDMFed * 1000.0!
             _Gosypol.Item(FeedID) = Feed.Gosypol / 100.0! * FeedDMFed * 1000.0! * 1000.0!
-            _DHA.Item(FeedID) = Feed.DHA / 100.0! * Feed.TFA_DM * FeedDMFed * 1000.0!
-            _EPA.Item(FeedID) = Feed.EPA / 100.0! * Feed.TFA_DM * FeedDMFed * 1000.0!
-            _DPA.Item(FeedID) = Feed.DPA / 100.0! * Feed.TFA_DM * FeedDMFed * 1000.0!
+            _DHA.Item(FeedID) = Feed.DHA / 100.0! * (Feed.TFA_DM / 100.0!) * FeedDMFed * 1000.0!
+            _EPA.Item(FeedID) = Feed.EPA / 100.0! * (Feed.TFA_DM / 100.0!) * FeedDMFed * 1000.0!
+            _DPA.Item(FeedID) = Feed.DPA / 100.0! * (Feed.TFA_DM / 100.0!) * FeedDMFed * 1000.0!
 
             'diet totals
             _Monensin_Total += Feed.Monensin * FeedDMFed
