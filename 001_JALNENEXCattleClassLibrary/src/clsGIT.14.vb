@@ -261,6 +261,50 @@ Partial Public Class clsGIT
         _VitA.Remove(FeedID)
         _VitD.Remove(FeedID)
         _VitE.Remove(FeedID)
+        _Monensin.Remove(FeedID)
+        _Lasalocid.Remove(FeedID)
+        _Decoquinate.Remove(FeedID)
+        _Yeast.Remove(FeedID)
+        _Beta_Agonist.Remove(FeedID)
+        _Virginiamycin.Remove(FeedID)
+        _Aureomycin.Remove(FeedID)
+        _Chlortetracycline.Remove(FeedID)
+        _Oxytetracycline.Remove(FeedID)
+        _Salinomycin.Remove(FeedID)
+        _Zinc_Bacitracin.Remove(FeedID)
+        _Enzymes.Remove(FeedID)
+        _Toxin_Binders.Remove(FeedID)
+        _Flavor.Remove(FeedID)
+        _Amprolium.Remove(FeedID)
+        _Bambermycin.Remove(FeedID)
+        _Fenbendazole.Remove(FeedID)
+        _MGA.Remove(FeedID)
+        _Neomycin_Base.Remove(FeedID)
+        _Rabon.Remove(FeedID)
+        _Rumatel.Remove(FeedID)
+        _Tylosin.Remove(FeedID)
+        _Tilmicosin.Remove(FeedID)
+        _EDDI.Remove(FeedID)
+        _Altosid.Remove(FeedID)
+        _Clarifly.Remove(FeedID)
+        _Zilpaterol.Remove(FeedID)
+        _Niacin.Remove(FeedID)
+        _Biotin.Remove(FeedID)
+        _Choline.Remove(FeedID)
+        _Chromium.Remove(FeedID)
+        _Org_Chromium.Remove(FeedID)
+        _Org_Zinc.Remove(FeedID)
+        _Org_Copper.Remove(FeedID)
+        _Org_Manganese.Remove(FeedID)
+        _Org_Selenium.Remove(FeedID)
+        _Org_Cobalt.Remove(FeedID)
+        _Salt.Remove(FeedID)
+        _Organic_Fe.Remove(FeedID)
+        _Carotene.Remove(FeedID)
+        _Beta_Carotene.Remove(FeedID)
+        _Thiamine.Remove(FeedID)
+        _Natural_Vit_E.Remove(FeedID)
+        _Molybdenum.Remove(FeedID)
         _Ca_Avail.Remove(FeedID)
         _P_Avail.Remove(FeedID)
         _Mg_Avail.Remove(FeedID)
@@ -338,6 +382,7 @@ Partial Public Class clsGIT
 
         _SingletonFeeds.Remove(curFeedID)
         _Singleton_DMamts.Remove(curFeedID)
+        Remove_Feed_From_Hashtables(curFeedID)
 
         ' Only Evaluate runs after a rename; drinking water pools are not recalculated here.
         Calculate_Feed_Pools(newFd)
@@ -384,6 +429,8 @@ Partial Public Class clsGIT
         _Singleton_DMamts.Item(FeedID) += DM_Amt_Diff
         ' The stored amount is never left below zero.
         If _Singleton_DMamts.Item(FeedID) < 0.0! Then
+            DM_Amt_Diff -= _Singleton_DMamts.Item(FeedID)
+            AsFed_Amt_Diff = DM_Amt_Diff / (feedDM / 100.0!)
             _Singleton_DMamts.Item(FeedID) = 0.0!
         End If
 
@@ -411,6 +458,8 @@ Partial Public Class clsGIT
 
         _Singleton_DMamts.Item(FeedID) += DM_Amt_Diff
         If _Singleton_DMamts.Item(FeedID) < 0.0! Then
+            DM_Amt_Diff -= _Singleton_DMamts.Item(FeedID)
+            AsFed_Amt_Diff = DM_Amt_Diff / (feedDM / 100.0!)
             _Singleton_DMamts.Item(FeedID) = 0.0!
         End If
 
@@ -442,6 +491,8 @@ Partial Public Class clsGIT
 
             _Singleton_DMamts.Item(FeedID) += DM_Amt_Diff
             If _Singleton_DMamts.Item(FeedID) < 0.0! Then
+                DM_Amt_Diff -= _Singleton_DMamts.Item(FeedID)
+                AsFed_Amt_Diff = DM_Amt_Diff / (feedDM / 100.0!)
                 _Singleton_DMamts.Item(FeedID) = 0.0!
             End If
 
