@@ -896,7 +896,7 @@ Public Class clsGrowth
             ' 0.92 scales ADG in this line and in the NP line below alike. Example: ADG 0.3 and a
             ' concentration of 3.57 give about 0.986 Mcal/d.
             Dim RetainedEnergy As Single = Me._ADG * (0.92 * GainEnergyConc)
-            Dim MEngRequired As Single = RetainedEnergy * Me._kg
+            Dim MEngRequired As Single = RetainedEnergy / Me._kg
             ' Multiplying by 4.184 puts GainEnergyConc back in MJ for this fit. For 3.57 the
             ' result is 0.256 - 0.100 ≈ 0.156.
             Dim ProteinFraction As Single = 0.256 - 0.0067 * GainEnergyConc * 4.184
