@@ -740,9 +740,12 @@ Public Class clsMammaryGland
 
             'First we will form an exit point for animals too young to lactate
             If _Age < 15 Then
-                ' This exit zeroes every output except MilkFat, MilkTrueProtein,
-                ' Fat_Corrected_Milk and Energy_Corrected_Milk, which keep whatever an earlier
-                ' Evaluate call left in them.
+                ' This exit zeroes every output, including MilkFat, MilkTrueProtein,
+                ' Fat_Corrected_Milk and Energy_Corrected_Milk.
+                _MilkFat = 0
+                _MilkTrueProtein = 0
+                _Fat_Corrected_Milk = 0
+                _Energy_Corrected_Milk = 0
                 _K = 0
                 _PKYD = 0
                 _A = 0
