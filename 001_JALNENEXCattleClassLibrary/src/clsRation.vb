@@ -313,8 +313,9 @@ Public Class clsRation
                     f = DirectCast(Me.Feeds(i), clsFeed)
                     fid = f.ID
                     If Not f.FeedType.Contains("Commercial") Then
-                        ' This changes CHO_B3_ID on the ration's own feed object. Feeds found
-                        ' inside composites are copied before the change.
+                        ' This changes CHO_B3_ID on a copy of the ration's feed object, as is
+                        ' done for feeds found inside composites.
+                        f = New clsFeed(f)
                         f.CHO_B3_ID = 5.0
                     End If
                     ' When the same ID appears more than once, directly or inside blends, the
