@@ -455,6 +455,9 @@ Public Class clsRecipe
          _DateFormulated = .DateFormulated
          _DateLastEdited = .DateLastEdited
          _Notes = .Notes
+         If .Milk_Feed_IDs IsNot Nothing Then
+            _Milk_Feed_IDs = New List(Of String)(.Milk_Feed_IDs)
+         End If
       End With
    End Sub
 
@@ -1057,10 +1060,11 @@ Public Class clsRecipe
             ElseIf TypeOf (Feeds(i)) Is clsComposite Then 'then its a composite
                DM = CType(Feeds(i), clsComposite).DM / 100
             End If
-            output += Me.Get_DMamt(i, output) / DM
+            output += Me.Get_DMamt(i, 1) / DM
          Next
       End If
-      Return TotalAsFed
+      If output > 0 Then Return TotalAsFed / output
+      Return 0
    End Function
 
    ''' <summary>
