@@ -375,7 +375,7 @@ Partial Public Class clsReserves
                 Next
 
                 'Target Loss
-                _Target_BCS9_Loss = _BCS9 + Math.Abs(_BCS9_Diff)
+                _Target_BCS9_Loss = _BCS9 - Math.Abs(_BCS9_Diff)
                 _Target_BCS5_Loss = (_Target_BCS9_Loss - 1) / 2 + 1
                 _Target_BCS_Loss_EBW = _EBW / 0.891 / (0.594 + 0.163 * (-1.25 + 1.25 * _Target_BCS5_Loss))
                 _Target_BCS_Loss_Fat_Prop = 0.0269 + 0.0868 * (-1.25 + 1.25 * _Target_BCS5_Loss)
@@ -525,11 +525,11 @@ Partial Public Class clsReserves
                 Next
 
                 'Loss Scenario
-                _Target_BCS9_Loss = _BCS9 + Math.Abs(_BCS9_Diff)
+                _Target_BCS9_Loss = _BCS9 - Math.Abs(_BCS9_Diff)
                 _Target_BCS5_Loss = (_Target_BCS9_Loss - 1) / 2 + 1
                 _Target_BCS_Loss_EBW = _EBW / 0.891 / (0.594 + 0.163 * (-1.25 + 1.25 * _Target_BCS5_Loss))
-                _Target_BCS_Loss_Fat_Prop = 0.0269 + 0.0868 * (-1.25 + 1.25 * _Target_BCS5_Loss)
-                _Target_BCS_Loss_Protein_Prop = 0.1449 + 0.0279 * (-1.25 + 1.25 * _Target_BCS5_Loss) - 0.0039 * ((-1.25 + 1.25 * _Target_BCS5_Loss) ^ 2)
+                _Target_BCS_Loss_Fat_Prop = (-5.076 + 7.5361 * _Target_BCS5_Loss) / 100
+                _Target_BCS_Loss_Protein_Prop = 0.084 + 0.1215 * (_EBW / 0.891) + 0.1461 * _Target_BCS5_Loss
                 _Target_BCS_Loss_Fat = _Target_BCS_Loss_EBW * _Target_BCS_Loss_Fat_Prop
                 _Target_BCS_Loss_Protein = _Target_BCS_Loss_EBW * _Target_BCS_Loss_Protein_Prop
                 _Target_BCS_Loss_Energy = 9.4 * _Target_BCS_Loss_Fat
