@@ -491,7 +491,7 @@ Partial Public Class clsRumen
                     Else
                         MyperRDPB2_NFC_Avail = 0
                     End If
-                    If _PrtB3kd = "Protein_B3" Then
+                    If _PrtB3kd = "Protein-B3" Then
                         If (0.01 * .Prot_B3_kd + _PepUptakeCoef) > 0 Then
                             MyperRDPB3_NFC_Avail = (0.01 * .Prot_B3_kd) / (0.01 * .Prot_B3_kd + _PepUptakeCoef)
                         Else
@@ -1275,7 +1275,7 @@ Partial Public Class clsRumen
                 _Prot_B3(.ID) = MyProt_B3
                 _N_Limit_RDPB3(.ID) = MyN_Limit_RDPB3
                 _RDCB3(.ID) = MyRDCB3
-                _RDPB3(.ID) = MyRDPB3_UnAdj
+                _RDPB3(.ID) = MyRDPB3
                 _RUCA1(.ID) = MyRUCA1
                 _RUCA2(.ID) = MyRUCA2
                 _RUCA3(.ID) = MyRUCA3
