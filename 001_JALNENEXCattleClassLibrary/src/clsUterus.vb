@@ -1023,28 +1023,28 @@ Public Class clsUterus
             '*Ca and P Daily Allowance (g/d) following NRC (2007), Table 11-20, Gestation Row
             If Me._DaysPreg > 104 And Me._DaysPreg < 133 Then
                 Me._Ca_Req = 0.214 * Me._CBW
-            ElseIf Me._DaysPreg > 133 Then
+            ElseIf Me._DaysPreg >= 133 Then
                 Me._Ca_Req = 0.329 * Me._CBW
             Else
                 Me._Ca_Req = 0
             End If
             If Me._DaysPreg > 104 And Me._DaysPreg < 133 Then
                 Me._P_Req = 0.111 * Me._CBW
-            ElseIf Me._DaysPreg > 133 Then
+            ElseIf Me._DaysPreg >= 133 Then
                 Me._P_Req = 0.138 * Me._CBW
             Else
                 Me._P_Req = 0
             End If
             If Me._DaysPreg > 104 And Me._DaysPreg < 133 Then
                 Me._Mg_Req = 0.009 * Me._CBW
-            ElseIf Me._DaysPreg > 133 Then
+            ElseIf Me._DaysPreg >= 133 Then
                 Me._Mg_Req = 0.013 * Me._CBW
             Else
                 Me._Mg_Req = 0
             End If
             If Me._DaysPreg > 104 And Me._DaysPreg < 133 Then
                 Me._K_Req = 0.029 * Me._CBW
-            ElseIf Me._DaysPreg > 133 Then
+            ElseIf Me._DaysPreg >= 133 Then
                 Me._K_Req = 0.023 * Me._CBW
             Else
                 Me._K_Req = 0
@@ -1052,14 +1052,14 @@ Public Class clsUterus
             Me._S_Req = 0
             If Me._DaysPreg > 104 And Me._DaysPreg < 133 Then
                 Me._Na_Req = 0.021 * Me._CBW
-            ElseIf Me._DaysPreg > 133 Then
+            ElseIf Me._DaysPreg >= 133 Then
                 Me._Na_Req = 0.013 * Me._CBW
             Else
                 Me._Na_Req = 0
             End If
             If Me._DaysPreg > 104 And Me._DaysPreg < 133 Then
                 Me._Cl_Req = 0.015 * Me._CBW
-            ElseIf Me._DaysPreg > 133 Then
+            ElseIf Me._DaysPreg >= 133 Then
                 Me._Cl_Req = 0.009 * Me._CBW
             Else
                 Me._Cl_Req = 0
