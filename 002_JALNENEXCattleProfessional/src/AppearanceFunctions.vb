@@ -50,11 +50,11 @@ Module AppearanceFunctions
             ' Determine width of the screen to fill and adjust for row headers
             W = Sprd.Width - 2 * SystemInformation.Border3DSize.Width
             ' Row header widths are only deducted when a real column is to be extended. The loop
-            ' checks the header's visibility, not each header column's.
+            ' checks the header's visibility and each header column's.
             If ColOfInterest >= 0 Then
                 If .RowHeader.ColumnCount > 0 Then
                     For R = 0 To .RowHeader.ColumnCount - 1
-                        If .RowHeader.Visible Then
+                        If .RowHeader.Visible AndAlso .RowHeader.Columns(R).Visible Then
                             W = W - CInt(.RowHeader.Columns(R).Width)
                         End If
                     Next R
@@ -122,7 +122,7 @@ Module AppearanceFunctions
                 ' Extend the row header if no column was found
 
                 ' Resize the row headers
-                If W >= .Columns(ColOfInterest).GetPreferredWidth Then
+                If W >= .RowHeader.Columns(0).GetPreferredWidth Then
                     ' In this branch the row header widths were never deducted from W, so row
                     ' header column 0 takes the whole remaining width.
                     .RowHeader.Columns(0).Width = W
@@ -303,7 +303,7 @@ Module AppearanceFunctions
         Next
 
         ' Nothing is extended or corrected when the content already fills or overflows the width.
-        If W > 0 Then
+        If W > 0 AndAlso NumberOfColsToExtend > 0 Then
 
             ' Determine how much width each column should be extended by
             M = CInt(Math.Floor(W / NumberOfColsToExtend))
@@ -492,7 +492,7 @@ Module AppearanceFunctions
         Next
 
         ' If W > 0 then there is still space remaining on the screen to fill
-        If W > 0 Then
+        If W > 0 AndAlso NumberOfColsToExtend > 0 Then
 
             ' Determine how much width each column should be extended by
             M = CInt(W / NumberOfColsToExtend)
@@ -586,15 +586,15 @@ Module AppearanceFunctions
                 ' Row 0 stands in for every row, so uneven row heights make the count approximate.
                 ' A row no taller than two borders gives a zero or negative divisor.
                 rowHeight = CInt(.ActiveSheet.Rows(0).Height - 2 * SystemInformation.Border3DSize.Height)
-                ' CInt rounds to the nearest whole number, so a partly visible row can be counted.
-                ' For example, 250 / 18 = 13.9 gives 14.
-                Return CInt(totalResizeableHeight / rowHeight)
+                ' The quotient is rounded down, so a partly visible row is not counted.
+                ' For example, 250 / 18 = 13.9 gives 13.
+                Return CInt(Math.Floor(totalResizeableHeight / rowHeight))
             Else
                 ' If rows dont exist, just calculate the height of a default row in the spread then use that
                 .ActiveSheet.Rows.Count = 1
                 rowHeight = CInt(.ActiveSheet.Rows(0).Height - 2 * SystemInformation.Border3DSize.Height)
                 .ActiveSheet.Rows.Count = 0
-                Return CInt(totalResizeableHeight / rowHeight)
+                Return CInt(Math.Floor(totalResizeableHeight / rowHeight))
             End If
         End With
 
@@ -644,13 +644,13 @@ Module AppearanceFunctions
                 ' Column 0 stands in for every column, so uneven widths make the count
                 ' approximate.
                 colWidth = CInt(.ActiveSheet.Columns(0).Width - 2 * SystemInformation.Border3DSize.Width)
-                Return CInt(totalResizeableWidth / colWidth)
+                Return CInt(Math.Floor(totalResizeableWidth / colWidth))
             Else
                 ' Assume 25 and just go to default
                 colWidth = 25
                 .ActiveSheet.Columns.Count = 1
                 .ActiveSheet.Columns.Count = 0
-                Return CInt(totalResizeableWidth / colWidth)
+                Return CInt(Math.Floor(totalResizeableWidth / colWidth))
             End If
         End With
 
@@ -713,6 +713,7 @@ Module AppearanceFunctions
         ' ! DO NOT USE WITH MULTIPLE HEADER MODE (PROBLEMS)
         ' Vars
         Dim Height As Integer = 0
+        Dim hScrollFound As Boolean = False
 
         With Sprd
 
@@ -734,6 +735,7 @@ Module AppearanceFunctions
                 If TypeOf ctrl Is FarPoint.Win.Spread.FpHorizontalScrollBar Then
                     Dim sbc As New FpHorizontalScrollBar
                     sbc = DirectCast(ctrl, FarPoint.Win.Spread.FpHorizontalScrollBar)
+                    hScrollFound = True
                     If sbc.Height <= 0 Then
                         Exit For
                     Else
@@ -743,9 +745,9 @@ Module AppearanceFunctions
                 End If
             Next
         End If
-        ' This is added whenever positive, on top of any bar height added above under
-        ' CheckHScroll.
-        If Sprd.HorizontalScrollBarHeight > 0 Then Height += Sprd.HorizontalScrollBarHeight
+        ' This is added only under CheckHScroll, and only when no horizontal bar child was
+        ' found above.
+        If CheckHScroll AndAlso Not hScrollFound AndAlso Sprd.HorizontalScrollBarHeight > 0 Then Height += Sprd.HorizontalScrollBarHeight
 
         ' The result never exceeds MaxHeight. When the rows need more, MaxHeight is returned and
         ' the grid will scroll.
