@@ -495,7 +495,7 @@ Public Class CR_Feeds
                 ' rows it does not reflect the feed's own setting.
                 Use_UN_Ross = True
                 RUN_Ross = -999.0!
-                IUN_Ross = .IUN_Ross
+                IUN_Ross = -999.0!
             End If
         End With
     End Sub
@@ -761,8 +761,8 @@ Public Class CR_Feeds
     ''' </summary>
     Public Property Use_UN_Ross As Boolean
     ''' <summary>
-    ''' On protected rows this property holds -999, while the property after it keeps the feed's own
-    ''' value. The two therefore cannot be assumed to be hidden or shown together.
+    ''' On protected rows this property and the property after it both hold -999. The two are hidden
+    ''' or shown together.
     ''' </summary>
     Public Property RUN_Ross As Single
     Public Property IUN_Ross As Single
