@@ -753,7 +753,7 @@ Public Class Cattle_Group
                     End If
                     ' Example: In 300, Out 360 and 60 days give ADG 1.0, MeanSBW 330 and MeanFBW
                     ' 343.75.
-                    ADG = (PeriodOutSBW - PeriodInSBW) / DaysInPeriod
+                    ADG = If(DaysInPeriod > 0, (PeriodOutSBW - PeriodInSBW) / DaysInPeriod, 0)
                     MeanSBW = (PeriodOutSBW + PeriodInSBW) / 2
                     MeanFBW = MeanSBW / 0.96
                 Case "Period-Out SBW (kg)", "Period-Out SBW (lbs)"
@@ -762,7 +762,7 @@ Public Class Cattle_Group
                     ' consistent.
                     If PeriodOutSBW < PeriodInSBW Then PeriodOutSBW = PeriodInSBW
                     PeriodOutFBW = PeriodOutSBW / 0.96
-                    ADG = (PeriodOutSBW - PeriodInSBW) / DaysInPeriod
+                    ADG = If(DaysInPeriod > 0, (PeriodOutSBW - PeriodInSBW) / DaysInPeriod, 0)
                     MeanSBW = (PeriodOutSBW + PeriodInSBW) / 2
                     MeanFBW = MeanSBW / 0.96
                 Case "Final SBW (kg)", "Final SBW (lbs)"
@@ -783,14 +783,14 @@ Public Class Cattle_Group
                         PeriodOutFBW = PeriodInFBW
                         PeriodOutSBW = PeriodOutFBW * 0.96
                     End If
-                    ADG = (PeriodOutSBW - PeriodInSBW) / DaysInPeriod
+                    ADG = If(DaysInPeriod > 0, (PeriodOutSBW - PeriodInSBW) / DaysInPeriod, 0)
                     MeanSBW = (PeriodOutSBW + PeriodInSBW) / 2
                     MeanFBW = MeanSBW / 0.96
                 Case "Period-Out FBW (kg)", "Period-Out FBW (lbs)"
                     PeriodOutFBW = Value
                     If PeriodOutFBW < PeriodInFBW Then PeriodOutFBW = PeriodInFBW
                     PeriodOutSBW = 0.96 * PeriodOutFBW
-                    ADG = (PeriodOutSBW - PeriodInSBW) / DaysInPeriod
+                    ADG = If(DaysInPeriod > 0, (PeriodOutSBW - PeriodInSBW) / DaysInPeriod, 0)
                     MeanSBW = (PeriodOutSBW + PeriodInSBW) / 2
                     MeanFBW = MeanSBW / 0.96
                 Case "Final FBW (kg)", "Final FBW (lbs)"
@@ -800,7 +800,7 @@ Public Class Cattle_Group
                     ' The Single goes into an Integer field and is rounded with halves to even.
                     ' ADG and means are then recomputed from the stored period weights.
                     DaysInPeriod = CSng(Value)
-                    ADG = (PeriodOutSBW - PeriodInSBW) / DaysInPeriod
+                    ADG = If(DaysInPeriod > 0, (PeriodOutSBW - PeriodInSBW) / DaysInPeriod, 0)
                     MeanSBW = (PeriodOutSBW + PeriodInSBW) / 2
                     MeanFBW = MeanSBW / 0.96
                 Case "ADG (kg/day)", "ADG (lbs/day)", "ADG"
@@ -1369,7 +1369,7 @@ Public Class Cattle_Group
                 _Target_SWG = 0
             End If
         ElseIf NumDaysLact = 0 Then
-            If AOFC_days - [DIM] > 0 Then
+            If AOFC_days - 30 - [DIM] > 0 Then
                 ' For a pregnant heifer the span ends 30 days before AOFC_days. With AOFC_days 730
                 ' and DIM 600 the divisor is 100.
                 _Target_SWG = (IdealLactSBW - AdjMeanSBW) / (AOFC_days - 30 - [DIM])
