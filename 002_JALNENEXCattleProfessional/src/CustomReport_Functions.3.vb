@@ -16,7 +16,7 @@ Partial Module CustomReport_Functions
             Select Case Output
                 Case "Name" : V = .Name
                 Case "Barn/Lot" : V = .Location
-                Case "Recipe" : V = .Ration.Recipe.Name
+                Case "Recipe" : If .Ration.Recipe Is Nothing Then V = "" Else V = .Ration.Recipe.Name
                 Case "Animal Type" : V = RM.GetString(.AnimalType)
                 Case "Number of Animals" : V = .NumAnimals
                 Case "Days In Cycle" : V = .DaysInCycle
@@ -104,9 +104,9 @@ Partial Module CustomReport_Functions
                 Case "Final FBW"
                     V = DisplayWeight(.FinalFBW)
 
-                ' DaysInPeriod is passed through DisplayWeight like the weight columns.
+                ' DaysInPeriod is a day count and is shown without weight conversion.
                 Case "Days In Period"
-                    V = DisplayWeight(.DaysInPeriod)
+                    V = .DaysInPeriod
 
                 Case "ADG"
                     V = DisplayWeight(.ADG)
@@ -124,7 +124,7 @@ Partial Module CustomReport_Functions
                             V = -999
                     End Select
 
-                Case "Cost" : V = .Ration.Recipe.TotalCost(.TotalDMFed)
+                Case "Cost" : If .Ration.Recipe Is Nothing Then V = 0 Else V = .Ration.Recipe.TotalCost(.TotalDMFed)
                 Case "PurchasedCost"
                     ' A group with no recipe reports a purchased cost of 0 rather than -999. Note
                     ' that this cost uses .Ration.TotalDMFed, while Cost uses .TotalDMFed.
@@ -134,7 +134,7 @@ Partial Module CustomReport_Functions
                     End If
                 ' Dry matter share of the as-fed amount, e.g. 20 kg DM in 40 kg as fed = 50%. Zero
                 ' DM gives -999.
-                Case "DM (%)" : If .TotalDMFed > 0 Then V = .TotalDMFed / .Ration.Recipe.Get_TotalAsFed(.TotalDMFed) * 100 Else V = -999
+                Case "DM (%)" : If .TotalDMFed > 0 AndAlso .Ration.Recipe IsNot Nothing Then V = .TotalDMFed / .Ration.Recipe.Get_TotalAsFed(.TotalDMFed) * 100 Else V = -999
                 Case "DMI" : V = DisplayWeight(.TotalDMFed)
                 Case "DMI_NRC" : V = DisplayWeight(.PredDMI_NRC)
                 Case "Pred_DMI"
