@@ -26,6 +26,7 @@ Partial Module CustomReport_Functions
     Public Sub Copy_Custom_Report(org_CR_Name As String, new_CR_Name As String)
 
         Dim CR As clsCustomReport = Get_Custom_Report(org_CR_Name)
+        If CR Is Nothing Then Exit Sub
         CR.Name = new_CR_Name
         Save_Custom_Report(CR)
 
