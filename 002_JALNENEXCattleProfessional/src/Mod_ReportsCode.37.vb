@@ -255,13 +255,15 @@ Partial Module mod_ReportsCode
             'Add Mix information
             Dim MixInfo As New RenderTable
             ' CompositeReportTable returns Nothing for a missing composite or one with no feeds,
-            ' so CompFeed must hold at least one feed here.
+            ' and then no mix table is added.
             MixInfo = CompositeReportTable(mydoc, CompFeed)
-            MixInfo.X = New Unit(CurX, UnitTypeEnum.Inch)
-            MixInfo.Y = New Unit(CurY, UnitTypeEnum.Inch)
-            ' Rows 0-1 are the two-row column heading, and this repeats them on every page.
-            MixInfo.RowGroups(0, 2).Header = TableHeaderEnum.Page
-            .Body.Children.Add(MixInfo)
+            If MixInfo IsNot Nothing Then
+                MixInfo.X = New Unit(CurX, UnitTypeEnum.Inch)
+                MixInfo.Y = New Unit(CurY, UnitTypeEnum.Inch)
+                ' Rows 0-1 are the two-row column heading, and this repeats them on every page.
+                MixInfo.RowGroups(0, 2).Header = TableHeaderEnum.Page
+                .Body.Children.Add(MixInfo)
+            End If
             If My.Settings.Signature_Composite_Analysis_Report Then
                 'Add Signature Block
                 Dim SigBlock As New RenderTable
