@@ -17,11 +17,11 @@ Public Class clsCR_Misc_Outputs
     Public ReadOnly Property uNDF_240HR_perBW As Single
 
     Public Sub New(F As clsFarm, C As Cattle_Class_Library.clsCattle)
-        _IOFC = C.IOFC(Farm.UseMilkComponentPricing, Farm.NetMilkPrice, Farm.ProteinPrice, Farm.FatPrice, Farm.OtherSolidsPrice, Farm.TotalPremiums, Farm.TotalDeductions, Farm.ppd, Farm.NetAnimalValue)
-        _IOpurFC = C.IOpurFC(Farm.UseMilkComponentPricing, Farm.NetMilkPrice, Farm.ProteinPrice, Farm.FatPrice, Farm.OtherSolidsPrice, Farm.TotalPremiums, Farm.TotalDeductions, Farm.ppd, Farm.NetAnimalValue)
+        _IOFC = C.IOFC(F.UseMilkComponentPricing, F.NetMilkPrice, F.ProteinPrice, F.FatPrice, F.OtherSolidsPrice, F.TotalPremiums, F.TotalDeductions, F.ppd, F.NetAnimalValue)
+        _IOpurFC = C.IOpurFC(F.UseMilkComponentPricing, F.NetMilkPrice, F.ProteinPrice, F.FatPrice, F.OtherSolidsPrice, F.TotalPremiums, F.TotalDeductions, F.ppd, F.NetAnimalValue)
         ' Ration cost divided by net milk price, e.g. 8.00 / 0.40 = 20, before DisplayWeight.
         ' Net milk price must be nonzero.
-        _Milk_To_Cover_Feed_Costs = DisplayWeight(C.Ration.TotalCost / Farm.NetMilkPrice)
+        _Milk_To_Cover_Feed_Costs = DisplayWeight(C.Ration.TotalCost / F.NetMilkPrice)
 
         ' Each share is total / 1000 / FBW * 100; e.g. a total of 6000 with FBW 600 gives 6000
         ' / 1000 / 600 * 100 = 1.0 %BW. FBW must be nonzero.
