@@ -628,6 +628,7 @@ Partial Public Class clsAdvOpt
                     Case "Forage uNDF-30HR"
                         Dim Tally As Single = 0
                         If IsNothing(C.Ration) OrElse IsNothing(C.Ration.Feeds) Then
+                            Output = -999
                         Else
                             If C.Ration.Feeds.Count > 0 Then
                                 For ff = 0 To C.Ration.Feeds.Count - 1
@@ -657,6 +658,7 @@ Partial Public Class clsAdvOpt
                     Case "Forage dNDF-30HR"
                         Dim Tally As Single = 0
                         If IsNothing(C.Ration) OrElse IsNothing(C.Ration.Feeds) Then
+                            Output = -999
                         Else
                             If C.Ration.Feeds.Count > 0 Then
                                 For ff = 0 To C.Ration.Feeds.Count - 1
