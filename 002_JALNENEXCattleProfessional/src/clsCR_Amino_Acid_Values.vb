@@ -1485,6 +1485,8 @@ Public Class clsCR_Amino_Acid_Values
         _HIS_to_MP = C.GIT.AA_to_MP(7)
         _PHE_to_MP = C.GIT.AA_to_MP(8)
         _TRP_to_MP = C.GIT.AA_to_MP(9)
+        'ratios
+        _LYS_to_MET = _LYS_to_MP / _MET_to_MP
         'balance
         _MET_per_Req = C.AA_per_Req(0)
         _LYS_per_Req = C.AA_per_Req(1)
