@@ -487,7 +487,7 @@ Public Class clsCR_Cattle_Energy_Maint
     End Property
     Public ReadOnly Property Basal_NE_Req_BC_Temp_Adjusted() As Single
         Get
-            Return DisplayTemp(_Basal_NE_Req_BC_Temp_Adjusted)
+            Return _Basal_NE_Req_BC_Temp_Adjusted
         End Get
     End Property
     ''' <summary>
