@@ -514,12 +514,15 @@ Public Class clsCR_Cattle
                     ' A partial top-dress moves TD_Perc of the as-fed amount off the regular row
                     ' and derives its dry matter from the feed's DM percentage. AFamt 20, TD_Perc
                     ' 25 and DM 40 give TD_AF 5, TD_DM 2 and a regular AFamt of 15. DMamt, Perc_AF
-                    ' and Perc_DM are not reduced, so the regular row keeps the full feed's
-                    ' figures for those.
+                    ' and Perc_DM are reduced in the same way, so the regular row shows only the
+                    ' share that is not top-dressed.
                     If TD_Perc > 0 Then
                         TD_AF = (TD_Perc / 100) * AFamt
                         TD_DM = (DM / 100) * TD_AF
                         AFamt -= TD_AF
+                        DMamt -= TD_DM
+                        Perc_AF = AFamt / Running_AF * 100
+                        Perc_DM = DMamt / Running_DM * 100
                     Else
                         TD_AF = 0
                         TD_DM = 0
