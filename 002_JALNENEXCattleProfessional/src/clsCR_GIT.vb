@@ -2459,12 +2459,20 @@ Public Class clsCR_GIT
         _Total_NEm = GIT.Total_NEm
         ' The NEg and NEm inputs come from GIT as totals and are divided by dry matter fed here to
         ' give a per-unit-DM value. The other NE fields are already concentrations and are copied
-        ' as they are. Example: Inputted_NEg_Total 30 with _TotalDMFed 20 gives 1.5. Single
-        ' division does not throw, so no exception is raised here whatever _TotalDMFed holds.
-        _Inputted_NEg = GIT.Inputted_NEg_Total / _TotalDMFed
+        ' as they are. Example: Inputted_NEg_Total 30 with _TotalDMFed 20 gives 1.5. With no dry
+        ' matter fed both are 0.
+        If _TotalDMFed > 0.0! Then
+            _Inputted_NEg = GIT.Inputted_NEg_Total / _TotalDMFed
+        Else
+            _Inputted_NEg = 0.0!
+        End If
         ' Same conversion as for NEg: total divided by dry matter fed. Example: Inputted_NEm_Total
         ' 36 with _TotalDMFed 20 gives 1.8.
-        _Inputted_NEm = GIT.Inputted_NEm_Total / _TotalDMFed
+        If _TotalDMFed > 0.0! Then
+            _Inputted_NEm = GIT.Inputted_NEm_Total / _TotalDMFed
+        Else
+            _Inputted_NEm = 0.0!
+        End If
         _ME_Conc = GIT.ME_Conc
         _NEl_Conc = GIT.NEl_Conc
         _NEg_Conc = GIT.NEg_Conc
@@ -2703,8 +2711,9 @@ Public Class clsCR_GIT
         ' Fermented starch as a percent of dry matter. TotalRDCB1 is divided by 1000 to bring it
         ' to the scale of _TotalDMFed, then divided by the dry matter and multiplied by 100.
         ' Example: TotalRDCB1 4500 and _TotalDMFed 20 give 4500/1000 = 4.5, and 4.5/20 x 100 =
-        ' 22.5. This line must stay after _TotalDMFed is assigned at the top of the constructor.
-        _Ferm_Starch_DM = GIT.Rumen.TotalRDCB1 / 1000.0! / _TotalDMFed * 100.0!
+        ' 22.5. With no dry matter fed it is 0. This line must stay after _TotalDMFed is assigned
+        ' at the top of the constructor.
+        If _TotalDMFed > 0.0! Then _Ferm_Starch_DM = GIT.Rumen.TotalRDCB1 / 1000.0! / _TotalDMFed * 100.0! Else _Ferm_Starch_DM = 0.0!
 
         ' Stored as it comes from GIT. The ratios below divide this same total by 1000 before
         ' relating it to dry matter or body weight.
@@ -2778,8 +2787,6 @@ Public Class clsCR_GIT
                                     ' DMFed 8 gives 0.45 x 0.45 x 8 = 1.62, in the same unit as
                                     ' DMFed. Each qualifying forage adds its own term.
                                     _Forage_uNDF_30HR += ((100.0! - CType(Ration.Feeds(i), JALNENEX.Cattle_Class_Library.clsFeed).dNDF_30HR) / 100.0!) * (CType(Ration.Feeds(i), JALNENEX.Cattle_Class_Library.clsFeed).NDF / 100.0!) * Ration.DMFed(i)
-                                Else
-                                    _Forage_uNDF_30HR = 0.0!
                                 End If
                             End If
                         End If
