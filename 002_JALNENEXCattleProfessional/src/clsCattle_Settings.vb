@@ -272,9 +272,9 @@ Public Class clsCattle_Settings
                 Me.OddRowColor = Color.AliceBlue
             End Try
             Try
-                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.AliceBlue
+                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.White
             Catch ex As Exception
-                Me.EvenRowColor = Color.AliceBlue
+                Me.EvenRowColor = Color.White
             End Try
             Me.DefaultZoom = .DefaultZoom
             Me.ReportHeader = .ReportHeader
@@ -389,8 +389,8 @@ Public Class clsCattle_Settings
     ''' This upgrades a record saved in the PRE_05_31_2014 format. Three values are not read from
     ''' the older record: MinorCurrencyUnits, the two milk-price flags and
     ''' Reconcile_Company_Feedbanks. They are set to the same defaults as a new record. The
-    ''' secondary company values and the two monthly template lists are not assigned in this
-    ''' constructor.
+    ''' secondary company values are not assigned in this constructor, and the two monthly template
+    ''' lists start as new empty lists.
     ''' </summary>
     Public Sub New(ByVal Settings As clsCattle_Settings_PRE_05_31_2014)
         With Settings
@@ -431,9 +431,9 @@ Public Class clsCattle_Settings
                 Me.OddRowColor = Color.AliceBlue
             End Try
             Try
-                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.AliceBlue
+                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.White
             Catch ex As Exception
-                Me.EvenRowColor = Color.AliceBlue
+                Me.EvenRowColor = Color.White
             End Try
             Me.DefaultZoom = .DefaultZoom
             Me.ReportHeader = .ReportHeader
@@ -516,13 +516,15 @@ Public Class clsCattle_Settings
             End If
             ' This is always False here, whatever the older record held.
             Me.Reconcile_Company_Feedbanks = False
+            Me.ENV_Templates = New List(Of clsMonthly_ENV_Template)
+            Me.ACT_Templates = New List(Of clsMonthly_ACT_Template)
         End With
     End Sub
     ''' <summary>
     ''' This upgrades a record saved in the PRE_03_15_2015 format. That format has no secondary
     ''' company values, so both become empty strings. Reconcile_Company_Feedbanks is always set to
-    ''' False here, whatever the older record held. The monthly template lists are not assigned in
-    ''' this constructor.
+    ''' False here, whatever the older record held. The monthly template lists start as new empty
+    ''' lists.
     ''' </summary>
     Public Sub New(ByVal Settings As clsCattle_Settings_PRE_03_15_2015)
         With Settings
@@ -565,9 +567,9 @@ Public Class clsCattle_Settings
                 Me.OddRowColor = Color.AliceBlue
             End Try
             Try
-                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.AliceBlue
+                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.White
             Catch ex As Exception
-                Me.EvenRowColor = Color.AliceBlue
+                Me.EvenRowColor = Color.White
             End Try
             Me.DefaultZoom = .DefaultZoom
             Me.ReportHeader = .ReportHeader
@@ -650,6 +652,8 @@ Public Class clsCattle_Settings
             End If
             ' This is always False here, whatever the older record held.
             Me.Reconcile_Company_Feedbanks = False
+            Me.ENV_Templates = New List(Of clsMonthly_ENV_Template)
+            Me.ACT_Templates = New List(Of clsMonthly_ACT_Template)
             ' This is the same guard as in the copy constructor: only a Nothing value becomes "¢".
             If IsNothing(Me.MinorCurrencyUnits) Then Me.MinorCurrencyUnits = "¢"
         End With
@@ -700,9 +704,9 @@ Public Class clsCattle_Settings
                 Me.OddRowColor = Color.AliceBlue
             End Try
             Try
-                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.AliceBlue
+                If .EvenRowColor.Name <> "0" Then Me.EvenRowColor = .EvenRowColor Else Me.EvenRowColor = Color.White
             Catch ex As Exception
-                Me.EvenRowColor = Color.AliceBlue
+                Me.EvenRowColor = Color.White
             End Try
             Me.DefaultZoom = .DefaultZoom
             Me.ReportHeader = .ReportHeader
@@ -845,7 +849,7 @@ Public Class clsCattle_Settings
         Me.UseDisclaimer = My.Settings.UseDisclaimer
         Me.UseLogo = My.Settings.UseLogos
         Me.ConfirmFeedUnlocking = My.Settings.ConfirmFeedUnlocking
-        Me.ConfirmFeedRemoval = My.Settings.ConfirmFeedUnlocking
+        Me.ConfirmFeedRemoval = My.Settings.ConfirmFeedRemoval
         Me.Auto_Overwrite_Existing_Feeds_On_Transfer = My.Settings.Auto_Overwrite_Existing_Feeds_On_Transfer
         Me.Feeds_CPM_Show_Last_Update_Date = My.Settings.Feeds_CPM_Show_Last_Update_Date
         Me.Auto_Update_Opt_Feed_Costs = My.Settings.Auto_Update_Opt_Feed_Costs
