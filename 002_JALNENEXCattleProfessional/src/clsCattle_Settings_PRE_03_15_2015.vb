@@ -998,10 +998,10 @@ Public Class clsCattle_Settings_PRE_03_15_2015
                     If .EvenRowColor.Name <> "0" Then
                         Me.EvenRowColor = .EvenRowColor
                     Else
-                        Me.EvenRowColor = Color.AliceBlue
+                        Me.EvenRowColor = Color.White
                     End If
                 Catch ex As Exception
-                    Me.EvenRowColor = Color.AliceBlue
+                    Me.EvenRowColor = Color.White
                 End Try
             Me.DefaultZoom = .DefaultZoom
             Me.ReportHeader = .ReportHeader
@@ -1152,7 +1152,7 @@ Public Class clsCattle_Settings_PRE_03_15_2015
         Me.UseLogo = My.Settings.UseLogos
 
         Me.ConfirmFeedUnlocking = My.Settings.ConfirmFeedUnlocking
-        Me.ConfirmFeedRemoval = My.Settings.ConfirmFeedUnlocking
+        Me.ConfirmFeedRemoval = My.Settings.ConfirmFeedRemoval
         Me.Auto_Overwrite_Existing_Feeds_On_Transfer = My.Settings.Auto_Overwrite_Existing_Feeds_On_Transfer
         Me.AutoReconcileFarmFeeds = My.Settings.AutoReconcileFarmFeeds
         Me.Feeds_CPM_Show_Last_Update_Date = My.Settings.Feeds_CPM_Show_Last_Update_Date
