@@ -260,9 +260,9 @@ Public Class clsCattle_Settings_PRE_05_31_2014
                 OddRowColor = Color.AliceBlue
             End Try
             Try
-                If .EvenRowColor.Name <> "0" Then EvenRowColor = .EvenRowColor Else EvenRowColor = Color.AliceBlue
+                If .EvenRowColor.Name <> "0" Then EvenRowColor = .EvenRowColor Else EvenRowColor = Color.White
             Catch ex As Exception
-                EvenRowColor = Color.AliceBlue
+                EvenRowColor = Color.White
             End Try
             DefaultZoom = .DefaultZoom
             ReportHeader = .ReportHeader
@@ -409,7 +409,7 @@ Public Class clsCattle_Settings_PRE_05_31_2014
         UseDisclaimer = My.Settings.UseDisclaimer
         UseLogo = My.Settings.UseLogos
         ConfirmFeedUnlocking = My.Settings.ConfirmFeedUnlocking
-        ConfirmFeedRemoval = My.Settings.ConfirmFeedUnlocking
+        ConfirmFeedRemoval = My.Settings.ConfirmFeedRemoval
         Auto_Overwrite_Existing_Feeds_On_Transfer = My.Settings.Auto_Overwrite_Existing_Feeds_On_Transfer
         AutoReconcileFarmFeeds = My.Settings.AutoReconcileFarmFeeds
         Feeds_CPM_Show_Last_Update_Date = My.Settings.Feeds_CPM_Show_Last_Update_Date
