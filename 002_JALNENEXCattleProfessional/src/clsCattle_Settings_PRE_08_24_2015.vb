@@ -350,12 +350,12 @@ Public Class clsCattle_Settings_PRE_08_24_2015
                 If .EvenRowColor.Name <> "0" Then
                     EvenRowColor = .EvenRowColor
                 Else
-                    ' An empty even-row color also falls back to AliceBlue, not to the White
-                    ' default of the first constructor.
-                    EvenRowColor = Color.AliceBlue
+                    ' An empty even-row color falls back to the White default of the first
+                    ' constructor.
+                    EvenRowColor = Color.White
                 End If
             Catch ex As Exception
-                EvenRowColor = Color.AliceBlue
+                EvenRowColor = Color.White
             End Try
 
             DefaultZoom = .DefaultZoom
@@ -536,10 +536,10 @@ Public Class clsCattle_Settings_PRE_08_24_2015
                 If .EvenRowColor.Name <> "0" Then
                     EvenRowColor = .EvenRowColor
                 Else
-                    EvenRowColor = Color.AliceBlue
+                    EvenRowColor = Color.White
                 End If
             Catch ex As Exception
-                EvenRowColor = Color.AliceBlue
+                EvenRowColor = Color.White
             End Try
 
             DefaultZoom = .DefaultZoom
@@ -710,10 +710,10 @@ Public Class clsCattle_Settings_PRE_08_24_2015
                 If .EvenRowColor.Name <> "0" Then
                     EvenRowColor = .EvenRowColor
                 Else
-                    EvenRowColor = Color.AliceBlue
+                    EvenRowColor = Color.White
                 End If
             Catch ex As Exception
-                EvenRowColor = Color.AliceBlue
+                EvenRowColor = Color.White
             End Try
 
             DefaultZoom = .DefaultZoom
@@ -896,7 +896,7 @@ Public Class clsCattle_Settings_PRE_08_24_2015
         UseLogo = My.Settings.UseLogos
 
         ConfirmFeedUnlocking = My.Settings.ConfirmFeedUnlocking
-        ConfirmFeedRemoval = My.Settings.ConfirmFeedUnlocking
+        ConfirmFeedRemoval = My.Settings.ConfirmFeedRemoval
         Auto_Overwrite_Existing_Feeds_On_Transfer = My.Settings.Auto_Overwrite_Existing_Feeds_On_Transfer
         Feeds_CPM_Show_Last_Update_Date = My.Settings.Feeds_CPM_Show_Last_Update_Date
         Auto_Update_Opt_Feed_Costs = My.Settings.Auto_Update_Opt_Feed_Costs
