@@ -555,24 +555,39 @@ Public Class clsFPA
                 ' Finds matching values in two lists, and puts
                 '  original index value into RankOrder.
                 _RankOrder(I) = _
-                    lPredOvercSuppDepValuesDM.FindIndex( _
-                    Function(s) s = lPOverSDepValuesDMSorted(C))
+                    FindUnrankedIndex(lPredOvercSuppDepValuesDM, _
+                    lPOverSDepValuesDMSorted(C), SelectedFds, I)
 
                 ' Sets Rank in each Feed in order from lowest to highest or 
                 '  vice versa.
                 ' FeedRank is calculated here as the index +1 (1-based rank), 
                 '  unlike an index, which is 0-based.
-                ' Ties will be given the same index number when the lists
-                '  are sorted because we use a sort to get the rank order.
+                ' Tied values get consecutive ranks, taken in feed order,
+                '  because each selected feed is matched only once.
                 _FeedRank(_RankOrder(I)) = I + 1
                 FPAFeeds(_RankOrder(I)).FeedRank = I + 1
                 I += 1
             Next C
 
         Catch ex As Exception
-
+            MsgBox(RM.GetString("An error occurred running the Feed Pricing analysis.") + vbCrLf + vbCrLf + _
+                RM.GetString("The exception was:") + vbCrLf + vbCrLf + _
+                ex.Message, MsgBoxStyle.OkOnly, _
+                RM.GetString("Error Running Feed Pricing Analysis"))
+            RegressionFailed = True
         End Try
     End Sub
+
+    Private Function FindUnrankedIndex(ByVal Values As List(Of Double), ByVal Target As Double, _
+            ByVal SelectedFds As Boolean(), ByVal UsedCount As Integer) As Integer
+        For J As Integer = 0 To Values.Count - 1
+            If SelectedFds(J) AndAlso Values(J) = Target AndAlso _
+                    Array.IndexOf(_RankOrder, J, 0, UsedCount) < 0 Then
+                Return J
+            End If
+        Next
+        Return -1
+    End Function
 
     Private Function GetCoeffOfDetermination(ByVal Predicted As Double(), _
             ByVal Actual As Double()) As Double
@@ -762,9 +777,9 @@ Public Class clsFPA
 
             BuildRankOrder(SelectedFeeds, RankSortOrder)
 
-            ' This is passed as the degrees-of-freedom argument: the observation count minus one.
-            ' For example, 6 selected feeds give 5.
-            Dim HighObsIndex As Integer = DependentValues.Count() - 1
+            ' This is passed as the degrees-of-freedom argument: the number of fitted parameters,
+            ' the nutrients plus the intercept. For example, 2 nutrients give 3.
+            Dim HighObsIndex As Integer = IndependentVars.Count() + 1
 
             CoefOfDetermination = GetCoeffOfDetermination(PredictedDepValues, DependentValues)
             If RegressionFailed Then
