@@ -125,8 +125,7 @@ Public Class clsFPAFeed
             ' FeedType, ID, FeedRank and ConstructionFailed are not matched above, so those names
             ' fall through to this nutrient search. For a repeated name the first match wins.
             i = Me.NutNames.FindIndex(Function(x) UCase(x) = UCase(Component))
-            ' The bound check covers NutValues being shorter than NutNames, which the two-argument
-            ' constructor allows when a name repeats.
+            ' The bound check covers NutValues being shorter than NutNames.
             If i >= 0 AndAlso i < Me.NutValues.Count Then
                 Return Me.NutValues(i)
             Else
@@ -175,8 +174,10 @@ Public Class clsFPAFeed
 
         If IsNothing(FPANutrientsList) OrElse FPANutrientsList.Count <= 0 OrElse IsNothing(Cattle) OrElse IsNothing(Fd) Then
             For j = 0 To NutNames.Count - 1 Step 1
-                Me.NutValues(j) = 0.0
+                Me.NutValues.Add(0.0)
+                If Not (Me.Nutrients.ContainsKey(NutNames(j))) Then Me.Nutrients.Add(NutNames(j), 0.0)
             Next j
+            Exit Sub
         End If
 
         FdID = Fd.ID
@@ -188,7 +189,7 @@ Public Class clsFPAFeed
             ' upper-cased names.
             indx = FPANutrientsList.FindIndex(Function(x) x.PropertyName = n)
 
-            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source
+            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source Else lookupSource = ""
 
             If UCase(lookupSource) = "CLSFEED" Then
                 Try
@@ -295,7 +296,7 @@ Public Class clsFPAFeed
 
             indx = FPANutrientsList.FindIndex(Function(x) x.PropertyName = n)
 
-            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source
+            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source Else lookupSource = ""
 
             If UCase(lookupSource) = "CLSFEED" Then
                 'do nothing here
@@ -334,7 +335,7 @@ Public Class clsFPAFeed
 
             indx = FPANutrientsList.FindIndex(Function(x) x.PropertyName = n)
 
-            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source
+            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source Else lookupSource = ""
 
             If UCase(lookupSource) = "CLSFEED" Then
                 'do nothing here
@@ -356,7 +357,7 @@ Public Class clsFPAFeed
 
             indx = FPANutrientsList.FindIndex(Function(x) x.PropertyName = n)
 
-            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source
+            If indx >= 0 Then lookupSource = FPANutrientsList(indx).Source Else lookupSource = ""
 
             If UCase(lookupSource) = "CLSFEED" Then
                 Try
@@ -439,9 +440,8 @@ Public Class clsFPAFeed
 
             If Not IsNothing(NutrientNames) AndAlso NutrientNames.Count > 0 Then
                 For Each fi As String In NutrientNames
-                    ' Empty names are dropped. A repeated name is still added to NutNames but gets
-                    ' no second value below.
-                    If fi <> "" Then Me.NutNames.Add(fi)
+                    ' Empty and repeated names are dropped.
+                    If fi <> "" AndAlso Not Me.NutNames.Contains(fi) Then Me.NutNames.Add(fi)
                 Next
 
                 If Me.NutNames.Count > 0 Then
