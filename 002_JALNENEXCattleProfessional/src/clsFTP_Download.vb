@@ -143,6 +143,7 @@ Public Class clsFTP_Download
             If ex.Message = "Transfer cancelled." Then
                 My.Computer.FileSystem.DeleteFile(Download_PathName)
             Else
+                If ftp IsNot Nothing AndAlso ftp.IsConnected Then ftp.Close(True)
                 Throw New ApplicationException("Download Failed")
             End If
         End Try

@@ -133,6 +133,13 @@ Namespace EnterpriseDT.Net.Ftp
             If Active IsNot Nothing Then Active.Abort()
         End Sub
 
+        ''' <summary>True from a successful Connect until Close.</summary>
+        Public ReadOnly Property IsConnected As Boolean
+            Get
+                Return _Connected
+            End Get
+        End Property
+
         ''' <summary>Closes the control connection; Abruptly also stops a running transfer.</summary>
         Public Sub Close(Optional ByVal Abruptly As Boolean = False)
             If Abruptly Then CancelTransfer()
