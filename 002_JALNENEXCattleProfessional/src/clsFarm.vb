@@ -1553,13 +1553,14 @@ Public Class clsFarm 'New Class that contains all Farm-related information
     End Sub
     ''' <summary>
     ''' Moves the group object itself rather than a copy, and only when both Locations and the group
-    ''' exist.
+    ''' exist. A move into another Location that already holds a group of that name throws.
     ''' </summary>
     Public Sub Move_Cattle_Group(ByVal LName As String, ByVal GName As String, ByVal newLName As String)
         If Me.Location_Exists(LName) = True Then
             If Me.Cattle_Group_Exists(LName, GName) = True Then
                 Dim C As Cattle_Group = Me.Locations(LName).Get_Group(GName)
                 If Me.Location_Exists(newLName) = True Then
+                    If newLName <> LName AndAlso Me.Locations(newLName).Group_Name_Present(GName) Then Throw New ApplicationException("A group named " & GName & " already exists in " & newLName & ".")
                     C.Location = newLName
                     ' The group is removed before it is added, so a move into the same Location
                     ' ends with the group added back to that Location.
@@ -1825,7 +1826,7 @@ Public Class clsFarm 'New Class that contains all Farm-related information
                 For M As Integer = 0 To Me.FeedIDs.Count - 1
                     If Me.FeedIDs(M) = newFeedIDs(X) Then
                         If M <> rank Then
-                            tempFd = New Fd(Me.Feeds(rank), "")
+                            tempFd = Me.Feeds(rank)
                             _Feeds(rank) = Me.Feeds(M)
                             _Feeds(M) = tempFd
                         End If
