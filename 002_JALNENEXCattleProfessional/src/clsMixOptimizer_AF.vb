@@ -394,7 +394,7 @@ Public Class clsMixOptimizer_AF
                         If NC_LB2 = NC_LB1 Then
                             ' In the LE row only this constraint's own second deviation column is
                             ' nonzero.
-                            row(ElemCount) = 0 : rowLast(ElemCount) = 1
+                            row(ElemCount) = 0 : rowLast(ElemCount) = -1
                         Else
                             row(ElemCount) = 0 : rowLast(ElemCount) = 0
                         End If
@@ -439,6 +439,7 @@ Public Class clsMixOptimizer_AF
             'Set the values of the objective function
             If Not lpsolve55.set_obj_fnex(lp, ElemCount, row, colno) Then
                 optMess = "Model is degenerative"
+                lpsolve55.delete_lp(lp)
                 Return optMess
             Else
                 lpsolve55.set_minim(lp)
@@ -453,11 +454,11 @@ Public Class clsMixOptimizer_AF
                 ' against the exact text "OPTIMAL SOLUTION FOUND".
                 If ret > 0 Then
                     Select Case ret
-                        Case lpsolve55.lpsolve_return.SUBOPTIMAL : Return "SUBOPTIMAL"
-                        Case lpsolve55.lpsolve_return.INFEASIBLE : Return "INFEASIBLE"
-                        Case lpsolve55.lpsolve_return.UNBOUNDED : Return "UNBOUNDED"
-                        Case lpsolve55.lpsolve_return.DEGENERATE : Return "DEGENERATE"
-                        Case lpsolve55.lpsolve_return.NUMFAILURE : Return "NUMFAILURE"
+                        Case lpsolve55.lpsolve_return.SUBOPTIMAL : lpsolve55.delete_lp(lp) : Return "SUBOPTIMAL"
+                        Case lpsolve55.lpsolve_return.INFEASIBLE : lpsolve55.delete_lp(lp) : Return "INFEASIBLE"
+                        Case lpsolve55.lpsolve_return.UNBOUNDED : lpsolve55.delete_lp(lp) : Return "UNBOUNDED"
+                        Case lpsolve55.lpsolve_return.DEGENERATE : lpsolve55.delete_lp(lp) : Return "DEGENERATE"
+                        Case lpsolve55.lpsolve_return.NUMFAILURE : lpsolve55.delete_lp(lp) : Return "NUMFAILURE"
                     End Select
                 End If
                 AFamts = New List(Of Single)
@@ -516,6 +517,7 @@ Public Class clsMixOptimizer_AF
                 ' amount per FeedIDs entry, in the same order. ObjFrom and the other sensitivity
                 ' lists keep all NumCols entries.
                 If AFVar > 0 Then
+                    lpsolve55.delete_lp(lp)
                     Return InfeasibleMsg
                 Else
 
@@ -856,9 +858,9 @@ Public Class clsMixOptimizer_AF
                 Case "ADF" : retValue = (CmpFd.ADF / 100) * (OptFd_WorkingDM / 100)
                 Case "NDF" : retValue = (CmpFd.NDF / 100) * (OptFd_WorkingDM / 100)
                 Case "peNDF" : retValue = (CmpFd.peNDF / 100) * (CmpFd.NDF / 100) * (OptFd_WorkingDM / 100)
-                Case "Lignin" : retValue = (CmpFd.Lignin / 100) * (CmpFd.NDF / 100)
-                Case "Lignin_DM" : retValue = (CmpFd.Lignin_DM / 100)
-                Case "Ash" : retValue = (CmpFd.Ash / 100)
+                Case "Lignin" : retValue = (CmpFd.Lignin / 100) * (CmpFd.NDF / 100) * (OptFd_WorkingDM / 100)
+                Case "Lignin_DM" : retValue = (CmpFd.Lignin_DM / 100) * (OptFd_WorkingDM / 100)
+                Case "Ash" : retValue = (CmpFd.Ash / 100) * (OptFd_WorkingDM / 100)
                 Case "Met" : retValue = (CmpFd.Met / 100) * (CmpFd.CP / 100) * (OptFd_WorkingDM / 100)
                 Case "Lys" : retValue = (CmpFd.Lys / 100) * (CmpFd.CP / 100) * (OptFd_WorkingDM / 100)
                 Case "Arg" : retValue = (CmpFd.Arg / 100) * (CmpFd.CP / 100) * (OptFd_WorkingDM / 100)
@@ -873,10 +875,10 @@ Public Class clsMixOptimizer_AF
                 Case "Isoleucine" : retValue = (CmpFd.Isoleucine / 100) * (OptFd_WorkingDM / 100)
                 Case "Valine" : retValue = (CmpFd.Valine / 100) * (OptFd_WorkingDM / 100)
                 Case "EE" : retValue = (CmpFd.EE / 100) * (OptFd_WorkingDM / 100)
-                Case "TFA_EE" : retValue = (CmpFd.TFA_EE / 100) * (CmpFd.EE / 100) * (OptFd_WorkingDM / 100)
-                Case "TFA_DM" : retValue = (CmpFd.TFA_DM / 100)
-                Case "Glycerol" : retValue = (CmpFd.Glycerol / 100)
-                Case "Pigment" : retValue = (CmpFd.Pigment / 100)
+                Case "TFA_EE" : retValue = (CmpFd.TFA_EE / 100) * (OptFd_WorkingDM / 100)
+                Case "TFA_DM" : retValue = (CmpFd.TFA_DM / 100) * (OptFd_WorkingDM / 100)
+                Case "Glycerol" : retValue = (CmpFd.Glycerol / 100) * (OptFd_WorkingDM / 100)
+                Case "Pigment" : retValue = (CmpFd.Pigment / 100) * (OptFd_WorkingDM / 100)
                 Case "C12_0" : retValue = (CmpFd.C12_0 / 100) * (CmpFd.TFA_DM / 100) * (OptFd_WorkingDM / 100)
                 Case "C14_0" : retValue = (CmpFd.C14_0 / 100) * (CmpFd.TFA_DM / 100) * (OptFd_WorkingDM / 100)
                 Case "C16_0" : retValue = (CmpFd.C16_0 / 100) * (CmpFd.TFA_DM / 100) * (OptFd_WorkingDM / 100)
@@ -956,8 +958,8 @@ Public Class clsMixOptimizer_AF
                 Case "Choline_Added" : retValue = (CmpFd.Choline_Added / 100) * (OptFd_WorkingDM / 100)
                 Case "Inputted_RUP" : retValue = (CmpFd.Inputted_RUP / 100) * (OptFd_WorkingDM / 100)
                 Case "Urea" : retValue = (CmpFd.Urea / 100) * (OptFd_WorkingDM / 100)
-                Case "Vegetable_Fat" : retValue = (CmpFd.Vegetable_Fat / 100) * (CmpFd.EE / 100) * (OptFd_WorkingDM / 100)
-                Case "Animal_Protein" : retValue = (CmpFd.Animal_Protein / 100) * (CmpFd.CP / 100) * (OptFd_WorkingDM / 100)
+                Case "Vegetable_Fat" : retValue = (CmpFd.Vegetable_Fat / 100) * (OptFd_WorkingDM / 100)
+                Case "Animal_Protein" : retValue = (CmpFd.Animal_Protein / 100) * (OptFd_WorkingDM / 100)
                 Case "Inputted_NEg" : retValue = (CmpFd.Inputted_NEg / 100) * (OptFd_WorkingDM / 100)
                 Case "Inputted_NEm" : retValue = (CmpFd.Inputted_NEm / 100) * (OptFd_WorkingDM / 100)
                 Case "Inputted_TDN" : retValue = (CmpFd.Inputted_TDN / 100) * (OptFd_WorkingDM / 100)
@@ -979,7 +981,7 @@ Public Class clsMixOptimizer_AF
                 Case "Altosid" : retValue = (CmpFd.Altosid / 100) * (OptFd_WorkingDM / 100)
                 Case "Clarifly" : retValue = (CmpFd.Clarifly / 100) * (OptFd_WorkingDM / 100)
                 Case "Zilpaterol" : retValue = (CmpFd.Zilpaterol / 100) * (OptFd_WorkingDM / 100)
-                Case "Natural_Vit_E" : retValue = (CmpFd.Natural_Vit_E / 100) * (CmpFd.VitE / 100) * (OptFd_WorkingDM / 100)
+                Case "Natural_Vit_E" : retValue = (CmpFd.Natural_Vit_E / 100) * (OptFd_WorkingDM / 100)
                 Case "TSI" : retValue = (CmpFd.TSI / 100) * (OptFd_WorkingDM / 100)
                 Case "Gosypol" : retValue = (CmpFd.Gosypol / 100) * (OptFd_WorkingDM / 100)
                 Case "DHA" : retValue = (CmpFd.DHA / 100) * (OptFd_WorkingDM / 100)
