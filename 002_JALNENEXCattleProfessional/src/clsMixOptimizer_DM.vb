@@ -462,7 +462,7 @@ Public Class clsMixOptimizer_DM
 									rowNo(i) = i + 1
 									If ii = j Then
 										coefs(i) = 0
-										rcoefs(i) = 1
+										rcoefs(i) = -1
 									Else
 										coefs(i) = 0
 										rcoefs(i) = 0
@@ -504,6 +504,7 @@ Public Class clsMixOptimizer_DM
 						' column order as the rows.
 						If Not lpsolve55.set_obj_fnex(lp, i, coefs, colNo) Then
 							Optimize_Mix = "Model is degenerative"
+							Call lpsolve55.delete_lp(lp)
 						Else
 
 							lpsolve55.set_minim(lp)
@@ -526,18 +527,23 @@ Public Class clsMixOptimizer_DM
 								Select Case ret
 									Case lpsolve55.lpsolve_return.SUBOPTIMAL
 										Optimize_Mix = "SUBOPTIMAL"
+										Call lpsolve55.delete_lp(lp)
 										Exit Function
 									Case lpsolve55.lpsolve_return.INFEASIBLE
 										Optimize_Mix = "INFEASIBLE"
+										Call lpsolve55.delete_lp(lp)
 										Exit Function
 									Case lpsolve55.lpsolve_return.UNBOUNDED
 										Optimize_Mix = "UNBOUNDED"
+										Call lpsolve55.delete_lp(lp)
 										Exit Function
 									Case lpsolve55.lpsolve_return.DEGENERATE
 										Optimize_Mix = "DEGENERATE"
+										Call lpsolve55.delete_lp(lp)
 										Exit Function
 									Case lpsolve55.lpsolve_return.NUMFAILURE
 										Optimize_Mix = "NUMFAILURE"
+										Call lpsolve55.delete_lp(lp)
 										Exit Function
 								End Select
 							End If
@@ -594,6 +600,7 @@ Public Class clsMixOptimizer_DM
 							If infeasIndicator > 0 Then
 
 								Optimize_Mix = infeasMsg
+								Call lpsolve55.delete_lp(lp)
 
 							Else
 
@@ -1168,7 +1175,7 @@ Public Class clsMixOptimizer_DM
 				Case "NDIP"
 					Get_Mix_Nutrient_Coefficient = (CType(OptFd, clsComposite).NDIP) / 100 * (CType(OptFd, clsComposite).CP / 100)
 				Case "NDIP_DM"
-					Get_Mix_Nutrient_Coefficient = (CType(OptFd, clsComposite).NDIP_DM) / 100 * (CType(OptFd, clsComposite).CP / 100)
+					Get_Mix_Nutrient_Coefficient = (CType(OptFd, clsComposite).NDIP_DM) / 100
 				Case "NFC"
 					Get_Mix_Nutrient_Coefficient = (CType(OptFd, clsComposite).NFC) / 100
 				Case "Acetic"
