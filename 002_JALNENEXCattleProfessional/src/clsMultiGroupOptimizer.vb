@@ -47,12 +47,12 @@ Public Class clsMultiGroupOptimizer
     Private opt_NumAnimals As List(Of List(Of Single))
 
     ''' <summary>
-    ''' Flattened list of minimum as-fed amounts allowed for each feed among multiple rations/recipes
+    ''' Flattened list of minimum dry matter amounts allowed for each feed among multiple rations/recipes
     ''' </summary>
     Private opt_MinTotalJalnenex As Dictionary(Of String, Single)
 
     ''' <summary>
-    ''' Flattened list of maximum as-fed amounts allowed for each feed among multiple rations/recipes
+    ''' Flattened list of maximum dry matter amounts allowed for each feed among multiple rations/recipes
     ''' </summary>
     Private opt_MaxTotalJalnenex As Dictionary(Of String, Single)
 
@@ -439,13 +439,12 @@ Public Class clsMultiGroupOptimizer
                     invDays = f.InventoryDays
                     ShrinkPer = f.ShrinkPercentage
                     AllowablePer = f.MinPercentageUsed
-                    ' These are daily limits from stock. The minimum is stock × 1000 after shrink,
-                    ' times MinPercentageUsed %, divided by InventoryDays; the maximum is the same
-                    ' without the percentage. Example: stock 10, 5% shrink, 60%, 30 days gives
-                    ' 10000 × 0.95 × 0.6 / 30 = 190 and 10000 × 0.95 / 30 ≈ 316.7. No DM factor is
-                    ' applied here.
-                    AllowableAmt = invAmt_lb * (1 - ShrinkPer / 100) * (AllowablePer / 100.0F) / invDays
-                    FeedAmt = invAmt_lb * (1 - ShrinkPer / 100) / invDays
+                    ' These are daily dry matter limits from stock. The maximum is stock × 1000
+                    ' after shrink, times DM %, divided by InventoryDays (0 when InventoryDays is 0
+                    ' or less); the minimum is that times MinPercentageUsed %. Example: stock 10, 5%
+                    ' shrink, 88% DM, 60%, 30 days gives ≈ 167.2 and ≈ 278.67.
+                    AllowableAmt = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID)) * (AllowablePer / 100.0F)
+                    FeedAmt = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID))
                     opt_MinTotalJalnenex.Add(FdID, AllowableAmt)
                     opt_MaxTotalJalnenex.Add(FdID, FeedAmt)
                 Next
@@ -501,8 +500,8 @@ Public Class clsMultiGroupOptimizer
         Dim invDays As Int32 = f.InventoryDays
         Dim ShrinkPer As Single = f.ShrinkPercentage
         Dim AllowablePer As Single = f.MinPercentageUsed
-        Dim AllowableAmt As Single = invAmt_lb * (1 - ShrinkPer / 100) * (AllowablePer / 100.0F) / invDays
-        Dim FeedAmt As Single = invAmt_lb * (1 - ShrinkPer / 100) / invDays
+        Dim AllowableAmt As Single = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID)) * (AllowablePer / 100.0F)
+        Dim FeedAmt As Single = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID))
         ' Remove returns False instead of throwing for an unknown ID, so this also adds limits for
         ' a feed that had none.
         opt_MinTotalJalnenex.Remove(FdID)
@@ -779,7 +778,7 @@ Public Class clsMultiGroupOptimizer
             End If
         Next
 
-        colCntr -= 1
+        colCntr = NumCols + NumFeedRows
 
         Dim UnitMinLabel As String
         Dim UnitMaxLabel As String
@@ -886,7 +885,7 @@ Public Class clsMultiGroupOptimizer
 
                 limI = selI
 
-                If limI < NumCols - 1 Then
+                If limI < NumCols Then
                     For selJ = limI To NumCols - 1
                         selVals(selI) = selI + 1
                         selVals2(selI) = selI + 1
@@ -1067,6 +1066,7 @@ Public Class clsMultiGroupOptimizer
         ' On this path the ByRef outputs are left as the caller passed them.
         If lpsolve55.set_obj_fnex(NumTotRows, selI, dblVals, selVals) = False Then
             Optimize = "Model is degenerative"
+            lpsolve55.delete_lp(NumTotRows)
         Else
             ' SET OBJECTIVE DIRECTION TO MINIMIZE OBJECTIVE FUNCTION
             lpsolve55.set_minim(NumTotRows)
@@ -1075,7 +1075,11 @@ Public Class clsMultiGroupOptimizer
             lpsolve55.set_outputfile(NumTotRows, My.Application.Info.DirectoryPath & "\MG_results.txt")
 
             'RUN THE OPTIMIZER
-            lpsolve55.solve(NumTotRows)
+            Dim solveRet As lpsolve55.lpsolve_return = lpsolve55.solve(NumTotRows)
+            If solveRet <> lpsolve55.lpsolve_return.OPTIMAL AndAlso solveRet <> lpsolve55.lpsolve_return.SUBOPTIMAL Then
+                lpsolve55.delete_lp(NumTotRows)
+                Return "No feasible solution"
+            End If
 
             ' print_lp writes the model itself to the current output file, MG_results.txt. The
             ' next call redirects output so the duals go to a separate file.
@@ -1343,8 +1347,6 @@ Public Class clsMultiGroupOptimizer
             End If
         Next
 
-        colCntr -= 1
-
         Dim UnitMinLabel As String
         Dim UnitMaxLabel As String
 
@@ -1407,12 +1409,12 @@ Public Class clsMultiGroupOptimizer
 
             If I > 0 Then
                 For intJ As Int32 = 0 To I - 1
-                    intI += (opt_NCs(intJ).Count)
+                    intI += (opt_FeedIDs(intJ).Count)
                 Next
             End If
 
-            If intI > 0 Then
-                For selJ = 0 To intI - 1
+            If NumNutrConstr > 0 Then
+                For selJ = 0 To NumNutrConstr - 1
                     selVals(selJ) = selJ + 1
                     dblVals(selJ) = 0.0
                     selVals2(selJ) = selJ + 1
@@ -1428,6 +1430,14 @@ Public Class clsMultiGroupOptimizer
                     selVals2(selI) = selI + 1
                     dblVals2(selI) = opt_NCs(I)(J).Coefs(selJ)
                     selI += 1
+                Next
+
+                selI = 0
+                For intJ As Int32 = 0 To opt_FeedIDs.Count - 1
+                    selI += opt_FeedIDs(intJ).Count
+                Next
+                For intJ As Int32 = 0 To I - 1
+                    selI += opt_NCs(intJ).Count * 2
                 Next
 
                 For selJ = 0 To opt_NCs(I).Count - 1
@@ -1571,6 +1581,7 @@ Public Class clsMultiGroupOptimizer
         End If
         If lpsolve55.set_obj_fnex(NumTotRows, selI, dblVals, selVals) = False Then
             Optimize2 = "Model is degenerative"
+            lpsolve55.delete_lp(NumTotRows)
         Else
             lpsolve55.set_minim(NumTotRows)
 
@@ -1578,7 +1589,11 @@ Public Class clsMultiGroupOptimizer
             lpsolve55.set_outputfile(NumTotRows, My.Application.Info.DirectoryPath & "\MG_results.txt")
 
             'RUN THE OPTIMIZER
-            lpsolve55.solve(NumTotRows)
+            Dim solveRet As lpsolve55.lpsolve_return = lpsolve55.solve(NumTotRows)
+            If solveRet <> lpsolve55.lpsolve_return.OPTIMAL AndAlso solveRet <> lpsolve55.lpsolve_return.SUBOPTIMAL Then
+                lpsolve55.delete_lp(NumTotRows)
+                Return "No feasible solution"
+            End If
 
             lpsolve55.print_lp(NumTotRows)
 
@@ -2045,6 +2060,15 @@ Public Class clsMultiGroupOptimizer
             Calculate_AF_Amt_Per_Day = InvAmt * 1000.0F * (1.0F - ShrinkPer / 100.0F) / InvDays
         Else
             Calculate_AF_Amt_Per_Day = 0.0F
+        End If
+    End Function
+
+    Private Function Get_Feed_DM(ByVal FdID As String) As Single
+        Dim fo As Object = FarmDB_Get_Feed(Farm(FdID))
+        If TypeOf (fo) Is clsFeed Then
+            Get_Feed_DM = DirectCast(fo, clsFeed).DM
+        Else
+            Get_Feed_DM = DirectCast(fo, clsComposite).DM
         End If
     End Function
 

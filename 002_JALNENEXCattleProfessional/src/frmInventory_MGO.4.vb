@@ -648,12 +648,10 @@ Partial Public Class frmInventory_MGO
 
         End If
 
-        MGO.Optimize(DMamts, ObjFrom, ObjTill, ObjFromVal, ObjTillVal, Duals, DualsFrom, DualsTill, TotalDMsFed, Ignore_Inventory)
+        Dim Failed As Boolean = MGO.Optimize(DMamts, ObjFrom, ObjTill, ObjFromVal, ObjTillVal, Duals, DualsFrom, DualsTill, TotalDMsFed, Ignore_Inventory) <> "OK"
 
-        Dim Failed As Boolean = False
-
-        ' The run counts as failed if any group ends with zero or infinite total dry matter fed.
-        ' An empty result list counts as success.
+        ' The run counts as failed if the optimizer does not return OK, or if any group ends with
+        ' zero or infinite total dry matter fed.
         If TotalDMsFed.Count > 0 Then
             For a As Integer = 0 To TotalDMsFed.Count - 1
                 If TotalDMsFed(a) = 0 OrElse Single.IsInfinity(TotalDMsFed(a)) Then
