@@ -61,7 +61,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                                     ' Matching by name runs only if that finds nothing.
                                     For Each kvp As KeyValuePair(Of String, clsFeed_AA_Values) In JALNENEX_FB_Feeds_AA
                                         If kvp.Value.SourceID = Source_ID Then
-                                            Feeds_AA.Add(New clsFeed_AA_Values(kvp.Value, Feed_Copy.Name, Feed_Copy.Source, Feed_Copy.SourceID, Feed_Copy.Mill_ID, "", Comp.ID))
+                                            Comp_Feed_AA_Values.Add(New clsFeed_AA_Values(kvp.Value, Feed_Copy.Name, Feed_Copy.Source, Feed_Copy.SourceID, Feed_Copy.Mill_ID, kvp.Value.ID, Comp.ID))
                                             Feed_Added = True
                                             Exit For
                                         End If
@@ -73,7 +73,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                                     If JALNENEX_FB_Feeds_AA.Count > 0 Then
                                         For Each kvp As KeyValuePair(Of String, clsFeed_AA_Values) In JALNENEX_FB_Feeds_AA
                                             If kvp.Value.Name = Feed_Name Then
-                                                Feeds_AA.Add(New clsFeed_AA_Values(kvp.Value, Feed_Copy.Name, Feed_Copy.Source, Feed_Copy.SourceID, Feed_Copy.Mill_ID, "", Comp.ID))
+                                                Comp_Feed_AA_Values.Add(New clsFeed_AA_Values(kvp.Value, Feed_Copy.Name, Feed_Copy.Source, Feed_Copy.SourceID, Feed_Copy.Mill_ID, kvp.Value.ID, Comp.ID))
                                                 Feed_Match_Found = True
                                                 Exit For
                                             End If
@@ -313,7 +313,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                 ' type and are locked.
                 .Cells(Row, 5).CellType = btnMatch
                 .Cells(Row, 5).Locked = False
-                If Trim(CStr(.Cells(Row, 0).Tag)) <> "" Then
+                If Trim(CStr(.Cells(Row, 4).Tag)) <> "" Then
                     .Cells(Row, 6).CellType = btnClearMatch
                     .Cells(Row, 6).Locked = False
                 Else
