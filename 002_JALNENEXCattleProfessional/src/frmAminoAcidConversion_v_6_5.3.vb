@@ -317,6 +317,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                 Catch ex As Exception
                     ' A failed update leaves this method here, so the file move, structure check
                     ' and completion message do not run.
+                    connection.Close()
                     Throw New ApplicationException(ex.Message)
                 End Try
             End If
@@ -333,7 +334,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
             ' moves into Feedbanks_Folder_Path.
             If FilePath.Contains("Quarantined") Then
                 newFilePathName = Feedbanks_Folder_Path & "\" & FileName
-                Try : My.Computer.FileSystem.MoveFile(FilePathName, newFilePathName) : Catch ex As Exception : End Try
+                Try : My.Computer.FileSystem.MoveFile(FilePathName, newFilePathName) : Catch ex As Exception : newFilePathName = FilePathName : End Try
             End If
 
             ' -------------------------------------------------------------------------------------------------
