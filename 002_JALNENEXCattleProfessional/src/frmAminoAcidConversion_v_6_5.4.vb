@@ -97,7 +97,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
         Dim Feedbank_Selected As Boolean
 
         ' These stay disabled while the query runs and are turned back on only after formatting;
-        ' an exception in between leaves them disabled.
+        ' an exception while reading the feeds turns them back on before it is passed on.
         txtSearchFor.Enabled = False
         cboFeedType_FeedbankFeeds.Enabled = False
 
@@ -182,6 +182,9 @@ Partial Public Class frmAminoAcidConversion_v_6_5
             End If
         End If
 
+        cmd = Nothing
+        Feed_Record_Collection = Nothing
+        Try
         cmd = New OleDb.OleDbCommand(SQL, Feedbank_DB_Connect)
         For Each Param_Value As String In SQL_Params
             ' OleDb ignores the "?" name and binds parameters by position, so SQL_Params must be
@@ -212,13 +215,19 @@ Partial Public Class frmAminoAcidConversion_v_6_5
 
         End While
 
-        Feed_Record_Collection.Close()
-        cmd.Dispose()
+        Catch
+            txtSearchFor.Enabled = True
+            cboFeedType_FeedbankFeeds.Enabled = True
+            fpFeedbankFeeds.Enabled = True
+            Throw
+        Finally
+            If Feed_Record_Collection IsNot Nothing Then Feed_Record_Collection.Close()
+            If cmd IsNot Nothing Then cmd.Dispose()
+            Feedbank_DB_Connect.Close()
+        End Try
 
         Feed_Record_Collection = Nothing
         cmd = Nothing
-
-        Feedbank_DB_Connect.Close()
 
         ' Old results are cleared before the new list is written.
         fpFeedbankFeeds.Sheets(0).Rows.Count = 0
