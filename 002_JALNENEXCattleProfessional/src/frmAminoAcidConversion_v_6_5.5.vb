@@ -58,10 +58,12 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                 objComposite_Class = New clsComposite(DirectCast(ObjFeed, clsComposite))
                 blnComposited = True
                 strPassword = objComposite_Class.Password
-                ' For a mix, any non-empty password of its own selects the summary-only view.
-                ' Unlike the single-feed branch above, FeedPasswordPresent is not consulted here.
+                ' For a mix, a non-empty password of its own selects the summary-only view when
+                ' FeedPasswordPresent returns False for it, as in the single-feed branch above.
                 If strPassword <> "" Then
-                    blnCurrentFeed_Password_Present = True
+                    If Not Feed_Password_Present(strPassword) Then
+                        blnCurrentFeed_Password_Present = True
+                    End If
                 Else
                     ' A mix without its own password is judged by its members. The first member
                     ' for which FeedPasswordPresent returns False selects the summary view and
@@ -319,7 +321,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
 
                     Case "Amino Acid"
                         If blnComposited = False Then
-                            strFeedType = RM.GetString("Feed Type") & ":  " & objFeed_Class.FeedType
+                            strFeedType = RM.GetString("Feed Type") & ":  " & RM.GetString(objFeed_Class.FeedType)
                             strMet = RM.GetString("MET") & ":  " & objFeed_Class.Met
                             strLys = RM.GetString("LYS") & ":  " & objFeed_Class.Lys
                             strArg = RM.GetString("ARG") & ":  " & objFeed_Class.Arg
