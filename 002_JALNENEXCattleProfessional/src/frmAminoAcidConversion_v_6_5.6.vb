@@ -144,6 +144,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
         If FarmRdr.HasRows Then
             FarmRdr.Read()
         Else
+            FarmRdr.Close()
             Farm = Nothing
             ' v6.5
             Throw New ApplicationException(RM.GetString("Load Farm failed.") & "  " & RM.GetString("Please try again."))
@@ -217,6 +218,8 @@ Partial Public Class frmAminoAcidConversion_v_6_5
         Try
             FB_Rdr = FB_Cmd.ExecuteReader()
         Catch ex As Exception
+            FB_Cmd.Dispose()
+            FB_CN.Close()
             Throw New ApplicationException(RM.GetString("Retrieve Feed Error") & ":  " & ex.Message)
         End Try
 
@@ -224,6 +227,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
         JALNENEX_FB_Feeds_AA = New Dictionary(Of String, clsFeed_AA_Values)
 
         ' cycle thru the feedbank
+        Try
         Do While FB_Rdr.Read
             Name = CStr(FB_Rdr.Item("FeedName"))
             Source = CStr(FB_Rdr.Item("Source"))
@@ -265,6 +269,11 @@ Partial Public Class frmAminoAcidConversion_v_6_5
             End Try
 
         Loop
+        Finally
+            FB_Rdr.Close()
+            FB_Cmd.Dispose()
+            FB_CN.Close()
+        End Try
 
     End Sub
 
@@ -488,6 +497,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
                 ' Errors are rethrown as ApplicationException carrying the original message.
                 .ExecuteNonQuery()
             Catch ex As Exception
+                CN.Close()
                 Throw New ApplicationException(ex.Message)
             End Try
         End With
@@ -558,6 +568,7 @@ Partial Public Class frmAminoAcidConversion_v_6_5
             Try
                 .ExecuteNonQuery()
             Catch ex As Exception
+                CN.Close()
                 Throw New ApplicationException(ex.Message)
             End Try
         End With
