@@ -201,11 +201,11 @@ Partial Public Class frmAminoAcidConversion_v_6_5
 
         'Get Feed data and store in Feeds object.
         Try
-            ' Any exception from Get_Feeds is discarded; the grids are still set up with whatever
-            ' feeds were added before it was raised.
+            ' Any exception from Get_Feeds is reported to the user; the grids are still set up with
+            ' whatever feeds were added before it was raised.
             Get_Feeds()
         Catch ex As Exception
-
+            MsgBox("Not all feeds could be loaded, so some feeds may be missing from the list." & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation, RM.GetString("Amino Acid Conversion Tool"))
         End Try
         SetUp_Feeds()
         SetUp_Feedbank_Feeds()
