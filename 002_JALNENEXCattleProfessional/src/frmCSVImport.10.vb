@@ -21,7 +21,8 @@ Partial Public Class frmCSVImport
         ' three characters.
         If File.Exists(dataMapPath.Substring(0, dataMapPath.Length - 3) & "group") Then
             Dim fileReader As Microsoft.VisualBasic.FileIO.TextFieldParser
-            fileReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(dataMapPath.Substring(0, dataMapPath.Length - 3) & "group", System.Text.Encoding.Default)
+            fileReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(dataMapPath.Substring(0, dataMapPath.Length - 3) & "group", System.Text.Encoding.UTF8)
+            Try
             fileReader.TextFieldType = FileIO.FieldType.Delimited
             fileReader.SetDelimiters(",")
             Dim chkH() As String
@@ -126,7 +127,9 @@ Partial Public Class frmCSVImport
                 Next
             End If
             RefreshGroupTabComboBoxes()
+            Finally
             fileReader.Close()
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -195,15 +198,15 @@ Partial Public Class frmCSVImport
         Else
             'size fps column to fit inside of form
             fpsGroupMatch.ActiveSheet.Columns(0).Width = fpsGroupMatch.ActiveSheet.Columns(0).GetPreferredWidth
-            fpsGroupMatch.ActiveSheet.Columns(5).Width = fpsGroupMatch.ActiveSheet.Columns(1).GetPreferredWidth + 60
+            fpsGroupMatch.ActiveSheet.Columns(5).Width = fpsGroupMatch.ActiveSheet.Columns(5).GetPreferredWidth + 60
             fpsGroupMatch.ActiveSheet.Columns(2).Width = fpsGroupMatch.ActiveSheet.Columns(2).GetPreferredWidth
             fpsGroupMatch.ActiveSheet.Columns(3).Width = fpsGroupMatch.ActiveSheet.Columns(3).GetPreferredWidth
             fpsGroupMatch.ActiveSheet.Columns(4).Width = fpsGroupMatch.ActiveSheet.Columns(4).GetPreferredWidth
 
-            Dim iwidth As Integer = ((fpsGroupMatch.Width - fpsGroupMatch.ActiveSheet.Columns(0).Width - fpsGroupMatch.ActiveSheet.Columns(1).Width - fpsGroupMatch.ActiveSheet.Columns(2).Width - fpsGroupMatch.ActiveSheet.Columns(3).Width - fpsGroupMatch.ActiveSheet.Columns(4).Width) - fpsGroupMatch.VerticalScrollBarWidth - 30)
+            Dim iwidth As Integer = ((fpsGroupMatch.Width - fpsGroupMatch.ActiveSheet.Columns(0).Width - fpsGroupMatch.ActiveSheet.Columns(5).Width - fpsGroupMatch.ActiveSheet.Columns(2).Width - fpsGroupMatch.ActiveSheet.Columns(3).Width - fpsGroupMatch.ActiveSheet.Columns(4).Width) - fpsGroupMatch.VerticalScrollBarWidth - 30)
             iwidth = (iwidth / 5)
             fpsGroupMatch.ActiveSheet.Columns(0).Width = fpsGroupMatch.ActiveSheet.Columns(0).Width + iwidth
-            fpsGroupMatch.ActiveSheet.Columns(5).Width = fpsGroupMatch.ActiveSheet.Columns(1).Width + iwidth
+            fpsGroupMatch.ActiveSheet.Columns(5).Width = fpsGroupMatch.ActiveSheet.Columns(5).Width + iwidth
             fpsGroupMatch.ActiveSheet.Columns(2).Width = fpsGroupMatch.ActiveSheet.Columns(2).Width + iwidth
             fpsGroupMatch.ActiveSheet.Columns(3).Width = fpsGroupMatch.ActiveSheet.Columns(3).Width + iwidth
             fpsGroupMatch.ActiveSheet.Columns(4).Width = fpsGroupMatch.ActiveSheet.Columns(4).Width + iwidth
