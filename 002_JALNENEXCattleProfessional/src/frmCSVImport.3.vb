@@ -102,7 +102,7 @@ Partial Public Class frmCSVImport
             File.Exists(importFilePath) Then
 
             ' Encoding.Default is the system ANSI code page, not UTF-8 like the map file.
-            Dim myReader As New FileIO.TextFieldParser(importFilePath, System.Text.Encoding.Default)
+            Using myReader As New FileIO.TextFieldParser(importFilePath, System.Text.Encoding.Default)
             myReader.TextFieldType = FileIO.FieldType.Delimited
 
             Dim exportDelimiter As Integer
@@ -209,6 +209,7 @@ Partial Public Class frmCSVImport
                 i += 1
             End While
             myReader.Close()
+            End Using
 
         ElseIf (importFilePath.Substring(importFilePath.Length - 4, 4) = ".xml") And File.Exists(importFilePath) Then
             Dim myXMLDoc As New System.Xml.XmlDocument
@@ -219,9 +220,9 @@ Partial Public Class frmCSVImport
 
             Dim xmlRows As New List(Of String)
 
-            ' Assumes the root element is the document's second child node. Each child of the root
+            ' Reads the children of the document's root element. Each child of the root
             ' is one record, with its fields held as attributes.
-            Dim myxmlnodes As System.Xml.XmlNodeList = myXMLDoc.ChildNodes(1).ChildNodes
+            Dim myxmlnodes As System.Xml.XmlNodeList = myXMLDoc.DocumentElement.ChildNodes
             Dim xmlLength As Integer = myxmlnodes.Count
 
             i = 1
