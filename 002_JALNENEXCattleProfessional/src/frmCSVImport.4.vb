@@ -135,8 +135,8 @@ Partial Public Class frmCSVImport
                                 ' Weight fields go through GetCorrectImportValues so that imperial
                                 ' entries are compared against kilogram limits. Zeroing happens
                                 ' first, so a negative weight is checked as 0.
-                                If (GetCorrectImportValues("Calf Birth Weight", fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.CBW_MIN Or _
-                                    GetCorrectImportValues("Calf Birth Weight", fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.CBW_MAX) _
+                                If (GetCorrectImportValues(RM.GetString("Calf Birth Weight"), fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.CBW_MIN Or _
+                                    GetCorrectImportValues(RM.GetString("Calf Birth Weight"), fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.CBW_MAX) _
                                     And Not String.IsNullOrEmpty(fpsImport.ActiveSheet.Cells(row, column).Value) Then
 
                                     fpsImport.ActiveSheet.Cells(row, column).BackColor = Color.Red
@@ -168,8 +168,8 @@ Partial Public Class frmCSVImport
                                 If fpsImport.ActiveSheet.Cells(row, column).Value < 0 Then
                                     fpsImport.ActiveSheet.Cells(row, column).Value = 0
                                 End If
-                                If (GetCorrectImportValues("Milk Production", fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.MilkProduction_MIN Or _
-                                    GetCorrectImportValues("Milk Production", fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.MilkProduction_MAX) _
+                                If (GetCorrectImportValues(RM.GetString("Milk Production"), fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.MilkProduction_MIN Or _
+                                    GetCorrectImportValues(RM.GetString("Milk Production"), fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.MilkProduction_MAX) _
                                     And Not String.IsNullOrEmpty(fpsImport.ActiveSheet.Cells(row, column).Value) Then
 
                                     fpsImport.ActiveSheet.Cells(row, column).BackColor = Color.Red
@@ -256,8 +256,8 @@ Partial Public Class frmCSVImport
                                     fpsImport.ActiveSheet.Cells(row, column).Value = 0
                                 End If
 
-                                If (GetCorrectImportValues("Mean FBW", fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.MeanFBW_MIN Or _
-                                    GetCorrectImportValues("Mean FBW", fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.MeanFBW_MAX) _
+                                If (GetCorrectImportValues(RM.GetString("Mean FBW"), fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.MeanFBW_MIN Or _
+                                    GetCorrectImportValues(RM.GetString("Mean FBW"), fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.MeanFBW_MAX) _
                                     And Not String.IsNullOrEmpty(fpsImport.ActiveSheet.Cells(row, column).Value) Then
 
                                     fpsImport.ActiveSheet.Cells(row, column).BackColor = Color.Red
@@ -273,8 +273,8 @@ Partial Public Class frmCSVImport
                                     fpsImport.ActiveSheet.Cells(row, column).Value = 0
                                 End If
 
-                                If (GetCorrectImportValues("ADG", fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.ADG_MIN Or _
-                                    GetCorrectImportValues("ADG", fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.ADG_MAX) _
+                                If (GetCorrectImportValues(RM.GetString("ADG"), fpsImport.ActiveSheet.Cells(row, column).Value) < cellValueMinMax.ADG_MIN Or _
+                                    GetCorrectImportValues(RM.GetString("ADG"), fpsImport.ActiveSheet.Cells(row, column).Value) > cellValueMinMax.ADG_MAX) _
                                     And Not String.IsNullOrEmpty(fpsImport.ActiveSheet.Cells(row, column).Value) Then
 
                                     fpsImport.ActiveSheet.Cells(row, column).BackColor = Color.Red
@@ -290,13 +290,13 @@ Partial Public Class frmCSVImport
                                 ' Animal type names are compared as fixed text, not through RM, so
                                 ' an imported value must match one of these six exactly. Any other
                                 ' non-empty value is marked red.
-                                If (Not (fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Lactating Dairy Cow" _
+                                If Not String.IsNullOrEmpty(fpsImport.ActiveSheet.Cells(row, column).Value) _
+                                    AndAlso (Not (fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Lactating Dairy Cow" _
                                     Or fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Lactating Beef Cow" _
                                         Or fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Dry Cow" _
                                         Or fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Replacement Heifer" _
                                         Or fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Growing/Finishing" _
-                                        Or fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Dual Purpose")) _
-                                        And Not String.IsNullOrEmpty(fpsImport.ActiveSheet.Cells(row, column).Value) Then
+                                        Or fpsImport.ActiveSheet.Cells(row, column).Value.ToString = "Dual Purpose")) Then
 
                                     fpsImport.ActiveSheet.Cells(row, column).BackColor = Color.Red
                                 ElseIf row Mod 2 = 0 Then
@@ -350,9 +350,8 @@ Partial Public Class frmCSVImport
         ' imperial data values entered here are converted back to their SI (kg) values.
 
         Select Case field
-            ' These Case labels must use the same RM keys as CheckImportData passes in. That code
-            ' passes the English key text, so a field whose RM.GetString result differs from its
-            ' key falls through to Case Else and is not converted.
+            ' These Case labels must use the same RM keys as CheckImportData and the import pass
+            ' in. Both pass the RM.GetString result, the column's heading.
             Case RM.GetString("Calf Birth Weight")
                 If My.Settings.Metric Then
                     Return value
