@@ -194,6 +194,7 @@ Partial Public Class frmCSVImport
                         MessageBox.Show(RM.GetString("Data map file cannot be read"))
                         txtDataMappingFile.Text = ""
                         dataMapPath = ""
+                        fpsImport.Sheets.Remove(fpsImport.ActiveSheet)
                         Dim importSht As SheetView = getImportSheet()
                         fpsImport.Sheets.Add(importSht)
                         fpsImport.ActiveSheet = importSht
@@ -364,12 +365,18 @@ Partial Public Class frmCSVImport
             PopulateImportfps()
         Catch ex As Exception
             fpsImport.Sheets.Remove(fpsImport.ActiveSheet)
+            Dim importSht As SheetView = getImportSheet()
+            fpsImport.Sheets.Add(importSht)
+            fpsImport.ActiveSheet = importSht
         End Try
 
         Try
             PopulateGroupMatchfps()
         Catch ex As Exception
             fpsGroupMatch.Sheets.Remove(fpsGroupMatch.ActiveSheet)
+            Dim groupMatchSht As SheetView = getGroupMatchSheet()
+            fpsGroupMatch.Sheets.Add(groupMatchSht)
+            fpsGroupMatch.ActiveSheet = groupMatchSht
         End Try
     End Sub
 End Class
