@@ -278,6 +278,7 @@ Partial Public Class frmCSVImport
             For Each field In header
                 For Row = 1 To fpsDataMap.ActiveSheet.RowCount
                     If Row = fpsDataMap.ActiveSheet.RowCount Then
+                        MyReader.Close()
                         Throw New Exception("Import and data map files do not match up")
                     ElseIf fpsDataMap.ActiveSheet.Cells(Row, 1).Value = field Then
                         ' IndexOf returns the first match, so a repeated header name always shows
@@ -295,10 +296,9 @@ Partial Public Class frmCSVImport
             Dim doc As New XmlDocument
             doc.Load(importFilePath)
             Dim header As New List(Of String)
-            ' The root element must be the second top-level node, after the XML declaration. Its
-            ' first child supplies the sample as attributes named after column 1.
-            Dim xmlLocation As XmlNodeList = doc.ChildNodes()
-            xmlLocation = xmlLocation(1).ChildNodes()
+            ' The root element's first child supplies the sample as attributes named after
+            ' column 1.
+            Dim xmlLocation As XmlNodeList = doc.DocumentElement.ChildNodes()
             For Row = 1 To fpsDataMap.ActiveSheet.RowCount - 1
                 Try
                     fpsDataMap.ActiveSheet.Cells(Row, 2).Text = xmlLocation(0).Attributes.GetNamedItem(CStr(fpsDataMap.ActiveSheet.Cells(Row, 1).Value)).Value()
@@ -339,7 +339,7 @@ Partial Public Class frmCSVImport
                 Dim dataMapColumnNames As List(Of String)
 
                 Try
-                    Using Reader As New FileIO.TextFieldParser(dataMapPath, System.Text.Encoding.Default)
+                    Using Reader As New FileIO.TextFieldParser(dataMapPath, System.Text.Encoding.UTF8)
                         Reader.TextFieldType = FileIO.FieldType.Delimited
                         Reader.SetDelimiters(",")
 
@@ -372,7 +372,7 @@ Partial Public Class frmCSVImport
                 Dim dataMapColumnNames As List(Of String)
 
                 Try
-                    Using Reader As New FileIO.TextFieldParser(dataMapPath, System.Text.Encoding.Default)
+                    Using Reader As New FileIO.TextFieldParser(dataMapPath, System.Text.Encoding.UTF8)
                         Reader.TextFieldType = FileIO.FieldType.Delimited
                         Reader.SetDelimiters(",")
 
