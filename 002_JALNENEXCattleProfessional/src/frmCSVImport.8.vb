@@ -99,7 +99,7 @@ Partial Public Class frmCSVImport
         ' function and returns the Boolean default, False.
         If importFilePath.Substring(importFilePath.Length - 4, 4) = ".csv" Or importFilePath.Substring(importFilePath.Length - 4, 4) = ".CSV" Then
 
-            Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(importFilePath, System.Text.Encoding.Default)
+            Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(importFilePath, System.Text.Encoding.Default)
             parser.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
 
             ' The separator indexes follow the combo order: comma, semicolon, space, tab.
@@ -116,10 +116,9 @@ Partial Public Class frmCSVImport
 
             ' The first line of the CSV is the header row. Key columns are found by header name.
             Dim allFields As List(Of String) = parser.ReadFields.ToList
-            allFields.Remove("")
 
             Dim primaryKeyColumn As Integer = allFields.IndexOf(fpsDataMap.ActiveSheet.Cells(1, 1).Value)
-            Dim secondaryKeyColumn As Integer = allFields.IndexOf(fpsDataMap.ActiveSheet.Cells(2, 1).Value)
+            Dim secondaryKeyColumn As Integer = If(String.IsNullOrEmpty(fpsDataMap.ActiveSheet.Cells(2, 1).Value), -1, allFields.IndexOf(fpsDataMap.ActiveSheet.Cells(2, 1).Value))
 
             'if the header does not exist then there is no secondary key item in the csv file. Meaning only non supplementary items can be bmatched
             If secondaryKeyColumn = -1 Then
@@ -152,6 +151,7 @@ Partial Public Class frmCSVImport
 
 
             Return True
+            End Using
         ElseIf importFilePath.Substring(importFilePath.Length - 4, 4) = ".xml" Then
             'Load the XML file.
             Dim doc As New XmlDocument()
@@ -160,9 +160,9 @@ Partial Public Class frmCSVImport
             Dim eleHeights As New List(Of String)
 
             Dim allNodes As XmlNodeList = doc.ChildNodes
-            ' Item(1) takes the document's second child as the root, which holds when the first
-            ' child is the XML declaration. The root's children are the records.
-            allNodes = allNodes.Item(1).ChildNodes
+            ' The document element is taken as the root, whether or not an XML declaration
+            ' precedes it. The root's children are the records.
+            allNodes = doc.DocumentElement.ChildNodes
 
             Dim allKeysPaired = New List(Of String)
 
@@ -240,7 +240,7 @@ Partial Public Class frmCSVImport
         fpsGroupMatch.Visible = True
         fpsGroupMatch.HorizontalScrollBarPolicy = ScrollBarPolicy.AsNeeded
 
-        Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(dataMapPath, System.Text.Encoding.Default)
+        Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(dataMapPath, System.Text.Encoding.UTF8)
         parser.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
         parser.SetDelimiters(",")
         ' This first line is the list of mapped fields, written by TlpDataMap_Leave. It feeds the
@@ -294,6 +294,7 @@ Partial Public Class frmCSVImport
         'import file is csv
         If (importFilePath.Substring(importFilePath.Length - 4, 4) = ".csv" Or importFilePath.Substring(importFilePath.Length - 4, 4) = ".CSV") And File.Exists(importFilePath) Then
             parser = New Microsoft.VisualBasic.FileIO.TextFieldParser(importFilePath, System.Text.Encoding.Default)
+            Try
             parser.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
             Select Case cbDataSeparator.SelectedIndex
                 Case 0
@@ -377,7 +378,9 @@ Partial Public Class frmCSVImport
 
                 rowIndex += 1
             End While
-            parser.Close()
+            Finally
+                parser.Close()
+            End Try
 
             'import file is xml
         ElseIf importFilePath.Substring(importFilePath.Length - 4, 4) = ".xml" And File.Exists(importFilePath) Then
@@ -387,8 +390,7 @@ Partial Public Class frmCSVImport
             'Load the XML file.
             doc.Load(importFilePath)
 
-            Dim allNodes As XmlNodeList = doc.ChildNodes
-            allNodes = allNodes.Item(1).ChildNodes
+            Dim allNodes As XmlNodeList = doc.DocumentElement.ChildNodes
             'keys have been setup
             fpsGroupMatch.ActiveSheet.AddRows(2, allNodes.Count)
             For i = 2 + 1 To allNodes.Count + 2
