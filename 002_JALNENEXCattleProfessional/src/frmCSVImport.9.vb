@@ -17,7 +17,7 @@ Partial Class frmCSVImport
             ' accepts only lowercase ".xml".
             If ((importFilePath.Substring(importFilePath.Length - 4, 4) = ".csv" Or importFilePath.Substring(importFilePath.Length - 4, 4) = ".CSV") And IO.File.Exists(importFilePath)) Then
                 'If file is a csv file
-                Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(importFilePath, System.Text.Encoding.Default)
+                Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(importFilePath, System.Text.Encoding.Default)
                 parser.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
                 Select Case cbDataSeparator.SelectedIndex
                     Case 0
@@ -63,15 +63,15 @@ Partial Class frmCSVImport
                     parser.Close()
                     Exit Sub
                 End If
+                End Using
             ElseIf ((importFilePath.Substring(importFilePath.Length - 4, 4) = ".xml") And IO.File.Exists(importFilePath)) Then
                 Dim xmlDoc As New Xml.XmlDocument
                 xmlDoc.Load(importFilePath)
                 Dim xRow As Xml.XmlNodeList
                 xRow = xmlDoc.ChildNodes
-                ' The second top-level node is taken as the root element, which expects a
-                ' declaration or other node before it. Each child of the root is one record, and
+                ' The document's root element is used. Each child of the root is one record, and
                 ' it fills grid row index + 3.
-                xRow = xRow(1).ChildNodes
+                xRow = xmlDoc.DocumentElement.ChildNodes
                 Dim j As Integer
                 For j = 3 To xRow.Count + 2 Step +1
                     Try
@@ -334,7 +334,7 @@ Partial Class frmCSVImport
                     End If
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
