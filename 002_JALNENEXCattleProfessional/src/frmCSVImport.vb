@@ -263,6 +263,7 @@ Partial Public Class frmCSVImport
                 MessageBox.Show(RM.GetString("Data map file cannot be read."))
                 txtDataMappingFile.Text = ""
                 dataMapPath = ""
+                fpsImport.Sheets.Remove(fpsImport.ActiveSheet)
                 Dim newIms = getImportSheet()
                 fpsImport.Sheets.Add(newIms)
                 fpsImport.ActiveSheet = newIms
