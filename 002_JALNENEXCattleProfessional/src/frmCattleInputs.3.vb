@@ -35,7 +35,7 @@ Partial Public Class frmCattleInputs
             If RowCount < NumVisibleRows Then
                 ' For example, if 20 rows fit and 12 are visible, 8 rows are added.
                 AddRow = NumVisibleRows - RowCount
-                fpCattleInputs.ActiveSheet.Rows.Count += AddRow
+                fpCattleInputs.ActiveSheet.Rows.Count = LastRow + 1 + AddRow
                 For AddCntr As Integer = LastRow + 1 To LastRow + AddRow
                     fpCattleInputs.ActiveSheet.Rows(AddCntr).Locked = True
                 Next
