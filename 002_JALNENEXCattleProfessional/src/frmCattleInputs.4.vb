@@ -519,11 +519,11 @@ Partial Public Class frmCattleInputs
                                                 If .Rows(i).Tag <> "Milk True Protein" Then
                                                     If .Rows(i).Tag <> "Milk Lactose" Then
 
-                                                        If .Rows(i).Tag <> "Actual_Milk Production (kg/day)" Then
-                                                            If .Rows(i).Tag <> "Actual_Milk Production (lbs/day)" Then
-                                                                If .Rows(i).Tag <> "Actual_Milk Fat" Then
-                                                                    If .Rows(i).Tag <> "Actual_Milk True Protein" Then
-                                                                        If .Rows(i).Tag <> "Actual_Milk Lactose" Then
+                                                        If .Rows(i).Tag <> "Actual Milk Production (kg/day)" Then
+                                                            If .Rows(i).Tag <> "Actual Milk Production (lbs/day)" Then
+                                                                If .Rows(i).Tag <> "Actual Milk Fat" Then
+                                                                    If .Rows(i).Tag <> "Actual Milk True Protein" Then
+                                                                        If .Rows(i).Tag <> "Actual Milk Lactose" Then
                                                                             If .Rows(i).Tag <> "Mean FBW (kg)" Then
                                                                                 If .Rows(i).Tag <> "Mean FBW (lbs)" Then
                                                                                     ' This loop only hides rows. A kept tag stays hidden
