@@ -147,7 +147,7 @@ Partial Public Class frmCattleInputs
                 isPregCheck = True
             Case "Growing/Finishing"
                 isGrowing = True
-                isProduction = True
+                isProduction = False
                 isPregCheck = True
             Case "Dual Purpose"
                 isGrowing = False
