@@ -108,9 +108,8 @@ Partial Public Class frmCattleInputs
             Me.tbtnADGCalculator.SubItems.Clear()
 
             If SheetName = RM.GetString("All Barns & Lots") Then 'If this is all cattle sheet
-                ' The Create dropdown is opened here, and it is hidden on a location tab, where no
-                ' location list is built for it.
-                Me.tsmCreateNewCattleGroup.ShowDropDown()
+                ' The Create dropdown is hidden on a location tab, where no location list is built
+                ' for it.
                 ' Locations is read by index x and also by the name Location_Names(x), so both
                 ' collections must list the locations in the same order.
                 For x As Integer = 0 To Farm.Location_Names.Count - 1
@@ -528,6 +527,7 @@ Partial Public Class frmCattleInputs
                 ' came from. Any other sheet name becomes the group's new location, and that
                 ' changes clipGroup itself.
                 If locNm = RM.GetString("All Barns & Lots") Then
+                    If Not Farm.Location_Names.Contains(clipGroup.Location) Then Exit Sub
                     locNm = clipGroup.Location
                 Else
                     clipGroup.Location = locNm
