@@ -74,7 +74,7 @@ Partial Public Class frmCattleInputs
             If CopiesRemoved.EndsWith(")") Then
                 'check for " ("
                 Dim LastSpace As Integer = CopiesRemoved.LastIndexOf(" (")
-                CopiesRemoved = CopiesRemoved.Remove(LastSpace)
+                If LastSpace >= 0 Then CopiesRemoved = CopiesRemoved.Remove(LastSpace)
             End If
             Dim i As Integer = 1
             Dim HasNotBeenFound As Boolean = False
