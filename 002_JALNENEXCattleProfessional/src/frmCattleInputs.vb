@@ -365,7 +365,7 @@ Partial Public Class frmCattleInputs
 
         cboIOFC_Calculatorstr = {RM.GetString("Use Predicted Milk"), RM.GetString("Use Actual Milk")}
         cboIOFC_Calculator.Items = cboIOFC_Calculatorstr
-        cboAdditive.MaxDrop = 2
+        cboIOFC_Calculator.MaxDrop = 2
 
         cboAdditivestr = {RM.GetString("None"), RM.GetString("Ionophore"), RM.GetString("Ionophore + Implant")}
         cboAdditive.Items = cboAdditivestr
