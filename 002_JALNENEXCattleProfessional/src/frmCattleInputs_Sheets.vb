@@ -191,7 +191,7 @@ Partial Public Class frmCattleInputs
 
         ' Slot 0 always holds "None", and the source names start at index 1. With 3 sources, index
         ' 0 is "None" and indexes 1 to 3 hold the names.
-        ReDim cboWaterSourcesStr(Farm.WaterSources.Count + 1)
+        ReDim cboWaterSourcesStr(Farm.WaterSources.Count)
         cboWaterSourcesStr(0) = RM.GetString("None")
 
         If Farm.WaterSources.Count > 0 Then
