@@ -128,6 +128,7 @@ Partial Public Class frmComposites
 
                             ' Refresh the display.
                             Call SetUp("")
+                            Exit Sub
                         End Try
                     End If
 
