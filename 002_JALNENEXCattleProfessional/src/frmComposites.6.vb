@@ -3,6 +3,9 @@ Imports FarPoint.Win.Spread
 Partial Public Class frmComposites
     Inherits System.Windows.Forms.Form
 
+    ' Font last created for the weighted-averages grid by SetUp_Weighted_Averages.
+    Private mWeightedAveragesFont As Font
+
     ''' <summary>
     ''' Fills the weighted-averages grid for the current composite and sizes the output panel to it.
     ''' When Comp is Nothing, the grid and OutputsWid are left unchanged.
@@ -31,6 +34,8 @@ Partial Public Class frmComposites
         ' holds.
         Dim tf As Font = New Font(My.MySettings.Default.ProgramFont.Name, 8)
         fpWeightedAverages.Font = tf
+        If mWeightedAveragesFont IsNot Nothing Then mWeightedAveragesFont.Dispose()
+        mWeightedAveragesFont = tf
 
         fpWeightedAverages.VerticalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.AsNeeded
         ' The horizontal bar is always present, which keeps the grid height steady. The vertical
