@@ -263,7 +263,7 @@ Partial Public Class frmComposites
             ' lie inside its range. Totals below 1 keep three decimals so a value such as 0.25 is
             ' not shown as 0.
             If Design_AFamt < 1 Then
-                nudAFAmt.Minimum = 0.001D
+                nudAFAmt.Minimum = If(Design_AFamt > 0, 0.001D, 0D)
                 nudAFAmt.DecimalPlaces = 3
             ElseIf Design_AFamt >= 1 Then
                 nudAFAmt.Minimum = 1
@@ -371,7 +371,7 @@ Partial Public Class frmComposites
             Design_AFamt = Design_DMtot
 
             If Design_AFamt < 1 Then
-                nudAFAmt.Minimum = 0.001D
+                nudAFAmt.Minimum = If(Design_AFamt > 0, 0.001D, 0D)
                 nudAFAmt.DecimalPlaces = 3
             ElseIf Design_AFamt >= 1 Then
                 nudAFAmt.Minimum = 1
@@ -579,6 +579,7 @@ Partial Public Class frmComposites
         ' ShowDialog blocks until the reorder window closes, so the reload below sees the new
         ' order and keeps the current selection.
         theOrderForm.ShowDialog()
+        theOrderForm.Dispose()
 
         SetUp(selComp)
     End Sub
@@ -603,6 +604,7 @@ Partial Public Class frmComposites
         NutriReportForm.SetUp()
         ' The report is modal. The preview settings below apply only after it has been closed.
         NutriReportForm.ShowDialog()
+        NutriReportForm.Dispose()
 
         ppdFeedAnalysis.PreviewOutlineView.Visible = False
         ppdFeedAnalysis.BringToFront()
