@@ -324,6 +324,7 @@ Partial Public Class frmComposites
                     MsgBox(RM.GetString("The Unlocking operation for this feed failed.") & vbNewLine &
                            RM.GetString("Reason") & "  " & ex.Message, MsgBoxStyle.Information, RM.GetString("Feed Unlock Failed"))
                     Call SetUp("")
+                    Exit Sub
 
                 End Try
             End If
@@ -582,6 +583,7 @@ Partial Public Class frmComposites
                     MsgBox(RM.GetString("The Unlocking operation for this feed failed.") & vbNewLine &
                            RM.GetString("Reason") & "  " & ex.Message, MsgBoxStyle.Information, RM.GetString("Feed Unlock Failed"))
                     Call SetUp("")
+                    Exit Sub
 
                 End Try
 
