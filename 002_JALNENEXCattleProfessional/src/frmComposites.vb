@@ -371,8 +371,10 @@ Partial Public Class frmComposites
                 Me.chkIndWorkingPrice.Enabled = True
 
             Else
-                ' PerformClick raises Click only while the button can be selected, so this has to
-                ' run before btnOutput is hidden a few lines below.
+                ' PerformClick raises Click only while the button can be selected, so btnOutput is
+                ' shown and enabled first and is hidden again a few lines below.
+                Me.btnOutput.Visible = True
+                Me.btnOutput.Enabled = True
                 Me.btnOutput.PerformClick()
                 Me.chkIndWorkingPrice.Enabled = False
                 Me.btnImport.Visible = True
