@@ -2211,10 +2211,10 @@ Partial Public Class frmEditFeed
             DEFAMT_End = j - 1
 
 
-            ' The label column takes its width from the preferred width of the row header's column
-            ' 0. Because labels do not wrap, any text longer than that width is cut off, not
+            ' The label column takes its width from its own preferred width, measured from the
+            ' label text. Because labels do not wrap, any text longer than that width is cut off, not
             ' spread over extra lines.
-            .Columns(0).Width = .RowHeader.Columns(0).GetPreferredWidth
+            .Columns(0).Width = .Columns(0).GetPreferredWidth
             ' Locking the whole column makes the labels read-only. The toggle cells stay usable
             ' because each one was unlocked at cell level when it was built.
             .Columns(0).Locked = True
