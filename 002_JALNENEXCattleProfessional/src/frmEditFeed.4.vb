@@ -261,7 +261,7 @@ Partial Public Class frmEditFeed
         Dim Inputted_RUP As String = CStr(Fd.Inputted_RUP)
         ' This is inputted RUP as a percent of CP: RUP 6 with CP 20 gives 6 / 0.20 = 30. CP is the
         ' divisor, so a meaningful result needs a nonzero CP.
-        Dim Inputted_RUP_CP As String = CStr(Fd.Inputted_RUP / (Fd.CP / 100))
+        Dim Inputted_RUP_CP As String = If(Fd.CP <> 0, CStr(Fd.Inputted_RUP / (Fd.CP / 100)), "0")
         ' This is the CP left after RUP, in the same units as CP: 20 - 6 = 14.
         Dim Inputted_RDP As String = CStr(Fd.CP - Fd.Inputted_RUP)
         Dim Inputted_RDP_CP As String = CStr(100 - CDbl(Inputted_RUP_CP))
