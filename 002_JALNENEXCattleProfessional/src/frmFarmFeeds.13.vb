@@ -147,11 +147,9 @@ Partial Public Class frmFarmFeeds
                     Col += 1
                     .Cells(Row, Col).Value = Comp.Lignin
                     Col += 1
-                    ' The column after Lignin has no composite value. The placeholder keeps Ash
-                    ' and the later columns aligned with their headers.
-                    .Cells(Row, Col).CellType = CellType_Comp
-                    .Cells(Row, Col).Locked = True
-                    .Cells(Row, Col).Value = RM.GetString("N/A")
+                    ' The column after Lignin holds the composite's lignin on dry matter, as on
+                    ' Quick View, which keeps Ash and the later columns aligned with their headers.
+                    .Cells(Row, Col).Value = Comp.Lignin_DM
                     Col += 1
                     .Cells(Row, Col).Value = Comp.Ash
                     Col += 1
@@ -560,19 +558,17 @@ Partial Public Class frmFarmFeeds
                     .Cells(Row, Col).Value = Comp.Inputted_RUP
                     Col += 1
                     ' Shows Inputted_RUP relative to CP instead of to the whole feed. With CP 20
-                    ' and Inputted_RUP 8 the cell shows 8 / (20 / 100) = 40. The divisor is CP /
-                    ' 100, so a composite with a CP of zero gives no meaningful value in this
-                    ' column.
-                    .Cells(Row, Col).Value = Comp.Inputted_RUP / (Comp.CP / 100)
+                    ' and Inputted_RUP 8 the cell shows 8 / (20 / 100) = 40. A composite with a CP
+                    ' of zero shows 0 here.
+                    .Cells(Row, Col).Value = If(Comp.CP <> 0, Comp.Inputted_RUP / (Comp.CP / 100), 0)
                     Col += 1
                     ' This is what is left of CP after Inputted_RUP, on the same basis as both
                     ' inputs: 20 - 8 = 12.
                     .Cells(Row, Col).Value = Comp.CP - Comp.Inputted_RUP
                     Col += 1
                     ' This is the complement of the ratio two columns to the left, so the two
-                    ' cells always sum to 100. With the same numbers it shows 100 - 40 = 60. It
-                    ' repeats the division by CP / 100, so the zero-CP case applies here too.
-                    .Cells(Row, Col).Value = 100 - Comp.Inputted_RUP / (Comp.CP / 100)
+                    ' cells always sum to 100. With the same numbers it shows 100 - 40 = 60.
+                    .Cells(Row, Col).Value = 100 - If(Comp.CP <> 0, Comp.Inputted_RUP / (Comp.CP / 100), 0)
                     Col += 1
                     ' Inputted_NEg and Inputted_NEm get the same two conversions as NEl_3X on
                     ' Quick View, per weight first. All energy columns therefore pass through
