@@ -438,14 +438,14 @@ Partial Class frmFarmFeeds
 
                             dlgIP.ShowDialog()
 
-                            If GetFeedPasswordHash(EnteredPwd) = Farm(selFeedID).PWD Then
+                            If GetFeedPasswordHash(EnteredPwd) = Farm(ID).PWD Then
                                 PwdVerified = True
                             Else
                                 If EnteredPwd.ToUpper.Equals("CANCEL") Then
                                     EnteredPwd = ""
                                     Exit Sub
                                 Else
-                                    MsgBox(RM.GetString("The feed password you entered is incorrect.") & "  " & RM.GetString(RM.GetString("Please try again.")), MsgBoxStyle.Information, RM.GetString("Incorrect Password"))
+                                    MsgBox(RM.GetString("The feed password you entered is incorrect.") & "  " & RM.GetString("Please try again."), MsgBoxStyle.Information, RM.GetString("Incorrect Password"))
                                     EnteredPwd = ""
                                     PwdVerified = False
                                 End If
