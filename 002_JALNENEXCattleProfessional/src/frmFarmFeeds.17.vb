@@ -7,6 +7,7 @@ Partial Public Class frmFarmFeeds
     Inherits System.Windows.Forms.Form
 
     Dim Feeds_Expanded_holdVal As Object
+    Dim Feeds_Expanded_editStarted As Boolean
 
 
 #Region " Mass Check "
@@ -58,10 +59,11 @@ Partial Public Class frmFarmFeeds
                         Case "Acetic (%DM)"
                             Try
                                 ' If the acetic value cannot be read as a number, the label shows
-                                ' N/A and the sub ends early, before the label is made visible.
+                                ' N/A and the sub ends early, after the label is made visible.
                                 acetic = CSng(.Cells(row, iCompanion).Value)
                             Catch ex As Exception
                                 lblMassCheck.Text = RM.GetString("Mass Check") & " = " & RM.GetString("N/A")
+                                lblMassCheck.Visible = True
                                 Exit Sub
                             End Try
                             cnt = cnt + 1
@@ -169,6 +171,7 @@ Partial Public Class frmFarmFeeds
 
         ' Kept so edit-mode-off can restore it when the new value fails the check.
         Feeds_Expanded_holdVal = fpFeeds_Expanded.ActiveSheet.ActiveCell.Value
+        Feeds_Expanded_editStarted = True
 
     End Sub
 
@@ -182,9 +185,8 @@ Partial Public Class frmFarmFeeds
         Dim row, col As Integer
 
         If Editing_Feed = True Then Exit Sub
-        ' A cell that was empty when editing began leaves the held value as nothing, so its new
-        ' value is not checked here.
-        If IsNothing(Feeds_Expanded_holdVal) Then Exit Sub
+        ' Without a matching edit-mode-on there is nothing to check here.
+        If Not Feeds_Expanded_editStarted Then Exit Sub
 
         If Not IsNothing(fpFeeds_Expanded.ActiveSheet.ActiveCell) Then
             If Not IsNothing(fpFeeds_Expanded.ActiveSheet.ActiveCell.Value) Then
@@ -195,6 +197,7 @@ Partial Public Class frmFarmFeeds
                 If curScreen <> "Farm Feeds" Then
                     ' On any other screen the held value is dropped and no check is run.
                     Feeds_Expanded_holdVal = Nothing
+                    Feeds_Expanded_editStarted = False
                     Exit Sub
                 End If
                 ' The flag makes both edit-mode handlers return at once while the input check
@@ -217,9 +220,10 @@ Partial Public Class frmFarmFeeds
                         MsgBox(RetMsg, MsgBoxStyle.Information, RM.GetString("Invalid Entry"))
                     End If
                 End If
-                ' Clearing the held value means a later edit-mode-off with no matching
+                ' Clearing the edit flag means a later edit-mode-off with no matching
                 ' edit-mode-on does nothing.
                 Feeds_Expanded_holdVal = Nothing
+                Feeds_Expanded_editStarted = False
             End If
         End If
 
