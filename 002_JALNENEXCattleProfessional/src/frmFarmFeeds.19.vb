@@ -475,6 +475,8 @@ Partial Public Class frmFarmFeeds
                     ' A feedbank whose query fails is recorded and skipped; feeds already read
                     ' from earlier feedbanks are kept.
                     Feedbanks_Not_Open.Add(FeedBank)
+                    fbCmd.Dispose()
+                    fbConnection.Close()
                     GoTo NotOpen
                 End Try
 
@@ -631,8 +633,8 @@ NotOpen:
 
         prgAvailableFeeds.Visible = False
 
-        txtSearchFor.Focus()
         txtSearchFor.Enabled = True
+        txtSearchFor.Focus()
         cboFeedType_FeedbankFeeds.Enabled = True
         fpFeedbankFeeds.Enabled = True
 
