@@ -196,11 +196,13 @@ Partial Public Class frmFarmFeeds
 
         ' Populate the cboFeedType control list
         SetUp_Feed_Types_List()
-        ' The stored type is matched against the list's localised texts. If it is missing or no
-        ' longer listed, the setting is reset and saved and index 1 is selected.
+        ' The stored key is turned into the list's localised text (the list shows the Composite
+        ' keys as Mix). If it is missing or no longer listed, the setting is reset and saved and
+        ' index 1 is selected.
         If My.Settings.FarmFeeds_FeedType <> "" Then
-            If cboFeedType.Items.Contains(My.Settings.FarmFeeds_FeedType) = True Then
-                cboFeedType.SelectedItem = My.Settings.FarmFeeds_FeedType
+            Dim FeedType_Text As String = RM.GetString(My.Settings.FarmFeeds_FeedType.Replace("Composite", "Mix"))
+            If cboFeedType.Items.Contains(FeedType_Text) = True Then
+                cboFeedType.SelectedItem = FeedType_Text
             Else
                 My.Settings.FarmFeeds_FeedType = "Non-Composite"
                 My.Settings.Save()
