@@ -163,7 +163,7 @@ Partial Public Class frmFarmFeeds
                     Else
 
                         If CType(Feeds_Expanded_Feeds.Item(Index_FeedIDs), clsComposite).ID = FeedID_Old Then
-                            CType(Feeds_Expanded_Feeds(Index_FeedIDs), clsComposite).Name = UserID_Temp
+                            CType(Feeds_Expanded_Feeds(Index_FeedIDs), clsComposite).Source = UserID_Temp
                         End If
 
                     End If
@@ -383,9 +383,9 @@ Partial Public Class frmFarmFeeds
             Else
                 Conf_Message = RM.GetString("This feed is currently used in the following recipes:") & " " & vbNewLine & vbNewLine
                 For j As Integer = 0 To Composites_Using_Feed.Count - 1
-                    Conf_Message = Conf_Message & vbTab & Composites_Using_Feed(j)
+                    Conf_Message = Conf_Message & vbTab & Composites_Using_Feed(j) & vbNewLine
                 Next
-                Conf_Message = Conf_Message & vbNewLine & vbNewLine &
+                Conf_Message = Conf_Message & vbNewLine &
                                RM.GetString("Are you sure you wish to remove it from both the farm and these recipes?")
                 If MsgBox(Conf_Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel,
                             RM.GetString("Confirm Farm Feed Removal")) = MsgBoxResult.Cancel Then Exit Sub
