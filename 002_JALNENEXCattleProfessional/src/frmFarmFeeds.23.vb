@@ -578,6 +578,7 @@ Partial Public Class frmFarmFeeds
         Dim frmReorder As New frmReorderFarmFeeds
 
         frmReorder.ShowDialog()
+        frmReorder.Dispose()
 
         ' The view is rebuilt after the reorder dialog closes, whatever the user did in it.
         If My.Settings.FarmFeeds_View_Option_Simple Then
@@ -707,6 +708,7 @@ Partial Public Class frmFarmFeeds
                 Dim frmReconcile As New frmReconcileCompanyFeedbanks(Reconcilable_Farm_Feeds)
 
                 frmReconcile.ShowDialog()
+                frmReconcile.Dispose()
 
                 ' The whole screen is set up again after reconciling, since feeds may have been
                 ' replaced.
