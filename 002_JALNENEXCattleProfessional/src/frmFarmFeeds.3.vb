@@ -107,10 +107,11 @@ Partial Public Class frmFarmFeeds
         fpFeeds_Simple.Font = My.Settings.ProgramFont
         fpFeeds_Expanded.Font = My.Settings.ProgramFont
         lblFeedType.Text = RM.GetString("Feed Type")
-        ' Rows 2 and 3 are switched to Percent so the Height values below are shares of the panel.
-        ' Setting 100 on one row and 0 on the other shows exactly one grid.
+        ' Rows 1 and 2 (the simple and expanded grids) are switched to Percent so the Height
+        ' values below are shares of the panel. Setting 100 on one row and 0 on the other shows
+        ' exactly one grid.
+        tlpFeeds.RowStyles(1).SizeType = SizeType.Percent
         tlpFeeds.RowStyles(2).SizeType = SizeType.Percent
-        tlpFeeds.RowStyles(3).SizeType = SizeType.Percent
         'Simple grid view
         If My.Settings.FarmFeeds_View_Option_Simple = True Then
             tlpFeeds.RowStyles(1).Height = 100.0!
