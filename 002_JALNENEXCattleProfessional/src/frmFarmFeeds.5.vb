@@ -86,7 +86,7 @@ Partial Public Class frmFarmFeeds
                                         EnteredPwd = ""
                                         Exit Sub
                                     End If
-                                    msg = RM.GetString("The feed password you entered is incorrect.") & "  " & RM.GetString(RM.GetString("Please try again."))
+                                    msg = RM.GetString("The feed password you entered is incorrect.") & "  " & RM.GetString("Please try again.")
                                     MsgBox(msg, MsgBoxStyle.Information, RM.GetString("Incorrect Password"))
                                     EnteredPwd = ""
                                     claimedsuccess = False
@@ -249,15 +249,16 @@ Feed_Not_Edited:
                     Dim RecipeList As List(Of String) = FarmDB_Get_Recipes_with_FeedID(FeedName, FeedSource, FeedSourceID, FeedMill_ID)
                     If RecipeList.Count > 0 Then
                         If RecipeList.Count = 1 Then
-                            msg &= vbCrLf & vbCrLf &
+                            msg = RM.GetString("This feed is currently used in the following recipes:") & vbCrLf & vbCrLf &
+                              vbTab & RecipeList.Item(0) & vbCrLf & vbCrLf &
                               RM.GetString("Are you sure you wish to remove it from both the farm and these recipes?")
                             If MsgBox(msg, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, RM.GetString("Confirm Farm Feed Removal")) = MsgBoxResult.Cancel Then Exit Sub
                         Else
                             msg = RM.GetString("This feed is currently used in the following recipes:") & vbCrLf & vbCrLf
                             For I As Integer = 0 To RecipeList.Count - 1
-                                msg &= vbTab & RecipeList.Item(I)
+                                msg &= vbTab & RecipeList.Item(I) & vbCrLf
                             Next
-                            msg &= vbCrLf & vbCrLf &
+                            msg &= vbCrLf &
                               RM.GetString("Are you sure you wish to remove it from both the farm and these recipes?")
                             If MsgBox(msg, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, RM.GetString("Confirm Farm Feed Removal")) = MsgBoxResult.Cancel Then Exit Sub
                         End If
