@@ -341,7 +341,7 @@ Partial Public Class frmFarmFeeds
                                               Action_Caller.Farm_Feeds_Screen, 100, True, True)
 
                             Dim FD0 As New Fd(TempKey)
-                            FD0.WorkingPrice = CSng(NewVal)
+                            FD0.WorkingPrice = RetrievePerTon(NewWorkingPrice)
                             ' Actually, because RowHeader for feedRecord must change, item replacement seems the only viable option. 
                             Feeds_Simple_Feeds.Insert(r + 1, FD0)
                             Feeds_Simple_Feeds.RemoveAt(r)
@@ -394,7 +394,7 @@ Partial Public Class frmFarmFeeds
                                               Action_Caller.Feeds_Screen, 100, True, True)
 
                             Dim FD0 As New Fd(TempKey)
-                            FD0.WorkingPrice = CSng(NewVal)
+                            FD0.WorkingPrice = RetrievePerTon(NewWorkingPrice)
                             ' Actually, because RowHeader for feedRecord must change, item replacement seems the only viable option. 
                             Feeds_Simple_Feeds.Insert(r + 1, FD0)
                             Feeds_Simple_Feeds.RemoveAt(r)
@@ -405,7 +405,7 @@ Partial Public Class frmFarmFeeds
                                           Action_Caller.Feeds_Screen, 100, True, True)
 
                         Dim FD1 As New Fd(TempKey)
-                        FD1.WorkingPrice = CSng(NewVal)
+                        FD1.WorkingPrice = RetrievePerTon(NewWorkingPrice)
                         ' Actually, because RowHeader for feedRecord must change, item replacement seems the only viable option. 
                         Feeds_Simple_Feeds.Insert(r + 1, FD1)
                         Feeds_Simple_Feeds.RemoveAt(r)
