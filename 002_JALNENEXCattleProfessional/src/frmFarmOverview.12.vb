@@ -2344,7 +2344,7 @@ Partial Public Class frmFarmOverview
             DEFAMT_End = rCount - 1
 
             'Setup Feed Sheet Look
-            .Columns(0).Width = .RowHeader.Columns(0).GetPreferredWidth
+            .Columns(0).Width = .Columns(0).GetPreferredWidth
             ' Locking the whole label column keeps the labels out of editing. The button cells
             ' above were unlocked one by one, and that cell setting keeps them clickable.
             .Columns(0).Locked = True
