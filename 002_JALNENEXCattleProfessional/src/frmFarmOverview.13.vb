@@ -590,8 +590,8 @@ Partial Public Class frmFarmOverview
         OtherLipid_ID = Fd.OtherLipid_ID
         Inputted_RUP = Fd.Inputted_RUP
         ' This is RUP as a percentage of CP. Example: RUP 6 with CP 20 gives 6 / 0.2 = 30. With CP
-        ' of zero there is no usable percentage, and the result is kept as text.
-        Inputted_RUP_Percent_of_CP = Fd.Inputted_RUP / (Fd.CP / 100)
+        ' of zero there is no usable percentage, so the result is set to 0.
+        Inputted_RUP_Percent_of_CP = If(Fd.CP <> 0, Fd.Inputted_RUP / (Fd.CP / 100), 0)
         ' Example: CP 20 minus RUP 6 gives 14, in the same units as CP.
         Inputted_FermentableCP = Fd.CP - Fd.Inputted_RUP
         ' This reads back the text percentage just stored two lines up and converts it to a number
