@@ -119,7 +119,7 @@ Partial Public Class frmFarmOverview
             .Cells(r, 0).HorizontalAlignment = CellHorizontalAlignment.Center
             .Cells(r, 0).CellType = cb
             r = r + 1
-            .Columns(0).Width = .RowHeader.Columns(0).GetPreferredWidth()
+            .Columns(0).Width = .Columns(0).GetPreferredWidth()
             .Columns(0).Locked = True
             ' Freezing the label column keeps it in view while the values scroll sideways.
             .FrozenColumnCount = 1
