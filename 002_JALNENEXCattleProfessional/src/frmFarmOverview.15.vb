@@ -417,8 +417,8 @@ Partial Public Class frmFarmOverview
 
                 ' Starts one row back, at the first untagged row kept by the count, so that row is
                 ' locked along with the new padding. With RowCounter 11 and 30 rows needed, rows
-                ' 10 to 29 are locked.
-                For I As Integer = RowCounter - 1 To MininimumRowsNeeded - 1
+                ' 10 to 29 are locked. If every kept row is tagged, only the new padding is locked.
+                For I As Integer = If(fpData.ActiveSheet.Rows(RowCounter - 1).Tag <> "", RowCounter, RowCounter - 1) To MininimumRowsNeeded - 1
 
                     ' Padding rows get no Tag, so on the next call the first of them ends the
                     ' tagged block again.
