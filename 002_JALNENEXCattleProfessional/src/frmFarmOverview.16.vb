@@ -502,23 +502,16 @@ Partial Public Class frmFarmOverview
                     End If
 
                 ' This uses first-order disappearance, where digested % after t hours is
-                ' 100*(1-exp(-kd/100*t)), and starchDM cancels out. Starch must be above zero for
-                ' Log. Example: kd 20 gives dStarch2 32.97 and dStarch7 75.34.
+                ' 100*(1-exp(-kd/100*t)), so Starch is not needed. Example: kd 20 gives dStarch2
+                ' 32.97 and dStarch7 75.34.
                 Case "CHO-B1 kd (%/hr)"
                     Dim curKdMean As Single = CellValue
 
                     Dim intReplaceCount As Integer = 0
-                    Dim starchDM, dStarch2, dStarch7 As Single
+                    Dim dStarch2, dStarch7 As Single
 
-                    For rx = 0 To fpData.ActiveSheet.Rows.Count - 1
-                        If fpData.ActiveSheet.Rows(rx).Tag = "Starch" Then
-                            starchDM = CSng(fpData.ActiveSheet.Cells(rx, FFc).Value)
-                            Exit For
-                        End If
-                    Next
-
-                    dStarch2 = 100 - (Math.Exp(Math.Log(starchDM) - curKdMean / 100 * 2) / starchDM * 100)
-                    dStarch7 = 100 - (Math.Exp(Math.Log(starchDM) - curKdMean / 100 * 7) / starchDM * 100)
+                    dStarch2 = 100 - (Math.Exp(-curKdMean / 100 * 2) * 100)
+                    dStarch7 = 100 - (Math.Exp(-curKdMean / 100 * 7) * 100)
 
                     For rx = 0 To fpData.ActiveSheet.Rows.Count - 1
                         If fpData.ActiveSheet.Rows(rx).Tag = "dStarch2" Then
@@ -537,17 +530,10 @@ Partial Public Class frmFarmOverview
                 ' below.
                 Case "dStarch2"
                     Dim intReplaceCount As Integer = 0
-                    Dim starchDM, kdCHOB1, GFD As Single
+                    Dim kdCHOB1, GFD As Single
 
-                    For rx = 0 To fpData.ActiveSheet.Rows.Count - 1
-                        If fpData.ActiveSheet.Rows(rx).Tag = "Starch" Then
-                            starchDM = CSng(fpData.ActiveSheet.Cells(rx, FFc).Value)
-                            Exit For
-                        End If
-                    Next
-
-                    kdCHOB1 = (Math.Log(starchDM) - Math.Log((100 - CellValue) / 100 * starchDM)) / 2 * 100
-                    GFD = 100 - (Math.Exp(Math.Log(starchDM) - kdCHOB1 / 100 * 7) / starchDM * 100)
+                    kdCHOB1 = -Math.Log((100 - CellValue) / 100) / 2 * 100
+                    GFD = 100 - (Math.Exp(-kdCHOB1 / 100 * 7) * 100)
 
                     For rx = 0 To fpData.ActiveSheet.Rows.Count - 1
                         If fpData.ActiveSheet.Rows(rx).Tag = "CHO-B1 kd (%/hr)" Then
@@ -568,17 +554,10 @@ Partial Public Class frmFarmOverview
                 ' 32.97.
                 Case "dStarch7"
                     Dim intReplaceCount As Integer = 0
-                    Dim starchDM, kdCHOB1, GFK As Single
+                    Dim kdCHOB1, GFK As Single
 
-                    For rx = 0 To fpData.ActiveSheet.Rows.Count - 1
-                        If fpData.ActiveSheet.Rows(rx).Tag = "Starch" Then
-                            starchDM = CSng(fpData.ActiveSheet.Cells(rx, FFc).Value)
-                            Exit For
-                        End If
-                    Next
-
-                    kdCHOB1 = (Math.Log(starchDM) - Math.Log((100 - CellValue) / 100 * starchDM)) / 7 * 100
-                    GFK = 100 - (Math.Exp(Math.Log(starchDM) - kdCHOB1 / 100 * 2) / starchDM * 100)
+                    kdCHOB1 = -Math.Log((100 - CellValue) / 100) / 7 * 100
+                    GFK = 100 - (Math.Exp(-kdCHOB1 / 100 * 2) * 100)
 
                     For rx = 0 To fpData.ActiveSheet.Rows.Count - 1
                         If fpData.ActiveSheet.Rows(rx).Tag = "CHO-B1 kd (%/hr)" Then
