@@ -287,8 +287,8 @@ Partial Public Class frmFarmOverview
 
             Case "Number of Position Changes" 'Num Position Changes
                 If Value < NumPositionChanges_MIN Or Value > NumPositionChanges_MAX Then
-                    Status = RM.GetString("Invalid Hours Standing Value") & vbNewLine
-                    Status = Status & RM.GetString("Hours Standing must be within the following range") & " " & _
+                    Status = RM.GetString("Invalid Number of Position Changes Value") & vbNewLine
+                    Status = Status & RM.GetString("Number of Position Changes must be within the following range") & " " & _
                                       NumPositionChanges_MIN & " - " & NumPositionChanges_MAX & "."
                 End If
 
