@@ -760,7 +760,7 @@ Partial Public Class frmFarmOverview
                 ' rr has moved past the Water Source row, so LastCattleRow holds that row's
                 ' zero-based index.
                 LastCattleRow = rr - 1
-                .Rows.Count = LastCattleRow
+                .Rows.Count = LastCattleRow + 1
                 ' Sized after the labels are set, so the preferred width measures the final text.
                 ' The 1.25 factor leaves slack beyond it.
                 .RowHeader.Columns(0).Width = 1.25 * .RowHeader.Columns(0).GetPreferredWidth
@@ -1066,7 +1066,7 @@ Partial Public Class frmFarmOverview
                 rr += 1
 
                 LastCattleRow = rr - 1
-                .Rows.Count = LastCattleRow
+                .Rows.Count = LastCattleRow + 1
                 .RowHeader.Columns(0).Width = 1.25 * .RowHeader.Columns(0).GetPreferredWidth
                 .SelectionPolicy = SelectionPolicy.Single
                 .Cells(0, 0, .Rows.Count - 1, .Columns.Count - 1).HorizontalAlignment = CellHorizontalAlignment.Center
