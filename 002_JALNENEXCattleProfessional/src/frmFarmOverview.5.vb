@@ -36,7 +36,7 @@ Partial Public Class frmFarmOverview
                 AddedRows = r - FilledRowCount
                 fpData.ActiveSheet.Rows.Count += AddedRows
                 'the next line locks the added rows
-                For i As Integer = LastCattleRow + 1 To LastCattleRow + AddedRows - 1
+                For i As Integer = fpData.ActiveSheet.Rows.Count - AddedRows To fpData.ActiveSheet.Rows.Count - 1
                     fpData.ActiveSheet.Rows(i).Locked = True
                 Next
                 ' A padded sheet always fills the view, so the scroll bar is kept on. This keeps
