@@ -292,7 +292,7 @@ Partial Public Class frmFarmOverview
             Case "Period-In FBW (kg)", "Period-In FBW (lbs)"
                 If Value < PeriodInFBW_MIN Or Value > PeriodInFBW_MAX Then
                     Cattle_Value_Eval = RM.GetString("Invalid Value for:") & "  " & RM.GetString("Period-In FBW") & vbCrLf
-                    Cattle_Value_Eval = Cattle_Value_Eval & RM.GetString("This variable must be between:") & Format(DisplayWeight(PeriodInFBW_MIN), "0.000") & " - " & Format(DisplayWeight(PeriodInFBW_MAX), "0.000") & " "
+                    Cattle_Value_Eval = Cattle_Value_Eval & RM.GetString("This variable must be between:") & "  " & Format(DisplayWeight(PeriodInFBW_MIN), "0.000") & " - " & Format(DisplayWeight(PeriodInFBW_MAX), "0.000") & " "
                     If My.Settings.Metric Then
                         Cattle_Value_Eval = Cattle_Value_Eval & RM.GetString("kg") & "."
                     Else
