@@ -346,10 +346,7 @@ Partial Public Class frmFarmOverview
         For Each n As Node In Me.tvFarm.Nodes
             If n.Name = "Locations" Then
                 For Each n1 As Node In n.Nodes
-                    If n1.Name = orgName Then
-                        n1.Name = newName
-                        n1.Text = newName
-                        n1.Tag = ""
+                    If n1.Name = LName Then
 
                         If n1.HasChildNodes Then
                             For Each n2 As Node In n1.Nodes
@@ -546,7 +543,7 @@ Partial Public Class frmFarmOverview
         For Each n As Node In tvFarm.Nodes
             If n.Name = "Feeds" Then
                 For Each n1 As Node In n.Nodes
-                    If n1.Name = F.FeedType Then
+                    If n1.Name = If(F.FeedType = "Composite", "Mix", F.FeedType) Then
                         Dim nIndex As Integer = -1
 
                         If n1.Nodes.Count > 0 Then
@@ -663,7 +660,7 @@ Partial Public Class frmFarmOverview
 
             Me.FeedID = name
 
-            If parent <> "Composite" Then
+            If Not Farm(name).IsComposite Then
 
                 Me.Fd = FarmDB_Get_Singleton_Feed(Farm(name), Nothing)
                 Me.Comp = Nothing
