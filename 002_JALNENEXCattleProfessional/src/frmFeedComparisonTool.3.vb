@@ -620,7 +620,7 @@ Partial Public Class frmFeedComparisonTool
             .Cells(Row, 0).CellType = TextType
             Row += 1
 
-            .Cells(Row, 0).Text = RM.GetString("C12:0") & RM.GetString(RM.GetString("(%TFA)"))
+            .Cells(Row, 0).Text = RM.GetString("C12:0") & RM.GetString("(%TFA)")
             .Cells(Row, 0).HorizontalAlignment = CellHorizontalAlignment.Right
             .Cells(Row, 0).CellType = TextType
             Row += 1
@@ -1050,7 +1050,7 @@ Partial Public Class frmFeedComparisonTool
             dNDF_End = Row - 1
 
             'set column width, freeze and leave column
-            .Columns(0).Width = .RowHeader.Columns(0).GetPreferredWidth
+            .Columns(0).Width = .Columns(0).GetPreferredWidth
             ' Locking the whole column makes the labels read-only. The button cells stay usable
             ' because each was unlocked individually above.
             .Columns(0).Locked = True
