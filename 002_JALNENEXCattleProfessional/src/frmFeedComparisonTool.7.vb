@@ -58,9 +58,9 @@ Partial Public Class frmFeedComparisonTool
 
         With fpFeeds.Sheets(0)
 
-            ' Only non-numeric values get the given cell type. Numeric cells keep whatever type
+            ' Only numeric values get the given cell type. Non-numeric cells keep whatever type
             ' they already have.
-            If Not IsNumeric(Value) Then
+            If IsNumeric(Value) Then
 
                 .Cells(row, col).CellType = CellType
 
