@@ -375,8 +375,9 @@ Partial Public Class frmFeedComparisonTool
         End If
         SourceCn.Open()
 
-        Dim SourceComd As OleDbDataReader
+        Dim SourceComd As OleDbDataReader = Nothing
 
+        Try
         Try
             SourceComd = SourceComm.ExecuteReader()
         Catch ex As Exception
@@ -451,9 +452,11 @@ Partial Public Class frmFeedComparisonTool
 
             FdList.Add(FdObj)
         End While
-        SourceComd.Close()
-        SourceComm.Dispose()
-        SourceCn.Close()
+        Finally
+            If SourceComd IsNot Nothing Then SourceComd.Close()
+            SourceComm.Dispose()
+            SourceCn.Close()
+        End Try
 
         SourceComd = Nothing
         SourceComm = Nothing
@@ -519,8 +522,9 @@ Partial Public Class frmFeedComparisonTool
         End If
         SourceCn.Open()
 
-        Dim SourceComd As OleDbDataReader
+        Dim SourceComd As OleDbDataReader = Nothing
 
+        Try
         Try
             SourceComd = SourceComm.ExecuteReader()
         Catch ex As Exception
@@ -572,9 +576,11 @@ Partial Public Class frmFeedComparisonTool
 
             FdList.Add(FdObj)
         End While
-        SourceComd.Close()
-        SourceComm.Dispose()
-        SourceCn.Close()
+        Finally
+            If SourceComd IsNot Nothing Then SourceComd.Close()
+            SourceComm.Dispose()
+            SourceCn.Close()
+        End Try
 
         SourceComd = Nothing
         SourceComm = Nothing
