@@ -64,7 +64,6 @@ Partial Public Class frmFeedMatching
 
         ' Loop through all of the matched feeds and bulid up the message
         For Each item As KeyValuePair(Of String, List(Of String)) In MatchedFeedbankFds
-            MatchedFarmFds.Clear()
             MatchedFarmFds = item.Value
 
             ' A single Farm feed per Feedbank feed is a normal match. Example: {"FB1":
@@ -447,7 +446,7 @@ PopulateRowsFeedbankFeeds_ExitingTheWithBlock:
         Spread.Search(SheetIndex, FeedName, False, True, False, False, 0, FeedNameColIndex, FoundRowNum, FoundColNum)
         If FoundRowNum >= 0 And FoundColNum >= 0 Then
             Spread.Sheets(SheetIndex).SetActiveCell(FoundRowNum, ColNum)
-            Spread.ShowRow(0, FoundRowNum, VerticalPosition.Center)
+            Spread.ShowRow(RowViewPortIndex, FoundRowNum, VerticalPosition.Center)
         End If
 
     End Sub
@@ -781,7 +780,7 @@ PopulateRowsFeedbankFeeds_ExitingTheWithBlock:
     ''' <summary>
     ''' An empty or missing list shows an information box and returns without creating a file.
     ''' Otherwise AllFeedMatches is written to DBPathAndName. The label and tooltip change only if
-    ''' the file exists afterwards. Exceptions are swallowed, and the cursor is reset on both paths.
+    ''' the file exists afterwards. An exception shows a warning box, and the cursor is reset on both paths.
     ''' </summary>
     Private Sub HandleSaveMatchingFile(FdMatches As List(Of clsFdMatch), DBPathAndName As String)
         ' This saves the current Feed Matches to the given Feed Matches DB file
@@ -814,6 +813,9 @@ PopulateRowsFeedbankFeeds_ExitingTheWithBlock:
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
+            Msg = RM.GetString("The Feed Matches could not be saved.") & vbNewLine & vbNewLine & ex.Message
+            Caption = RM.GetString("Save Feed Matches")
+            MsgBox(Msg, MsgBoxStyle.Exclamation, Caption)
         End Try
 
     End Sub
