@@ -63,6 +63,8 @@ Partial Public Class frmFeedMatching
                             SelectMatchingFile("", FilePathNoName)
                         End If
 
+                    Else
+                        CreateDefaultMatchingFile()
                     End If
                 Else
                     CreateDefaultMatchingFile()
@@ -108,7 +110,7 @@ Partial Public Class frmFeedMatching
             Me.Cursor = Cursors.Default
 
             Dim warning As String = RM.GetString("An error occurred while selecting a Feed Matches database. The database path was:") + vbNewLine + vbNewLine _
-                + FilePathOneName + vbNewLine + vbNewLine _
+                + If(FilePathOneName <> "", FilePathOneName, FeedMatchesDBPathName) + vbNewLine + vbNewLine _
                 + RM.GetString("The exception was") + ":" + vbNewLine + vbNewLine & ex.Message _
                 + RM.GetString("Please try again") + "."
 
@@ -221,11 +223,11 @@ Partial Public Class frmFeedMatching
 
                     Dim DBNameExists As Boolean = False
 
-                    ' The existing name is trimmed and compared case-sensitively with the input as
-                    ' typed.
+                    ' The existing name is trimmed and compared with the input as typed, ignoring
+                    ' case.
                     For Each fn As String In Filenames
 
-                        If Path.GetFileNameWithoutExtension(fn).Trim = NewDBNameInput Then
+                        If String.Equals(Path.GetFileNameWithoutExtension(fn).Trim, NewDBNameInput, StringComparison.OrdinalIgnoreCase) Then
                             msgText = RM.GetString("A Matching File with this name already exists.") & "  " & RM.GetString("Please select another.")
                             msgStyle = MsgBoxStyle.Information
                             mgsTitle = RM.GetString("Invalid Matching File Name")
@@ -260,20 +262,23 @@ Partial Public Class frmFeedMatching
         ' The default button is No.
         Dim msgType1 As MsgBoxStyle = MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2
 
-        ' Answering No empties the in-memory matches, so the new file is created with no matches.
-        If MsgBox(msgText1, msgType1, mgsTitle1) = MsgBoxResult.No Then
-            AllFeedMatches.Clear()
-            FilteredFarmFeedMatches.Clear()
-        End If
+        ' Answering No creates the new file with no matches. The in-memory matches are emptied
+        ' only once the new file exists.
+        Dim CopyCurrentMatches As Boolean = MsgBox(msgText1, msgType1, mgsTitle1) <> MsgBoxResult.No
 
         Dim MatchingFilePathAndName As String = FeedMatchesDBDirectory & "\" & NewDBNameInput & "." & FeedMatchesDBExtension
 
-        ' The file is written from AllFeedMatches. After creation the list is reloaded from the
-        ' new file, so the screen shows what was actually stored.
-        CreateFeedMatchDB(MatchingFilePathAndName, AllFeedMatches)
+        ' The file is written from AllFeedMatches, or from an empty list. After creation the list
+        ' is reloaded from the new file, so the screen shows what was actually stored.
+        CreateFeedMatchDB(MatchingFilePathAndName, If(CopyCurrentMatches, AllFeedMatches, New List(Of clsFdMatch)))
 
         ' DATABASE SELECTION
         If File.Exists(MatchingFilePathAndName) Then
+
+            If Not CopyCurrentMatches Then
+                AllFeedMatches.Clear()
+                FilteredFarmFeedMatches.Clear()
+            End If
 
             FeedMatchesDBPathName = MatchingFilePathAndName
             FeedMatchesDBDirectory = Path.GetDirectoryName(MatchingFilePathAndName)
@@ -389,8 +394,9 @@ Partial Public Class frmFeedMatching
             ' still runs either way.
             If Not IsNothing(Sim_CN) Then
 
+                tmpFarmFeedbankFeeds = FarmDB_Get_AllFeeds(Sim_CN)
                 AllFarmFeeds.Clear()
-                AllFarmFeeds = FarmDB_Get_AllFeeds(Sim_CN)
+                AllFarmFeeds = tmpFarmFeedbankFeeds
 
             End If
 
@@ -689,6 +695,8 @@ Partial Public Class frmFeedMatching
 
             Me.Cursor = Cursors.Default
             MainForm.Cursor = Cursors.Default
+
+            MsgBox(RM.GetString("The exception was") + ":" + vbNewLine + vbNewLine + ex.Message, MsgBoxStyle.Exclamation, RM.GetString("Reconcile COMPANY Feedbanks"))
 
             Return "FAILED"
 
