@@ -365,6 +365,7 @@ Partial Public Class frmFeedMatching
                           RM.GetString("Please try again.")
                     Title = RM.GetString("Error Deleting Matched Feed")
                     MsgBox(Msg, MsgBoxStyle.Information, Title)
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
@@ -373,6 +374,7 @@ Partial Public Class frmFeedMatching
                           RM.GetString("Please try again.")
                     Title = RM.GetString("Error Deleting Matched Feed")
                     MsgBox(Msg, MsgBoxStyle.Information, Title)
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
