@@ -195,6 +195,10 @@ CLOSE_ME:
         Dim FF As New clsFdMatchFeed
         Dim AllFeeds As New List(Of clsFdMatchFeed)
         Dim Results As New List(Of clsFdMatchFeed)
+        Dim SC1 As OleDb.OleDbCommand = Nothing
+        Dim DR1 As OleDb.OleDbDataReader = Nothing
+        Dim SC As OleDb.OleDbCommand = Nothing
+        Dim DR As OleDb.OleDbDataReader = Nothing
 
         ''''''''''''''''''''''''
 
@@ -203,8 +207,8 @@ CLOSE_ME:
             If CN.State = ConnectionState.Closed Then CN.Open()
 
             Dim strSQL As String = "SELECT * FROM FarmFeeds WHERE IsComposite = False"
-            Dim SC1 As New OleDb.OleDbCommand(strSQL, CN)
-            Dim DR1 As OleDb.OleDbDataReader = SC1.ExecuteReader
+            SC1 = New OleDb.OleDbCommand(strSQL, CN)
+            DR1 = SC1.ExecuteReader
 
             While DR1.Read = True
 
@@ -238,6 +242,9 @@ CLOSE_ME:
 
         Catch EX As Exception
 
+            If Not IsNothing(DR1) Then DR1.Close()
+            If Not IsNothing(SC1) Then SC1.Dispose()
+
             MsgBox(RM.GetString("Error") & ":  " & EX.Message & vbNewLine & vbNewLine & _
                    RM.GetString("An error occurred while loading the FarmFeeds Table of the Farm file."), _
                    MsgBoxStyle.Critical, RM.GetString("Error Loading Farm File"))
@@ -262,8 +269,8 @@ CLOSE_ME:
         Try
 
             Dim strSQL As String = "SELECT * FROM CompositeFeeds"
-            Dim SC As New OleDb.OleDbCommand(strSQL, CN)
-            Dim DR As OleDb.OleDbDataReader = SC.ExecuteReader
+            SC = New OleDb.OleDbCommand(strSQL, CN)
+            DR = SC.ExecuteReader
 
             While DR.Read = True
 
@@ -279,11 +286,11 @@ CLOSE_ME:
                     .ID = ID
                     index = -1
                     ' An ID already in the list is not added again; the existing entry is marked
-                    ' "Both" instead. For example, a feed with ID X that is listed both as a farm
-                    ' feed and as a mix constituent appears once, as "Both".
+                    ' "Both" if it is a farm feed. For example, a feed with ID X that is listed both
+                    ' as a farm feed and as a mix constituent appears once, as "Both".
                     index = IDs.IndexOf(ID)
                     If index >= 0 Then
-                        AllFeeds(index).MixOrFeed = "Both"
+                        If AllFeeds(index).MixOrFeed = "Farm Feed" Then AllFeeds(index).MixOrFeed = "Both"
                     Else
                         IDs.Add(ID)
                         ' Entries first found here keep the IsComposite value read from
@@ -303,6 +310,9 @@ CLOSE_ME:
             Return AllFeeds
 
         Catch EX As Exception
+
+            If Not IsNothing(DR) Then DR.Close()
+            If Not IsNothing(SC) Then SC.Dispose()
 
             MsgBox(RM.GetString("Error") & ":  " & EX.Message & vbNewLine & vbNewLine & _
                    RM.GetString("An error occurred while loading the CompositeFeeds Table of the Farm file."), _
@@ -329,6 +339,8 @@ CLOSE_ME:
 
         Dim Match As New clsFdMatch
         Dim AllMatches As New List(Of clsFdMatch)
+        Dim SC As OleDb.OleDbCommand = Nothing
+        Dim DR As OleDb.OleDbDataReader = Nothing
 
         ''''''''''''''''''''''''''''''''''''''''''''''
 
@@ -336,8 +348,8 @@ CLOSE_ME:
 
             If CN.State = ConnectionState.Closed Then CN.Open()
             Dim STR1 As String = "SELECT * FROM FeedMatches"
-            Dim SC As New OleDb.OleDbCommand(STR1, CN)
-            Dim DR As OleDb.OleDbDataReader = SC.ExecuteReader
+            SC = New OleDb.OleDbCommand(STR1, CN)
+            DR = SC.ExecuteReader
 
             While DR.Read = True
 
@@ -377,6 +389,9 @@ CLOSE_ME:
             Return AllMatches
 
         Catch EX As Exception
+
+            If Not IsNothing(DR) Then DR.Close()
+            If Not IsNothing(SC) Then SC.Dispose()
 
             MsgBox(RM.GetString("Error") & ":  " & EX.Message & vbNewLine & vbNewLine & _
                    RM.GetString("An error occurred while loading the Feed Matches File."), _
