@@ -176,7 +176,6 @@ Partial Public Class frmFeedMatching
                 ' gets its own Now, so the times can differ slightly.
                 Cm.Parameters.Add("@DateLastEdited", OleDb.OleDbType.Date).Value = Now
                 Cm.ExecuteNonQuery()
-                Cm.Dispose()
             Catch ex As Exception
                 ' Any failure stops the loop and surfaces as an ApplicationException that carries
                 ' only the original message text.
@@ -206,6 +205,8 @@ Partial Public Class frmFeedMatching
         ' lookup below relies on this.
         Dim Feeds As New List(Of clsFdMatchFeed)
         Dim CompositeFdMatches As New List(Of clsFdMatchFeed)
+        Dim command As OleDb.OleDbCommand = Nothing
+        Dim reader As OleDb.OleDbDataReader = Nothing
 
         Try
             If CN.State = ConnectionState.Closed Then
@@ -214,8 +215,7 @@ Partial Public Class frmFeedMatching
 
             ' Load the Feeds
             SQL = "SELECT * FROM Feeds"
-            Dim command As New OleDb.OleDbCommand(SQL, CN)
-            Dim reader As OleDb.OleDbDataReader
+            command = New OleDb.OleDbCommand(SQL, CN)
 
             reader = command.ExecuteReader()
 
@@ -252,6 +252,8 @@ Partial Public Class frmFeedMatching
         Catch ex As Exception
             MsgBox(RM.GetString("Error") & ":  " & ex.Message & Chr(13) & Chr(10) & Chr(13) & Chr(10) &
                 RM.GetString("An error occurred while loading the Feeds Table of the Feedbank file."), MsgBoxStyle.Critical, RM.GetString("Error Loading Feedbank File"))
+            If Not IsNothing(reader) Then reader.Close()
+            If Not IsNothing(command) Then command.Dispose()
             Dim LogString As String = ex.ToString
             Dim LogPath As String = My.Application.Info.DirectoryPath
             Dim LogLoc As String = LogPath & "\" & "ErrorLog.txt"
@@ -267,8 +269,7 @@ Partial Public Class frmFeedMatching
         'Load the composite feeds
         Try
             SQL = "SELECT * FROM CompositeFeeds"
-            Dim command As New OleDb.OleDbCommand(SQL, CN)
-            Dim reader As OleDb.OleDbDataReader
+            command = New OleDb.OleDbCommand(SQL, CN)
 
             reader = command.ExecuteReader()
 
@@ -287,12 +288,12 @@ Partial Public Class frmFeedMatching
                     .ID = ThisFeedID
                     FeedIndex = -1
                     ' If a composite row has the same ID as an entry already read, that entry is
-                    ' relabelled "Both" and the composite row is not added. Its IsComposite value
-                    ' is not carried over.
+                    ' relabelled "Both" if it is a farm feed, and the composite row is not added.
+                    ' Its IsComposite value is not carried over.
                     FeedIndex = FeedIDs.IndexOf(ThisFeedID)
                     If FeedIndex >= 0 Then
                         'The feed is also a farm feed
-                        Feeds(FeedIndex).MixOrFeed = "Both"
+                        If Feeds(FeedIndex).MixOrFeed = "Farm Feed" Then Feeds(FeedIndex).MixOrFeed = "Both"
                     Else
                         FeedIDs.Add(ThisFeedID)
                         .MixOrFeed = "Constituent"
@@ -310,6 +311,8 @@ Partial Public Class frmFeedMatching
         Catch ex As Exception
             MsgBox(RM.GetString("Error") & ":  " & ex.Message & Chr(13) & Chr(10) & Chr(13) & Chr(10) &
                 RM.GetString("An error occurred while loading the CompositeFeeds Table of the Feedbank file."), MsgBoxStyle.Critical, RM.GetString("Error Loading Feedbank File"))
+            If Not IsNothing(reader) Then reader.Close()
+            If Not IsNothing(command) Then command.Dispose()
             Dim LogString As String = ex.ToString
             Dim LogPath As String = My.Application.Info.DirectoryPath
             Dim LogLoc As String = LogPath & "\" & "ErrorLog.txt"
