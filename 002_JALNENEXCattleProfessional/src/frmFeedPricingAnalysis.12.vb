@@ -28,8 +28,8 @@ Partial Public Class frmFeedPricingAnalysis
 
     ''' <summary>
     ''' Opens for the last-used cattle group when settings hold one; otherwise it opens for all
-    ''' feeds. Any exception during that attempt is swallowed, and the screen opens for all feeds
-    ''' instead.
+    ''' feeds. An exception before cattle-mode setup starts is swallowed, and the screen opens for
+    ''' all feeds instead. One raised during cattle-mode setup is passed on to the caller.
     ''' </summary>
     Public Sub New(Optional ByVal Fds As List(Of clsFeed) = Nothing,
                    Optional ByVal NutrientPropertyNames As List(Of String) = Nothing,
@@ -37,6 +37,7 @@ Partial Public Class frmFeedPricingAnalysis
                    Optional ByVal CullEmptyNutrients As Boolean = True)
 
         'Try to open with the last selected Cattle Group first
+        Dim CattleSetupStarted As Boolean = False
         Try
             Dim SelRecipeName As String = My.Settings.frmFeedPricingSelectedRecipeName
             Dim SelLocationName As String = My.Settings.frmFeedPricingSelectedLocationName
@@ -58,6 +59,7 @@ Partial Public Class frmFeedPricingAnalysis
                     ' A group without a ration is not opened in cattle mode, so the constructor
                     ' falls through to the all-feeds path.
                     If Not IsNothing(SelCattle.Ration) Then
+                        CattleSetupStarted = True
                         ConstructorWithCattleGroup(SelCattle, Fds, NutrientPropertyNames, CullEmptyNutrients, 0.01)
                         ' ConstructorWithCattleGroup already runs InitializeComponent and Setup.
                         ' Carrying on would run them a second time on this instance.
@@ -66,6 +68,7 @@ Partial Public Class frmFeedPricingAnalysis
                 End If
             End If
         Catch ex As Exception
+            If CattleSetupStarted Then Throw
         End Try
 
         mod_Main.MainForm.Cursor = Cursors.WaitCursor
@@ -124,9 +127,9 @@ Partial Public Class frmFeedPricingAnalysis
         Me.FPAFeeds = New List(Of clsFPAFeed)
         Me.FPAFeeds = CreateFPAFeedsFromclsFeeds(Me.Feeds, Me.FPANutPropNamesList, Me.FPANutValsList, True)
 
-        ' Reading FPAFeeds(0) requires at least one feed. With an empty feed list this throws
-        ' instead of opening.
-        If Me.CullEmptyNuts = True Then
+        ' Reading FPAFeeds(0) requires at least one feed, so culling is skipped when the feed list
+        ' is empty.
+        If Me.CullEmptyNuts = True AndAlso Me.FPAFeeds.Count > 0 Then
             'Use the adjusted nutrient names list
             Me.FPANutPropNamesList = New List(Of String)(Me.FPAFeeds(0).NutNames)
             ' The values are rebuilt from the culled feeds so they stay aligned with the culled
@@ -283,11 +286,11 @@ Partial Public Class frmFeedPricingAnalysis
         Me.UseNutrientValues = False
 
         Me.FPAFeeds = New List(Of clsFPAFeed)
-        Me.FPAFeeds = CreateFPAFeedsFromclsCattle(Cattle, Feeds, FPANutPropNamesList, CullEmptyNutrients, DMAmtToAdd)
+        Me.FPAFeeds = CreateFPAFeedsFromclsCattle(If(Cattle, Me.WorkingC), Feeds, FPANutPropNamesList, CullEmptyNutrients, DMAmtToAdd)
 
-        ' With culling on, the names and values are both taken from the cattle-built feeds, which
-        ' requires FPAFeeds to be non-empty.
-        If Me.CullEmptyNuts = True Then
+        ' With culling on, the names and values are both taken from the cattle-built feeds, so
+        ' culling is skipped when FPAFeeds is empty.
+        If Me.CullEmptyNuts = True AndAlso Me.FPAFeeds.Count > 0 Then
             'Use the adjusted nutrient names list
             Me.FPANutPropNamesList = New List(Of String)(Me.FPAFeeds(0).NutNames)
             Me.FPANutValsList = CreateNutValsListFromFPAFeeds(Me.FPAFeeds)
