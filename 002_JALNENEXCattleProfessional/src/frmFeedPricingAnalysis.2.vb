@@ -582,7 +582,7 @@ Partial Public Class frmFeedPricingAnalysis
     End Sub
 
     ''' <summary>
-    ''' Shows columns 0 through 7 without checking their tags. From column 8 on, a column stays
+    ''' Shows columns 0 through 4 without checking their tags. From column 5 on, a column stays
     ''' visible only if its tag is one of the given nutrients or a pricing result tag. Untagged
     ''' columns are hidden.
     ''' </summary>
@@ -590,11 +590,11 @@ Partial Public Class frmFeedPricingAnalysis
 
         With fpsvFeeds
 
-            For i As Integer = 0 To 7
+            For i As Integer = 0 To 4
                 .Columns(i).Visible = True
             Next
 
-            For i As Integer = 8 To .ColumnCount - 1
+            For i As Integer = 5 To .ColumnCount - 1
 
                 If SelectedNutrients.Contains(.Columns(i).Tag) = True _
                 OrElse FeedPricingTags.Contains(.Columns(i).Tag) = True Then
