@@ -203,4 +203,72 @@ Public Class CattleTests
         Assert.True(Beef250(0) > Beef150(0) AndAlso Beef250(1) > Beef150(1))
     End Sub
 
+    <Fact>
+    Public Sub Income_intake_and_emissions_of_a_milking_cow_follow_their_equations()
+        Dim C = NewGroup("Lactating Dairy Cow", 8, 4, 6, 3)
+        C.IOFC_Calculation = "Predicted"
+        Dim Milk = Math.Min(C.ME_AllowableMilk, C.MP_AllowableMilk)
+        Assert.True(Milk > 0)
+        ' ppd is $/cwt of milk: 2 / 100 * 2.205 per kg, in the income over all and over purchased feed.
+        Assert.Equal(Milk * 0.0441!, C.IOFC(True, 0, 8, 6, 1, 0, 0, 2, 0) - C.IOFC(True, 0, 8, 6, 1, 0, 0, 0, 0), 2)
+        Assert.Equal(Milk * 0.0441!, C.IOpurFC(True, 0, 8, 6, 1, 0, 0, 2, 0) - C.IOpurFC(True, 0, 8, 6, 1, 0, 0, 0, 0), 2)
+        ' The NRC intake holds the lag factor once; weather and mud factors follow.
+        Assert.Equal(C.PredDMI_LactDairy_NRC_Base * C.PredDMI_LT_20_Factor * C.PredDMI_GT_20_wo_NightCooling_Factor * C.PredDMI_GT_20_w_NightCooling_Factor * C.PredDMI_MudDepth_Factor, C.PredDMI_NRC, 3)
+        ' CO2 equivalents per kg of milk: the cow's CO2 in kg plus 25 times its methane in kg.
+        Dim ECM = Math.Min(C.ME_AllowableECM, C.MP_AllowableECM)
+        Assert.Equal((C.CO2 / 1000 + C.CH4_L / 1498.6! * 25) / ECM, C.CO2_Milk_Equiv, 3)
+        ' Mixes, one inside another, share the feeds' CP with the feeds fed alone.
+        Dim F = C.Ration.Recipe.Feeds
+        Dim Inner As New clsComposite("Inner", "tester", "1", "Farm", New ArrayList From {F(2), F(3)}, New List(Of Single) From {1, 1})
+        Dim Mix As New clsComposite("Mix", "tester", "1", "Farm", New ArrayList From {F(1), F(2)}, New List(Of Single) From {1, 3})
+        Dim Outer As New clsComposite("Outer", "tester", "1", "Farm", New ArrayList From {F(1), Inner}, New List(Of Single) From {1, 1})
+        C.Add_Ration_Feed(Mix, 4)
+        C.Add_Ration_Feed(Outer, 2)
+        Dim NutConts As Dictionary(Of String, Single) = Nothing, CostPerNut As Dictionary(Of String, Single) = Nothing
+        C.Get_Nutrient_Contributions("CP (%)", "", "", NutConts, CostPerNut, "")
+        Assert.Equal(C.GIT.Total_CP_Intake, NutConts.Values.Sum(), 3)
+        ' An output with no nutrient behind it gives no contributions.
+        C.Get_Nutrient_Contributions("No Such Output", "", "", NutConts, CostPerNut, "")
+        Assert.Equal(0, CostPerNut.Count)
+    End Sub
+
+    <Fact>
+    Public Sub A_heifer_without_milk_gets_its_location_weather_and_pregnancy_targets()
+        ProgramStart.Start()
+        Farms += 1
+        Assert.Equal("OK", Action__Create_Farm("Cattle Tests " & Farms))
+        Action__Create_Location("Barn")
+        Action__Edit_Location("Barn", "Rainfall", 0, 12)
+        Action__Create_Cattle("Barn", "Heifers", "Replacement Heifer")
+        Dim C As New clsCattle(FarmDB_Get_Cattle("Barn", "Heifers"), "N/A", True)
+        Assert.Equal(12, C.Rainfall)
+        ' No milk: no allowable milk either, rather than 0 / 0.
+        Assert.Equal(0!, C.ME_AllowableMilk)
+        Assert.Equal(0!, C.MP_AllowableMilk)
+        ' Dairy heifer late in pregnancy, in mud: intake falls 0.25% a day past 210, weather and mud apply once.
+        C = NewGroup("Replacement Heifer", 4, 2, 1)
+        C.Edit_Cattle_Input("Breed Type", "Dairy")
+        C.Edit_Cattle_Input("Mud Depth (cm)", 20)
+        C.Edit_Cattle_Input("Days Pregnant", 230)
+        Assert.True(C.PredDMI_MudDepth_Factor < 1)
+        Assert.Equal(C.PredDMI_DairyHeifers_LT_210_Base * 0.95!, C.PredDMI_DairyHeifers_GT_210_Base, 3)
+        ' Pregnant and 30 days from first calving: no days left to gain in, so no target gain, not x / 0.
+        C.Edit_Cattle_Input("Age At First Calving (months)", 21)
+        C.Edit_Cattle_Input("Age (months)", 20)
+        Assert.Equal(0!, C.Target_SWG)
+    End Sub
+
+    <Fact>
+    Public Sub Growing_cattle_maintenance_and_minerals_follow_body_condition_and_settings()
+        Dim C = NewGroup("Growing/Finishing", 8, 4, 6, 3)
+        C.Edit_Cattle_Input("BCS (1-9)", 7)
+        ' BCS 7 adds 0.8 + 6 * 0.05 - 1 = 0.1 to the basal NEm.
+        Assert.Equal(0.1!, C.Adjust_Body_Comp, 3)
+        Assert.Equal(1.1! * C.Basal_NE_Req, C.Basal_NE_Req_BC_Adjusted, 3)
+        ' The dairy mineral setting gives a beef animal the dairy mineral totals.
+        C.Always_Use_Dairy_Min_Req_and_Supply = True
+        C.Evaluate()
+        Assert.Equal(C.Mg_Maint_Req + C.Uterus.Mg_Req + C.MG.Mg_Req + C.Growth.Mg_Req, C.Total_Mg_Req, 3)
+    End Sub
+
 End Class

@@ -46,4 +46,27 @@ Public Class LibraryTests
         Assert.Equal(0!, Growth(1.0, 1.0, 1.2, 0).MEng_Req)
     End Sub
 
+    <Fact>
+    Public Sub Sheep_growth_pregnancy_and_reserves_follow_their_equations()
+        ' Sheep: ME for gain is retained energy over kg.
+        Dim g As New clsGrowth("Sheep", False, 80, 40, 36, 38, 0.2, 0.2, 0.2, 0, 0, 1.2, 2.4, New Single(9) {}, 1.5, 0, 0, "")
+        g.Evaluate()
+        Assert.True(g.kg > 0 AndAlso g.kg < 1)
+        Assert.Equal(g.RE_wo_Mammogenesis / g.kg, g.MEng_Req, 3)
+        ' Ewe's pregnancy minerals: day 133 is in the late band.
+        Dim u As New clsUterus("Sheep", False, 5, 133, 1, 1, 1, 1, New Single(9) {}, New Single(9) {}, "")
+        u.Evaluate()
+        Assert.Equal(0.329! * 5, u.Ca_Req, 3)
+        ' A loss of condition aims below the current score; a goat's composition uses the goat equations.
+        For Each Species In {"Sheep", "Goat"}
+            Dim r As New clsReserves(Species, 6, 50, 4, 30, 0.7, New Single(9) {}, "")
+            r.Evaluate()
+            Assert.Equal(4.0!, r.Target_BCS9_Loss, 3)
+            Assert.True(r.Target_BCS_Loss_Fat_Prop_Diff < 0)
+        Next
+        Dim goat As New clsReserves("Goat", 6, 50, 6, 30, 0.7, New Single(9) {}, "")
+        goat.Evaluate()
+        Assert.Equal(0!, goat.Target_BCS_Loss_Fat_Prop_Diff, 4)
+    End Sub
+
 End Class
