@@ -688,10 +688,10 @@ Partial Public Class clsRumen
         End Get
         Set(value As List(Of clsFeed))
             ' The setter refills the existing list instead of assigning a new one to _Feeds,
-            ' so anyone already holding the list sees the new contents. Clear runs before the
-            ' loop. Passing back the list returned by the getter therefore empties it before
-            ' it is read, leaving no feeds. Passing Nothing makes For Each throw
+            ' so anyone already holding the list sees the new contents. Passing back the list
+            ' returned by the getter leaves it as it is. Passing Nothing makes For Each throw
             ' NullReferenceException after the old feeds are already gone.
+            If value Is _Feeds Then Exit Property
             _Feeds.Clear()
             ' Items keep the order of value, so Feeds(0) afterwards is the first element of
             ' value.
