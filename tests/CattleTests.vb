@@ -66,12 +66,23 @@ Public Class CattleTests
         ' Intake is the sum of the feeds' dry matter; the tract takes in each feed's CP share of it.
         Assert.Equal(21.0!, C.TotalDMFed, 3)
         Assert.Equal(21.0!, C.GIT.Ration_TotalDMFed, 3)
-        Dim CP As Single = 0
+        Dim CP As Single = 0, RDPB3 As Single = 0
         For i = 0 To 3
             Assert.Equal(amounts(i), C.Ration.DMFed(i), 3)
-            CP += amounts(i) * CType(C.Ration.Recipe.Feeds(i), clsFeed).CP / 100
+            Dim Fd = CType(C.Ration.Recipe.Feeds(i), clsFeed)
+            CP += amounts(i) * Fd.CP / 100
+            ' Each feed's RDP (g) is its CP less its RUP, as in the diet total; its feedbank CHO-B3 digestibility stays.
+            Assert.Equal((Fd.CP - Fd.Inputted_RUP) * amounts(i) * 10, C.GIT.RDP_Inputted(Fd.ID), 1)
+            Assert.Equal(FarmDB_Get_Singleton_Feed(Farm(Fd.ID), Nothing).CHO_B3_ID, Fd.CHO_B3_ID)
+            RDPB3 += C.GIT.Rumen.RDPB3(Fd.ID)
         Next
         Assert.Equal(CP, C.GIT.Total_CP_Intake, 3)
+        Assert.Equal(C.GIT.Rumen.TotalRDPB3, RDPB3, 3)
+        ' The feeds read from the rumen and fecal parts and given back stay.
+        C.GIT.Rumen.Feeds = C.GIT.Rumen.Feeds
+        C.GIT.Fecal.Feeds = C.GIT.Fecal.Feeds
+        Assert.Equal(4, C.GIT.Rumen.Feeds.Count)
+        Assert.Equal(4, C.GIT.Fecal.Feeds.Count)
 
         ' Supply comes from the tract; requirements are the sum of their parts; balance = supply - requirement.
         Assert.Equal(C.GIT.ME_LactCows, C.Diet_MEng, 3)
@@ -131,6 +142,9 @@ Public Class CattleTests
         Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 8), C)
         C.Remove_Ration_Feed(Mix.ID)
         Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 0), C)
+        ' Taking more than the silage's 10 kg DM away takes only those 10 kg off the total.
+        C.GIT.Edit_DM_Feed_Amount(Silage.ID, -15)
+        Assert.Equal(13.0!, C.GIT.Ration_TotalDMFed, 3)
     End Sub
 
     <Fact>
@@ -146,6 +160,7 @@ Public Class CattleTests
         Dim NewID = C.Ration.Recipe.FeedID(2)
         Assert.Equal("Our Corn-" & Fd.Source & "-" & Fd.SourceID & "-" & Fd.Mill_ID, NewID)
         Assert.False(C.Ration.ContainsFeedID(OldID))
+        Assert.False(C.GIT.DMFed.ContainsKey(OldID))
         Assert.Equal(6.0!, C.Ration.DMFed(NewID), 3)
         Assert.Equal(6.0!, C.GIT.DMFed(NewID), 3)
         Assert.False(C.OptFCs.ContainsKey(OldID))

@@ -23,6 +23,42 @@ Public Class LibraryTests
         Assert.Equal(88.0!, comp.DM, 3)
     End Sub
 
+    <Fact>
+    Public Sub Composite_shares_stay_with_their_feeds_and_nested_mixes_are_read_through()
+        Dim hay = Feed("Hay", 88, 18, 45), corn = Feed("Corn", 50, 9, 10)
+        Dim comp As New clsComposite("Mix", "Test", "2", "JALNENEX", New ArrayList From {hay, corn}, New List(Of Single) From {1, 1})
+        ' Amounts listed corn first: 3 kg DM corn (6 as fed), 1 kg DM hay (1.136 as fed).
+        comp.Adjust_Mix_With_DM_Amounts(New List(Of String) From {corn.ID, hay.ID}, New List(Of Single) From {3, 1})
+        Assert.Equal(25.0!, comp.DMper(0), 2)
+        Assert.Equal(100 * 1.13636! / 7.13636!, comp.AFper(0), 2)
+        comp.Adjust_Mix_With_AF_Amounts(New List(Of String) From {corn.ID, hay.ID}, New List(Of Single) From {6, 1})
+        Assert.Equal(100 * 0.88! / 3.88!, comp.DMper(0), 2)
+        Assert.Equal(100.0! / 7, comp.AFper(0), 2)
+
+        ' Oil (EE 50, 80 % of it fatty acids) in a mix, in a mix, in a mix.
+        Dim oil = Feed("Oil", 100, 0, 0)
+        oil.EE = 50 : oil.TFA_EE = 80
+        Dim inner As New clsComposite("Inner", "Test", "3", "JALNENEX", New ArrayList From {oil, corn}, New List(Of Single) From {1, 1})
+        Dim outer As New clsComposite("Outer", "Test", "4", "JALNENEX", New ArrayList From {inner}, New List(Of Single) From {1})
+        Dim top As New clsComposite("Top", "Test", "5", "JALNENEX", New ArrayList From {outer}, New List(Of Single) From {1})
+        Assert.Equal(20.0!, inner.TFA_EE, 3)
+        Assert.Equal(inner.TFA_EE, outer.TFA_EE, 3)
+        Assert.True(top.ContainsFeed(oil.ID, True))
+    End Sub
+
+    <Fact>
+    Public Sub Feed_and_recipe_values_stay_finite_and_survive_a_copy()
+        ' %DM values given while CP and NDF are still 0 store no infinite share.
+        Dim f = Feed("Premix", 95, 0, 0)
+        f.NDIP_DM = 2 : f.ADIP_DM = 1 : f.Lignin_DM = 3
+        Assert.Equal({0!, 0!, 0!}, {f.NDIP, f.ADIP, f.Lignin})
+        ' 3 kg DM of hay (88 % DM) and 1 kg DM of corn (50 % DM) are 3 / 0.88 + 2 kg as fed.
+        Dim r As New clsRecipe("Ration", New ArrayList From {Feed("Hay", 88, 18, 45), Feed("Corn", 50, 9, 10)}, New List(Of Single) From {3, 1})
+        Assert.Equal(4.0!, r.Get_TotalDMFed(3 / 0.88! + 2), 3)
+        r.Milk_Feed_IDs = New List(Of String) From {"Milk-1"}
+        Assert.Equal(r.Milk_Feed_IDs, New clsRecipe(r).Milk_Feed_IDs)
+    End Sub
+
     Private Shared Function Growth(ebg As Single, swg As Single, dietNEg As Single, dietMEng As Single) As clsGrowth
         Dim g As New clsGrowth("Cattle", False, 600, 330, 280, 300, ebg, swg, swg, 0, 0, dietNEg, dietMEng, New Single(9) {}, 8, 0, 0, "")
         g.Evaluate()
