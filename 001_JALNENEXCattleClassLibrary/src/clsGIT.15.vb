@@ -21,8 +21,12 @@ Partial Public Class clsGIT
 
         _Singleton_DMamts(FeedID) += DM_Amt_Diff
         ' Keeps the feed's DM amount at zero or above when the removal is larger than what is
-        ' present.
-        If _Singleton_DMamts(FeedID) < 0 Then _Singleton_DMamts(FeedID) = 0
+        ' present; the totals then drop only by what was present.
+        If _Singleton_DMamts(FeedID) < 0 Then
+            DM_Amt_Diff -= _Singleton_DMamts(FeedID)
+            AF_Amt_Diff = DM_Amt_Diff / (DM / 100.0!)
+            _Singleton_DMamts(FeedID) = 0
+        End If
 
         _TotalDMFed += DM_Amt_Diff
         _Ration_TotalDMFed += DM_Amt_Diff
