@@ -142,8 +142,9 @@ Public Class CattleTests
         Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 8), C)
         C.Remove_Ration_Feed(Mix.ID)
         Assert_Same_Supply(Afresh(C, 10, 4, 9, 0, 0), C)
-        ' Taking more than the silage's 10 kg DM away takes only those 10 kg off the total.
+        ' Taking more than the silage's 10 kg DM away, as DM or as fed, takes only those 10 kg off the total.
         C.GIT.Edit_DM_Feed_Amount(Silage.ID, -15)
+        C.GIT.Edit_AF_Feed_Amount(Silage.ID, -15)
         Assert.Equal(13.0!, C.GIT.Ration_TotalDMFed, 3)
     End Sub
 

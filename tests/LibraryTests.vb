@@ -43,6 +43,8 @@ Public Class LibraryTests
         Dim top As New clsComposite("Top", "Test", "5", "JALNENEX", New ArrayList From {outer}, New List(Of Single) From {1})
         Assert.Equal(20.0!, inner.TFA_EE, 3)
         Assert.Equal(inner.TFA_EE, outer.TFA_EE, 3)
+        ' The as-fed mix optimizer counts the inner mix's fatty acids (% of DM) once, per kg as fed.
+        Assert.Equal(inner.TFA_EE / 100 * inner.DM / 100, New clsMixOptimizer_AF(outer, 1000).Get_Mix_Nutrient_Coefficient(outer, "TFA_EE", inner), 4)
         Assert.True(top.ContainsFeed(oil.ID, True))
     End Sub
 
