@@ -91,6 +91,19 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub A_group_is_not_moved_into_a_barn_that_holds_a_group_of_its_name()
+        ProgramStart.Start()
+        Build_Farm("Move Farm", {12, 6, 2})
+        Assert.Equal("OK", Action__Create_Location("Shed"))
+        Assert.Equal("OK", Action__Create_Cattle("Shed", "Cows", "Lactating Dairy Cow"))
+        ' The move is refused, as the cattle screens show it, and neither the farm nor its file changes.
+        Assert.Throws(Of ApplicationException)(Function() Action__Edit_Cattle("Barn", "Cows", "Location", "Barn", "Shed"))
+        Assert.Equal({"Cows"}, Farm.Locations("Shed").Cattle_Groups.Select(Function(G) G.Name))
+        Assert.Equal("Lact 1", Farm.Locations("Barn").Cattle("Cows").Recipe)
+        Assert.Equal("Lact 1", FarmDB_Get_Cattle("Barn", "Cows").RecipeName)
+    End Sub
+
+    <Fact>
     Public Sub Without_auto_save_edits_reach_the_farm_file_only_when_it_is_saved()
         ProgramStart.Start()
         Dim Path = Build_Farm("Manual Save", {12, 6, 2})

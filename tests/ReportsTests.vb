@@ -397,6 +397,38 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Custom_report_shows_days_as_days_and_placeholders_for_a_group_without_a_recipe()
+        Dim C = MakeGroup("Custom Values Farm")
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Dry Cows", "Lactating Dairy Cow"))
+        Dim Dry As New clsCattle(FarmDB_Get_Cattle("Barn", "Dry Cows"), "N/A", True)
+        S.Default.Metric = False
+        Try
+            Assert.True(C.DaysInPeriod > 0)
+            Assert.Equal(CSng(C.DaysInPeriod), CSng(Get_CR_Input_Output_Value(C, "Days In Period")))
+        Finally
+            S.Default.Metric = True
+        End Try
+        Assert.Equal("", Get_CR_Input_Output_Value(Dry, "Recipe"))
+        Assert.Equal(0.0F, CSng(Get_CR_Input_Output_Value(Dry, "Cost")))
+        Assert.Equal(-999.0F, CSng(Get_CR_Input_Output_Value(Dry, "DM (%)")))
+    End Sub
+
+    <Fact>
+    Public Sub Feeding_sheet_splits_a_partly_top_dressed_feed_without_counting_its_dry_matter_twice()
+        Dim C = MakeGroup("Top Dress Farm")
+        Dim ID = C.Ration.Recipe.FeedID(0)
+        C.Ration.Recipe.Set_per_Topdress(ID, 25)
+        Dim R As New clsCR_Cattle(C, True)
+        Dim Row = R.FeedingSheet_Feeds.Single(Function(F) F.FeedID = ID)
+        ' 12 kg DM of the feed: a quarter goes on top, the rest stays in the mix.
+        Near(3, R.FeedingSheet_Topdress_Feeds.Single(Function(F) F.FeedID = ID).DMFed)
+        Near(9, Row.DMFed)
+        Near(100 * 9 / 24, Row.perDM)
+        Near(100 * Row.AsFed / C.Ration.TotalAsFed, Row.perAF)
+        Near(24, R.FeedingSheet_Feeds.Sum(Function(F) F.DMFed) + 3)
+    End Sub
+
+    <Fact>
     Public Sub Captured_outputs_are_read_back_for_the_historical_report()
         Dim C = MakeGroup("Captured Farm")
         Dim Before = Now.AddSeconds(-1)
