@@ -258,6 +258,25 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Settings_file_of_an_older_format_reads_back_and_copies_with_empty_monthly_templates()
+        New_Farm("Old Settings Farm")
+        Dim Folder = IO.Path.Combine(DataFolder, "Settings Files")
+        IO.Directory.CreateDirectory(Folder)
+        Dim Old As New clsCattle_Settings_PRE_03_15_2015("OLDCO", "")
+        Old.Company_Name = "Old Hill Co"
+        Dim Path = Folder & "\Old.jalnenex_cattle_settings"
+        Using fs = IO.File.Create(Path)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(fs, Old)
+        End Using
+        Dim Read = Get_dotCattle_Settings(Path)
+        Assert.Equal("Old Hill Co", Read.Company_Name)
+        ' The generator and a later read copy it; its monthly template lists are there, empty.
+        Dim Copy As New clsCattle_Settings(Read)
+        Assert.Empty(Copy.ENV_Templates)
+        Assert.Empty(Copy.ACT_Templates)
+    End Sub
+
+    <Fact>
     Public Sub Herd_CSV_import_fills_matched_groups_from_the_file_and_skips_values_out_of_range()
         New_Farm("Herd Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))
