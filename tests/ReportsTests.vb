@@ -397,6 +397,18 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Report_snapshots_hide_a_protected_feeds_analysis_and_price_with_the_farm_they_are_given()
+        Dim C = MakeGroup("Snapshot Farm")
+        Dim Fd As clsFeed = C.Ration.Feeds(0)
+        Assert.Equal(-999.0F, New CR_Feeds(Fd, True).IUN_Ross)
+        Dim F As New clsFarm("Other Farm")
+        F.NetMilkPrice = Farm.NetMilkPrice + 0.1F
+        Dim M As New clsCR_Misc_Outputs(F, C)
+        Assert.Equal(C.IOFC(F.UseMilkComponentPricing, F.NetMilkPrice, F.ProteinPrice, F.FatPrice, F.OtherSolidsPrice, F.TotalPremiums, F.TotalDeductions, F.ppd, F.NetAnimalValue), M.IOFC)
+        Near(C.Ration.TotalCost / F.NetMilkPrice, M.Milk_To_Cover_Feed_Costs)
+    End Sub
+
+    <Fact>
     Public Sub Custom_report_shows_days_as_days_and_placeholders_for_a_group_without_a_recipe()
         Dim C = MakeGroup("Custom Values Farm")
         Assert.Equal("OK", Action__Create_Cattle("Barn", "Dry Cows", "Lactating Dairy Cow"))
