@@ -443,7 +443,8 @@ Public Class CattleScreensTests
                              Assert.Equal(2, M.optCattle.Count)
                              Return M.optCattle.Sum(Function(C) C.NumAnimals * C.Ration.Recipe.Get_DMamt(Enumerable.Range(0, 4).First(Function(i) C.Ration.Recipe.FeedID(i) = Corn), C.TotalDMFed))
                          End Function
-        Dim Stock As Single = 30 * 1000 / 100 ' kg a day
+        ' The stock bounds the dry matter the groups eat: 30 t as fed over 100 days.
+        Dim Stock As Single = 30 * 1000 / 100 * FarmDB_Get_Singleton_Feed(Farm(Corn), Nothing).DM / 100 ' kg DM a day
 
         With_Modals(Sub() F.btnOptimize_wo_Inventory.PerformClick())
         Dim Free As Single = CornPerDay()

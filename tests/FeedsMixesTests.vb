@@ -203,6 +203,17 @@ Public Class FeedsMixesTests
         For i = 0 To Fds.Length - 1
             Assert.Equal(100, FPA.PredOverSuppDepValuesDM(i), 1)
         Next
+
+        ' One price off the line and the first feed taken twice: the standard error divides by
+        ' the observations less the two fitted parameters, and the tied pair gets two ranks.
+        Dim Off = DisplayPerTon((50 + 10 * Fds(1).CP) * Fds(1).DM / 100)
+        Action__Edit_Feed("Farm", Fds(1).Name, Fds(1).Source, Fds(1).SourceID, Fds(1).Mill_ID, "Working Price", Off, Off * 1.2, Action_Caller.Feeds_Screen)
+        FPAFeeds = CreateFPAFeedsFromclsFeeds(Nothing, New List(Of String) From {"CP"}, Nothing, False)
+        FPAFeeds.Add(CreateFPAFeedsFromclsFeeds(Nothing, New List(Of String) From {"CP"}, Nothing, False)(0))
+        FPA = New clsFPA(FPAFeeds, "WorkingPrice_DM", New List(Of String) From {"CP"})
+        Assert.False(FPA.RegressionFailed)
+        Assert.Equal(Math.Sqrt(FPA.PredMinusSuppDepValuesDM.Sum(Function(D) D * D) / (5 - 2)), FPA.StandardError, 6)
+        Assert.Equal(New Integer() {1, 2, 3, 4, 5}, FPAFeeds.Select(Function(F) F.FeedRank).OrderBy(Function(R) R).ToArray)
     End Sub
 
     <Fact>

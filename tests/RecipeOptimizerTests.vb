@@ -197,6 +197,20 @@ Public Class RecipeOptimizerTests
         Assert.Equal("NO SOLUTION FOUND", DMOpt.Optimize())
         Assert.Null(DMOpt.optMix)
         Assert.EndsWith("CP", DMOpt.Result)
+
+        ' With the meal held to at least 600 kg DM the CP maximum can't be met: CP is named, on
+        ' either basis, instead of the model failing as infeasible.
+        Mix.Set_Feed_Constraint(New MixFeedConstraint With {.FeedID = IDs(3), .Selected = True, .MinVal = 600, .MaxVal = 1000})
+        DMOpt = New clsMixOptimizer_DM(Mix, 1000)
+        Assert.Equal("NO SOLUTION FOUND", DMOpt.Optimize())
+        Assert.EndsWith("CP", DMOpt.Result)
+        AFOpt = New clsMixOptimizer_AF(Mix, 1000)
+        Assert.Equal("NO SOLUTION FOUND", AFOpt.Optimize())
+        Assert.EndsWith("CP", AFOpt.Result)
+
+        ' A mix taken as a feed counts like a single feed: Ash per kg as fed, NDIP_DM per kg DM.
+        Assert.Equal(Mix.Ash / 100 * Mix.DM / 100, AFOpt.Get_Mix_Nutrient_Coefficient(Mix, "Ash", Mix), 5)
+        Assert.Equal(Mix.NDIP_DM / 100, DMOpt.Get_Mix_Nutrient_Coefficient(Mix, "NDIP_DM", Mix), 5)
     End Sub
 
     <Fact>
