@@ -326,7 +326,7 @@ Partial Public Class frmSheepGoats
                 Dim grpNameBase As String = GroupName.Substring(8)
                 If grpNameBase.EndsWith(")") Then
                     Dim parenStart As Integer = grpNameBase.LastIndexOf(" (")
-                    grpNameBase = grpNameBase.Remove(parenStart)
+                    If parenStart >= 0 Then grpNameBase = grpNameBase.Remove(parenStart)
                 End If
                 index = 1
                 While (1 = 1)
