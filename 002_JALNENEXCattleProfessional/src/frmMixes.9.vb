@@ -65,6 +65,7 @@ Partial Public Class frmMixes
                 Catch ex As Exception
                     MsgBox(RM.GetString("The Unlocking operation for this feed failed.") & vbCrLf & RM.GetString("Reason") & "  " & ex.Message, MsgBoxStyle.Information, RM.GetString("Feed Unlock Failed"))
                     SetUp("", False)
+                    Exit Sub
                 End Try            
             End If
 
