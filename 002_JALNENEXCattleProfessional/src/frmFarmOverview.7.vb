@@ -225,17 +225,20 @@ Partial Public Class frmFarmOverview
             Case "Days In Period"
                 Dim tempStart As Object = Farm.Locations(useLocID).Cattle(entryHDR).PeriodDate_End
                 Dim tempEnd As Object = Farm.Locations(useLocID).Cattle(entryHDR).PeriodDate_Start.AddDays(CInt(goodVal))
+                Action__Edit_Cattle(useLocID, entryHDR, "PeriodDate_End", tempStart, tempEnd, Action_Caller.Tree, True)
             Case "PeriodDate_Start"
                 Dim oldDays As Integer = Farm.Locations(useLocID).Cattle(entryHDR).PeriodDate_End.Subtract(CDate(goodVal)).Days
-                If oldDays >= 0 Then
+                If oldDays > 0 Then
                     Dim entryDIP As Object = Farm.Locations(useLocID).Cattle(entryHDR).DaysInPeriod
                     Dim newDIP As Object = oldDays
+                    Action__Edit_Cattle(useLocID, entryHDR, "Days In Period", entryDIP, newDIP, Action_Caller.Tree, True)
                 End If
             Case "PeriodDate_End"
                 Dim newDayDiff As Integer = CDate(goodVal).Subtract(Farm.Locations(useLocID).Cattle(entryHDR).PeriodDate_Start).Days
-                If newDayDiff >= 0 Then
+                If newDayDiff > 0 Then
                     Dim entryDIP As Object = Farm.Locations(useLocID).Cattle(entryHDR).DaysInPeriod
                     Dim newDIP As Object = newDayDiff
+                    Action__Edit_Cattle(useLocID, entryHDR, "Days In Period", entryDIP, newDIP, Action_Caller.Tree, True)
                 End If
         End Select
 
