@@ -81,6 +81,45 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Cattle_screen_keeps_the_period_dates_and_the_days_in_period_in_step()
+        New_Farm("Period Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Heifers", "Replacement Heifer"))
+        Action__Edit_Cattle("Barn", "Heifers", "How To Compute Gain?", "", "Use Period In/Out", Action_Caller.Tree)
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        ' A typed length moves the end date, and a typed end date gives the length.
+        Type_In(Cattle_Screen.fpCattleInputs, "Barn", "Heifers", "PeriodDate_Start", "2024-01-01")
+        Type_In(Cattle_Screen.fpCattleInputs, "Barn", "Heifers", "Days In Period", "90")
+        Assert.Equal(#3/31/2024#, Farm.Locations("Barn").Get_Group("Heifers").PeriodDate_End)
+        Assert.Equal(#3/31/2024#, Stored("Barn", "Heifers").PeriodDate_End)
+        Type_In(Cattle_Screen.fpCattleInputs, "Barn", "Heifers", "PeriodDate_End", "2024-05-01")
+        Close_Screen(Cattle_Screen)
+        Assert.Equal(#5/1/2024#, Stored("Barn", "Heifers").PeriodDate_End)
+        Assert.Equal(121, Stored("Barn", "Heifers").DaysInPeriod)
+    End Sub
+
+    <Fact>
+    Public Sub Cattle_screen_paste_on_the_all_sheet_of_a_group_whose_barn_was_deleted_adds_nothing()
+        New_Farm("Paste Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Location("Lot"))
+        Assert.Equal("OK", Action__Create_Location("Pen"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Show_Cattle_Screen()
+        curScreen = "Cattle Inputs"
+        Cattle_Screen.Cattle_Copy("Barn", "Cows")
+        Action__Delete_Location("Barn")
+        Cattle_Screen.fpCattleInputs.ActiveSheetIndex = 0
+        Assert.Equal(RM.GetString("All Barns & Lots"), Cattle_Screen.fpCattleInputs.ActiveSheet.SheetName)
+        Cattle_Screen.Cattle_Paste()
+        Close_Screen(Cattle_Screen)
+        Assert.Equal({"Lot", "Pen"}, Farm.Location_Names)
+        Assert.Empty(Farm.Locations("Lot").Cattle_Names)
+        Assert.Empty(Farm.Locations("Pen").Cattle_Names)
+    End Sub
+
+    <Fact>
     Public Sub Cattle_screen_keeps_each_value_on_its_row_when_a_weight_is_typed()
         New_Farm("Rows Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))

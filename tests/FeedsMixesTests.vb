@@ -150,6 +150,23 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub Composites_screen_saves_the_amounts_of_a_mix_that_holds_no_feed()
+        NewFarm("Empty Mix")
+        Bring("Corn Silage", "JAL001")
+        Dim CompID = NewMix("Empty")
+        Dim Screen As New frmComposites
+        Try
+            Screen.SetUp(CompID)
+            ' Save Changes on either basis: the total as-fed amount is 0.
+            Assert.True(Screen.EditComposite_DMamts())
+            Assert.True(Screen.EditComposite_AFamts())
+            Assert.Equal(0D, Screen.nudAFAmt.Value)
+        Finally
+            Close_Screen(Screen)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Mixes_job_amounts_set_on_the_mixes_screen_give_the_saved_mix_and_its_outputs()
         NewFarm("Mixes Job")
         Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Barley Grain Rolled", "JAL005")
