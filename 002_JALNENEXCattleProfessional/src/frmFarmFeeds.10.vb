@@ -659,19 +659,16 @@ Partial Public Class frmFarmFeeds
                     .Cells(Row, c).Value = Fd.Inputted_RUP             '195          Inputted_RUP
                     c += 1
                     ' Shows RUP as a percent of CP. For example, Inputted_RUP 8 with CP 20 gives 8
-                    ' / 0.2 = 40. The 100.0! literal makes this a floating-point division, so a CP
-                    ' of zero shows Infinity, or NaN when RUP is also zero, rather than raising an
-                    ' error.
-                    .Cells(Row, c).Value = Fd.Inputted_RUP / (Fd.CP / 100.0!)
+                    ' / 0.2 = 40. A CP of zero shows 0.
+                    .Cells(Row, c).Value = If(Fd.CP <> 0, Fd.Inputted_RUP / (Fd.CP / 100.0!), 0)
                     c += 1
                     ' Shows whatever part of CP is not RUP. For example, CP 20 and Inputted_RUP 8
                     ' give 12.
                     .Cells(Row, c).Value = Fd.CP - Fd.Inputted_RUP   '196   Inputted_RDP
                     c += 1
                     ' This is the complement of the previous column: with RUP at 40 percent of CP,
-                    ' this cell shows 100 - 40 = 60. A CP of zero passes the same Infinity or NaN
-                    ' into this cell.
-                    .Cells(Row, c).Value = 100.0! - Fd.Inputted_RUP / (Fd.CP / 100.0!)
+                    ' this cell shows 100 - 40 = 60.
+                    .Cells(Row, c).Value = 100.0! - If(Fd.CP <> 0, Fd.Inputted_RUP / (Fd.CP / 100.0!), 0)
                     c += 1
                     ' Same nesting as the NEl column on the Quick View tab: DisplayPerWeight
                     ' first, then DisplayEnergy.
