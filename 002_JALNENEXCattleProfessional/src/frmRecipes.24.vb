@@ -503,7 +503,7 @@ Partial Public Class frmRecipes
                             Exit Sub
                         Else
                             MsgBox(RM.GetString("The feed password you entered is incorrect.") & "  " & _
-                            RM.GetString(RM.GetString("Please try again.")), MsgBoxStyle.Information, RM.GetString("Incorrect Password"))
+                            RM.GetString("Please try again."), MsgBoxStyle.Information, RM.GetString("Incorrect Password"))
                             EnteredPwd = ""
                             done = False
                         End If
