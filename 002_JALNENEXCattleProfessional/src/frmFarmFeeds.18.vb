@@ -35,8 +35,6 @@ Partial Public Class frmFarmFeeds
 
         Dim holdValue As Object = Feeds_Expanded_holdVal
 
-        ' No held value means no edit is in progress, so nothing is checked or saved.
-        If Feeds_Expanded_holdVal Is Nothing Then Return "OK"
         If SettingUp Then Return "OK"
         ' Column 0 is never handled here.
         If col = 0 Then Return "EXIT"
