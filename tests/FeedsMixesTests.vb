@@ -115,6 +115,34 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub Feeds_screen_keeps_the_saved_feed_type_and_a_typed_price_per_ton()
+        ' The Mix type picked before (saved as "Composite") is shown again.
+        MySettings.Default.FarmFeeds_FeedType = "Composite"
+        Try
+            On_Feeds_Screen("Kept Feed Type")
+            Assert.Equal("Composite", MySettings.Default.FarmFeeds_FeedType)
+            Assert.Equal("Mix", Farm_Feeds_Screen.cboFeedType.Text)
+        Finally
+            MySettings.Default.FarmFeeds_FeedType = "Non-Composite"
+            Close_Screen(Farm_Feeds_Screen)
+        End Try
+        ' A price typed per 100 lb: the row's record holds the per-ton price that was saved.
+        Dim F = On_Feeds_Screen("Price Per 100")
+        MySettings.Default.Metric = False
+        Try
+            Dim FF = Farm_Feeds_Screen
+            FF.SetUp_Feeds()
+            Dim Row = Grid_Row(F.ID)
+            With_Modals(Sub() Type_In(FF.fpFeeds_Simple, Row, 12, "12.5"))
+            Dim Saved = FarmDB_Get_Singleton_Feed(Farm(F.ID), Nothing).WorkingPrice
+            Assert.Equal(RetrievePerTon(250), Saved, 2)
+            Assert.Equal(Saved, CType(Field(FF, "Feeds_Simple_Feeds"), List(Of Fd))(Row).WorkingPrice, 2)
+        Finally
+            MySettings.Default.Metric = True
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Edit_feed_dialog_keeps_a_typed_value()
         Dim F = On_Feeds_Screen("Edit CP")
         Dim FF = Farm_Feeds_Screen, Row = Grid_Row(F.ID)
@@ -128,6 +156,29 @@ Public Class FeedsMixesTests
                         Return True
                     End Function)
         Assert.Equal(47.5, FarmDB_Get_Singleton_Feed(Farm(F.ID), Nothing).CP, 3)
+    End Sub
+
+    <Fact>
+    Public Sub Edit_feed_dialog_shows_rup_and_rdp_of_cp_for_a_feed_without_protein()
+        New_Farm("No Protein")
+        UserID = MySettings.Default.UserID
+        Dim F = Bring("Limestone", "JAL007")
+        Run(MainForm, "mnuBtnFeeds_Click", Nothing, EventArgs.Empty)
+        Dim FF = Farm_Feeds_Screen, Row = Grid_Row(F.ID), Shown As New Dictionary(Of String, Single)
+        Run(FF, "fpFeeds_Simple_CellClick", FF.fpFeeds_Simple, Activator.CreateInstance(GetType(CellClickEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {Row, 1, False, False}, Nothing))
+        With_Modals(Sub() Run(FF, "fpFeeds_Simple_ButtonClicked", FF.fpFeeds_Simple, Cell_Event(Row, 1)),
+                    Function(G)
+                        If Not TypeOf G Is frmEditFeed Then Return False
+                        Dim S = CType(G, frmEditFeed).fpFeed.Sheets(0)
+                        For r = 0 To S.RowCount - 1
+                            If {"RUP_CP", "RDP_CP"}.Contains(CStr(S.Rows(r).Tag)) Then Shown(CStr(S.Rows(r).Tag)) = CSng(S.Cells(r, 2).Value)
+                        Next
+                        G.Close()
+                        Return True
+                    End Function)
+        Assert.Equal(0.0F, F.CP)
+        Assert.Equal(0.0F, Shown("RUP_CP"))
+        Assert.Equal(100.0F, Shown("RDP_CP"))
     End Sub
 
     <Fact>
