@@ -272,8 +272,8 @@ Partial Public Class frmFarmOverview
         Dim Ergovaline As String = RM.GetString("N/A")
         Dim NonProcessed_RUP As String = Comp.Inputted_RUP
         ' This gives Inputted_RUP as a percent of CP. For example, RUP 6 with CP 16 gives 6 / 0.16
-        ' = 37.5.
-        Dim RupCp As String = Comp.Inputted_RUP / (Comp.CP / 100)
+        ' = 37.5. A CP of zero gives 0.
+        Dim RupCp As String = If(Comp.CP <> 0, Comp.Inputted_RUP / (Comp.CP / 100), 0)
         ' This uses the same units as CP, not a percent of CP. CP 16 minus RUP 6 gives 10.
         Dim UiPCp As String = Comp.CP - Comp.Inputted_RUP
         ' This is the complement of RupCp on a 0–100 scale. With RupCp 37.5 it gives 62.5. The
