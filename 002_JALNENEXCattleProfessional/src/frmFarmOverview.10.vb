@@ -627,7 +627,7 @@ Partial Public Class frmFarmOverview
             End If
             row += 1
             LastCattleRow = row - 1
-            ACT_SHEET.Rows.Count = LastCattleRow
+            ACT_SHEET.Rows.Count = LastCattleRow + 1
 
             ' Sized after all rows are filled, so the width fits the final contents.
             ACT_SHEET.Columns(0).Width = ACT_SHEET.Columns(0).GetPreferredWidth
@@ -890,7 +890,7 @@ Partial Public Class frmFarmOverview
             End If
             row += 1
             LastCattleRow = row - 1
-            ACT_SHEET.Rows.Count = LastCattleRow
+            ACT_SHEET.Rows.Count = LastCattleRow + 1
 
             ACT_SHEET.Columns(0).Width = ACT_SHEET.Columns(0).GetPreferredWidth
             ACT_SHEET = Nothing
