@@ -516,6 +516,9 @@ Public Class CattleScreensTests
         Tree.tvFarm.SelectedNode = Tree.tvFarm.SelectedNode.Nodes.Cast(Of DevComponents.AdvTree.Node).Single(Function(N) N.Text = "Ewes")
         Dim fp As FpSpread = Tree.fpData
         Dim S As SheetView = fp.ActiveSheet
+        ' The sheet keeps its last row, Water Source, on selection and after each edit.
+        Dim Tags = Function() Enumerable.Range(0, S.RowCount).Select(Function(i) CStr(S.Rows(i).Tag))
+        Assert.Contains("Water Source", Tags())
         For Each Pick In {True, False}
             S.SetActiveCell(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = "Meat_Breed"), 0)
             fp.EditMode = True
@@ -525,9 +528,38 @@ Public Class CattleScreensTests
             fp.EditMode = False
             Assert.Equal(Pick, Farm.Locations("Fold").Cattle("Ewes").Meat_Breed)
             Assert.Equal(Pick, Stored("Fold", "Ewes").Meat_Breed)
+            Assert.Contains("Water Source", Tags())
         Next
+        ' A renamed group is renamed in the tree under its barn.
+        Assert.Equal("OK", Action__Rename_Cattle("Fold", "Ewes", "Old Ewes"))
+        Assert.Equal({"Old Ewes"}, Tree.tvFarm.SelectedNode.Parent.Nodes.Cast(Of DevComponents.AdvTree.Node).Select(Function(N) N.Text))
         Close_Screen(Tree)
         SheepGoats = False
+    End Sub
+
+    <Fact>
+    Public Sub Farm_overview_shows_a_mix_and_a_feed_without_protein_and_drops_a_deleted_mix()
+        New_Farm("Tree Mix Farm")
+        Dim ID = Action__Transfer_Feed_To_Farm(New clsComposite("Blend", UserID, "C010101", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim Lime = Action__Transfer_Feed("JALNENEX Feeds", "Farm", "Limestone", "JALNENEX", "JAL007", DefaultMillID, Action_Caller.Feeds_Screen)
+        Run(MainForm, "tbtnTree_Click", MainForm, EventArgs.Empty)
+        Dim Tree As frmFarmOverview = FarmTree
+        Dim Types = Tree.tvFarm.Nodes.Cast(Of DevComponents.AdvTree.Node).Single(Function(N) N.Name = "Feeds").Nodes.Cast(Of DevComponents.AdvTree.Node)
+        Dim Mixes = Types.Single(Function(N) N.Name = "Mix")
+        Dim S As SheetView = Tree.fpData.ActiveSheet
+        Dim Share = Function(Tag As String) CDbl(S.Cells(Enumerable.Range(0, S.RowCount).First(Function(r) CStr(S.Rows(r).Tag) = Tag), 1).Value)
+        Tree.tvFarm.SelectedNode = Types.SelectMany(Function(T) T.Nodes.Cast(Of DevComponents.AdvTree.Node)).Single(Function(N) N.Name = Lime)
+        Assert.Equal("Feed", Field(Tree, "curValues"))
+        ' Limestone has no CP, so its RUP share of CP shows as 0 and its RDP share as 100.
+        Assert.Equal({0.0, 100.0}, {Share("RUP_CP"), Share("RDP_CP")})
+        Tree.tvFarm.SelectedNode = Mixes.Nodes.Cast(Of DevComponents.AdvTree.Node).Single(Function(N) N.Name = ID)
+        Assert.Equal("Composite", Field(Tree, "curValues"))
+        Assert.Equal(ID, CType(Field(Tree, "Comp"), clsComposite).ID)
+        Dim F As Fd = Farm(ID)
+        With_Modals(Sub() Action__Delete_Feed("Farm", F.Name, F.Source, F.SourceID, F.Mill_ID, Action_Caller.Composites_Screen))
+        Assert.DoesNotContain(ID, Farm.FeedIDs)
+        Assert.Empty(Mixes.Nodes)
+        Close_Screen(Tree)
     End Sub
 
 End Class
