@@ -284,10 +284,8 @@ Partial Public Class frmCSVImport
             Dim xmldoc As New Xml.XmlDocument
             xmldoc.Load(importFilePath)
             Dim fieldList As New List(Of String)
-            Dim xmlNodeList As Xml.XmlNodeList = xmldoc.ChildNodes
-            ' Assumes the second top-level node, after the XML declaration, is the root and that
-            ' its children are the records.
-            xmlNodeList = xmlNodeList.Item(1).ChildNodes
+            ' The children of the root element are the records.
+            Dim xmlNodeList As Xml.XmlNodeList = xmldoc.DocumentElement.ChildNodes
             ' The field list is the union of attribute names over all records, in first-seen
             ' order, with no duplicates.
             For i = 0 To xmlNodeList.Count - 1
