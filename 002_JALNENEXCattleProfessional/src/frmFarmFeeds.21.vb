@@ -57,10 +57,9 @@ Partial Public Class frmFarmFeeds
                 isComplete = True
                 strPassword = theComposite.Password
                 If strPassword <> "" Then
-                    ' A password on the mix itself always locks the summary. Unlike a single feed,
-                    ' it is not checked against FeedPasswordPresent first, so a known mix password
-                    ' does not unlock it.
-                    confirmPassword = True
+                    ' A password on the mix itself locks the summary unless FeedPasswordPresent
+                    ' finds it, as for a single feed.
+                    If Not Feed_Password_Present(strPassword) Then confirmPassword = True
                 ElseIf theComposite.Feeds.Count > 0 Then
                     Dim loopfeed As Integer
                     'Loop through feeds (or composites nested in the composite), if they are all present it is looked as ok, but if any are not present lock everything
