@@ -84,6 +84,7 @@ Module mod_Reconciling_Feedbanks
             FileInfos = ftpConnection.GetFileInfos()
 
         Catch ex As Exception
+            If ftpConnection IsNot Nothing AndAlso ftpConnection.IsConnected Then ftpConnection.Close()
             Success = False
 
             ' if we did not successfully download then do nothing
@@ -260,6 +261,7 @@ Module mod_Reconciling_Feedbanks
             ftpConnection.TransferType = FTPTransferType.BINARY
             fileInfos = ftpConnection.GetFileInfos()
         Catch ex As Exception
+            If ftpConnection IsNot Nothing AndAlso ftpConnection.IsConnected Then ftpConnection.Close()
             Return ex.Message
         End Try
         ftpConnection.Close()
