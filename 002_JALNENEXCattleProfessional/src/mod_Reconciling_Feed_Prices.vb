@@ -83,6 +83,7 @@ Module mod_Reconciling_Feed_Prices
             FTPC.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.ASCII
             FileInfos = FTPC.GetFileInfos()
         Catch ex As Exception
+            If FTPC IsNot Nothing AndAlso FTPC.IsConnected Then FTPC.Close()
             con_successful = False
         End Try
 
@@ -117,6 +118,7 @@ Module mod_Reconciling_Feed_Prices
             FTPC.TransferType = EnterpriseDT.Net.Ftp.FTPTransferType.ASCII
             FileInfos = FTPC.GetFileInfos()
         Catch ex As Exception
+            If FTPC IsNot Nothing AndAlso FTPC.IsConnected Then FTPC.Close()
             Return ex.Message
         End Try
 
