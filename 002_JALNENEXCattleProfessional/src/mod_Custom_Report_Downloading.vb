@@ -53,6 +53,7 @@ Module mod_Custom_Report_Downloading
             ' Show_Messages False it ends silently.
             myFiles = Con.GetFileInfos()
         Catch ex As Exception
+            If Con IsNot Nothing AndAlso Con.IsConnected Then Con.Close()
             If Show_Messages = True Then
                 Message = RM.GetString("There was a problem connecting to the JALNENEX site.") & vbNewLine & RM.GetString("Please contact JALNENEX for assistance.")
                 MsgBox(Message, MsgBoxStyle.Information, RM.GetString("Download Incomplete"))
@@ -187,6 +188,7 @@ Module mod_Custom_Report_Downloading
             Con.TransferType() = FTPTransferType.BINARY
             myFiles = Con.GetFileInfos()
         Catch ex As Exception
+            If Con IsNot Nothing AndAlso Con.IsConnected Then Con.Close()
             If Show_Messages = True Then
                 Message = RM.GetString("There was a problem connecting to the JALNENEX site.") & vbNewLine & RM.GetString("Please contact JALNENEX for assistance.")
                 MsgBox(Message, MsgBoxStyle.Information, RM.GetString("Download Incomplete"))
