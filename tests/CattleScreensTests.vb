@@ -384,6 +384,41 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Herd_XML_import_without_an_XML_declaration_reads_its_records()
+        New_Farm("Herd XML Farm")
+        Dim Folder = IO.Path.Combine(DataFolder, "Herd XML Import")
+        IO.Directory.CreateDirectory(Folder)
+        ' The records as attributes of the root's children, with no declaration before the root.
+        Dim Xml = Folder & "\herd.xml"
+        IO.File.WriteAllText(Xml, "<Herd><Pen Pen=""P7"" Head=""120""/><Pen Pen=""P8"" Head=""60""/></Herd>")
+        Dim Map = Folder & "\herd.jalnenex_map"
+        IO.File.WriteAllText(Map, "Pen,Head" & vbCrLf & "Pen," & vbCrLf & "Pen," & vbCrLf & "Head,Number of Animals" & vbCrLf)
+
+        ' The screen opens on the last map used; none here, and the setting is put back after.
+        Dim Last = MySettings.Default.CSVImportLastDataMappingFileLocation
+        MySettings.Default.CSVImportLastDataMappingFileLocation = ""
+        Dim F As frmCSVImport = MyProject.Forms.frmCSVImport
+        Try
+            F.Show()
+            Dim Seen = With_Modals(Sub()
+                                       F.txtImportFile.Text = Xml
+                                       Run(F, "TxtImportFile_Leave", F, EventArgs.Empty)
+                                       F.txtDataMappingFile.Text = Map
+                                       Run(F, "TxtDataMappingFile_Leave", F, EventArgs.Empty)
+                                   End Sub)
+            Assert.Empty(Seen)
+            Dim GM As SheetView = F.fpsGroupMatch.ActiveSheet
+            Assert.Equal({"P7", "P8"}, {GM.Cells(3, 0).Text, GM.Cells(4, 0).Text})
+            Dim IM As SheetView = F.fpsImport.ActiveSheet
+            Dim Head = Enumerable.Range(0, IM.ColumnCount).First(Function(c) CStr(IM.Cells(0, c).Value) = RM.GetString("Number of Animals"))
+            Assert.Equal({"120", "60"}, {IM.Cells(1, Head).Text, IM.Cells(2, Head).Text})
+        Finally
+            With_Modals(Sub() F.Close())
+            MySettings.Default.CSVImportLastDataMappingFileLocation = Last
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CPM_session_import_creates_barn_recipe_feeds_and_group_and_refuses_a_recipe_twice()
         New_Farm("CPM Farm")
         Dim Folder = IO.Path.Combine(DataFolder, "CPM Files")
