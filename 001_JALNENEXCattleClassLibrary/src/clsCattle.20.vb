@@ -577,8 +577,8 @@ Partial Public Class clsCattle
         If Species = "Cattle" Then
             ' Dairy cattle, and any cattle under the flag tested at the top, subtract from the
             ' _Avail supply, as sheep and goat balances do, while beef balances subtract from the
-            ' raw _GIT totals. The ratios at the end use
-            ' _Avail for every animal, so a beef balance and its ratio rest on different supplies.
+            ' raw _GIT totals. The ratios at the end use _Avail for every animal, so a beef balance
+            ' and its ratio rest on different supplies.
             If _BreedType = "Dairy" Or Always_Use_Dairy_Min_Req_and_Supply Then
                 _Ca_Balance = _GIT.Ca_Total_Avail - _Total_Ca_Req
                 _P_Balance = _GIT.P_Total_Avail - _Total_P_Req

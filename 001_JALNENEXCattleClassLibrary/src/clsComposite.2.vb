@@ -726,8 +726,8 @@ Partial Public Class clsComposite
                 Return True
               End If
             ElseIf TypeOf (Me(i)) Is clsComposite Then
-              ' Like ContainsFeed with CheckInsideComposites set, this recurses through every level of nesting. The FeedType
-              ' match is exact and case-sensitive.
+              ' Like ContainsFeed with CheckInsideComposites set, this recurses through every level
+              ' of nesting. The FeedType match is exact and case-sensitive.
               If CType(Me(i), clsComposite).Has_Calf_Liquid_Feed = True Then Return True
             End If
           Next

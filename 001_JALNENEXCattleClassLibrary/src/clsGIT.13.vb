@@ -79,8 +79,6 @@ Partial Public Class clsGIT
         Catch ex As System.ApplicationException
             Dim ErrString As String = "Error creating Rumen object:" & vbCrLf & vbTab & ex.Message
             Throw New System.ApplicationException(ErrString, ex)
-        Catch ex As Exception
-            Throw
         End Try
         ' The rumen must be evaluated before the lower tract is built, because the lower tract's
         ' constructor reads the rumen's results.
@@ -108,8 +106,6 @@ Partial Public Class clsGIT
         Catch ex As System.ApplicationException
             Dim ErrString As String = "Error creating Lower Tract object:" & vbCrLf & vbTab & ex.Message
             Throw New System.ApplicationException(ErrString, ex)
-        Catch ex As Exception
-            Throw
         End Try
         ' The lower tract must be evaluated before the fecal object is built from its flows and
         ' absorptions.
@@ -152,8 +148,6 @@ Partial Public Class clsGIT
         Catch ex As System.ApplicationException
             Dim ErrString As String = "Error creating Fecal object:" & vbCrLf & vbTab & ex.Message
             Throw New System.ApplicationException(ErrString, ex)
-        Catch ex As Exception
-            Throw
         End Try
         ' The fecal totals read below exist only after this evaluation.
         _Fecal.Evaluate()

@@ -424,7 +424,6 @@ Public Class clsMultiGroupOptimizer
 
                 Dim FdID As String
                 Dim f As Fd
-                Dim invAmt_lb As Single
                 Dim invDays As Int32
                 Dim ShrinkPer As Single
                 Dim AllowablePer As Single
@@ -435,7 +434,6 @@ Public Class clsMultiGroupOptimizer
                     ' Need to change to inventory amounts, inventory days, shrink factors, and percentages of available inventory.
                     FdID = UniqueFeedIDs(I)
                     f = Farm(FdID)
-                    invAmt_lb = f.InventoryAmount * 1000.0F
                     invDays = f.InventoryDays
                     ShrinkPer = f.ShrinkPercentage
                     AllowablePer = f.MinPercentageUsed
@@ -443,8 +441,8 @@ Public Class clsMultiGroupOptimizer
                     ' after shrink, times DM %, divided by InventoryDays (0 when InventoryDays is 0
                     ' or less); the minimum is that times MinPercentageUsed %. Example: stock 10, 5%
                     ' shrink, 88% DM, 60%, 30 days gives ≈ 167.2 and ≈ 278.67.
-                    AllowableAmt = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID)) * (AllowablePer / 100.0F)
                     FeedAmt = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID))
+                    AllowableAmt = FeedAmt * (AllowablePer / 100.0F)
                     opt_MinTotalJalnenex.Add(FdID, AllowableAmt)
                     opt_MaxTotalJalnenex.Add(FdID, FeedAmt)
                 Next
@@ -496,12 +494,11 @@ Public Class clsMultiGroupOptimizer
 
         Dim f As Fd = Farm(FdID)
 
-        Dim invAmt_lb As Single = f.InventoryAmount * 1000.0F
         Dim invDays As Int32 = f.InventoryDays
         Dim ShrinkPer As Single = f.ShrinkPercentage
         Dim AllowablePer As Single = f.MinPercentageUsed
-        Dim AllowableAmt As Single = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID)) * (AllowablePer / 100.0F)
         Dim FeedAmt As Single = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID))
+        Dim AllowableAmt As Single = FeedAmt * (AllowablePer / 100.0F)
         ' Remove returns False instead of throwing for an unknown ID, so this also adds limits for
         ' a feed that had none.
         opt_MinTotalJalnenex.Remove(FdID)

@@ -159,10 +159,9 @@ Partial Public Class frmCSVImport
 
             Dim eleHeights As New List(Of String)
 
-            Dim allNodes As XmlNodeList = doc.ChildNodes
             ' The document element is taken as the root, whether or not an XML declaration
             ' precedes it. The root's children are the records.
-            allNodes = doc.DocumentElement.ChildNodes
+            Dim allNodes As XmlNodeList = doc.DocumentElement.ChildNodes
 
             Dim allKeysPaired = New List(Of String)
 

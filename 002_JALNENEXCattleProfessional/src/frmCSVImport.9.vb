@@ -68,7 +68,6 @@ Partial Class frmCSVImport
                 Dim xmlDoc As New Xml.XmlDocument
                 xmlDoc.Load(importFilePath)
                 Dim xRow As Xml.XmlNodeList
-                xRow = xmlDoc.ChildNodes
                 ' The document's root element is used. Each child of the root is one record, and
                 ' it fills grid row index + 3.
                 xRow = xmlDoc.DocumentElement.ChildNodes

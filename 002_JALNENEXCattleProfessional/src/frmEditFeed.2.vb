@@ -2212,8 +2212,8 @@ Partial Public Class frmEditFeed
 
 
             ' The label column takes its width from its own preferred width, measured from the
-            ' label text. Because labels do not wrap, any text longer than that width is cut off, not
-            ' spread over extra lines.
+            ' label text. Because labels do not wrap, any text longer than that width is cut off,
+            ' not spread over extra lines.
             .Columns(0).Width = .Columns(0).GetPreferredWidth
             ' Locking the whole column makes the labels read-only. The toggle cells stay usable
             ' because each one was unlocked at cell level when it was built.

@@ -780,7 +780,8 @@ PopulateRowsFeedbankFeeds_ExitingTheWithBlock:
     ''' <summary>
     ''' An empty or missing list shows an information box and returns without creating a file.
     ''' Otherwise AllFeedMatches is written to DBPathAndName. The label and tooltip change only if
-    ''' the file exists afterwards. An exception shows a warning box, and the cursor is reset on both paths.
+    ''' the file exists afterwards. An exception shows a warning box, and the cursor is reset on
+    ''' both paths.
     ''' </summary>
     Private Sub HandleSaveMatchingFile(FdMatches As List(Of clsFdMatch), DBPathAndName As String)
         ' This saves the current Feed Matches to the given Feed Matches DB file
