@@ -145,8 +145,8 @@ Partial Public Class frmFeedPricingAnalysis
             .Cells(3, ColNum).Value = ""
             ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
             ColNum = ColNum + 1
-            ' Price is per metric tonne in metric mode and per ton otherwise; the result columns
-            ' below use the same units.
+            ' Price is per metric tonne in metric mode and per ton otherwise; the as-fed result
+            ' columns below use the same units.
             If My.Settings.Metric Then
                 NutUnits = " (" & My.Settings.CurrencyUnits & "/" & RM.GetString("MT") & ")"
 
@@ -174,13 +174,12 @@ Partial Public Class frmFeedPricingAnalysis
                         NutName = NutObject.EnglishUnits
                     End If
                     'Energy has no label on concentration amounts for some reason.
-                    If UCase(NutName.Contains("MCAL")) OrElse UCase(NutName.Contains("MJ")) Then
+                    If UCase(NutName).Contains("MCAL") OrElse UCase(NutName).Contains("MJ") Then
                         ' Energy units come from GetEnergyConcUnits. Every other nutrient looks up
-                        ' its units label from MetricUnits in both unit systems, so NutName only
-                        ' chooses the branch.
+                        ' its units label from NutName, the units of the current unit system.
                         NutUnits = GetEnergyConcUnits()
                     Else
-                        NutUnits = "(" & RM.GetString(NutObject.MetricUnits) & ")"
+                        NutUnits = "(" & RM.GetString(NutName) & ")"
                     End If
 
                     .Cells(2, ColNum).Value = NutObject.ColHeaderName
@@ -205,7 +204,7 @@ Partial Public Class frmFeedPricingAnalysis
             Select Case My.Settings.frmFeedPricingResultsDisplayType
                 Case "Dry Matter"
                     .Cells(2, ColNum).Value = "Value"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     ' The width is read while row 2 still holds the one-word placeholder, so the
                     ' multi-line label set here does not change the stored width; every result
@@ -214,13 +213,13 @@ Partial Public Class frmFeedPricingAnalysis
                     ColNum = ColNum + 1
 
                     .Cells(2, ColNum).Value = "Actual"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Actual") & vbNewLine & RM.GetString("Price")
                     ColNum = ColNum + 1
 
                     .Cells(2, ColNum).Value = "Actual"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Pred.") & vbNewLine & RM.GetString("Minus") & vbNewLine & RM.GetString("Actual")
                     ColNum = ColNum + 1
@@ -244,19 +243,19 @@ Partial Public Class frmFeedPricingAnalysis
                     ColNum = ColNum + 1
                 Case "Both"
                     .Cells(2, ColNum).Value = "Value"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Pred.") & vbNewLine & RM.GetString("Value")
                     ColNum = ColNum + 1
 
                     .Cells(2, ColNum).Value = "Actual"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Actual") & vbNewLine & RM.GetString("Price")
                     ColNum = ColNum + 1
 
                     .Cells(2, ColNum).Value = "Actual"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Pred.") & vbNewLine & RM.GetString("Minus") & vbNewLine & RM.GetString("Actual")
                     ColNum = ColNum + 1
@@ -282,19 +281,19 @@ Partial Public Class frmFeedPricingAnalysis
                 ' back to 3, still line up.
                 Case Else
                     .Cells(2, ColNum).Value = "Value"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Pred.") & vbNewLine & RM.GetString("Value")
                     ColNum = ColNum + 1
 
                     .Cells(2, ColNum).Value = "Actual"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Actual") & vbNewLine & RM.GetString("Price")
                     ColNum = ColNum + 1
 
                     .Cells(2, ColNum).Value = "Actual"
-                    .Cells(3, ColNum).Value = NutUnits
+                    .Cells(3, ColNum).Value = NutUnitsDM
                     ColHeaderColWidth(ColNum) = .Columns(ColNum).GetPreferredWidth * ColHeaderWidthPncnt
                     .Cells(2, ColNum).Value = RM.GetString("Pred.") & vbNewLine & RM.GetString("Minus") & vbNewLine & RM.GetString("Actual")
                     ColNum = ColNum + 1
