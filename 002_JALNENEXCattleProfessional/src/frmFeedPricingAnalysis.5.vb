@@ -127,8 +127,8 @@ Partial Public Class frmFeedPricingAnalysis
             cboRecipe.SelectedIndex = 0
 
         Else
-            ' FindString returns the first item that begins with the text, ignoring case.
-            Dim I As Integer = cboRecipe.FindString(FPARecipeName)
+            ' FindStringExact returns the first item that matches the whole text, ignoring case.
+            Dim I As Integer = cboRecipe.FindStringExact(FPARecipeName)
 
             If I >= 0 Then
                 cboRecipe.SelectedIndex = I
@@ -196,7 +196,7 @@ Partial Public Class frmFeedPricingAnalysis
 
         Else
 
-            Dim I As Integer = cboFedTo.FindString(FPALocationName + "." + FPACattleName)
+            Dim I As Integer = cboFedTo.FindStringExact(FPALocationName + "." + FPACattleName)
 
             If I >= 0 Then
                 cboFedTo.SelectedIndex = I
