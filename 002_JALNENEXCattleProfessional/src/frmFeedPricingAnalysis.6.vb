@@ -71,7 +71,7 @@ Partial Public Class frmFeedPricingAnalysis
         Dim AnalysisAlreadyRun As Boolean = False
         Dim AbortReset As Boolean = False
 
-        If Not FormShown Then Exit Sub
+        If Not FormShown OrElse AnalysisRunning Then Exit Sub
 
         ' While the report opened from this form is still showing and no reset is pending,
         ' activation returns without reloading. The flag clears once the report has closed.
@@ -126,6 +126,7 @@ Partial Public Class frmFeedPricingAnalysis
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
                 Reset_Needed = False
+                AnalysisRunning = False
                 Me.Cursor = Cursors.Default
                 Exit Try
             End Try
@@ -209,6 +210,8 @@ Partial Public Class frmFeedPricingAnalysis
         HandleAnalyzeFeeds()
     End Sub
 
+    Private AnalysisRunning As Boolean = False
+
     Private Sub HandleAnalyzeFeeds()
         Dim ExceedNegPredValsSelections As List(Of clsFPAFeed)
         Dim AutomaticallyRemoveNegPredValsFeeds As Boolean = True
@@ -220,6 +223,7 @@ Partial Public Class frmFeedPricingAnalysis
         Dim MaxRuns As Integer
 
         Me.Cursor = Cursors.WaitCursor
+        AnalysisRunning = True
         ExceedNegPredValsSelections = New List(Of clsFPAFeed)
         ' CheckForBadPrices deselects zero-priced feeds itself and updates SelectedFeedsCount.
         ' BuildSelectedFeeds runs only when it finds none.
@@ -310,6 +314,7 @@ Partial Public Class frmFeedPricingAnalysis
             Loop
         End If
 
+        AnalysisRunning = False
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -594,13 +599,14 @@ Partial Public Class frmFeedPricingAnalysis
     End Sub
 
     Private Sub HandleFeedsSelectorChanged()
-        Dim selStr As String = clbFeedsSelector.SelectedItem.ToString
+        Dim selStr As String
         Dim Counter As Integer
         Dim location As String
 
         ' Changes made while the list is being filled, before the form is shown, or during closing
-        ' are ignored. selStr is read before this check.
+        ' are ignored. selStr is read after this check.
         If Not FormShown OrElse FormIsClosing OrElse PopulatingCLB Then Exit Sub
+        selStr = clbFeedsSelector.SelectedItem.ToString
 
         Try
             ' Both the localized and the literal NONE/ALL text are accepted.
