@@ -244,13 +244,9 @@ Partial Public Class frmFeedPricingAnalysis
 
     Private Sub PopulateFeedCountTextBoxes()
         Me.txtFeedsAvailable.Text = CStr(Me.Feeds.Count)
-        ' Removed feeds are counted as selected, so the selected total is current plus removed, or
-        ' 0 when current does not exceed removed.
-        If CurrentFPAFeeds.Count <= CurRemovedFeeds.Count Then
-            Me.txtFeedsSelected.Text = CStr(0)
-        Else
-            Me.txtFeedsSelected.Text = CStr(CurrentFPAFeeds.Count + CurRemovedFeeds.Count)
-        End If
+        ' Removed feeds are already taken out of CurrentFPAFeeds but were selected by the Feed
+        ' Types selector, so the selected total is current plus removed.
+        Me.txtFeedsSelected.Text = CStr(CurrentFPAFeeds.Count + CurRemovedFeeds.Count)
         Me.txtFeedsUnchecked.Text = CStr(CurDeSelectedFeeds.Count)
         Me.txtFeedsRemoved.Text = CStr(CurRemovedFeeds.Count)
         ' Feeds to analyze are current minus unchecked, never below 0. For example, 10 current and
