@@ -226,7 +226,7 @@ Partial Public Class frmFeedPricingAnalysis
                     If UCase(units).Contains("MCAL") OrElse UCase(units).Contains("MJ") Then
                         units = GetEnergyConcUnits()
                     Else
-                        units = "(" & RM.GetString(nut.MetricUnits) & ")"
+                        units = "(" & RM.GetString(units) & ")"
                     End If
                     .Cells(2, PageColNum).Text = nut.ColHeaderName
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
@@ -252,17 +252,17 @@ Partial Public Class frmFeedPricingAnalysis
             ' including an unrecognised value, writes three.
             Select Case My.Settings.frmFeedPricingResultsDisplayType
                 Case "Dry Matter"
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Pred.") & ControlChars.NewLine & RM.GetString("Value")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Actual") & ControlChars.NewLine & RM.GetString("Price")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Pred.") & ControlChars.NewLine & RM.GetString("Minus") & ControlChars.NewLine & RM.GetString("Actual")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
@@ -284,17 +284,17 @@ Partial Public Class frmFeedPricingAnalysis
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
                 Case "Both"
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Pred.") & ControlChars.NewLine & RM.GetString("Value")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Actual") & ControlChars.NewLine & RM.GetString("Price")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Pred.") & ControlChars.NewLine & RM.GetString("Minus") & ControlChars.NewLine & RM.GetString("Actual")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
@@ -315,17 +315,17 @@ Partial Public Class frmFeedPricingAnalysis
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
                 Case Else
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Pred.") & ControlChars.NewLine & RM.GetString("Value")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Actual") & ControlChars.NewLine & RM.GetString("Price")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     PageColNum += 1
-                    .Cells(3, PageColNum).Text = units
+                    .Cells(3, PageColNum).Text = FormatStr
                     .Cells(3, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
                     .Cells(2, PageColNum).Text = RM.GetString("Pred.") & ControlChars.NewLine & RM.GetString("Minus") & ControlChars.NewLine & RM.GetString("Actual")
                     .Cells(2, PageColNum).Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
