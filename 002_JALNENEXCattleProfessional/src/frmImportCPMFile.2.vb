@@ -11,6 +11,7 @@ Partial Public Class frmImportCPMFile
     Private WithEvents Convert_AA_Values As frmAminoAcidConversion_v_6_5
     Private AA_Values_Converted As Boolean = False
     Private No_AA_Conversion_Msg As String
+    Private Exit_Confirmed As Boolean = False
 
 #Region "   Subs and Functions"
     Public Sub New()
@@ -87,10 +88,10 @@ Partial Public Class frmImportCPMFile
 
     ''' <summary>
     ''' FormClosing fires for every close, including the title-bar button, so an unconverted import
-    ''' always gets this prompt. Choosing Cancel keeps the form open.
+    ''' gets this prompt unless an exit button has already confirmed it. Choosing Cancel keeps the form open.
     ''' </summary>
     Private Sub frmImportCPMFile_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If AA_Values_Converted = False Then
+        If AA_Values_Converted = False AndAlso Exit_Confirmed = False Then
             ' DefaultButton2 makes Cancel the default, so pressing Enter keeps the form open
             ' rather than leaving without the conversion.
             Dim ExitChoice As MsgBoxResult = MsgBox(No_AA_Conversion_Msg, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, MsgBoxStyle), RM.GetString("Confirm Exit Without Running A.A. Conversion Tool"))
@@ -153,6 +154,7 @@ Partial Public Class frmImportCPMFile
         End Try
         ' The dialog is modal, so the flag is read only after the tool has closed.
         Convert_AA_Values.ShowDialog()
+        Convert_AA_Values.Dispose()
 
         If AA_Values_Converted = True Then
             Me.Close()
@@ -160,6 +162,7 @@ Partial Public Class frmImportCPMFile
             Dim ExitChoice As MsgBoxResult = MsgBox(No_AA_Conversion_Msg, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, MsgBoxStyle), RM.GetString("Confirm Exit Without Running A.A. Conversion Tool"))
             ' Any result other than Cancel counts as confirming the exit.
             If ExitChoice <> MsgBoxResult.Cancel Then
+                Exit_Confirmed = True
                 Me.Close()
             End If
         End If
@@ -179,6 +182,7 @@ Partial Public Class frmImportCPMFile
         Else
             Dim ExitChoice As MsgBoxResult = MsgBox(No_AA_Conversion_Msg, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, MsgBoxStyle), RM.GetString("Confirm Exit Without Running A.A. Conversion Tool"))
             If ExitChoice <> MsgBoxResult.Cancel Then
+                Exit_Confirmed = True
                 Me.Close()
             End If
         End If
