@@ -132,14 +132,14 @@ Partial Public Class frmImportCPMFile
                     ' Overwrite starts unchecked and editable only when the farm already has this
                     ' feed; a feed new to the farm is forced to checked and locked so it is always
                     ' transferred.
-                    If Farm.Contains_Feed(GetFeedID(RationFeeds(iFd).Name, My.Settings.UserID, RationFeeds(iFd).SourceID, DefaultMillID)) = True Then
+                    If Farm.Contains_Feed(RationFeeds(iFd).GetFeedID) = True Then
                         .Cells(iFd, 4).Value = False
                         .Cells(iFd, 4).Locked = False
                     Else
                         .Cells(iFd, 4).Value = True
                         .Cells(iFd, 4).Locked = True
                     End If
-                    .Cells(iFd, 5).Text = GetFeedID(RationFeeds(iFd).Name, My.Settings.UserID, RationFeeds(iFd).JALNENEX_SourceID, DefaultMillID)
+                    .Cells(iFd, 5).Text = RationFeeds(iFd).GetFeedID
                 Next
                 fpFeeds.VerticalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.AsNeeded
             Else
