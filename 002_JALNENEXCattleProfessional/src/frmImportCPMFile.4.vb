@@ -72,7 +72,7 @@ Partial Public Class frmImportCPMFile
 			 DefBreed2.NEm, DefBreed2.BirthWt, DefBreed2.PeakMilk, DefBreed2.MilkFat, DefBreed2.MilkProtein,
 			 DefBreed2.Target_1st_Breeding, DefBreed2.HideThickness, DefBreed2.z, DefBreed2.r,
 			 DefBreed3.NEm, DefBreed3.BirthWt, DefBreed3.PeakMilk, DefBreed3.MilkFat, DefBreed3.MilkProtein,
-			 DefBreed3.Target_1st_Breeding, DefBreed3.HideThickness, CBool(DefBreed3.z), DefBreed3.r,
+			 DefBreed3.Target_1st_Breeding, DefBreed3.HideThickness, DefBreed3.z, DefBreed3.r,
 			  CSng(My.Settings.MVA_kp_Switch), ProgramSettings.Coeff_Standing, ProgramSettings.Coeff_Position, ProgramSettings.Coeff_Flat, ProgramSettings.Coeff_Slope,
 			  ProgramSettings.Bell_Preg_NE_to_ME, ProgramSettings.Bell_Preg_NP_to_MP, ProgramSettings.BeefNRC_Preg_NE_to_ME, ProgramSettings.BeefNRC_Preg_NP_to_MP,
 			 ProgramSettings.Week_of_Peak_Lact, ProgramSettings.Beef_Milk_Adj_24mo, ProgramSettings.Beef_Milk_Adj_36mo, ProgramSettings.NELact_to_MELact_Beef,
