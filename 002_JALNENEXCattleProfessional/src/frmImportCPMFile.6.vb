@@ -192,6 +192,8 @@ Public Structure CPM_Feed
     ''' </summary>
     Sub New(ByVal existingRF As CPM_Feed)
         Me.Name = existingRF.Name
+        Me.Source = existingRF.Source
+        Me.SourceID = existingRF.SourceID
         Me.FeedType = existingRF.FeedType
         Me.kg_AsFed = existingRF.kg_AsFed
         Me.kg_DMFed = existingRF.kg_DMFed
