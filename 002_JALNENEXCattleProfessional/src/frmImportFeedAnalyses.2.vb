@@ -169,9 +169,14 @@ Partial Public Class frmImportFeedAnalyses
 
         Dim TextToCheck As String
         Dim StringIndex As Integer
-        ' The file is read before the Try below. A read failure therefore does not get the
-        ' corrupted-file message.
-        TextToCheck = IO.File.ReadAllText(XMLFile)
+        ' The file is read before the Try below. A read failure therefore gets its own
+        ' message, not the corrupted-file one.
+        Try
+            TextToCheck = IO.File.ReadAllText(XMLFile)
+        Catch ex As Exception
+            MsgBox(RM.GetString("ErrorLoadingFile") & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Information, RM.GetString("Error Loading Analyses File"))
+            Exit Sub
+        End Try
         ' The format is chosen by finding this text anywhere in the file, not in a particular
         ' element.
         StringIndex = TextToCheck.IndexOf("JALNENEX_Cattle_Feeds")
