@@ -163,15 +163,17 @@ Partial Public Class frmImportFeedAnalyses
                         ' A failed query records the feedbank in NotOpeningFeedbanks and moves on
                         ' to the next one.
                         NotOpeningFeedbanks.Add(FeedbankName)
+                        fdcmd.Dispose()
+                        Cnnx.Close()
                         Continue For
                     End Try
 
                     While Rdr.Read = True
-                        Dim New_FeedName As String = CStr(Rdr.Item("FeedName"))
-                        Dim New_FeedSource As String = CStr(Rdr.Item("Source"))
-                        Dim New_FeedSourceID As String = CStr(Rdr.Item("SourceID"))
-                        Dim New_FeedMillID As String = CStr(Rdr.Item("Mill_ID"))
-                        Dim New_FeedType As String = CStr(Rdr.Item("FeedType"))
+                        Dim New_FeedName As String = Rdr.Item("FeedName").ToString()
+                        Dim New_FeedSource As String = Rdr.Item("Source").ToString()
+                        Dim New_FeedSourceID As String = Rdr.Item("SourceID").ToString()
+                        Dim New_FeedMillID As String = Rdr.Item("Mill_ID").ToString()
+                        Dim New_FeedType As String = Rdr.Item("FeedType").ToString()
                         Dim FeedID As String = GetFeedID(New_FeedName, New_FeedSource, New_FeedSourceID, New_FeedMillID)
 
                         ' These lists are appended together once per record, so one index NF names
@@ -296,6 +298,11 @@ Partial Public Class frmImportFeedAnalyses
             fpFeedbankFeeds.Enabled = True
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            txtSearchFor.Enabled = True
+            cboFeedType_FeedbankFeeds.Enabled = True
+            fpFeedbankFeeds.Enabled = True
+            Me.Cursor = Cursors.Default
+            MsgBox(ex.Message)
             Exit Sub
         End Try
     End Sub
