@@ -332,7 +332,7 @@ Partial Public Class frmImportFeedAnalyses
                     ' unformatted like the mineral values.
                     Case "Amino Acid"
                         If Not FeedisMix Then
-                            part2 = RM.GetString("Feed Type") & ":  " & F_Feed.FeedType
+                            part2 = RM.GetString("Feed Type") & ":  " & RM.GetString(F_Feed.FeedType)
                             ' As with minerals, these values are joined without Format. The
                             ' decimals shown depend on the stored value.
                             part33 = RM.GetString("MET") & ":  " & F_Feed.Met
