@@ -93,13 +93,21 @@ Partial Public Class frmImportFeedAnalyses
         FdAnalyses = Nothing
         FdAnalyses = FdAn
 
-        If FdAnalyses.Analyses.Count = 0 Then Me.Close()
+        If FdAnalyses.Analyses.Count = 0 Then Exit Sub
 
         LabName = Me.FdAnalyses.LabName
         AcctNum = Me.FdAnalyses.AcctNum
         TransfersMade = False
         SetUp()
 
+    End Sub
+
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        If FdAnalyses.Analyses.Count = 0 Then
+            Me.Close()
+            Return
+        End If
+        MyBase.OnLoad(e)
     End Sub
 
 End Class
