@@ -113,10 +113,10 @@ Partial Public Class frmInventory_MGO
 
         With fpRecipes.Sheets(0)
             .Columns.Count = 6
-            ' Rows start at the recipe count and grow by one per recipe that has groups. Filled
+            ' Rows start at zero and grow by one per recipe that has groups. Filled
             ' rows stay contiguous from row 0 and later rows have an empty recipe cell, which the
             ' loops that Exit For on a blank recipe rely on.
-            .Rows.Count = RecipeIDs.Count
+            .Rows.Count = 0
 
             .ColumnHeader.Visible = True
             .RowHeader.Visible = False
