@@ -622,7 +622,12 @@ Partial Public Class frmInventory_MGO
 
                 Next z
 
-            ElseIf Zero_Min_Constraints_Exceed_Inventory_Feedids.Count > 0 Then
+            End If
+
+            ' Zero-inventory feeds had both bounds set to 0 above, so only the other feeds are named.
+            Zero_Min_Constraints_Exceed_Inventory_Feedids.RemoveAll(Function(FdID) Zero_Cap_Feedids.Contains(FdID))
+
+            If Zero_Min_Constraints_Exceed_Inventory_Feedids.Count > 0 Then
 
                 If Zero_Min_Constraints_Exceed_Inventory_Feedids.Count = 1 Then
                     tmpMessage = RM.GetString("The maximum daily amount available for the following feed cannot meet its minimum optimizer constraints for the selected groups:")
