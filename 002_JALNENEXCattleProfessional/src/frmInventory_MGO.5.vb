@@ -26,7 +26,7 @@ Partial Public Class frmInventory_MGO
         Dim BalanceTotal As Single = 0
         Dim TotalCostTotal As Single = 0
 
-        Dim TotalCattle As List(Of clsCattle) = Nothing
+        Dim TotalCattle As List(Of clsCattle) = New List(Of clsCattle)
         Dim FoundOptBalances As Boolean = False
 
         cFormulated = New NumberCellType
@@ -499,11 +499,12 @@ Partial Public Class frmInventory_MGO
         End If
 
 
-        ' Any exception from Generate is discarded and the dialog opens anyway.
+        ' Any exception from Generate is shown to the user and the dialog is not opened.
         Try
             Me.DocInvOutputs.Generate()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.ppdInvOutputs.Text)
+            Exit Sub
         End Try
         Me.ppdInvOutputs.ShowDialog()
 
