@@ -19,7 +19,7 @@ Partial Public Class frmInventory_MGO
         Dim Amt_Used_Per_Day, Amt_Left_Per_Day, AmtPerDay As Single
         Dim DaysLeft As Single
         Dim Inventory_Feed_Col As Integer
-        Dim NumAnimals As Integer
+        Dim NumAnimals As Single
         Dim Total_Used_Per_Day, Total_Left_Per_Day, Total_Bal_Per_Day, Total_Cost_Per_Day As Single
 
         Total_Used_Per_Day = 0
@@ -51,7 +51,7 @@ Partial Public Class frmInventory_MGO
             .Cells(0, 5).Text = RM.GetString("Total Cost") & " (" & My.Settings.CurrencyUnits & RM.GetString("/day") & ")"
             .Cells(0, 5).SpanRows = 2
 
-            Dim GroupstoInclude As List(Of clsCattle)
+            Dim GroupstoInclude As List(Of clsCattle) = New List(Of clsCattle)
             If Original Then
                 GroupstoInclude = MGO.inv_orgCattle
             Else 'optimized values
