@@ -205,6 +205,8 @@ Partial Public Class frmInventory_MGO
             Try
                 .Generate()
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                Exit Sub
             End Try
             ppdResults.ShowDialog()
 
@@ -271,8 +273,8 @@ Partial Public Class frmInventory_MGO
 
     Private Sub frmMultiGroupOptimizer_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         'save last position
-        My.Settings.MultiGroupOpt_Screen_Location = Me.Location
-        My.Settings.MultiGroupOpt_Screen_Size = Me.Size
+        My.Settings.MultiGroupOpt_Screen_Location = If(Me.WindowState = FormWindowState.Normal, Me.Location, Me.RestoreBounds.Location)
+        My.Settings.MultiGroupOpt_Screen_Size = If(Me.WindowState = FormWindowState.Normal, Me.Size, Me.RestoreBounds.Size)
         My.Settings.MultiGroupOpt_Window_State = Me.WindowState
         My.Settings.Save()
 
