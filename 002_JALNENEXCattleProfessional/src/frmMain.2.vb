@@ -189,6 +189,8 @@ Partial Public Class frmMain
 
                 If result = MsgBoxResult.No Then
                     e.Cancel = True
+                    Save_Background_App_Info()
+                    Exit Sub
                 End If
 
                 'Now make sure the user wants to lose any changes made to the backup farm...
@@ -197,13 +199,15 @@ Partial Public Class frmMain
 
                     If result = MsgBoxResult.Cancel Then
                         e.Cancel = True
+                        Save_Background_App_Info()
+                        Exit Sub
                     ElseIf result = MsgBoxResult.Yes Then
                         Save_Farm_As()
                     End If
                 End If
 
                 ' Puts back the Auto_Save value held in Previous_Auto_Save and writes it to disk,
-                ' whatever the answers above were.
+                ' once the exit goes ahead.
                 My.Settings.Auto_Save = Previous_Auto_Save
                 My.Settings.Save()
 
@@ -212,7 +216,8 @@ Partial Public Class frmMain
             End If
         End If
 
-        ' Runs even when e.Cancel was set above; only the one-shot cancel returns before it.
+        ' Runs even when e.Cancel was set above. The backup-farm cancels run it themselves before
+        ' returning; only the one-shot cancel returns without it.
         Save_Background_App_Info()
 
     End Sub
@@ -347,6 +352,7 @@ Partial Public Class frmMain
             mnuBtnImportHerdData.Visible = False
         End If
 
+        RemoveHandler mnuBtnReconcileFarmFeeds.Click, AddressOf mnuBtnReconcile_Personal_Feedbank
         If My.Settings.Reconcile_Company_Feedbanks = False Then
             mnuBtnReconcileFarmFeeds.Text = RM.GetString("Reconcile Personal Feedbank")
             AddHandler mnuBtnReconcileFarmFeeds.Click, AddressOf mnuBtnReconcile_Personal_Feedbank
