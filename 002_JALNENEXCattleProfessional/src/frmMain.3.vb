@@ -302,7 +302,9 @@ Partial Public Class frmMain
                        RM.GetString("Reconcile Farm Feed Prices"))
                 End If
             Catch ex As Exception
-
+                MsgBox(RM.GetString("An error occurred while reconciling farm feed prices.") & vbNewLine & vbNewLine _
+                       & RM.GetString("Message") & ":  " & ex.Message, MsgBoxStyle.Information, _
+                       RM.GetString("Reconcile Farm Feed Prices"))
             End Try
 
         End If
@@ -840,11 +842,13 @@ Partial Public Class frmMain
             labelStatus.Text = ""
         Else
             labelStatus.Text = closingMsg
+            Call Application.DoEvents()
 
             'Keep text a bit after showing to allow read/view time
             Dim Count As Integer
             For Count = 0 To 5000
             Next Count
+            Threading.Thread.Sleep(1000)
             labelStatus.Text = ""
         End If
 
