@@ -49,10 +49,10 @@ Partial Public Class frmMixes
         fpOutputs.ActiveSheet.Rows(thisMOIndex).Visible = True
         Dim moName As String = fpOutputs.ActiveSheet.Rows(thisMOIndex).Label
         Dim moOutput As String = fpOutputs.ActiveSheet.Cells(thisMOIndex, 0).Tag
-        Dim safeMin As Single = fpOutputs.ActiveSheet.Cells(thisMOIndex, 1).Value
-        Dim Min As Single = fpOutputs.ActiveSheet.Cells(thisMOIndex, 2).Value
-        Dim Max As Single = fpOutputs.ActiveSheet.Cells(thisMOIndex, 5).Value
-        Dim safeMax As Single = fpOutputs.ActiveSheet.Cells(thisMOIndex, 6).Value
+        Dim safeMin As Single = Grid_To_Stored(moOutput, fpOutputs.ActiveSheet.Cells(thisMOIndex, 1).Value)
+        Dim Min As Single = Grid_To_Stored(moOutput, fpOutputs.ActiveSheet.Cells(thisMOIndex, 2).Value)
+        Dim Max As Single = Grid_To_Stored(moOutput, fpOutputs.ActiveSheet.Cells(thisMOIndex, 5).Value)
+        Dim safeMax As Single = Grid_To_Stored(moOutput, fpOutputs.ActiveSheet.Cells(thisMOIndex, 6).Value)
         Dim InOpt As Boolean = fpOutputs.ActiveSheet.Cells(thisMOIndex, 7).Value
         Dim Visible As Boolean = True
         Dim tmpMixOut As MixOutput
@@ -98,6 +98,15 @@ Partial Public Class frmMixes
         Call SetUp_Mix_Outputs()
         Call FarmDB_Set_Mix_Outputs(Me.Mix, Me.Mix.MixOutputs)
     End Sub
+    ' The inverse of SetUp_Mix_Output_Row, which shows these limits through DisplayPerWeight.
+    Private Function Grid_To_Stored(moOutput As String, gridValue As Object) As Single
+        Select Case moOutput
+            Case "NEl_3X", "VitA", "VitD", "VitE"
+                Return RetrievePerWeight(CSng(gridValue)) 'Convert to per kilo
+            Case Else
+                Return gridValue
+        End Select
+    End Function
 #End Region
 #Region "Default Menu Bar"
     'Added June 6, 2018 to incorporate outputs default setting 
@@ -125,7 +134,7 @@ Partial Public Class frmMixes
             Exit Sub
         End If
         'Apply Default Outputs to Mix
-        Action__Edit_Mix_Outputs(Mix, Mix.MixOutputs, User_Default_MOs, Action_Caller.Recipe_Screen, True)
+        Action__Edit_Mix_Outputs(Mix, Mix.MixOutputs, User_Default_MOs, Action_Caller.Mixes_Screen, True)
         Call SetUp_Mix_Outputs()
         Call Size_Mix_Tab(False)
         'Show the user where defaults are selected
@@ -145,7 +154,7 @@ Partial Public Class frmMixes
         ' Action__Edit_Mix_Output records the change against the current outputs before Mix takes
         ' the new list.
         Dim outputs As New List(Of MixOutput)(Create_Default_Mix_Outputs()) 'JALNENEX defaults
-        Action__Edit_Mix_Outputs(Mix, Mix.MixOutputs, outputs, Action_Caller.Recipe_Screen, True)
+        Action__Edit_Mix_Outputs(Mix, Mix.MixOutputs, outputs, Action_Caller.Mixes_Screen, True)
         Mix.Set_Mix_Outputs(outputs)
         Call SetUp_Mix_Outputs()
         Call Size_Mix_Tab(False)
@@ -208,10 +217,10 @@ Partial Public Class frmMixes
         Else
             Zebra = False
         End If
-        safeMin = Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 1).Value
-        Min = Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 2).Value
-        Max = Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 5).Value
-        safeMax = Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 6).Value
+        safeMin = Grid_To_Stored(moOutput, Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 1).Value)
+        Min = Grid_To_Stored(moOutput, Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 2).Value)
+        Max = Grid_To_Stored(moOutput, Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 5).Value)
+        safeMax = Grid_To_Stored(moOutput, Me.fpMixOutputs.ActiveSheet.Cells(rowIndex, 6).Value)
         ' The clicked checkbox is read from the active cell, and the other one from its own
         ' column.
         Select Case colIndex
@@ -359,9 +368,9 @@ Partial Public Class frmMixes
 
         Dim MyListMO As New List(Of MixOutput)(Mix.MixOutputs)
         'Moving row down one in list changes the index of the second row. We need to take this into account.
-        'If at end of list, adjust toIndex to the last index
+        'If at end of list, adjust toIndex to just past the last index
         If toIndex > Mix.MixOutputs.Count - 1 Then
-            toIndex = Mix.MixOutputs.Count - 1
+            toIndex = Mix.MixOutputs.Count
             HasReachedEndOfList = True
         End If
         ' Moving down, the insert comes before the remove. For A B C D with A dragged from 0 to 2,
@@ -414,9 +423,9 @@ Partial Public Class frmMixes
             Next
         End If
         Call FarmDB_Set_Mix_Outputs(Me.Mix, Me.Mix.MixOutputs)
-        ' Left set so that the EditModeOff which may follow the drop returns early instead of
-        ' checking a cell.
-        RowDragging = True
+        ' Cleared, and with outputsHoldVal reset the EditModeOff which may follow the drop does
+        ' not check a cell.
+        RowDragging = False
         outputsHoldVal = Nothing
         ' Normally only the other grid is rebuilt. At the end of the list both grids are rebuilt
         ' and the tab is resized.
