@@ -219,23 +219,26 @@ Partial Public Class frmMixes
                     DR = cmd.ExecuteReader
                 Catch ex As Exception
                     MissingFeedbankFiles.Add(Feedbank)
+                    cmd.Dispose()
+                    cmd = Nothing
+                    If CN IsNot Nothing Then CN.Close()
                     Continue For
                 End Try
 
                 '...Read the database and write the details to the variables
                 While DR.Read = True
 
-                    ' All five columns must hold text. CType of a DBNull to String throws
-                    ' InvalidCastException.
-                    FeedName = CType(DR("FeedName"), String)
+                    ' All five columns are read as text. An empty (DBNull) column is read as an
+                    ' empty string.
+                    FeedName = DR("FeedName").ToString()
 
-                    Source = CType(DR("Source"), String)
+                    Source = DR("Source").ToString()
 
-                    SourceID = CType(DR("SourceID"), String)
+                    SourceID = DR("SourceID").ToString()
 
-                    Mill_ID = CType(DR("Mill_ID"), String)
+                    Mill_ID = DR("Mill_ID").ToString()
 
-                    FeedType = CType(DR("FeedType"), String)
+                    FeedType = DR("FeedType").ToString()
 
                     ' The feedbank query selects no ID column, so the ID is built from the four
                     ' identifying fields. Farm feeds use their stored ID instead.
