@@ -287,7 +287,7 @@ Partial Public Class frmMixes
 							FeedInfoStr = FeedInfoStr & TmpOrg_Cobalt & vbCrLf
 						Case "Amino Acid"
 							If Not isMix Then
-								TmpFeedType = RM.GetString("Feed Type") & ":  " & f.FeedType
+								TmpFeedType = RM.GetString("Feed Type") & ":  " & RM.GetString(f.FeedType)
 								TmpMet = RM.GetString("MET") & ":  " & f.Met
 								TmpLys = RM.GetString("LYS") & ":  " & f.Lys
 								TmpArg = RM.GetString("ARG") & ":  " & f.Arg
