@@ -721,6 +721,8 @@ Partial Public Class frmMixes
             ' instance created in the declaration is discarded. Its font comes from the arguments
             ' rather than a style set here.
             composite_analysis_table4 = CA_Report_Additives_Table(Me.Doc, Mx, add_names, add_dm, add_af, My.Settings.ProgramFont.Name, 10)
+            ' A mix with no constituent feeds gets no additives table, so an empty one stands in.
+            If IsNothing(composite_analysis_table4) Then composite_analysis_table4 = New C1.C1Preview.RenderTable
 
 
             ' Every row is fixed at 0.5 cm, and the table height is the row count times 0.5. For
@@ -1156,9 +1158,8 @@ Partial Public Class frmMixes
 
                 End If
             Else
-                ' With no constituent feeds, the method returns here. Nothing is added to the
-                ' body, Generate is not called and the zoom is not set, so the analysis, notes and
-                ' signature are not produced for such a mix.
+                ' With no constituent feeds, the ingredient table holds only its header and a
+                ' message in row 2, and rendering continues to the analysis tables.
                 Dim num_cols As Integer = 4
                 If Show_Source_IDs = True Then
                     num_cols = num_cols + 1
@@ -1168,7 +1169,6 @@ Partial Public Class frmMixes
                 End If
                 composite_ingredient_table.Cells(2, 0).Text = RM.GetString("NO CONSTITUENT FEEDS")
                 composite_ingredient_table.Cells(2, 0).SpanCols = num_cols
-                Exit Sub
             End If
 
             composite_ingredient_table.Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
@@ -1226,7 +1226,7 @@ Partial Public Class frmMixes
                     ' between moving its origin and inserting a page break before it.
                     If (nH = begin_horz) Then
                         'Dont page break because we are at the beginning
-                        nH = begin_print_vert
+                        nH = begin_horz
                         nV = begin_preprint_vert
                     Else
                         'Page Break
@@ -1351,11 +1351,12 @@ Partial Public Class frmMixes
                 End If
             End If
 
-            ' Any exception from Generate is caught here, and the preview still gets its zoom
-            ' factor.
+            ' Any exception from Generate is shown to the user and the preview is left as it is.
             Try
                 .Generate()
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                Exit Sub
             End Try
 
             ' DefaultZoom is a percentage, so 100 sets a zoom factor of 1.0.
