@@ -285,6 +285,8 @@ Partial Public Class frmMixes
 
             .Generate()
         End With
+
+        Rpt.Dispose()
     End Sub
     '***************************************************************************************************
     'Mix Formulation Report:  Combo Box Row Changes
@@ -340,10 +342,10 @@ Partial Public Class frmMixes
             My.Settings.FormMixReport_Show_Ingredient_Detail = False
             If Not chkNutrientAnalysis_MF.Checked Then
                 ' Setting Checked here raises chkNutrientAnalysis_MF_CheckedChanged at once,
-                ' before the next two lines run, because SettingUp is not raised around it.
-                chkNutrientAnalysis_MF.Checked = True
+                ' because SettingUp is not raised around it, so the flag and setting are set first.
                 selNutrientAnalysis_MF = True
                 My.Settings.FormMixReport_Show_Nutrient_Analysis = True
+                chkNutrientAnalysis_MF.Checked = True
             End If
             cboSortBy_MF.Enabled = False
             cboOrder_MF.Enabled = False
@@ -366,9 +368,10 @@ Partial Public Class frmMixes
         '***************************************************************************************************
         If SettingUp Then Exit Sub
 
-        ' The saved setting is taken from selNutrientAnalysis_MF, not from
-        ' chkNutrientAnalysis_MF.Checked. Unchecking this box forces ingredient detail back on,
+        ' selNutrientAnalysis_MF is taken from chkNutrientAnalysis_MF.Checked, and the saved
+        ' setting from the flag. Unchecking this box forces ingredient detail back on,
         ' and setting that box's Checked raises its handler too.
+        selNutrientAnalysis_MF = chkNutrientAnalysis_MF.Checked
         My.Settings.FormMixReport_Show_Nutrient_Analysis = selNutrientAnalysis_MF
         If selNutrientAnalysis_MF = False Then
             If chkIngredientDetail_MF.Checked = False Then
