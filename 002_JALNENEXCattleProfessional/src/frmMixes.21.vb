@@ -227,8 +227,9 @@ Partial Public Class frmMixes
     Private Sub fpCompData_EditModeOff(ByVal sender As Object, ByVal e As System.EventArgs) Handles fpCompData.EditModeOff
         'Return without doing anything if nothing was changed.
         If holdVal_DefJalnenex < 0 Then Exit Sub
-        ' The pre-edit display value is converted to stored units here, for the change log.
-        Dim holdVal As Single = RetrieveWeight(holdVal_DefJalnenex)
+        ' The pre-edit display value is kept in display units, like the new value: Action__Edit_Feed
+        ' converts both to stored units.
+        Dim holdVal As Single = holdVal_DefJalnenex
         Dim ALLOWCHANGE As Boolean = True
         ' The active cell is taken to be the cell that was just edited.
         Dim myRow As Integer = fpCompData.ActiveSheet.ActiveCell.Row.Index
