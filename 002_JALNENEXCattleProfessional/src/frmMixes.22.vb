@@ -36,8 +36,8 @@ Partial Public Class frmMixes
         fpRecipe.SuspendLayout()
         fpOutputs.SuspendLayout()
         SetUp_Recipe()
-        workingC_w_New_Mix = New clsCattle(workingC, "N/A", True)
-        If Not IsNothing(workingC_w_New_Mix) = True Then
+        If Not IsNothing(workingC) Then workingC_w_New_Mix = New clsCattle(workingC, "N/A", True)
+        If Not IsNothing(workingC) = True Then
             Dim editedMix As New clsComposite(Mix)
             Dim FeedIDs As New List(Of String)
             Dim DMFed As New List(Of Single)
@@ -408,7 +408,6 @@ Partial Public Class frmMixes
         If FdType = "Composite" Then
             If DirectCast(Fd, clsComposite).Display_Formula Then
                 Rw += 1
-                RecipeSheet.Rows.Count += 1
                 If DirectCast(Fd, clsComposite).Feeds.Count > 0 Then
                     For ndx = 0 To DirectCast(Fd, clsComposite).Feeds.Count - 1
                         ' Child rows are written hidden, with amounts scaled by their share of the
@@ -431,7 +430,8 @@ Partial Public Class frmMixes
 
     ''' <summary>
     ''' Counts every row a mix occupies once fully expanded. A composite adds its own row plus its
-    ''' contents, so 2 feeds and a composite of 3 feeds gives 6.
+    ''' contents when its formula is displayed, so 2 feeds and a displayed composite of 3 feeds
+    ''' gives 6.
     ''' </summary>
     Public Function Get_Num_Mix_Feed_Rows(ByVal M As clsComposite) As Integer
 
@@ -442,7 +442,7 @@ Partial Public Class frmMixes
                     Num += 1
                 Else
                     Num += 1 'Add composite row
-                    Num += Get_Num_Mix_Feed_Rows(M.Feeds(ndx))
+                    If DirectCast(M.Feeds(ndx), clsComposite).Display_Formula Then Num += Get_Num_Mix_Feed_Rows(DirectCast(M.Feeds(ndx), clsComposite))
                 End If
             Next
         End If
@@ -464,7 +464,7 @@ Partial Public Class frmMixes
         If fpRecipe.ActiveSheet.Rows.Count > 0 Then
             NumRowToHold = 0
             For ndx = 0 To fpRecipe.ActiveSheet.Rows.Count - 1
-                If Not Trim(fpRecipe.ActiveSheet.Rows(ndx).Tag) = "Last Row" Then
+                If Not (TypeOf fpRecipe.ActiveSheet.Rows(ndx).Tag Is String AndAlso Trim(CStr(fpRecipe.ActiveSheet.Rows(ndx).Tag)) = "Last Row") Then
                     NumRowToHold += 1
                 Else
                     NumRowToHold += 1
@@ -569,7 +569,7 @@ Partial Public Class frmMixes
                 ShowRows = True
                 newTxt = txt.Replace("  (" & RM.GetString("Click to expand...") & ")", "") &
                                     "  (" & RM.GetString("Click to close...") & ")"
-                ' Expanding shows only the next Feeds.Count rows, so nested composites stay
+                ' Expanding shows only the direct child rows, so nested composites stay
                 ' collapsed.
                 nRows = DirectCast(fpRecipe.ActiveSheet.Rows(R).Tag, clsComposite).Feeds.Count
             Else
@@ -582,8 +582,13 @@ Partial Public Class frmMixes
             End If
             fpRecipe.ActiveSheet.Cells(e.Row, 0).Value = newTxt
             If ShowRows Then
-                For ndx = R + 1 To R + nRows
-                    fpRecipe.ActiveSheet.Rows(ndx).Visible = True
+                Dim nxt As Integer = R + 1
+                For ndx = 0 To nRows - 1
+                    fpRecipe.ActiveSheet.Rows(nxt).Visible = True
+                    If TypeOf fpRecipe.ActiveSheet.Rows(nxt).Tag Is clsComposite Then
+                        nxt += Get_Num_Mix_Feed_Rows(DirectCast(fpRecipe.ActiveSheet.Rows(nxt).Tag, clsComposite))
+                    End If
+                    nxt += 1
                 Next
             Else
                 For ndx = R + 1 To R + nRows
