@@ -209,7 +209,7 @@ Partial Public Class frmMixes
                 .RowHeader.Rows(Row).BackColor = SafeMinColor
                 MinMaxChanged = True
                 RowHeaderColor = SafeMinColor
-            ElseIf CurV > ROX Then
+            ElseIf ROX <> -999 AndAlso CurV > ROX Then
                 .RowHeader.Rows(Row).BackColor = SafeMaxColor
                 MinMaxChanged = True
                 RowHeaderColor = SafeMaxColor
@@ -269,7 +269,7 @@ Partial Public Class frmMixes
                 .Cells(Row, 3).CellType = Decimal2Cell
                 .Cells(Row, 3).Locked = True
             End If
-            If CurV <> -999 Then
+            If OrgV <> -999 Then
                 .Cells(Row, 3).CellType = Decimal2Cell
                 .Cells(Row, 3).Value = OrgV
 
@@ -448,12 +448,14 @@ Partial Public Class frmMixes
             'Loop through the rows on the sheet to determine where the ration outputs ends (if it hasn't been set up yet then the ration output END tag will not be found and we must use
             'the length of the ration output to determine where the end is)
             'Also determine the size of the sheet if the last tag was not found by counting the ones that are visible and adding it to the ration outputs length.
+            Dim RowsSize As Integer = fpOutputs.ActiveSheet.Rows.Count
             For Row As Integer = 0 To fpOutputs.ActiveSheet.Rows.Count - 1
                 ' Counting stops at the "Last Row" row, which counts itself even if hidden.
                 ' Before it, only visible rows count. For example, rows 0-8 with two hidden
                 ' give 7, and the tagged row 9 makes LastRow 8.
                 If Trim(CStr(fpOutputs.ActiveSheet.Rows(Row).Tag)) = "Last Row" Then
                     LastRow = LastRow + 1
+                    RowsSize = Row + 1
                     Exit For
                 Else
                     If fpOutputs.ActiveSheet.Rows(Row).Visible Then
@@ -461,12 +463,11 @@ Partial Public Class frmMixes
                     End If
                 End If
             Next
-            ' NuT_Rows - LastRow blank rows are added, starting at User_Default_ROs.Count. For
+            ' NuT_Rows - LastRow blank rows are added, starting just after the "Last Row" row. For
             ' example, NuT_Rows 20 and LastRow 8 give 12 blank rows. When padding fills the
             ' view, the scroll bar is switched off.
             If LastRow < NuT_Rows Then
-                Dim RowsSize As Integer = User_Default_ROs.Count
-                fpOutputs.ActiveSheet.Rows.Count = User_Default_ROs.Count + (NuT_Rows - LastRow)
+                fpOutputs.ActiveSheet.Rows.Count = RowsSize + (NuT_Rows - LastRow)
                 For Row = RowsSize To RowsSize + ((NuT_Rows - LastRow) - 1)
                     SetUp_Blank_Ration_Outputs_Row(Row)
                 Next
