@@ -142,7 +142,7 @@ Partial Public Class frmMixes
          ' DefaultButton2 makes Cancel the default answer.
          If MsgBox(RM.GetString("Edits made to the structure of the current mix have not been saved and will be lost.") & vbCrLf & vbCrLf &
                    RM.GetString("Do you want to continue?"), MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2 +
-                   MsgBoxStyle.Question + MsgBoxStyle.Critical, RM.GetString("Ignore Changes to Mix?")) = MsgBoxResult.Cancel Then
+                   MsgBoxStyle.Question, RM.GetString("Ignore Changes to Mix?")) = MsgBoxResult.Cancel Then
             ' Closing is stopped before the window settings are saved.
             e.Cancel = True
             Exit Sub
