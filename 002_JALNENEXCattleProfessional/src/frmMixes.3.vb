@@ -303,8 +303,7 @@ Partial Public Class frmMixes
         Dim maxDMs As Single = 0.0#
         Dim SelFCMax As Single
         Dim SelFCdm As Single
-        ' Every feed constraint adds to the maximum totals, selected or not. Only FCcount is
-        ' limited to selected feeds.
+        ' Only selected feed constraints add to the maximum totals and to FCcount.
         For Each FeedID As String In Mix.OptFCs.Keys
             'check number of selected feeds as well as max extents
             If Mix.OptFCs(FeedID).Selected Then FCcount += 1
@@ -318,8 +317,10 @@ Partial Public Class frmMixes
             Else
                 SelFCdm = SelFCMax / (CType(Mix.Feeds(FeedID), JALNENEX.Cattle_Class_Library.clsComposite).DM / 100.0F)
             End If
-            maxJalnenex += SelFCMax
-            maxDMs += SelFCdm
+            If Mix.OptFCs(FeedID).Selected Then
+                maxJalnenex += SelFCMax
+                maxDMs += SelFCdm
+            End If
         Next
 
         'return appropriate message
@@ -607,7 +608,9 @@ Partial Public Class frmMixes
 
             ' If the previous mix is not in the list, the selection is cleared.
             If I2 < 0 Then
+                SettingUp = True
                 cboMixFeeds.SelectedIndex = -1
+                SettingUp = False
                 Exit Sub
             End If
 
@@ -615,7 +618,7 @@ Partial Public Class frmMixes
 
             If cboMixFeeds.SelectedIndex >= 0 Then
 
-                Start_Mix_Progress(RM.GetString("Setting up") & ":  " & GetFeedName(selMix), 100)
+                Start_Mix_Progress(RM.GetString("Setting up") & ":  " & GetFeedName(Mix_ID_List.Item(cboMixFeeds.SelectedIndex)), 100)
                 Increment_Mix_Progress(5)
 
                 'set up the mix objects
