@@ -47,8 +47,8 @@ Partial Public Class frmMixes
 		Dim FeedType As String
 		Dim ItemDecimal As FarPoint.Win.Spread.CellType.NumberCellType
 
-		' SettingUp stays True while the grid is being built and is cleared at the end of the
-		' routine.
+		' SettingUp stays True while the grid is being built and is cleared before the routine
+		' returns.
 		Me.SettingUp = True
 
 		OptionsBox = New FarPoint.Win.Spread.CellType.CheckBoxCellType
@@ -310,10 +310,10 @@ Partial Public Class frmMixes
 			Dim RowCount As Integer
 
 			' Rows are reserved before filling. Each working feed gets one row, plus a blank row
-			' and the totals row. Each snapshot feed missing from the working mix adds one row,
-			' and an independent working price adds a blank row and the entered-price row. For
-			' example, 5 feeds, 2 snapshot-only feeds and an independent price give 5+2+2+2 = 11
-			' rows.
+			' and the totals row. Each snapshot feed missing from the working mix adds one row when
+			' snapshot columns are shown, and an independent working price adds a blank row and the
+			' entered-price row. For example, 5 feeds, 2 snapshot-only feeds and an independent
+			' price give 5+2+2+2 = 11 rows.
 			If Display_Formula Then
 
 
@@ -328,7 +328,7 @@ Partial Public Class frmMixes
 
 				End If
 
-				If Not IsNothing(snapMix) Then
+				If Not IsNothing(snapMix) And My.Settings.Mixes_Show_Snapshot_Columns Then
 					If snapMix.Feeds.Count > 0 Then
 						For iCount = 0 To snapMix.Feeds.Count - 1
 							If Mix.ContainsFeed(snapMix.FeedID(iCount), False) = False Then
@@ -839,6 +839,8 @@ Partial Public Class frmMixes
 
 						.Rows(0).Locked = True
 
+						Me.SettingUp = False
+
 						Exit Sub
 
 					End If
@@ -855,6 +857,8 @@ Partial Public Class frmMixes
 					.RowHeader.Visible = False
 
 					Me.fpMixFeeds.HorizontalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.Always
+
+					Me.SettingUp = False
 
 					Exit Sub
 				End If
