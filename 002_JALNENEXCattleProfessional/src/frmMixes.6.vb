@@ -670,9 +670,13 @@ Partial Public Class frmMixes
 
         SettingUp = True
 
-        If splMixes.SplitterDistance < w Then
-            splMixes.SplitterDistance = w
-        End If
+        Try
+            If splMixes.SplitterDistance < w Then
+                splMixes.SplitterDistance = w
+            End If
+        Catch ex As Exception
+
+        End Try
         SettingUp = False
     End Sub
 
