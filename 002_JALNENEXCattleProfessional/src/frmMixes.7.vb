@@ -126,7 +126,7 @@ Partial Public Class frmMixes
 
                     If iRow >= 0 Then
                         ' The remove item is hidden for the total row and untagged rows.
-                        If selFeedID <> "" And selFeedID <> RM.GetString("Total") Then
+                        If selFeedID <> "" And selFeedID <> "Total" Then
                             tsmRemoveFeedID.Text = RM.GetString("Remove") & " '" & GetSimplestFeedID(selFeedID) & "' " & RM.GetString("from Mix")
                             tsmRemoveFeedID.Visible = True
                             sepRemoveMultipleFeeds.Visible = True
@@ -159,7 +159,7 @@ Partial Public Class frmMixes
                         ' The flag is written to the working mix, the snapshot, the original and
                         ' the database, so a later swap or reset keeps it.
                         Mix.Set_Feed_Constraint(fc)
-                        snapMix.Set_Feed_Constraint(fc)
+                        If Not IsNothing(snapMix) Then snapMix.Set_Feed_Constraint(fc)
                         orgMix.Set_Feed_Constraint(fc)
                         JALNENEX.Cattle.Professional.FarmDB_Set_Mix_Feed_Constraint(Mix, fc)
                     End If
