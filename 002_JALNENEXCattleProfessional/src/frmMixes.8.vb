@@ -499,7 +499,7 @@ Partial Public Class frmMixes
     Private Sub btnReset_Click(sender As Object, e As EventArgs) Handles btnReset.Click
         If Trim(selMix) <> "" Then
             ' The reset goes ahead on any answer other than Cancel.
-            If (MsgBox(RM.GetString("This action will reset the selected mix to its current official state.") & "  " & RM.GetString("Do you wish to continue?"), vbCritical + vbQuestion + vbOKCancel, RM.GetString("Reset Mix?")) <> vbCancel) Then
+            If (MsgBox(RM.GetString("This action will reset the selected mix to its current official state.") & "  " & RM.GetString("Do you wish to continue?"), vbQuestion + vbOKCancel, RM.GetString("Reset Mix?")) <> vbCancel) Then
                 ' A copy is taken so that further edits do not change orgMix. Only the preview
                 ' cattle is reloaded, while workingC already matches the official mix.
                 Mix = New clsComposite(orgMix)
