@@ -309,7 +309,7 @@ Partial Public Class frmMixes
 
         '--- Adjust menu to that there can only be one option to export Mixes if there is only one Mix.
         If Mix_ID_List.Count > 0 Then
-            tbtnExportMixes.Enabled = False
+            tbtnExportMixes.Enabled = True
         Else
             tbtnExportMixes.Enabled = False
         End If
