@@ -89,7 +89,7 @@ Partial Public Class frmRationOutputTemplateDesigner
                 If RO_Templates.Count > 0 Then
                     Dim ExistingName As Boolean = False
                     For Each ROTemp In RO_Templates
-                        If ROTemp.Name = NewName Then
+                        If String.Equals(ROTemp.Name, NewName, StringComparison.OrdinalIgnoreCase) Then
                             MsgBox(RM.GetString("A template with this name already exists.") & "  " & RM.GetString("Please select another."), MsgBoxStyle.Information, RM.GetString("Invalid Template Name"))
                             ExistingName = True
                             Exit For
@@ -140,7 +140,7 @@ Partial Public Class frmRationOutputTemplateDesigner
                     If RO_Templates.Count > 0 Then
                         Dim ExistingName As Boolean = False
                         For Each ROTemp In RO_Templates
-                            If ROTemp.Name = NewName Then
+                            If String.Equals(ROTemp.Name, NewName, StringComparison.OrdinalIgnoreCase) Then
                                 MsgBox(RM.GetString("A template with this name already exists.") & "  " & RM.GetString("Please select another."), MsgBoxStyle.Information, RM.GetString("Invalid Template Name"))
                                 ExistingName = True
                                 Exit For
