@@ -195,7 +195,7 @@ Partial Public Class frmRationOutputTemplateDesigner
             End If
 
             ' Hidden outputs keep their row, so row i still matches ROs(i).
-            Select Case RO.Output
+            Select Case If(IsNothing(RO), "", RO.Output)
                 Case "Bovatec (mg/day)", "Bovatec (ppm)", "Chlortetracycline (mg/day)", "Chlortetracycline (ppm)"
                     .Rows(Row).Visible = False
                 Case Else
