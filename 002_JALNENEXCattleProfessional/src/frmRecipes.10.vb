@@ -162,9 +162,9 @@ Partial Public Class frmRecipes
                         ' RBV_b holds what the combo already shows, so existing recipes are not
                         ' added twice.
                         If Not RBV_b.Contains(Farm.Recipes(y)) Then
-                            ' Inserting at the recipe's Farm.Recipes index keeps the combo in the
-                            ' same order as Farm.Recipes.
-                            Me.cboRecipe.Items.Insert(y, Farm.Recipes(y))    ' Recipe combo
+                            ' Inserting at the recipe's Farm.Recipes index, capped at the combo's
+                            ' item count, follows the order of Farm.Recipes.
+                            Me.cboRecipe.Items.Insert(Math.Min(y, Me.cboRecipe.Items.Count), Farm.Recipes(y))    ' Recipe combo
                         End If
                     End If
                 Next
