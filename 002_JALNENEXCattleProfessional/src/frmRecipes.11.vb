@@ -15,6 +15,8 @@ Imports JALNENEX.Cattle.Professional.mod_Ration_UI
 Partial Public Class frmRecipes
     Inherits Form
 
+    Private RO_BoldHeaderFont As Font
+
 
 #Region "   Spread Functions"
 
@@ -309,7 +311,11 @@ Partial Public Class frmRecipes
 
         Dim TextCell As New TextCellType
         ' This bold variant of the program font marks the headers of outputs in the optimisation.
-        Dim bBold As New Font(My.Settings.ProgramFont.Name, My.Settings.ProgramFont.Size, FontStyle.Bold)
+        If RO_BoldHeaderFont Is Nothing OrElse RO_BoldHeaderFont.Name <> My.Settings.ProgramFont.Name OrElse
+            RO_BoldHeaderFont.Size <> My.Settings.ProgramFont.Size Then
+            RO_BoldHeaderFont = New Font(My.Settings.ProgramFont.Name, My.Settings.ProgramFont.Size, FontStyle.Bold)
+        End If
+        Dim bBold As Font = RO_BoldHeaderFont
 
         Dim RowBC As Boolean = False
         Dim RowHC As Color
