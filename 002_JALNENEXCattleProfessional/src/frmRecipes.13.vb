@@ -422,7 +422,9 @@ Partial Public Class frmRecipes
             'The difference is negative if the actual is greater than the desired (decreases with increasing amount
             'added), and the difference is positive if the actual is less than the desired (increases with 
             'increasing amount added).
-            Do Until Prev_Diff <= 0.01
+            Dim MET_Iter As Integer = 0
+            Do Until Prev_Diff <= 0.01 Or MET_Iter >= 1000
+                MET_Iter += 1
                 iC.Edit_Ration_Feed_DM_Amount(Fd_ID, MET_Amount_added, MET_Amount_added + Add_Amt, My.Settings.UserID, True)
                 MET_Amount_added = MET_Amount_added + Add_Amt
                 New_Abs = iC.GIT.LowerTract.AA_Abs(0)
@@ -480,7 +482,9 @@ Partial Public Class frmRecipes
             Prev_Diff = Abs(New_Abs - New_LYS_Abs)
             Add_Amt = 0.1 * LYS_Amount
             If New_Abs > New_LYS_Abs Then Add_Amt = Add_Amt * -1
-            Do Until Prev_Diff <= 0.01
+            Dim LYS_Iter As Integer = 0
+            Do Until Prev_Diff <= 0.01 Or LYS_Iter >= 1000
+                LYS_Iter += 1
                 iC.Edit_Ration_Feed_DM_Amount(Fd_ID, LYS_Amount_added, LYS_Amount_added + Add_Amt, My.Settings.UserID, True)
                 LYS_Amount_added = LYS_Amount_added + Add_Amt
                 New_Abs = iC.GIT.LowerTract.AA_Abs(1)
