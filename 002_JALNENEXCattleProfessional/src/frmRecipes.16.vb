@@ -149,7 +149,7 @@ Partial Public Class frmRecipes
         tmpSheet.ColumnHeader.Visible = False
         tmpSheet.RowHeader.Visible = False
         tmpSheet.FrozenColumnCount = 1
-        tmpSheet.FrozenRowCount = 2
+        tmpSheet.FrozenRowCount = 3
 
 
         tmpSheet.Rows.Count = 15
