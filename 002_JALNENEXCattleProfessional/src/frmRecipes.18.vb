@@ -168,7 +168,7 @@ Partial Public Class frmRecipes
         ' Feeds with an empty Password are not checked. The scan stops at the first locked feed,
         ' so hasComposites may be incomplete then. That does not matter, because the locked layout
         ' never reads it.
-        If Not IsNothing(workingC) Then
+        If Not IsNothing(workingC) AndAlso Not workingC.Ration Is Nothing Then
             If workingC.Ration.Recipe.Feeds.Count > 0 Then
                 For i = 0 To workingC.Ration.Recipe.Feeds.Count - 1
                     If TypeOf workingC.Ration.Recipe.Feeds(i) Is JALNENEX.Cattle_Class_Library.clsComposite Then
