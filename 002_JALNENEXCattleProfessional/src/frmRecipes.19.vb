@@ -224,16 +224,16 @@ Partial Public Class frmRecipes
                                             CHO_NFC = F1.NFC / F1.CHO * 100
                                             CHO_NDFCHO = F1.NDF / F1.CHO * 100
                                         Else    ' no need to consider this pool if CHO is zero in the feed
-                                            DM_VFA = 0
-                                            DM_La = 0
-                                            DM_OOA = 0
-                                            DM_Sug = 0
-                                            DM_Sta = 0
-                                            DM_SolFib = 0
-                                            DM_AvailNDFCHO = 0
-                                            DM_UnavailNDFCHO = 0
-                                            DM_NFC = 0
-                                            DM_NDFCHO = 0
+                                            CHO_VFA = 0
+                                            CHO_La = 0
+                                            CHO_OOA = 0
+                                            CHO_Sug = 0
+                                            CHO_Sta = 0
+                                            CHO_SolFib = 0
+                                            CHO_AvailNDFCHO = 0
+                                            CHO_UnavailNDFCHO = 0
+                                            CHO_NFC = 0
+                                            CHO_NDFCHO = 0
                                             DM_NDF = 0
                                         End If
 
@@ -254,16 +254,16 @@ Partial Public Class frmRecipes
                                             CHO_NFC = F1.NFC / 100 * tst * 1000
                                             CHO_NDFCHO = F1.NDF / 100 * tst * 1000
                                         Else    ' no need to consider this pool if no DM of the feed is fed
-                                            DM_VFA = 0
-                                            DM_La = 0
-                                            DM_OOA = 0
-                                            DM_Sug = 0
-                                            DM_Sta = 0
-                                            DM_SolFib = 0
-                                            DM_AvailNDFCHO = 0
-                                            DM_UnavailNDFCHO = 0
-                                            DM_NFC = 0
-                                            DM_NDFCHO = 0
+                                            CHO_VFA = 0
+                                            CHO_La = 0
+                                            CHO_OOA = 0
+                                            CHO_Sug = 0
+                                            CHO_Sta = 0
+                                            CHO_SolFib = 0
+                                            CHO_AvailNDFCHO = 0
+                                            CHO_UnavailNDFCHO = 0
+                                            CHO_NFC = 0
+                                            CHO_NDFCHO = 0
                                             DM_NDF = 0
                                         End If
                                 End Select
