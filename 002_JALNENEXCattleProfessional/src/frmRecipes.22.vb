@@ -116,6 +116,7 @@ Partial Public Class frmRecipes
                 ' are counted.
                 Case 4
                     NumRows = 7
+                    .Rows.Count = NumRows
                     .Columns.Count = 16
 
                 Case 6
@@ -131,6 +132,7 @@ Partial Public Class frmRecipes
             ' dataOnly False clears formatting, spans and fonts as well as text, so leftovers from
             ' the previous layout are removed before this one is drawn.
             .ClearRange(0, 0, .Rows.Count, .Columns.Count, False)
+            .Columns(2).Visible = True
             ' The selector is redrawn on every call and set to the current setting, so it always
             ' shows the view being displayed.
             .Cells(0, 0).CellType = topcell
