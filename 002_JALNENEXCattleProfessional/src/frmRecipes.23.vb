@@ -123,17 +123,17 @@ Partial Public Class frmRecipes
         Dim ValidInput As Boolean = False
         Dim Suggested_Name As String
         If RName = "" Then
-            Suggested_Name = CName & " " & RM.GetString(RM.GetString("Recipe"))
+            Suggested_Name = CName & " " & RM.GetString("Recipe")
         Else
             Suggested_Name = RM.GetString("Copy of") & " " & RName
         End If
 
 NewEnter:
-        RecipeName = InputBox(RM.GetString("Enter new recipe name:"), RM.GetString("Create Recipe"), Suggested_Name)
+        RecipeName = Trim(InputBox(RM.GetString("Enter new recipe name:"), RM.GetString("Create Recipe"), Suggested_Name))
         ValidInput = True
 
         ' An empty entry, including Cancel on the InputBox, abandons creation.
-        If RecipeName = "" Then GoTo Escape
+        If RecipeName = "" Then Exit Sub
 
         ' Duplicates are checked against every recipe on the farm, not just this group's.
         For i As Integer = 0 To Farm.Recipes.Count - 1
@@ -159,8 +159,7 @@ NewEnter:
 
         If RecipeName <> "" Then
 
-            ' Validation ran on the name as typed. Trimming happens only after the name was
-            ' accepted.
+            ' Validation ran on the trimmed name, so trimming again here changes nothing.
             RecipeName = Trim(RecipeName)
             ' An empty RName means a brand-new recipe. Otherwise RName is the recipe to copy, and
             ' the copy is assigned to the given group.
@@ -273,7 +272,7 @@ Escape:
             Update_Recipe_Screens(CStr(RecipeName), LocationName, CattleName, True)
             LocationName = ""
             CattleName = ""
-            RecipeName = ""
+            Me.RecipeName = ""
             SetUp(LocationName, CattleName)
 
         End If
