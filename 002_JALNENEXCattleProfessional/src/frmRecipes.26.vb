@@ -90,6 +90,7 @@ Partial Public Class frmRecipes
                     Else
                         If IsNumeric(fpRecipe.ActiveSheet.ActiveCell.Value) Then
                             RecipeValNew = RetrieveWeight(fpRecipe.ActiveSheet.ActiveCell.Value)
+                            NewTotalDMFed_Old = workingC.TotalDMFed
                             ' On the Total row the new total must be above zero, or the edit is
                             ' dropped with "EXIT".
                             If RecipeValNew <= 0 Then
