@@ -131,7 +131,9 @@ Partial Public Class frmRecipes
                     Input_val = Outputs_Input_Check(fpOutputs.ActiveSheet.ActiveCell)
                     If Input_val <> "OK" And Input_val <> "EXIT" Then
                         If IsNumeric(Me.fpOutputs.ActiveSheet.ActiveCell.Value) Then
-                            Me.fpOutputs.ActiveSheet.ActiveCell.Value = RecipeHoldVal
+                            ' The checkbox already holds the clicked value, so the rejected
+                            ' click is undone by putting back its opposite.
+                            Me.fpOutputs.ActiveSheet.ActiveCell.Value = Not CBool(outputsHoldVal)
                         End If
                         MsgBox(Input_val, vbInformation, RM.GetString("Invalid Entry"))
                     Else
