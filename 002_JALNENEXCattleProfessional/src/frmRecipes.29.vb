@@ -173,7 +173,7 @@ Partial Public Class frmRecipes
                     .Rows(workingC.Ration.Recipe.Feeds.Count - 1).Tag = "Last Row"
                 Else
                     ' With no feeds there is still one locked row tagged "Last Row", so padding
-                    ' counts zero feed rows and starts after it.
+                    ' counts that one row and starts after it.
                     .Rows.Count = 1
                     .Rows(0).Locked = True
                     .Rows(0).Tag = "Last Row"
@@ -320,11 +320,12 @@ Partial Public Class frmRecipes
                 Dim numr As Integer = 0
                 Dim lastr As Integer
                 For r As Integer = 0 To .ActiveSheet.Rows.Count - 1
-                    ' Only visible rows before the "Last Row" marker count towards filling the
-                    ' view.
+                    ' Only visible rows up to and including the "Last Row" marker count towards
+                    ' filling the view.
                     If CStr(.ActiveSheet.Rows(r).Tag) <> "Last Row" Then
                         If .ActiveSheet.Rows(r).Visible Then numr += 1
                     Else
+                        If .ActiveSheet.Rows(r).Visible Then numr += 1
                         lastr = r
                         Exit For
                     End If
