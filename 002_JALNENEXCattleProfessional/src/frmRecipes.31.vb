@@ -295,7 +295,7 @@ Partial Public Class frmRecipes
                 Catch ex As Exception
 
                     MsgBox(ex.Message)
-                    Me.ResumeLayout()
+                    fpOptResults.ResumeLayout()
                     Exit Sub
                 End Try
             End If
@@ -313,7 +313,7 @@ Partial Public Class frmRecipes
                     Catch ex As Exception
 
                         MsgBox(ex.Message)
-                        Me.ResumeLayout()
+                        fpOptResults.ResumeLayout()
                         Exit Sub
                     End Try
                 End If
@@ -585,8 +585,8 @@ Partial Public Class frmRecipes
 
 
     ''' <summary>
-    ''' This pads the grid with blank rows so it fills the visible area. Only visible rows before
-    ''' the tagged row are counted, and the tagged row itself is not. For example, if 40 rows fit
+    ''' This pads the grid with blank rows so it fills the visible area. Only visible rows up to
+    ''' and including the tagged row are counted. For example, if 40 rows fit
     ''' and 30 are counted, 10 blank rows are added after the tagged row.
     ''' </summary>
     Public Sub SetUp_LO_Excess_Rows()
@@ -600,6 +600,7 @@ Partial Public Class frmRecipes
                         NumRows += 1
                     End If
                 Else
+                    If fpOptResults.Sheets(0).Rows(r).Visible Then NumRows += 1
                     LastRow = r
                     Exit For
                 End If
@@ -614,11 +615,11 @@ Partial Public Class frmRecipes
                 Next
                 fpOptResults.VerticalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.Never
             Else
-                fpOptResults.VerticalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.Never
+                fpOptResults.VerticalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.AsNeeded
             End If
         Else
-            ' An empty sheet is filled entirely with blank rows and, unlike the branches above,
-            ' keeps its vertical scroll bar.
+            ' An empty sheet is filled entirely with blank rows and, unlike the padded branch
+            ' above, keeps its vertical scroll bar.
             fpOptResults.Sheets(0).Rows.Count = RowsNeeded
             For r = 0 To RowsNeeded - 1
                 SetUp_Blank_LO_Row(r)
