@@ -565,9 +565,9 @@ Partial Public Class frmRecipes
                 Case "TRP (%Rqd)"
                     Coeff = optC.Opt_TRP_Conc(ID) * optC.Opt_MP_Conc(ID)
                 Case "MET (%MP)"
-                    Coeff = optC.Opt_MET_Conc(ID)
+                    Coeff = optC.Opt_MET_Conc(ID) * optC.Opt_MP_Conc(ID)
                 Case "LYS (%MP)"
-                    Coeff = optC.Opt_LYS_Conc(ID)
+                    Coeff = optC.Opt_LYS_Conc(ID) * optC.Opt_MP_Conc(ID)
                 Case "ARG (%MP)"
                     Coeff = optC.Opt_ARG_Conc(ID) * optC.Opt_MP_Conc(ID)
                 Case "THR (%MP)"
