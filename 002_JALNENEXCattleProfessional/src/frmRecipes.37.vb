@@ -199,6 +199,7 @@ Partial Public Class frmRecipes
                     AdvOpt_org_TotalDMFed = AdvOpt_C.Ration.Recipe.Get_TotalAsFed(AdvOpt_C.TotalDMFed)
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    fpAdvOpt_Results.ResumeLayout()
                     Exit Sub
                 End Try
             End If
@@ -531,7 +532,7 @@ Partial Public Class frmRecipes
                             Dim inYellowRange As Boolean
                             ' A MinVal of -999 means no range is defined for this output, and the
                             ' cell is then shown green.
-                            If s_Min_val <> -999 Then
+                            If ro.MinVal <> -999 Then
                                 ' Green means inside MinVal to MaxVal, and yellow means outside
                                 ' that range but inside SafeMinVal to SafeMaxVal. Anything else is
                                 ' red.
