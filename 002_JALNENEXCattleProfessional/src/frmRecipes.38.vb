@@ -79,12 +79,13 @@ Partial Public Class frmRecipes
     'Check once again the button column. If the rows already exist, then they have already been set up. 
     'We will check the last row
     If fpAdvOpt_Results.Sheets(0).Rows.Count > 0 Then ' //the button column has been filled once before
-      ' Only visible rows before the "Last Row" tag count toward the rows already shown.
+      ' Only visible rows up to and including the "Last Row" tag count toward the rows shown.
       LastVisibleRow = 0
       For r = 0 To fpAdvOpt_Results.Sheets(0).Rows.Count - 1
         If CStr(fpAdvOpt_Results.Sheets(0).Rows(r).Tag) <> "Last Row" Then
           If fpAdvOpt_Results.Sheets(0).Rows(r).Visible Then LastVisibleRow += 1
         Else
+          If fpAdvOpt_Results.Sheets(0).Rows(r).Visible Then LastVisibleRow += 1
           LastRowIndex = r
           Exit For
         End If
@@ -320,6 +321,7 @@ Partial Public Class frmRecipes
         If CStr(fpAdvOpt_NCs.Sheets(0).Rows(r).Tag) <> "Last Row" Then
           If fpAdvOpt_NCs.Sheets(0).Rows(r).Visible Then LastVisibleRow += 1
         Else
+          If fpAdvOpt_NCs.Sheets(0).Rows(r).Visible Then LastVisibleRow += 1
           LastRowIndex = r
           Exit For
         End If
@@ -665,8 +667,9 @@ Partial Public Class frmRecipes
 #End Region
 
   Private Sub btnAdvOpt_Settings_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdvOpt_Settings.Click
-    Dim frmAdvOpt_Settings As New frmAdvOpt_Settings
-    frmAdvOpt_Settings.ShowDialog()
+    Using frmAdvOpt_Settings As New frmAdvOpt_Settings
+      frmAdvOpt_Settings.ShowDialog()
+    End Using
     ' Setup runs again after the dialog closes, whatever the dialog result, so changed settings
     ' take effect.
     SetUp_AdvOpt()
