@@ -540,7 +540,7 @@ Partial Public Class frmRecipes
         btnSelectAll_CustomReports.Text = RM.GetString("Select All")
         btnClearAll_CustomReports.Text = RM.GetString("Clear All")
         btnCustomReports.Text = RM.GetString("Add/Edit/Delete Custom Reports")
-        btnMultiGroupCustomReport.Text = RM.GetString("Multi-Group Report")
+        btnMultiGroupReport.Text = RM.GetString("Multi-Group Report")
         btnGroupRationComparisonReport.Text = RM.GetString("Group/Ration Comparison Report")
         btnMultiGroupCustomReport.Text = RM.GetString("Multi-Group Custom Report")
         btnCreateSeparateReportWindow.Text = RM.GetString("Open Separate Report Window")
