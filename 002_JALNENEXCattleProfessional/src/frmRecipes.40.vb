@@ -426,7 +426,7 @@ Partial Public Class frmRecipes
 
         With fpCalibrate.ActiveSheet
 
-            .Rows.Count += 1
+            If .Rows.Count <= Rw Then .Rows.Count = Rw + 1
 
             Dim StarchAsFed As Single
             Dim FiberAsFed As Single
@@ -637,7 +637,7 @@ Partial Public Class frmRecipes
                 Rw += 1
 
 
-                .Rows.Count += 1
+                If .Rows.Count < Rw Then .Rows.Count = Rw
 
 
                 If CType(Fd, clsComposite).Feeds.Count > 0 Then
