@@ -185,6 +185,7 @@ Partial Public Class frmRecipes
         selCol = fpCalibrate.Sheets(0).ActiveCell.Column.Index
 
         If fpCalibrate.ActiveSheet.ActiveCell.Column.Index = 0 Then
+            CalibrateHoldVal = Nothing
         Else
             CalibrateHoldVal = fpCalibrate.ActiveSheet.ActiveCell.Value
         End If
@@ -471,13 +472,13 @@ Done:
                                                  dtpCalibrate_ProductionEffectiveDate.Value, CSng(nudCalibrate_ActualDMI.Value))
 
         ' Month and day are not zero-padded and time is kept only to the minute, so two saves of
-        ' the same recipe within one minute write the same file name.
+        ' the same kind for the same recipe within one minute write the same file name.
         Calibrate_File_Name = Calibrate_Folder_Path & "\" & Farm.Name & " - " & workingC.Ration.Recipe.Name & " (" & _
                               Now.Month & "-" & Now.Day & "-" & Now.Year & " " & Format(Hour(Now), "00") & _
-                              Format(Minute(Now), "00") & ").xml"
+                              Format(Minute(Now), "00") & ") A.xml"
 
-        ' Failures creating the folder, saving the file and uploading are all ignored with no
-        ' message. The upload still runs if the file save failed.
+        ' Failures creating the folder are ignored. Failures saving the file or uploading are
+        ' shown. The upload sends the XML itself, so it still runs if the file save failed.
         Try
             Directory.CreateDirectory(Calibrate_Folder_Path)
         Catch ex As Exception
@@ -487,13 +488,13 @@ Done:
         Try
             CalibrateXML.Save(Calibrate_File_Name)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation)
         End Try
 
         Try
             Upload_Calibrate_XML(CalibrateXML.OuterXml)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
@@ -518,7 +519,7 @@ Done:
 
         Calibrate_File_Name = Calibrate_Folder_Path & "\" & Farm.Name & " - " & workingC.Ration.Recipe.Name & " (" & _
                               Now.Month & "-" & Now.Day & "-" & Now.Year & " " & Format(Hour(Now), "00") & _
-                              Format(Minute(Now), "00") & ").xml"
+                              Format(Minute(Now), "00") & ") P.xml"
 
         Try
             Directory.CreateDirectory(Calibrate_Folder_Path)
@@ -529,13 +530,13 @@ Done:
         Try
             CalibrateXML.Save(Calibrate_File_Name)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation)
         End Try
 
         Try
             Upload_Calibrate_XML(CalibrateXML.OuterXml)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
