@@ -166,7 +166,7 @@ Partial Public Class frmRecipes
                 ' The Tag holds the shot's column index as text.
                 .Cells(0, shot).Tag = CStr(shot)
                 RS = RationShots(shot)
-                If RationShots(shot).Ration.Recipe.Feeds.Count > 0 Then 'recipe contents
+                If RationShots(shot).Ration.Recipe IsNot Nothing AndAlso RationShots(shot).Ration.Recipe.Feeds.Count > 0 Then 'recipe contents
                     For i = 1 To FeedsToUse_Reg.Count
                         feedID = CStr(.Rows(i).Tag)
                         If RS.Ration.Recipe.ContainsFeed(feedID) Then
