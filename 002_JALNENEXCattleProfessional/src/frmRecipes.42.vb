@@ -220,6 +220,8 @@ Partial Public Class frmRecipes
             RS1_FirstOutputGroupRow = FeedsToUse_Reg.Count + 1
             Dim firstOutputGroupRow = RS1_FirstOutputGroupRow
             .Rows(firstOutputGroupRow).Label = ""
+            ' Tagged so the row padding counts on past it to the output rows below.
+            .Rows(firstOutputGroupRow).Tag = "BLANK"
 
             ' Labels are taken from the first shot, walking its outputs in the same order used to
             ' build outputsToUse. This keeps each label on the row its values are written to

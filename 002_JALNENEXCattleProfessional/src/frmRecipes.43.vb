@@ -158,7 +158,7 @@ Partial Public Class frmRecipes
                 End If
 
                 RationShot = RationShots.Item(i)
-                If RationShots.Item(i).Ration.Recipe.Feeds.Count > 0 Then
+                If RationShots.Item(i).Ration.Recipe IsNot Nothing AndAlso RationShots.Item(i).Ration.Recipe.Feeds.Count > 0 Then
                     For j As Integer = 1 To .Rows.Count - 1
                         FeedID = .Rows(j).Tag
                         If RationShot.Ration.Recipe.ContainsFeed(FeedID) Then
@@ -187,7 +187,7 @@ Partial Public Class frmRecipes
                                 Feed_Group = "MinVit"
                             ElseIf FeedGroups(j - 1).Contains("Additive") Then   'this will take care of dry yeast, inoculants, mold inhibitor, etc. which we group with minerals for display purposes
                                 Feed_Group = "MinVit"
-                            ElseIf FeedGroups(j - 1) = "Composites" Then
+                            ElseIf FeedGroups(j - 1) = "Composite" Then
                                 Feed_Group = "Composite"
                             Else
                                 Feed_Group = "Conc"
@@ -416,7 +416,7 @@ Partial Public Class frmRecipes
                 'Extend to display as many rows visible as possible
                 Dim n As Integer = 0
                 Dim lastR_row As Integer
-                For i As Integer = 0 To .Rows.Count - 1
+                For i As Integer = 1 To .Rows.Count - 1
                     If CStr(.Rows(i).Tag) <> "" Then
                         If .Rows(i).Visible Then n = n + 1
                     Else
