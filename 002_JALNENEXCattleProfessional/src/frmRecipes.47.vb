@@ -391,13 +391,16 @@ Partial Public Class frmRecipes
         End If
 
         ''Delete feedingsheet_feedids and corresponding totals which have AF/Hd = 0
-        For i = FeedingSheet_FeedIDs.Count - 1 To 0 Step -1
+        For i = tmpTotalsList.Count - 1 To 0 Step -1
             ' A mixed part of zero drops the feed from the mixed section. That covers feeds that
             ' are 100% topdressed and saved-order feeds with no as-fed amount. The loop walks
             ' backwards so RemoveAt does not shift indices not yet visited.
             If tmpTotalsList(i) = 0 Then
                 FeedingSheet_FeedIDs.RemoveAt(i)
                 tmpTotalsList.RemoveAt(i)
+                tmpRoundingList.RemoveAt(i)
+                ColumnCellType_List.RemoveAt(i)
+                CumCellType_List.RemoveAt(i)
             End If
         Next
         With fpFeedingSheet
@@ -691,9 +694,10 @@ Partial Public Class frmRecipes
 
                                 tmpRounding = tmpRoundingList_Topdress(j)
                                 tmpCumCellType = ColumnCellType_List_Topdress(j)
+                                tmpDensity = CSng(FeedingSheet_Get_Rounded_Value(tmpAF, tmpRounding))
 
-                                .Cells(EdtRow, EdtField).CellType = CumCellType_List(j)  'Necessary because cell is hidden by composite and reports do not show feeds or composites if format is used.
-                                .Cells(EdtRow, EdtField).Value = tmpAF
+                                .Cells(EdtRow, EdtField).CellType = CumCellType_List_Topdress(j)  'Necessary because cell is hidden by composite and reports do not show feeds or composites if format is used.
+                                .Cells(EdtRow, EdtField).Value = tmpDensity
                             End If
                         Next
                         EdtField += 1
@@ -729,7 +733,7 @@ Partial Public Class frmRecipes
                                 tmpRounding = tmpRoundingList_Topdress(j)
                                 tmpDensity = CSng(FeedingSheet_Get_Rounded_Value(tmpAF, tmpRounding))
 
-                                .Cells(EdtRow, EdtField).CellType = CumCellType_List(j)  'Necessary because cell is hidden by composite and reports do not show feeds or composites if format is used.
+                                .Cells(EdtRow, EdtField).CellType = CumCellType_List_Topdress(j)  'Necessary because cell is hidden by composite and reports do not show feeds or composites if format is used.
                                 .Cells(EdtRow, EdtField).Value = tmpDensity
 
                             End If
