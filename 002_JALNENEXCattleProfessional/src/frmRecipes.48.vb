@@ -485,6 +485,7 @@ Partial Public Class frmRecipes
         Dim ShortNames_list As List(Of String) = New List(Of String)
         ' A new List & Label instance is created on every call, including each refresh after a
         ' delete or a designer session.
+        If LL IsNot Nothing Then LL.Dispose()
         LL = New combit.ListLabel25.ListLabel
         LL.Language = LlLanguage.English
         LLPreviewControl.Language = LlLanguage.English
