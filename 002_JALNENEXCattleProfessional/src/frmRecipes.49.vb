@@ -28,6 +28,7 @@ Partial Public Class frmRecipes
 
         ' A new ListLabel is built on every call, so variables and providers from an earlier
         ' report do not carry over.
+        If LL IsNot Nothing Then LL.Dispose()
         LL = New combit.ListLabel25.ListLabel
         LL.Language = LlLanguage.English
         LLPreviewControl.Language = LlLanguage.English
@@ -158,6 +159,7 @@ Partial Public Class frmRecipes
             LL.Print()
         Catch ex As LL_User_Aborted_Exception
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
