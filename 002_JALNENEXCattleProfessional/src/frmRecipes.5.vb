@@ -161,8 +161,10 @@ Partial Public Class frmRecipes
         'Verify if selection is the 'Reorder Recipes' Entry'
         If cboRecipe.SelectedItem = RM.GetString("Reorder Recipes") Then
             dlgReorderRecipes = New frmReorderRecipes
-            dlgReorderRecipes.SetUp()
-            dlgReorderRecipes.ShowDialog()
+            Dim reorder_dlg As frmReorderRecipes = dlgReorderRecipes
+            reorder_dlg.SetUp()
+            reorder_dlg.ShowDialog()
+            reorder_dlg.Dispose()
             Exit Sub
         End If
 
@@ -183,10 +185,13 @@ Partial Public Class frmRecipes
             If FedToLocation.Count > 0 Then
 
                 ' Groups are added in FedToLocation order, and only when their species is enabled.
-                For RecInd As Integer = 0 To FedToLocation.Count - 1
+                For RecInd As Integer = FedToLocation.Count - 1 To 0 Step -1
                     If (Farm.Locations(FedToLocation(RecInd)).Species = "Cattle" And CattleEnabled) Or
                        (Farm.Locations(FedToLocation(RecInd)).Species = "SheepGoat" And SheepGoats = True) Then
-                        cboFedTo.Items.Add(FedToLocation(RecInd) & "." & FedToCattle(RecInd))
+                        cboFedTo.Items.Insert(0, FedToLocation(RecInd) & "." & FedToCattle(RecInd))
+                    Else
+                        FedToLocation.RemoveAt(RecInd)
+                        FedToCattle.RemoveAt(RecInd)
                     End If
                 Next
 
@@ -239,8 +244,10 @@ Partial Public Class frmRecipes
         'Verify if selection is the 'Select Group to Feed this Recipe...'
         If cboFedTo.SelectedItem = RM.GetString("Select Group to Feed this Recipe...") Then
             dlgSelectCattleGroup = New frmSelectCattleForRecipe
-            dlgSelectCattleGroup.SetUp()
-            dlgSelectCattleGroup.ShowDialog()
+            Dim select_dlg As frmSelectCattleForRecipe = dlgSelectCattleGroup
+            select_dlg.SetUp()
+            select_dlg.ShowDialog()
+            select_dlg.Dispose()
             Exit Sub
         End If
 
