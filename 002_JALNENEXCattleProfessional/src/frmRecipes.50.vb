@@ -251,11 +251,11 @@ Partial Public Class frmRecipes
 
 
                 Case RM.GetString("Feeding Sheet")
-                    SetUp_Batch_Report_Tab()
+                    SetUp_Feeding_Sheet_Tab()
                     My.Settings.RecipesTabSelected = 6
                     My.Settings.Save()
 
-                Case RM.GetString("Create Report")
+                Case RM.GetString("Reports")
                     SetUp_Report(False)
                     My.Settings.RecipesTabSelected = 7
                     My.Settings.Save()
