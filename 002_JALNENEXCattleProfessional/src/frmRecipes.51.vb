@@ -237,7 +237,7 @@ Partial Public Class frmRecipes
         ' A group is added to the fed-to lists only when it has a recipe and that recipe is the
         ' one shown.
         If workingC IsNot Nothing _
-        AndAlso Recipe1 <> "" AndAlso workingC.Ration.Recipe.Name = Recipe1 Then
+        AndAlso Recipe1 <> "" AndAlso workingC.Ration.Recipe IsNot Nothing AndAlso workingC.Ration.Recipe.Name = Recipe1 Then
             ' cboFedTo, FedToLocation and FedToCattle are filled together, so the same index
             ' refers to the same group in each.
             cboFedTo.Items.Add(newGrp_Location & "." & newGrp_Name)
@@ -266,7 +266,7 @@ Partial Public Class frmRecipes
     End Sub
 
     Public Sub Cattle_Renamed(ByVal LocationName As String, ByVal curName As String, ByVal newName As String)
-        If workingC.Cattle_Match(LocationName, curName) Then
+        If IsNothing(workingC) = False AndAlso workingC.Cattle_Match(LocationName, curName) Then
             Dim Actions As New ArrayList
             Actions.Add("Edit Cattle")
             Actions.Add("Name")
@@ -299,7 +299,18 @@ Partial Public Class frmRecipes
 
             Dim index As Integer = cboFedTo.Items.IndexOf(variable)
 
-            If index >= 0 Then cboFedTo.Items.RemoveAt(index)
+            If index >= 0 Then
+                cboFedTo.Items.RemoveAt(index)
+                ' A group added since the list was built sits after the prompt entries, so the
+                ' lists are searched rather than indexed by the combo position.
+                For k As Integer = 0 To FedToLocation.Count - 1
+                    If FedToLocation(k) = LocationName AndAlso FedToCattle(k) = CattleName Then
+                        FedToLocation.RemoveAt(k)
+                        FedToCattle.RemoveAt(k)
+                        Exit For
+                    End If
+                Next
+            End If
         End If
     End Sub
 
@@ -344,7 +355,7 @@ Partial Public Class frmRecipes
                     SetUp_Batch_Report_Tab()
                 Case RM.GetString("Feeding Sheet")
                     SetUp_Feeding_Sheet_Tab()
-                Case RM.GetString("Create Report")
+                Case RM.GetString("Reports")
                     SetUp_Report(False)
                 Case RM.GetString("Calibrate")
                     Update_Calibrate_Values(Fd_ID)
@@ -401,7 +412,7 @@ Partial Public Class frmRecipes
                     SetUp_Batch_Report_Tab()
                 Case RM.GetString("Feeding Sheet")
                     SetUp_Feeding_Sheet_Tab()
-                Case RM.GetString("Create Report")
+                Case RM.GetString("Reports")
                     SetUp_Report(False)
                 Case Else
                     If tabGroup.SelectedTab.Text.Contains("Ration Shots") Then
@@ -518,7 +529,16 @@ Partial Public Class frmRecipes
                     End If
                 Next
             End If
-            If index >= 0 Then cboFedTo.Items.RemoveAt(index)
+            If index >= 0 Then
+                cboFedTo.Items.RemoveAt(index)
+                For k As Integer = 0 To FedToLocation.Count - 1
+                    If FedToLocation(k) = assignedTo_Location AndAlso FedToCattle(k) = assignedTo_GrpName Then
+                        FedToLocation.RemoveAt(k)
+                        FedToCattle.RemoveAt(k)
+                        Exit For
+                    End If
+                Next
+            End If
         End If
     End Sub
 
