@@ -503,7 +503,7 @@ Partial Public Class frmRecipes
                 Else
                     If RO_Templates.Count > 0 Then
                         For Each rot As clsRationOutputTemplate In RO_Templates
-                            If rot.Name = roTemplateName Then
+                            If String.Equals(rot.Name, roTemplateName, StringComparison.OrdinalIgnoreCase) Then
                                 ' Answering No to overwrite abandons the whole operation and does
                                 ' not prompt again. Yes keeps the same name and overwrites.
                                 If MsgBox(RM.GetString("A template with this name already exists.") & "  " & _
@@ -651,10 +651,11 @@ Partial Public Class frmRecipes
                 FCs.MinVal = (1 - Factor) * FeedWtDM
                 FCs.MaxVal = (1 + Factor) * FeedWtDM
             Else
-                ' In this branch the bounds scale FeedWtDM by the feed's DM percent. For example,
-                ' FeedWtDM 10, DM 50 and Factor 0.2 give 4 to 6.
-                FCs.MinVal = (1 - Factor) * FeedWtDM * FeedDMPerAsFed / 100
-                FCs.MaxVal = (1 + Factor) * FeedWtDM * FeedDMPerAsFed / 100
+                ' In this branch the bounds scale the as-fed weight and, as every feed limit is
+                ' held in dry matter, are turned back to DM by the feed's DM percent. For example,
+                ' FeedWtAsFed 20, DM 50 and Factor 0.2 give 16 to 24 as fed, 8 to 12 DM.
+                FCs.MinVal = (1 - Factor) * FeedWtAsFed * FeedDMPerAsFed / 100
+                FCs.MaxVal = (1 + Factor) * FeedWtAsFed * FeedDMPerAsFed / 100
             End If
             OFC = Nothing
 
