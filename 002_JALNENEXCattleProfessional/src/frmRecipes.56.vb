@@ -76,11 +76,14 @@ Partial Public Class frmRecipes
                 Catch ex As Exception
                     ' A feedbank whose query fails is skipped, and the remaining banks are still
                     ' read.
+                    comQuery.Dispose()
+                    If dbFeedbank IsNot Nothing Then dbFeedbank.Close()
                     Continue For
                 End Try
 
                 Dim fnm, fsrc, fsID, fmID, fid As String
 
+                Try
                 While readQueryResults.Read
 
                     fnm = readQueryResults("FeedName")
@@ -100,6 +103,7 @@ Partial Public Class frmRecipes
                     End If
                 End While
 
+                Finally
                 readQueryResults.Close()
                 comQuery.Dispose()
 
@@ -107,6 +111,7 @@ Partial Public Class frmRecipes
                 comQuery = Nothing
 
                 dbFeedbank.Close()
+                End Try
 
             Next
 
