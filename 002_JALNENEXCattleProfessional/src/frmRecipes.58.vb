@@ -281,7 +281,7 @@ Partial Public Class frmRecipes
                         FeedInfo = FeedInfo & Org_Cobalt & vbCrLf
                     Case "Amino Acid"
                         If iscomposite = False Then
-                            FeedType = RM.GetString("Feed Type") & ":  " & temp_Scenario.FeedType
+                            FeedType = RM.GetString("Feed Type") & ":  " & RM.GetString(temp_Scenario.FeedType)
                             Met = RM.GetString("MET") & ":  " & temp_Scenario.Met
                             Lys = RM.GetString("LYS") & ":  " & temp_Scenario.Lys
                             Arg = RM.GetString("ARG") & ":  " & temp_Scenario.Arg
