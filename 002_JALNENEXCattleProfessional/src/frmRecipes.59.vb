@@ -105,7 +105,7 @@ Partial Public Class frmRecipes
             MSG &= RM.GetString("Do you wish to continue?")
             ' DefaultButton2 makes Cancel the default, so pressing Enter does not capture a ration
             ' that raised warnings.
-            If MsgBox(MSG, MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, RM.GetString("Warnings Raised")) = MsgBoxResult.Ok Then
+            If MsgBox(MSG, MsgBoxStyle.DefaultButton2 + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, RM.GetString("Warnings Raised")) = MsgBoxResult.Ok Then
                 AbleToCapture = True
             Else
                 AbleToCapture = False
@@ -307,6 +307,7 @@ Partial Public Class frmRecipes
         dlg.CattleOpenIndex = cboFedTo.SelectedIndex
         dlg.RecipeOpenIndex = cboRecipe.SelectedIndex
         dlg.ShowDialog()
+        dlg.Dispose()
     End Sub
 End Class
 
