@@ -387,6 +387,7 @@ Partial Public Class frmRecipes
     Private Sub tbtnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim CompID As String = CStr(CType(sender, DevComponents.DotNetBar.ButtonItem).Tag)
         ' The composite is loaded fresh from the farm each time the report opens.
+        If dlgCA_Report IsNot Nothing Then dlgCA_Report.Dispose()
         dlgCA_Report = New frmCompositeAnalysisReport(FarmDB_Get_Composite(Farm(CompID), Nothing))
         dlgCA_Report.SetUp()
         dlgCA_Report.ShowDialog()
@@ -394,6 +395,7 @@ Partial Public Class frmRecipes
 
     Private Sub rationMixReportBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim CAP As Comp_w_AFamt = CType(CType(sender, DevComponents.DotNetBar.ButtonItem).Tag, Comp_w_AFamt)
+        If dlgFMR_Report IsNot Nothing Then dlgFMR_Report.Dispose()
         dlgFMR_Report = New frmMixFormulationReport(workingC, CAP.Comp)
         ' The report receives the scaled as-fed amount computed for this composite within the
         ' ration.
