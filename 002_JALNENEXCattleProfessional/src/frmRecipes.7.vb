@@ -755,7 +755,7 @@ Partial Public Class frmRecipes
                         If My.Settings.Pred_DMI_Equation = "NRC" Then
                             If workingC.PredDMI_NRC > 0 Then
                                 Wrk_AGE_DMI_perc = workingC.TotalDMFed / workingC.PredDMI_NRC * 100
-                                Snap_AGE_DMI_perc = snapshotC.TotalDMFed / snapshotC.PredDMI_NRC * 100
+                                If snapshotC.PredDMI_NRC > 0 Then Snap_AGE_DMI_perc = snapshotC.TotalDMFed / snapshotC.PredDMI_NRC * 100 Else Snap_AGE_DMI_perc = -999
                             Else
                                 Wrk_AGE_DMI_perc = -999
                                 Snap_AGE_DMI_perc = -999
@@ -763,7 +763,7 @@ Partial Public Class frmRecipes
                         Else
                             If workingC.PredDMI > 0 Then
                                 Wrk_AGE_DMI_perc = workingC.TotalDMFed / workingC.PredDMI * 100
-                                Snap_AGE_DMI_perc = snapshotC.TotalDMFed / snapshotC.PredDMI * 100
+                                If snapshotC.PredDMI > 0 Then Snap_AGE_DMI_perc = snapshotC.TotalDMFed / snapshotC.PredDMI * 100 Else Snap_AGE_DMI_perc = -999
                             Else
                                 Wrk_AGE_DMI_perc = -999
                                 Snap_AGE_DMI_perc = -999
@@ -772,7 +772,7 @@ Partial Public Class frmRecipes
                     Else
                         If workingC.PredDMI > 0 Then
                             Wrk_AGE_DMI_perc = workingC.TotalDMFed / workingC.PredDMI * 100
-                            Snap_AGE_DMI_perc = snapshotC.TotalDMFed / snapshotC.PredDMI * 100
+                            If snapshotC.PredDMI > 0 Then Snap_AGE_DMI_perc = snapshotC.TotalDMFed / snapshotC.PredDMI * 100 Else Snap_AGE_DMI_perc = -999
                         Else
                             Wrk_AGE_DMI_perc = -999
                             Snap_AGE_DMI_perc = -999
