@@ -72,7 +72,7 @@ Partial Public Class frmRecipes
 
         ' When the ID cell holds the totals label, the row is treated as having no feed, so no
         ' name lookup is done.
-        If selFeedID = RM.GetString(RM.GetString("Total")) Then
+        If selFeedID = RM.GetString("Total") Then
             selFeedID = ""
             feedName = ""
             selIsComposite = False
