@@ -371,22 +371,22 @@ Partial Public Class frmRecipes
                         ' The same pattern is added twice, once for FeedName and once for
                         ' SourceID. With the text "corn", both LIKE tests get "%corn%". The %
                         ' wildcards are what Jet uses through OLE DB.
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
                     ElseIf CultureNeutralVal(cboFeedType_FeedbankFeeds.Text) = "Non-Composite" Or CultureNeutralVal(cboFeedType_FeedbankFeeds.Text) = "Non-Mix" Then
                         Cmd = "SELECT Source, SourceID, FeedName, Mill_ID, FeedType, LastUpdateDate FROM Feeds " & _
                                               "WHERE FeedType <> 'Composite' " & _
                                               " AND ((FeedName LIKE ?) OR (SourceID LIKE ?)) " & _
                                               "ORDER BY SourceID"
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
                     ElseIf CultureNeutralVal(cboFeedType_FeedbankFeeds.Text) = "Mix" Then
                         Cmd = "SELECT Source, SourceID, FeedName, Mill_ID, FeedType, LastUpdateDate FROM Feeds " & _
                                               "WHERE FeedType = 'Composite' " & _
                                               " AND ((FeedName LIKE ?) OR (SourceID LIKE ?)) " & _
                                               "ORDER BY SourceID"
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
                     Else
                         Cmd = "SELECT Source, SourceID, FeedName, Mill_ID, FeedType, LastUpdateDate FROM Feeds " & _
                                               "WHERE FeedType = ? " & _
@@ -396,8 +396,8 @@ Partial Public Class frmRecipes
                         ' FeedType comes first because its placeholder comes first in the WHERE
                         ' clause, ahead of the two LIKE patterns.
                         CmdParams.Add(CStr(CultureNeutralVal(cboFeedType_FeedbankFeeds.Text)))
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
-                        CmdParams.Add("%" & txtSearchFor.Text & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
                     End If
                 End If
 
@@ -412,16 +412,20 @@ Partial Public Class frmRecipes
                     oleReader = oleCmd.ExecuteReader()
                 Catch ex As Exception
                     BadFeedBanks.Add(FBName)
+                    MsgBox("Error reading feeds from '" & FBName & "'")
+                    oleCmd.Dispose()
+                    If Conn IsNot Nothing Then Conn.Close()
                     Continue For
                 End Try
 
+                Try
                 While oleReader.Read()
-                    FeedName = oleReader("FeedName")
-                    Source = oleReader("Source")
-                    SourceID = oleReader("SourceID")
-                    Mill_ID = oleReader("Mill_ID")
+                    FeedName = oleReader("FeedName").ToString()
+                    Source = oleReader("Source").ToString()
+                    SourceID = oleReader("SourceID").ToString()
+                    Mill_ID = oleReader("Mill_ID").ToString()
                     LastUpdate = oleReader("LastUpdateDate")
-                    FeedType = oleReader("FeedType")
+                    FeedType = oleReader("FeedType").ToString()
                     ' Feedbank rows carry no stored ID. It is built from name, source, code and
                     ' mill ID, so ContainsFeedID can compare it with feeds already in the ration.
                     FeedID = GetFeedID(FeedName, Source, SourceID, Mill_ID)
@@ -434,12 +438,13 @@ Partial Public Class frmRecipes
                     FeedTypes.Add(FeedType)
                     FeedIDs.Add(FeedID)
                 End While
-
+                Finally
                 oleReader.Close()
                 oleCmd.Dispose()
                 oleReader = Nothing
                 oleCmd = Nothing
                 Conn.Close()
+                End Try
             Next i
         End If ' Feedbanks exist
 
