@@ -52,7 +52,7 @@ Partial Public Class frmRobot_Feeding
 
             ' With no group, or nothing fed, the sheet is reduced to one locked row. The tag "Last
             ' Row" goes on the final row both here and in the filled branch.
-            If Not workingC Is Nothing AndAlso workingC.TotalDMFed > 0 Then
+            If Not workingC Is Nothing AndAlso workingC.TotalDMFed > 0 AndAlso workingC.RecipeOutputs.Count > 0 Then
                 If workingC.RecipeOutputs.Count > 0 Then
 
                     ' Eight rows sit above the outputs, and output j goes to row j + 8. For 40
