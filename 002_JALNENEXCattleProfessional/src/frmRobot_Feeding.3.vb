@@ -301,6 +301,7 @@ Partial Public Class frmRobot_Feeding
                 .RowHeader.Rows(Row + 7).Font = BoldFont
             Else
                 .RowHeader.Rows(Row + 7).Font = My.Settings.ProgramFont
+                BoldFont.Dispose()
             End If
 
             ' The header colour uses only the target limits: the user's min colour below, the max
@@ -383,10 +384,10 @@ Partial Public Class frmRobot_Feeding
                 .Cells(Row + 7, 3).Locked = True
             End If
 
-            ' The snapshot column shows a dash when the current group's value is unset, and
+            ' The snapshot column shows a dash when the snapshot group's value is unset, and
             ' reassigns its cell type on every call so a switch between number and dash displays
             ' correctly.
-            If Not ValueFromGroup = -999 Then
+            If Not ValueFromSnapshot = -999 Then
                 .Cells(Row + 7, 3).CellType = Decimal2Cell
                 .Cells(Row + 7, 3).Value = ValueFromSnapshot
             Else
