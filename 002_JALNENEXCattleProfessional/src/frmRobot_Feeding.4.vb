@@ -36,9 +36,9 @@ Partial Public Class frmRobot_Feeding
         RunButtonCellType.Text = "Simulate"
         ConcRefusalMethodCellType.Items = New String() {"Bach & Cabrera", "Static Value"}
         If My.Settings.Metric = True Then
-            BasePMRCalcMethodCellType.Items = New String() {"Manual Entry (kgs dm)", "Pred. DMI @ X% of Milk Prod.", "Inputted PMR"}
+            BasePMRCalcMethodCellType.Items = New String() {"Manual Entry (kgs dm)", "Pred. DMI @ X% of Milk Prod.", "Pred. PMR @ X% of Milk Prod.", "Inputted PMR"}
         Else
-            BasePMRCalcMethodCellType.Items = New String() {"Manual Entry (lbs dm)", "Pred. DMI @ X% of Milk Prod.", "Inputted PMR"}
+            BasePMRCalcMethodCellType.Items = New String() {"Manual Entry (lbs dm)", "Pred. DMI @ X% of Milk Prod.", "Pred. PMR @ X% of Milk Prod.", "Inputted PMR"}
         End If
 
 
