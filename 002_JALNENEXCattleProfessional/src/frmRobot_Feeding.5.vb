@@ -530,7 +530,7 @@ Partial Public Class frmRobot_Feeding
                                     .Cells(LastRow, 13).Value = "N/A"
                                     .Cells(LastRow, 13).Locked = True
 
-                                    .Rows(j).Tag = ""
+                                    .Rows(LastRow).Tag = ""
 
                                 Next z
                             End If
@@ -705,18 +705,18 @@ Partial Public Class frmRobot_Feeding
                         If My.Settings.Pred_DMI_Equation = "NRC" Then
                             If workingC.PredDMI_NRC > 0 Then
                                 ialler_nrc_dmi_pct_old = (workingC.TotalDMFed / workingC.PredDMI_NRC) * 100.0
-                                nrc_dmi_pct_latest = (snapshotC.TotalDMFed / snapshotC.PredDMI_NRC) * 100.0
+                                If snapshotC.PredDMI_NRC > 0 Then nrc_dmi_pct_latest = (snapshotC.TotalDMFed / snapshotC.PredDMI_NRC) * 100.0
                             End If
                         Else
                             If workingC.PredDMI > 0 Then
                                 ialler_nrc_dmi_pct_old = (workingC.TotalDMFed / workingC.PredDMI) * 100.0
-                                nrc_dmi_pct_latest = (snapshotC.TotalDMFed / snapshotC.PredDMI) * 100.0
+                                If snapshotC.PredDMI > 0 Then nrc_dmi_pct_latest = (snapshotC.TotalDMFed / snapshotC.PredDMI) * 100.0
                             End If
                         End If
                     Else
                         If workingC.PredDMI > 0 Then
                             ialler_nrc_dmi_pct_old = (workingC.TotalDMFed / workingC.PredDMI) * 100.0
-                            nrc_dmi_pct_latest = (snapshotC.TotalDMFed / snapshotC.PredDMI) * 100.0
+                            If snapshotC.PredDMI > 0 Then nrc_dmi_pct_latest = (snapshotC.TotalDMFed / snapshotC.PredDMI) * 100.0
                         End If
                     End If
                 End If
@@ -996,18 +996,26 @@ Partial Public Class frmRobot_Feeding
         ' Count is used as a Boolean, so any nonzero count creates a new search dialog on this
         ' call.
         If AutoSearch_FeedIDs.Count Then
+            ' The dialog being shown (a feed picked in it refills the grid) is left to the code
+            ' that shows it.
+            If dlgAddRationFeed IsNot Nothing AndAlso Not dlgAddRationFeed.Modal Then
+                RemoveHandler dlgAddRationFeed.Feed_Selected, AddressOf dlgAddRationFeed_Feed_Selected
+                dlgAddRationFeed.Dispose()
+            End If
             dlgAddRationFeed = New frmSearchAddRationFeed(AutoSearch_FeedIDs, AutoSearch_Locations)
             dlgAddRationFeed.SetUp()
         End If
 
         'Disallow the display of Predictions
-        fpRecipe.ActiveSheet.Rows(TotalsRow + 2).Visible = False
-        fpRecipe.ActiveSheet.Rows(TotalsRow + 3).Visible = False
-        fpRecipe.ActiveSheet.Rows(TotalsRow + 4).Visible = False
-        fpRecipe.ActiveSheet.Rows(TotalsRow + 6).Visible = False
-        fpRecipe.ActiveSheet.Rows(TotalsRow + 7).Visible = False
-        fpRecipe.ActiveSheet.Rows(TotalsRow + 8).Visible = False
-        fpRecipe.ActiveSheet.Rows(TotalsRow + 9).Visible = False
+        If Not IsNothing(workingC) AndAlso Not IsNothing(workingC.Ration.Recipe) Then
+            fpRecipe.ActiveSheet.Rows(TotalsRow + 2).Visible = False
+            fpRecipe.ActiveSheet.Rows(TotalsRow + 3).Visible = False
+            fpRecipe.ActiveSheet.Rows(TotalsRow + 4).Visible = False
+            fpRecipe.ActiveSheet.Rows(TotalsRow + 6).Visible = False
+            fpRecipe.ActiveSheet.Rows(TotalsRow + 7).Visible = False
+            fpRecipe.ActiveSheet.Rows(TotalsRow + 8).Visible = False
+            fpRecipe.ActiveSheet.Rows(TotalsRow + 9).Visible = False
+        End If
 
         'Disallow the display of hidden cells
         fpRecipe.ActiveSheet.Columns(11).Remove()
@@ -1025,6 +1033,7 @@ Partial Public Class frmRobot_Feeding
         fpRecipe.ActiveSheet.Columns(1).Remove()
 
         resizeFpRecipe()
+        fpRecipe.ResumeLayout()
 
         ' Row colors are reapplied by index parity after the removals. Odd indexes get
         ' OddRowColor, so the first row (index 0) gets EvenRowColor.
