@@ -163,6 +163,8 @@ Partial Public Class frmRobot_Feeding
                 Catch ex As Exception
                     ' If the query fails, that feedbank contributes nothing and the loop moves on
                     ' to the next one.
+                    Cmd1.Dispose()
+                    If CNX1 IsNot Nothing Then CNX1.Close()
                     Continue For
                 End Try
                 While FeedReader.Read
@@ -239,6 +241,7 @@ Partial Public Class frmRobot_Feeding
                     ' optC, when present, gets the same feed and amount so it stays in step with
                     ' workingC.
                     If optC IsNot Nothing Then optC.Add_Ration_Feed(transferFeed, dblDefault)
+                    cboPellet.Items.Add(FeedName) 'for Pellet Selector on Recipe
 
                     Dim optFeedConstraint As OptimizerFeedConstraint
                     optFeedConstraint = FarmDB_Get_Optimizer_Feed_Constraint(workingC.Location, workingC.Name, transferFeedID)
@@ -275,7 +278,6 @@ Partial Public Class frmRobot_Feeding
             Else
                 dlgAddRationFeed.Close()
             End If
-            cboPellet.Items.Add(FeedName) 'for Pellet Selector on Recipe
 
             SetUp_Recipe()
 
