@@ -151,7 +151,7 @@ Partial Public Class frmRobot_Feeding
                 Get_DMI_Output_Values()
                 ' Both sides are compared as Single, so a re-entered value that rounds to the held
                 ' value counts as no change.
-                If CSng(fpRecipe.ActiveSheet.ActiveCell.Value) = CSng(RecipeHoldVal) Then   'just return with nothing happening
+                If IsNumeric(fpRecipe.ActiveSheet.ActiveCell.Value) AndAlso CSng(fpRecipe.ActiveSheet.ActiveCell.Value) = CSng(RecipeHoldVal) Then   'just return with nothing happening
                     fpRecipe.ResumeLayout()
                     Return "EXIT"
                 Else
@@ -189,6 +189,7 @@ Partial Public Class frmRobot_Feeding
                         If newVal_sng <= 0 Then
                             Return "EXIT"
                         End If
+                        oldVal = workingC.TotalDMFed
 
                         If Not check_only Then
                             If is_AF Then
