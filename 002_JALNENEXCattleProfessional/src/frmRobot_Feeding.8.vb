@@ -43,7 +43,9 @@ Partial Public Class frmRobot_Feeding
             ColHead = fpRecipe.GetCellRectangle(0, 0, selRow, selCol)
             MyRectY = MainForm.Toolbar.Top + MainForm.Toolbar.Height + Me.Top + fpRecipe.Top + fpRecipe.Sheets(0).ColumnHeader.Rows(0).Height + ColHead.Y + ColHead.Height
             dlgAddRationFeed.Set_Position(MyRectX, MyRectY)
+            Dim shownDialog As frmSearchAddRationFeed = dlgAddRationFeed
             dlgAddRationFeed.ShowDialog()
+            If shownDialog IsNot dlgAddRationFeed Then shownDialog.Dispose()
         End If
 
         ' Column 4 holds the feed ID. The Total row reads Total there and is cleared so it is not
@@ -119,8 +121,8 @@ Partial Public Class frmRobot_Feeding
                         ' header. For example, row 3 with a 20 px header gives 80 px below the
                         ' grid top.
                         MyRectY = MainForm.Toolbar.Top + MainForm.Toolbar.Height + Me.Top + fpRecipe.Top + ((selRow + 1) * fpRecipe.Sheets(0).ColumnHeader.Rows(0).Height)
-                        If MyRectY > (fpRecipe.Top + fpRecipe.Height) Then
-                            MyRectY = fpRecipe.Top + (fpRecipe.Height / 2)
+                        If MyRectY > (MainForm.Toolbar.Top + MainForm.Toolbar.Height + Me.Top + fpRecipe.Top + fpRecipe.Height) Then
+                            MyRectY = MainForm.Toolbar.Top + MainForm.Toolbar.Height + Me.Top + fpRecipe.Top + (fpRecipe.Height / 2)
                         End If
                         ' A definition is only shown for a mix with an amount above zero in column
                         ' 2.
@@ -213,7 +215,7 @@ Partial Public Class frmRobot_Feeding
             Dim numerDecimal As NumberCellType
             ' The percent cell is limited to 0 to 1, so 0.8 shows as 80%. A saved value of zero is
             ' treated as unset, so a 0% setting comes back as 80%.
-            If fpRobotSimSettings.ActiveSheet.Cells(e.Row, e.Column).Value = RM.GetString("Pred. DMI @ X% of Milk Prod.") Or fpRobotSimSettings.ActiveSheet.Cells(e.Row, e.Column).Value = RM.GetString("Pred.PMR @ X% Of Milk Prod.") Then
+            If fpRobotSimSettings.ActiveSheet.Cells(e.Row, e.Column).Value = RM.GetString("Pred. DMI @ X% of Milk Prod.") Or fpRobotSimSettings.ActiveSheet.Cells(e.Row, e.Column).Value = RM.GetString("Pred. PMR @ X% of Milk Prod.") Then
                 'Allow Setting
                 pMRSettingDef = New FarPoint.Win.Spread.CellType.PercentCellType
                 pMRSettingDef.MinimumValue = 0
@@ -366,7 +368,7 @@ Partial Public Class frmRobot_Feeding
         ElseIf fpRobotSimSettings.ActiveSheet.Cells(5, 1).Value = RM.GetString("Manual Entry (kgs dm)") Or fpRobotSimSettings.ActiveSheet.Cells(5, 1).Value = RM.GetString("Manual Entry (lbs dm)") Then
             My.Settings.frmRobotBasePMRCalcType = 0
             My.Settings.frmRobotBasePMRManualValue = fpRobotSimSettings.ActiveSheet.Cells(5, 3).Value
-        ElseIf fpRobotSimSettings.ActiveSheet.Cells(5, 1).Value = RM.GetString("Pred.PMR @ X% Of Milk Prod.") Then
+        ElseIf fpRobotSimSettings.ActiveSheet.Cells(5, 1).Value = RM.GetString("Pred. PMR @ X% of Milk Prod.") Then
             My.Settings.frmRobotBasePMRCalcType = 2
             My.Settings.frmRobotBasePMRMilkPercentValue = fpRobotSimSettings.ActiveSheet.Cells(5, 3).Value
         ElseIf fpRobotSimSettings.ActiveSheet.Cells(5, 1).Value = RM.GetString("Inputted PMR") Then
