@@ -192,7 +192,7 @@ Partial Public Class frmRobot_Feeding
 
         pelletIndex = New List(Of Integer)
 
-        If Me.cboRecipe.Items.Count > 0 Then
+        If Me.cboRecipe.Items.Count > 0 AndAlso workingC IsNot Nothing Then
             Dim rcp As clsRecipe = workingC.Ration.Recipe
 
             ' The count of the list returned by Get_DMamts sets how many feeds are offered.
@@ -242,7 +242,7 @@ Partial Public Class frmRobot_Feeding
 
         Call Status_Increment_Progress(5)
 
-        RationShots = New List(Of clsCattle)
+        If Reset_Ration_Shots OrElse RationShots Is Nothing Then RationShots = New List(Of clsCattle)
 
         Call Status_Increment_Progress(5)
 
