@@ -12,12 +12,12 @@ Partial Public Class frmSettings
             Dim User_Value As Integer
             Dim Value_Set As Boolean = False
 
-            ' Repeats only while the entry is not numeric. Any numeric entry ends the loop,
-            ' whether it sets the value or cancels.
+            ' Repeats only while the entry is not a number within the Integer range. Any such
+            ' entry ends the loop, whether it sets the value or cancels.
             Do Until Value_Set = True
                 ' The current step count is offered as the default, so pressing OK keeps it.
                 User_Input = InputBox("Enter number of steps for the mix optimizer (Enter negative value to cancel):", "Mix Optimizer: # Steps", My.Settings.MixOptimizer_NumSteps)
-                If IsNumeric(User_Input) Then
+                If IsNumeric(User_Input) AndAlso Math.Round(CDbl(User_Input)) <= Integer.MaxValue AndAlso Math.Round(CDbl(User_Input)) >= Integer.MinValue Then
                     ' IsNumeric accepts decimals, and CInt rounds them to even. So "2.5" becomes 2
                     ' and "0.4" becomes 0, which counts as a cancel.
                     User_Value = CInt(User_Input)
