@@ -807,6 +807,8 @@ Partial Public Class frmSettings
 
         Do Until verified = True
 
+            EnteredPwd = ""
+
             dlgIP = New frmInputPassword(RM.GetString("Global Password"))
             dlgIP.ShowDialog()
             If EnteredPwd = My.Settings.GlobalPassword Then
