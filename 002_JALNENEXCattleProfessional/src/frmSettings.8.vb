@@ -29,6 +29,11 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub btnMakePrimary_Click(sender As Object, e As EventArgs) Handles btnMakePrimary.Click
+        If HidePasswords = True Then
+            MsgBox(RM.GetString("Feed Passwords cannot be made Primary if they are hidden.") & "  " & RM.GetString("Please select 'View Passwords' and try again."), MsgBoxStyle.Information, RM.GetString("Cannot Use Hidden Passwords"))
+            Return
+        End If
+
         Dim Index As Integer = lstFeedPasswords.SelectedIndex
         Dim strFeedPass As String = lstFeedPasswords.SelectedItem
 
