@@ -201,8 +201,10 @@ Partial Public Class frmSettings
             Path = OpenFileDialog.FileName
             ' Image.FromFile keeps the file open for as long as the image lives, and a file that
             ' is not a valid image throws here before any setting is changed.
+            Dim Old_Signature As Image = Signature
             Signature = Image.FromFile(Path)
             picSignature.BackgroundImage = Signature
+            If Old_Signature IsNot Nothing Then Old_Signature.Dispose()
             ' Only the folder is kept in Signature_Path, so the next dialog opens in that same
             ' folder.
             My.Settings.Signature_Path = IO.Path.GetDirectoryName(Path)
@@ -221,10 +223,12 @@ Partial Public Class frmSettings
                    MsgBoxStyle.DefaultButton2, _
                        RM.GetString("Remove Signature?")) <> MsgBoxResult.Cancel Then
 
+            Dim Old_Signature As Image = Signature
             Signature = Nothing
             My.Settings.Signature_Path = ""
             My.Settings.Signature_FileName = ""
             picSignature.BackgroundImage = My.Resources.None
+            Old_Signature.Dispose()
         End If
     End Sub
 
