@@ -491,6 +491,7 @@ Partial Public Class frmSettingsFileGenerator
                 Me.chkUseRegionalSettings.Checked = True
                 Me.cboLanguage.Enabled = False
             Else
+                Me.chkUseRegionalSettings.Checked = False
                 Me.cboLanguage.Enabled = True
             End If
 
