@@ -351,6 +351,7 @@ Partial Public Class frmSettingsFileGenerator
             If Not Settings.FeedPwds.Contains(EnteredPwd) Then
                 Settings.FeedPwds.Add(EnteredPwd)
                 lstFeedPasswords.Items.Add(EnteredPwd)
+                btnRemoveFeedPassword.Enabled = True
             End If
 
         End If
