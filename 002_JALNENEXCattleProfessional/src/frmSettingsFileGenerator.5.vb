@@ -166,9 +166,9 @@ Partial Public Class frmSettingsFileGenerator
         cbo_DP_Default_RO_Template.Items.Add(RM.GetString("JALNENEX Default"))
 
         With Settings
-            ' With no templates, each combo holds only the default entry and no SelectedIndex is
-            ' set. The stored defaults are left as they are.
-            If .ROTs.Count > 0 Then
+            ' With no templates, each combo holds only the default entry, and any stored default
+            ' naming a template falls back to the default entry below.
+            If .ROTs.Count >= 0 Then
                 'Populate Default ROT ComboBoxes on Ration Lab Tab
                 Dim Selected_ROT As Integer
 
