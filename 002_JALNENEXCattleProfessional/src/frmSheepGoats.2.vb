@@ -528,7 +528,7 @@ Partial Public Class frmSheepGoats
             NumRows_Total = 0
             ' Hidden rows are not counted, so they are not treated as filling the visible area.
             For i = 0 To fpSheepGoats.ActiveSheet.Rows.Count - 1
-                If i < LastRow Then 'skip the autofit row
+                If i <= LastRow Then 'skip rows after LastRow
                     If fpSheepGoats.ActiveSheet.Rows(i).Visible = True Then
                         NumRows_Total = NumRows_Total + 1
                     End If
