@@ -57,6 +57,7 @@ Partial Public Class frmSheepGoats
                         HideLactatingVars = False
                         HideTargetBCS = False
                     Case "Dry Sheep", "Dry Goat"
+                        HideDryVars = False
                         HidePregnantVars = False
                         HideTargetBCS = False
                     Case "Growing Sheep", "Growing Goat"
@@ -352,6 +353,7 @@ Partial Public Class frmSheepGoats
                     End If
                 Next i
             End If
+            ColumnNumber = -1
             With fpSheepGoats.Sheets(cgIndex)
                 For kk = 0 To .Columns.Count - 1
                     If .ColumnHeader.Columns(kk).Label = GroupName And .Cells(0, kk).Value = LocationName Then
@@ -360,7 +362,9 @@ Partial Public Class frmSheepGoats
                     End If
                 Next kk
             End With
-            SetUp_Group_Column(fpSheepGoats.Sheets(cgIndex), ColumnNumber, LocationName, GroupNameString)
+            If ColumnNumber >= 0 Then
+                SetUp_Group_Column(fpSheepGoats.Sheets(cgIndex), ColumnNumber, LocationName, GroupNameString)
+            End If
         Else
             ' A group that changed location is refreshed by rebuilding both the old and the new
             ' location tabs.
