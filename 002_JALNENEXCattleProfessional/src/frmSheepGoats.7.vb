@@ -95,7 +95,7 @@ Partial Public Class frmSheepGoats
                     Exit Function
                 End If
             Case "Age of First Calving (months)"
-                If Value < CalvingInt_MIN Or Value > CalvingInt_MAX Then
+                If Value < AOFC_MIN Or Value > AOFC_MAX Then
                     Cattle_Value_Eval = RM.GetString("Invalid Value for:") & "  " & RM.GetString("Age at First Birthing") & " (" & RM.GetString("months_") & ")" & vbCrLf
                     Cattle_Value_Eval = Cattle_Value_Eval & RM.GetString("This variable must be between:") & "  " & Format$(AOFC_MIN, "0") & " - " & Format$(AOFC_MAX, "0") & " " & RM.GetString("months_") & "."
                     Exit Function
