@@ -283,6 +283,7 @@ Partial Public Class frmSheepGoats
             ' The dialog is opened with "SHEEP/GOAT" and its column is relabelled for groups.
             frm.fpCattle.Sheets(0).Columns(1).Label = RM.GetString("Group Name")
             frm.ShowDialog()
+            frm.Dispose()
             frm = Nothing
         End If
 
@@ -317,8 +318,8 @@ Partial Public Class frmSheepGoats
         Dim location As String = fpSheepGoats.ActiveSheet.Cells(0, selCol).Value
         Dim curGroup As String = fpSheepGoats.ActiveSheet.Columns(selCol).Label
         If location <> "" And curGroup <> "" Then
-            My.Settings.Cattle_Screen_Location = Me.Location
-            My.Settings.Cattle_Screen_Size = Me.Size
+            My.Settings.SheepGoats_Screen_Location = Me.Location
+            My.Settings.SheepGoats_Screen_Size = Me.Size
             My.Settings.Save()
             Group_Delete(location, curGroup)
         End If
