@@ -429,7 +429,7 @@ Partial Public Class frmSpecialtyEvaluationTool
                                 If X > MainForm.Width - 300 Then X = Me.Left
 
                                 Dim R As Rectangle = fpRecipe.GetCellRectangle(0, 0, selRow, selCol)
-                                Dim Y As Integer = Me.Top + MainForm.Toolbar.Top + MainForm.Toolbar.Height + Me.Top + Me.fpRecipe.Top + fpRecipe.Sheets(0).ColumnHeader.Rows(0).Height + R.Y + R.Height
+                                Dim Y As Integer = Me.Top + MainForm.Toolbar.Top + MainForm.Toolbar.Height + Me.fpRecipe.Top + fpRecipe.Sheets(0).ColumnHeader.Rows(0).Height + R.Y + R.Height
 
                                 ' Only mixes with an amount above zero open the definition dialog.
                                 ' Edits made in it come back through CompDefChanged.
@@ -508,7 +508,7 @@ Partial Public Class frmSpecialtyEvaluationTool
 
     ''' <summary>
     ''' Applies an edited mix to C and altC with the same dry matter amount. The current amount is
-    ''' read from column 1 of selRow, which the click that opened the dialog set. Feed values,
+    ''' read from column 2 of selRow, which the click that opened the dialog set. Feed values,
     ''' totals and outputs are refreshed in that order.
     ''' </summary>
     Private Sub CompDef_CompDefChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CompDef.CompDefChanged
@@ -517,7 +517,7 @@ Partial Public Class frmSpecialtyEvaluationTool
         Dim NewSource As String = GetSource(NewID)
         Dim NewSourceID As String = GetSourceID(NewID)
 
-        Dim CurrentDMFed As Single = RetrieveWeight(CType(Me.fpRecipe.Sheets(0).Cells(selRow, 1).Value, Single))
+        Dim CurrentDMFed As Single = RetrieveWeight(CType(Me.fpRecipe.Sheets(0).Cells(selRow, 2).Value, Single))
         Dim NewDMFed As Single = CompDef.DMFed
         Dim CurrentTotalDM As Single = C.TotalDMFed
         Dim loc As String = C.Location
@@ -541,6 +541,8 @@ Partial Public Class frmSpecialtyEvaluationTool
         ' Column 0 edits record no hold value.
         If fpRecipe.ActiveSheet.ActiveCell.Column.Index <> 0 Then
             RecipeHoldVal = fpRecipe.ActiveSheet.ActiveCell.Value
+        Else
+            RecipeHoldVal = Nothing
         End If
     End Sub
 
