@@ -244,6 +244,8 @@ Partial Public Class frmSpecialtyEvaluationTool
             End Select
             ' The working and snapshot altered instances get the same setting, so their columns
             ' stay comparable.
+            altC.Misc_Settings = C.Misc_Settings
+            altSnapshotC.Misc_Settings = C.Misc_Settings
             altC.Misc_Settings_Append(SelectedEvaluation)
             altSnapshotC.Misc_Settings_Append(SelectedEvaluation)
 
