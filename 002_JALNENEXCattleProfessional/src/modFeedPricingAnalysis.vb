@@ -906,7 +906,7 @@ FoundValueCheckNextNutrient:
             ' the second dot is dropped.
             Dim TempStrs() As String = LocationAndCattleName.Split("."c)
             LocationName = TempStrs(0)
-            CattleName = TempStrs(1)
+            CattleName = If(TempStrs.Length > 1, TempStrs(1), "")
         Else
             LocationName = ""
             CattleName = ""
