@@ -49,7 +49,7 @@ Partial Module mod_Actions
                 Dim fRecip As frmRecipes = CType(Frm, frmRecipes)
                 ' Only screens whose working cattle use this recipe are refreshed; other recipe
                 ' screens are left as they are.
-                If fRecip.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(fRecip.workingC) AndAlso fRecip.workingC.RecipeName = RecipeName Then
                     fRecip.Update_Recipes_Screen("", True)
                 End If
                 fRecip = Nothing
@@ -235,7 +235,7 @@ Partial Module mod_Actions
         For Each Frm As Form In Application.OpenForms
             If TypeOf (Frm) Is frmRecipes Then
                 Dim fRecip As frmRecipes = CType(Frm, frmRecipes)
-                If fRecip.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(fRecip.workingC) AndAlso fRecip.workingC.RecipeName = RecipeName Then
                     fRecip.Update_Recipes_Screen("", True)
                 End If
                 fRecip = Nothing
@@ -371,7 +371,7 @@ Partial Module mod_Actions
         For Each Frm As Form In Application.OpenForms
             If TypeOf (Frm) Is frmRecipes Then
                 Dim fRecip As frmRecipes = CType(Frm, frmRecipes)
-                If fRecip.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(fRecip.workingC) AndAlso fRecip.workingC.RecipeName = RecipeName Then
                     fRecip.Update_Recipes_Screen("", True)
                 End If
                 fRecip = Nothing
@@ -547,7 +547,7 @@ Partial Module mod_Actions
             For Each Frm As Form In Application.OpenForms
                 If TypeOf (Frm) Is frmRecipes Then
                     Dim fRecip As frmRecipes = CType(Frm, frmRecipes)
-                    If fRecip.workingC.RecipeName = RecipeName Then
+                    If Not IsNothing(fRecip.workingC) AndAlso fRecip.workingC.RecipeName = RecipeName Then
                         fRecip.Update_Recipes_Screen("", True)
                     End If
                     fRecip = Nothing
