@@ -91,7 +91,7 @@ Partial Module mod_Actions
                                              breed_2.NEm, breed_2.BirthWt, _
                                              breed_2.PeakMilk, breed_2.MilkFat, breed_2.MilkProtein, breed_2.Target_1st_Breeding, breed_2.HideThickness, breed_2.z, breed_2.r, _
                                              breed_3.NEm, breed_3.BirthWt, _
-                                             breed_3.PeakMilk, breed_3.MilkFat, breed_3.MilkProtein, breed_3.Target_1st_Breeding, breed_3.HideThickness, (breed_3.z <> 0), breed_3.r, _
+                                             breed_3.PeakMilk, breed_3.MilkFat, breed_3.MilkProtein, breed_3.Target_1st_Breeding, breed_3.HideThickness, breed_3.z, breed_3.r, _
                                              My.Settings.MVA_kp_Switch, _
                                              ProgramSettings.Coeff_Standing, ProgramSettings.Coeff_Position, ProgramSettings.Coeff_Flat, ProgramSettings.Coeff_Slope, _
                                              ProgramSettings.Bell_Preg_NE_to_ME, ProgramSettings.Bell_Preg_NP_to_MP, ProgramSettings.BeefNRC_Preg_NE_to_ME, _
