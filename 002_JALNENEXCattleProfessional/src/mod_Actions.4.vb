@@ -529,7 +529,7 @@ NewFeed:
             FeedToDelete = New Fd(CType(NewFeed, clsComposite).ID)
             With CType(NewFeed, clsComposite)
                 FeedToDelete.FeedType = "Composite"
-                FeedToDelete.IsComposite = False
+                FeedToDelete.IsComposite = True
 
                 FeedToDelete.WorkingPrice = .WorkingPrice
                 FeedToDelete.IWP = .IndependentWorkingPrice
