@@ -583,7 +583,7 @@ Partial Module mod_Actions
                     'Get new name (from user) for feed ... keep getting new names
                     'until a unique one is given
                     Dim Unique_Feed_Name_Given As Boolean = False
-                    ' The loop ends only on a name the farm does not already use, or when the user
+                    ' The loop ends only on a name neither the farm nor the feedbank already uses, or when the user
                     ' gives an empty answer. Closing the InputBox also returns "", so it cancels
                     ' the transfer.
                     While Unique_Feed_Name_Given = False
@@ -592,7 +592,7 @@ Partial Module mod_Actions
                         If OrgName = "" Then
                             Return "CANCEL"
 
-                        ElseIf Not Farm.Feed_Name_In_Use(OrgName) Then
+                        ElseIf Not Farm.Feed_Name_In_Use(OrgName) AndAlso Not FeedName_Present_In_Feedbank(FeedbankPath, fbPWD, OrgName) Then
                             Unique_Feed_Name_Given = True
                         End If
 
@@ -606,6 +606,7 @@ Partial Module mod_Actions
                         CType(newFd, clsComposite).Name = OrgName
                         CType(newFd, clsComposite).Source = UserID
                     End If
+                    ID = GetFeedID(OrgName, UserID, newSourceID, newMill_ID)
                 End If
             Else
                 MsgBox(RM.GetString("A feed with the following name already exists in this feedbank:") & vbCrLf & vbCrLf & _
