@@ -122,92 +122,92 @@ Partial Module mod_Actions
             Case "LDC Default Amount (kg)", "LDC Default Amount (lbs)", "LDC_DefaultAmt"
 
                 newVar = "LDC_DefaultAmt"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "LBC Default Amount (kg)", "LBC Default Amount (lbs)", "LBC_DefaultAmt"
                 newVar = "LBC_DefaultAmt"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "DC Default Amount (kg)", "DC Default Amount (lbs)", "DC_DefaultAmt"
                 newVar = "DC_DefaultAmt"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "RH Default Amount (kg)", "RH Default Amount (lbs)", "RH_DefaultAmt"
                 newVar = "RH_DefaultAmt"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "GF Default Amount (kg)", "GF Default Amount (lbs)", "GF_DefaultAmt"
                 newVar = "GF_DefaultAmt"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "DP Default Amount (kg)", "DP Default Amount (lbs)", "DP_DefaultAmt"
                 newVar = "DP_DefaultAmt"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "LDC Opt. Min (kg)", "LDC Opt. Min (lbs)", "LDC_Opt_Min"
                 newVar = "LDC_Opt_Min"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "LDC Opt. Max (kg)", "LDC Opt. Max (lbs)", "LDC_Opt_Max"
                 newVar = "LDC_Opt_Max"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "LBC Opt. Min (kg)", "LBC Opt. Min (lbs)", "LBC_Opt_Min"
                 newVar = "LBC_Opt_Min"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "LBC Opt. Max (kg)", "LBC Opt. Max (lbs)", "LBC_Opt_Max"
                 newVar = "LBC_Opt_Max"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "DC Opt. Min (kg)", "DC Opt. Min (lbs)", "DC_Opt_Min"
                 newVar = "DC_Opt_Min"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "DC Opt. Max (kg)", "DC Opt. Max (lbs)", "DC_Opt_Max"
                 newVar = "DC_Opt_Max"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "RH Opt. Min (kg)", "RH Opt. Min (lbs)", "RH_Opt_Min"
                 newVar = "RH_Opt_Min"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "RH Opt. Max (kg)", "RH Opt. Max (lbs)", "RH_Opt_Max"
                 newVar = "RH_Opt_Max"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "GF Opt. Min (kg)", "GF Opt. Min (lbs)", "GF_Opt_Min"
                 newVar = "GF_Opt_Min"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "GF Opt. Max (kg)", "GF Opt. Max (lbs)", "GF_Opt_Max"
                 newVar = "GF_Opt_Max"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "DP Opt. Min (kg)", "DP Opt. Min (lbs)", "DP_Opt_Min"
                 newVar = "DP_Opt_Min"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
 
             Case "DP Opt. Max (kg)", "DP Opt. Max (lbs)", "DP_Opt_Max"
                 newVar = "DP_Opt_Max"
-                _orgValue = RetrievePerWeight(orgValue)
+                _orgValue = RetrieveWeight(orgValue)
                 _newValue = RetrieveWeight(newValue)
             ' From here on, labels are only renamed. Their values are stored as given, so each of
             ' these fields has a single unit and no kg/lb form.
