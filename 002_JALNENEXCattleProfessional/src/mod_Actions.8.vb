@@ -622,7 +622,7 @@ Partial Module mod_Actions
         Try
             cR = New clsRecipe(FarmDB_Get_Recipe(RecipeName), "")
         Catch ex As Exception
-            cR = Nothing
+            Throw New ApplicationException(ex.Message)
         End Try
 
         'Get Original Feeds on Cattle and set as Undo Action
