@@ -354,6 +354,7 @@ Partial Module mod_Actions
                         ' below evaluates but updates no grid.
                         recipe_screenf.workingC.Evaluate()
                         recipe_screenf.Update_Feed_On_Grid(Fd_ID)
+                        org_rname = recipe_screenf.workingC.Ration.Recipe.Name
                         DNH = True
                     End If
                     recipe_screenf = Nothing
@@ -388,6 +389,7 @@ Partial Module mod_Actions
                             FarmDB_Recipe_FeedingSheet_Set_Feeds_Order(recipe_screenf.workingC.Ration.Recipe.Name, Feeds_Order)
                         End With
                         recipe_screenf.workingC.Evaluate()
+                        org_rname = recipe_screenf.workingC.Ration.Recipe.Name
                         DNH = True
                     End If
                     recipe_screenf = Nothing
