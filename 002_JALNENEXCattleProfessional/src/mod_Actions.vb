@@ -82,7 +82,7 @@ Partial Module mod_Actions
     End Function
 
     ''' <summary>
-    ''' Returns "OK", or an error text when the connection fails. Steps run in order: close screens,
+    ''' Returns "OK", or an error text when the copy or the connection fails. Steps run in order: close screens,
     ''' drop Farm, compact, back up, copy into the current farms folder, remove the source, compact
     ''' the copy, connect.
     ''' </summary>
@@ -133,13 +133,15 @@ Partial Module mod_Actions
             File_in_its_place = True
         End If
 
-        ' Errors from this copy are ignored, and the connect attempt below still uses
-        ' DispFolderPath.
-        Try
-            File.Copy(FarmDB_Path_Name, DispFolderPath, True)
-        Catch ex As Exception
-
-        End Try
+        ' An error from this copy ends the action with an error text, and the source file is left
+        ' in place.
+        If FarmDB_Path_Name <> DispFolderPath Then
+            Try
+                File.Copy(FarmDB_Path_Name, DispFolderPath, True)
+            Catch ex As Exception
+                Return RM.GetString("Error:") & "  Can't copy Farm (" & ex.Message & ")"
+            End Try
+        End If
 
         If File_in_its_place = False Then
             ' The source file is deleted only when it is neither the backup file nor the new
