@@ -104,7 +104,8 @@ Module mod_Calibrate
             If mAsm Is Nothing Then
                 mAsm = EncryptionHelper.DecryptAssembly(EncryptionKey, EncryptedFile)
             End If
-        Catch
+        Catch ex As Exception
+            Throw New ApplicationException("Unable to load " & EncryptedFile & ".", ex)
         End Try
         Dim mThis As MethodInfo = mAsm.GetTypes()(0).GetMethod("returnScores")
         Dim CDigesterForm As Hashtable = Get_Calibrate_Hash(C)
@@ -225,7 +226,7 @@ Module mod_Calibrate
                     Line = DMFed_lbs.ToString & "," & Calibrate_Starch_Pct.ToString & "," & GPN.ToString & "," & Calibrate_NDF_Pct.ToString & "," & FPN.ToString & "," & TotalDMFed_lbs.ToString
                     Hash.Add(MixParent & "||" & ItemID, Line)
                 Else
-                    Add_Calibrate_Mix_Hash_Lines(CType(Mix.Feeds(i), clsComposite), DMFed_lbs, Mix.ID, TotalDMFed_lbs, Hash)
+                    Add_Calibrate_Mix_Hash_Lines(CType(Mix.Feeds(i), clsComposite), DMFed_lbs, MixParent, TotalDMFed_lbs, Hash)
                 End If
             Next
         End If
@@ -432,7 +433,7 @@ Module mod_Calibrate
         RootNode.SetAttribute("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance/")
 
         RootNode.AppendChild(XML_Element(xmlDoc, "CustomerName", Farm.Name))
-        RootNode.AppendChild(XML_Element(xmlDoc, "DietName", C.Ration.Recipe.Name))
+        RootNode.AppendChild(XML_Element(xmlDoc, "DietName", If(IsNothing(C.Ration.Recipe), "", C.Ration.Recipe.Name)))
         RootNode.AppendChild(XML_Element(xmlDoc, "DateCreated", Format(Now, "Short Date")))
         RootNode.AppendChild(XML_Element(xmlDoc, "Identifier", My.Settings.Calibrate_ID))
         RootNode.AppendChild(XML_Element(xmlDoc, "SystemName", "JALNENEX"))
@@ -576,9 +577,14 @@ Module mod_Calibrate
         dharRequest.ContentType = "text/xml"
 
         ' Write the XML data to the request
-        Dim dharStreamWriter As New IO.StreamWriter(dharRequest.GetRequestStream())
-        dharStreamWriter.WriteLine(Calibrate_xml)
-        dharStreamWriter.Close()
+        Try
+            Dim dharStreamWriter As New IO.StreamWriter(dharRequest.GetRequestStream())
+            dharStreamWriter.WriteLine(Calibrate_xml)
+            dharStreamWriter.Close()
+        Catch ex As Exception
+            MsgBox("Upload failed with the following message:" & vbCrLf & vbCrLf & ex.Message & vbCrLf & vbCrLf & vbCrLf & "Please contact Calibrate for assistance.", MsgBoxStyle.Information, "Calibrate Diet Upload")
+            Exit Sub
+        End Try
 
         'Send the request to the Calibrate server
         Dim dharResponse As WebResponse
@@ -594,6 +600,8 @@ Module mod_Calibrate
         dataStream = dharResponse.GetResponseStream()
         Dim reader As StreamReader = New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
+        reader.Close()
+        dharResponse.Close()
 
         ' Create new XmlDocument to hold the response.
         Dim xmlout As New Xml.XmlDocument
