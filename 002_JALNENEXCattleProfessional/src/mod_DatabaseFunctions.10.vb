@@ -255,8 +255,8 @@ ByVal SourceID As String, ByVal Mill_ID As String)
             datareader = command.ExecuteReader()
 
         Catch ex As Exception
-            ' Wraps the provider error in a localised message. The connection stays open on this
-            ' path.
+            ' Wraps the provider error in a localised message. The connection is closed first.
+            FBaseConnection.Close()
             Throw New ApplicationException(RM.GetString("Retrieve Feed Error") _
                 & ":  " & ex.Message)
         End Try
@@ -299,6 +299,7 @@ ByVal SourceID As String, ByVal Mill_ID As String)
             datareader = command.ExecuteReader()
 
         Catch ex As Exception
+            FBaseConnection.Close()
             Throw New ApplicationException(RM.GetString("Retrieve Feed Error") _
                 & ":  " & ex.Message)
         End Try
@@ -338,6 +339,7 @@ ByVal SourceID As String, ByVal Mill_ID As String)
             datareader = command.ExecuteReader()
 
         Catch ex As Exception
+            FBaseConnection.Close()
             Throw New ApplicationException(RM.GetString("Retrieve Feed Error") _
                 & ":  " & ex.Message)
         End Try
@@ -371,7 +373,7 @@ ByVal SourceID As String, ByVal Mill_ID As String)
 
         Dim FBaseConnection As New OleDbConnection(FBaseConnString)
 
-        Dim command_text As String = "SELECT FeedName, Source, SourceID, Mill_ID, FeedType, LastUpdateDate, EditedBy, WorkingPrice, IndependentWorkingPrice, Unlockable, PWD, Notes FROM Feeds"
+        Dim command_text As String = "SELECT FeedName, Source, SourceID, Mill_ID, FeedType, LastUpdateDate, EditedBy, WorkingPrice, IndependentWorkingPrice, Unlockable, PWD, Notes, Lab, LabSampleID, LabSubmissionDate FROM Feeds"
 
         Dim command As New OleDbCommand(command_text, FBaseConnection)
 
@@ -384,6 +386,7 @@ ByVal SourceID As String, ByVal Mill_ID As String)
             datareader = command.ExecuteReader()
 
         Catch ex As Exception
+            FBaseConnection.Close()
             Throw New ApplicationException(RM.GetString("Retrieve Feed Error") _
                 & ":  " & ex.Message)
         End Try
@@ -395,6 +398,7 @@ ByVal SourceID As String, ByVal Mill_ID As String)
 
         Dim F As Fd
 
+        Try
         While datareader.Read
 
             ' These columns, together with FeedType, LastUpdateDate, WorkingPrice,
@@ -467,8 +471,10 @@ ByVal SourceID As String, ByVal Mill_ID As String)
 
             Feeds.Add(F)
         End While
-
-        FBaseConnection.Close()
+        Finally
+            datareader.Close()
+            FBaseConnection.Close()
+        End Try
 
         Return Feeds
 
