@@ -122,6 +122,7 @@ Partial Module mod_DatabaseFunctions
         End If
         ' One connection object serves every statement below and is reopened for each one.
         Connection = New OleDbConnection(ConnectionString)
+        Try
 
         ' Delete the feed if it already exists
         SQLStatement = "DELETE FROM Feeds WHERE FeedName = '" & Name & "' AND Source = '" & Source & "' AND SourceID = '" & SourceID & "' AND Mill_ID = '" & Mill_ID & "'"
@@ -677,6 +678,20 @@ Partial Module mod_DatabaseFunctions
             End With
             Connection.Close()
         Else
+            ' Delete the Default amounts as it already exists
+            Dim DeleteCommand As New OleDbCommand("DELETE FROM Feeds_DefaultJalnenex WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?", Connection)
+            DeleteCommand.Parameters.AddWithValue("@FeedName", If(MyComposite.Name, ""))
+            DeleteCommand.Parameters.AddWithValue("@Source", If(MyComposite.Source, ""))
+            DeleteCommand.Parameters.AddWithValue("@SourceID", If(MyComposite.SourceID, ""))
+            DeleteCommand.Parameters.AddWithValue("@Mill_ID", If(MyComposite.Mill_ID, ""))
+            Connection.Open()
+            Try
+                DeleteCommand.ExecuteNonQuery()
+            Catch ex As Exception
+                Throw New ApplicationException(ex.Message)
+            End Try
+            Connection.Close()
+
             ' Composite default amounts
             SQLStatement = "INSERT INTO Feeds_DefaultJalnenex " & _
             "(FeedName, Source, SourceID, Mill_ID, MinCompAmt, MaxCompAmt, LDC_DefaultAmt, LBC_DefaultAmt, DC_DefaultAmt, RH_DefaultAmt, GF_DefaultAmt, DP_DefaultAmt, LDC_Opt_Min, LDC_Opt_Max, LBC_Opt_Min, LBC_Opt_Max, DC_Opt_Min, DC_Opt_Max, RH_Opt_Min, RH_Opt_Max, GF_Opt_Min, GF_Opt_Max, DP_Opt_Min, DP_Opt_Max) " & _
@@ -708,6 +723,9 @@ Partial Module mod_DatabaseFunctions
             ' Add the Composite
             Add_Composite_To_Feedbank(FeedLibPathName, Pwd, MyComposite)
         End If
+        Finally
+            Connection.Dispose()
+        End Try
         ' DoEvents lets the Windows Forms message loop handle queued messages, such as repaints,
         ' after the run of database calls. Any queued UI event handlers can also run before this
         ' routine returns.
