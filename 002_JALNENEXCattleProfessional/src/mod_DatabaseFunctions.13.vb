@@ -50,8 +50,8 @@ Partial Module mod_DatabaseFunctions
             ConnectionString = mod_Farm_DB_Functions.DB_Provider & "Data Source=" & FeedLibPathName
         End If
 
-        ' This one connection object serves all five statements. It is opened just before each
-        ' statement and closed just after it.
+        ' This one connection object serves all five statements. It is opened once before the
+        ' first statement and closed after the last.
         tempconn = New OleDb.OleDbConnection(ConnectionString)
 
         'Every statement below takes these key values in this order
@@ -74,11 +74,13 @@ Partial Module mod_DatabaseFunctions
         ' Deleting a key that is not present affects zero rows and raises no error. The same path
         ' therefore serves both a new ingredient and a replacement.
         NewCmdText = "DELETE FROM CompositeFeeds_Chemical WHERE CompositeName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ? AND FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND FeedMill_ID = ?"
-        ' Each statement runs and commits on its own, with no transaction around the five of them.
-        ' If a later step throws, the earlier deletes and inserts remain in the database. For
-        ' example, a failing Chemical_II insert leaves the new Chemical row written and the old
-        ' Chemical_II row already deleted.
+        ' All five statements run in one transaction. If any step throws, the earlier deletes and
+        ' inserts are rolled back and the existing rows are kept.
+        Dim Tx As OleDb.OleDbTransaction = Nothing
+        Try
         tempconn.Open()
+        Tx = tempconn.BeginTransaction()
+        RecordCMD.Transaction = Tx
         With RecordCMD
             .Connection = tempconn
             Try
@@ -95,13 +97,11 @@ Partial Module mod_DatabaseFunctions
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        tempconn.Close()
 
         'First, delete the entry if it exists...
         NewCmdText = "DELETE FROM CompositeFeeds_Chemical_II WHERE CompositeName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ? AND FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND FeedMill_ID = ?"
         ' Both chemical tables are cleared before either one is written. When all steps succeed,
         ' the two rows are always replaced together.
-        tempconn.Open()
         With RecordCMD
             .Connection = tempconn
             Try
@@ -115,7 +115,6 @@ Partial Module mod_DatabaseFunctions
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        tempconn.Close()
 
         ' Only the eight keys use parameters; every other value is written into the SQL as a
         ' literal. InvariantCulture keeps the decimal separator a ".". Under a culture such as
@@ -145,7 +144,6 @@ Partial Module mod_DatabaseFunctions
             & ", " & newFd.Choline.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Chromium.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Org_Chromium.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Org_Zinc.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Org_Copper.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Org_Manganese.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Org_Selenium.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Org_Cobalt.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Enzymes.ToString(Globalization.CultureInfo.InvariantCulture) _
             & ", " & newFd.Toxin_Binders.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Flavor.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Inputted_DCAD1.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Inputted_DCAD2.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.NEl_3X.ToString(Globalization.CultureInfo.InvariantCulture) & ")"
 
-        tempconn.Open()
         With RecordCMD
             .Connection = tempconn
             Try
@@ -159,7 +157,6 @@ Partial Module mod_DatabaseFunctions
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        tempconn.Close()
 
         ' The RUP column takes newFd.Inputted_RUP. This statement reuses the same parameter
         ' collection, so it too must start with the eight key columns in the order they were
@@ -176,7 +173,6 @@ Partial Module mod_DatabaseFunctions
             & ", " & newFd.Poloxalene.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Ractopamine.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Menadione.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Vit_C.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Riboflavin.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.PantothenicAcid.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Pyridoxine.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.FolicAcid.ToString(Globalization.CultureInfo.InvariantCulture) _
             & ", " & newFd.Vit_B12.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Calibrate_Starch.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.Calibrate_Fiber.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.GPN.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.FPN.ToString(Globalization.CultureInfo.InvariantCulture) & ")"
 
-        tempconn.Open()
         With RecordCMD
             .Connection = tempconn
             Try
@@ -190,7 +186,6 @@ Partial Module mod_DatabaseFunctions
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        tempconn.Close()
 
 
         'First, delete the entry if it exists...
@@ -198,7 +193,6 @@ Partial Module mod_DatabaseFunctions
         ' The default and optimisation amounts are deleted and written last, after both chemical
         ' rows. A failure in either chemical insert throws before this delete runs, which leaves
         ' this table's existing row untouched.
-        tempconn.Open()
         With RecordCMD
             .Connection = tempconn
             Try
@@ -212,7 +206,6 @@ Partial Module mod_DatabaseFunctions
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        tempconn.Close()
 
         ' MinCompAmt and MaxCompAmt come first. Next is one default amount per group in the order
         ' LDC, LBC, DC, RH, GF, DP, then a Min/Max pair per group in that same order. A new group
@@ -222,7 +215,6 @@ Partial Module mod_DatabaseFunctions
             & ", " & newFd.LBC_Opt_Min.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.LBC_Opt_Max.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.DC_Opt_Min.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.DC_Opt_Max.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.RH_Opt_Min.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.RH_Opt_Max.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.GF_Opt_Min.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.GF_Opt_Max.ToString(Globalization.CultureInfo.InvariantCulture) _
             & ", " & newFd.DP_Opt_Min.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & newFd.DP_Opt_Max.ToString(Globalization.CultureInfo.InvariantCulture) & ")"
 
-        tempconn.Open()
         With RecordCMD
             .Connection = tempconn
             Try
@@ -236,7 +228,14 @@ Partial Module mod_DatabaseFunctions
                 Throw New System.ApplicationException(ex.Message)
             End Try
         End With
-        tempconn.Close()
+        Tx.Commit()
+        Catch
+            If Tx IsNot Nothing Then Tx.Rollback()
+            Throw
+        Finally
+            tempconn.Dispose()
+            RecordCMD.Dispose()
+        End Try
 
     End Sub
 
