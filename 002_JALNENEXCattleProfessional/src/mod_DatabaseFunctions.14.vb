@@ -55,9 +55,10 @@ Partial Module mod_DatabaseFunctions
 		End If
 
 		oleDBConnMill = New OleDbConnection(s_ConnectionString)
-		' The connection is opened before the label is checked, which is why the Case Else branch
-		' below has to close it.
+		' The connection is opened before the label is checked, and is closed in the Finally
+		' block below however the edit ends.
 		oleDBConnMill.Open()
+		Try
 
 		' Select Case runs only the first Case that matches, so before adding a label, check that
 		' it is not already listed above.
@@ -101,7 +102,7 @@ Partial Module mod_DatabaseFunctions
 				s_FieldValue = "#" & To_US_Date_Format(CDate(Val)) & "#" 'Microsoft Access wants dates entered in the format mm/dd/yyyy 
 				i_table_num = 0
 			Case "LastEditedBy", "Last Edited By", "Edited By", "EditedBy"
-				s_FieldToUpdate = "LastEditedBy"
+				s_FieldToUpdate = "EditedBy"
 				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "Feed Type", "FeedType"
@@ -140,9 +141,11 @@ Partial Module mod_DatabaseFunctions
 				i_table_num = 0
 			Case "Lab"
 				s_FieldToUpdate = "Lab"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "LabSampleID"
 				s_FieldToUpdate = "LabSampleID"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "LabSubmissionDate"
 				s_FieldToUpdate = "LabSubmissionDate"
@@ -160,21 +163,27 @@ Partial Module mod_DatabaseFunctions
 				i_table_num = 0
 			Case "TAG_ID"
 				s_FieldToUpdate = "TAG_ID"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "Alt_ID_1"
 				s_FieldToUpdate = "Alt_ID_1"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "Alt_ID_2"
 				s_FieldToUpdate = "Alt_ID_2"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "Alt_ID_3"
 				s_FieldToUpdate = "Alt_ID_3"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "Alt_ID_4"
 				s_FieldToUpdate = "Alt_ID_4"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "Product_Type"
 				s_FieldToUpdate = "Product_Type"
+				s_FieldValue = "'" & Replace(CStr(Val), "'", "''") & "'"
 				i_table_num = 0
 			Case "MinCompAmt", "Min Composite Amt"
 				s_FieldToUpdate = "MinCompAmt"
@@ -971,9 +980,9 @@ Partial Module mod_DatabaseFunctions
 		' the other three tables use CSng.
 		Select Case i_table_num
 			Case 0
-				' Whenever Val is numeric, this branch builds the statement for any column,
-				' including the text and date columns mapped above, and s_FieldValue is not used.
-				If Not IsNumeric(Val) Then
+				' A numeric Val is written as a number only when no literal was prepared above;
+				' the text and date columns mapped above always use s_FieldValue.
+				If Not IsNumeric(Val) OrElse s_FieldValue <> "?" Then
 					s_sql_Update = "UPDATE Feeds SET " & s_FieldToUpdate & " = " & s_FieldValue & " WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
 				Else
 					' InvariantCulture forces a period as the decimal separator, so Jet parses the
@@ -1063,7 +1072,9 @@ Partial Module mod_DatabaseFunctions
 			cmd.Dispose()
 		End If
 
-		oleDBConnMill.Close()
+		Finally
+			oleDBConnMill.Close()
+		End Try
 
 	End Sub
 
