@@ -26,53 +26,56 @@ Partial Module mod_DatabaseFunctions
 
         CN = New OleDbConnection(dataProvider)
         CN.Open()
+        Dim Trans As OleDbTransaction = Nothing
+        Try
+        Trans = CN.BeginTransaction()
 
-        ' Each UPDATE commits on its own with no transaction. If one throws, the tables already
-        ' updated keep the new name and the rest keep the old one.
+        ' All UPDATEs run in one transaction. If one throws, every table is rolled back and keeps
+        ' the old name.
         sqlString = "UPDATE Feeds SET FeedName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd7 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd7 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd7, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd7.ExecuteNonQuery()
         DBCmd7.Dispose()
 
         sqlString = "UPDATE Feeds_Chemical SET FeedName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd8 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd8 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd8, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd8.ExecuteNonQuery()
         DBCmd8.Dispose()
 
         sqlString = "UPDATE Feeds_Chemical_II SET FeedName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd9 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd9 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd9, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd9.ExecuteNonQuery()
         DBCmd9.Dispose()
 
         sqlString = "UPDATE Feeds_DefaultJalnenex SET FeedName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd10 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd10 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd10, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd10.ExecuteNonQuery()
         DBCmd10.Dispose()
 
         sqlString = "UPDATE CompositeFeeds SET CompositeName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE CompositeName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd11 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd11 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd11, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd11.ExecuteNonQuery()
         DBCmd11.Dispose()
 
         sqlString = "UPDATE CompositeFeeds_Chemical SET CompositeName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE CompositeName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd12 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd12 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd12, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd12.ExecuteNonQuery()
         DBCmd12.Dispose()
 
         sqlString = "UPDATE CompositeFeeds_Chemical_II SET CompositeName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE CompositeName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd13 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd13 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd13, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd13.ExecuteNonQuery()
         DBCmd13.Dispose()
 
         sqlString = "UPDATE CompositeFeeds_DefaultJalnenex SET CompositeName = ?, Source = ?, SourceID = ?, Mill_ID = ? WHERE CompositeName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
-        Dim DBCmd14 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd14 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd14, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd14.ExecuteNonQuery()
         DBCmd14.Dispose()
@@ -81,30 +84,36 @@ Partial Module mod_DatabaseFunctions
         ' itself carries the name; this pass renames rows that list the feed as an ingredient,
         ' through FeedName/FeedSource/FeedSourceID.
         sqlString = "UPDATE CompositeFeeds SET FeedName = ?, FeedSource = ?, FeedSourceID = ?, Mill_ID = ? WHERE FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND Mill_ID = ?"
-        Dim DBCmd15 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd15 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd15, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd15.ExecuteNonQuery()
         DBCmd15.Dispose()
 
         sqlString = "UPDATE CompositeFeeds_Chemical SET FeedName = ?, FeedSource = ?, FeedSourceID = ?, Mill_ID = ? WHERE FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND Mill_ID = ?"
-        Dim DBCmd17 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd17 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd17, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd17.ExecuteNonQuery()
         DBCmd17.Dispose()
 
         sqlString = "UPDATE CompositeFeeds_Chemical_II SET FeedName = ?, FeedSource = ?, FeedSourceID = ?, Mill_ID = ? WHERE FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND Mill_ID = ?"
-        Dim DBCmd22 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd22 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd22, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd22.ExecuteNonQuery()
         DBCmd22.Dispose()
 
         sqlString = "UPDATE CompositeFeeds_DefaultJalnenex SET FeedName = ?, FeedSource = ?, FeedSourceID = ?, Mill_ID = ? WHERE FeedName = ? AND FeedSource = ? AND FeedSourceID = ? AND Mill_ID = ?"
-        Dim DBCmd23 As New OleDbCommand(sqlString, CN)
+        Dim DBCmd23 As New OleDbCommand(sqlString, CN, Trans)
         AddRenameFeedParameters(DBCmd23, newName, newSource, newSourceID, newMill_ID, curName, curSource, curSourceID, curMill_ID)
         DBCmd23.ExecuteNonQuery()
         DBCmd23.Dispose()
 
-        CN.Close()
+        Trans.Commit()
+        Catch
+            If Trans IsNot Nothing Then Trans.Rollback()
+            Throw
+        Finally
+            CN.Close()
+        End Try
 
     End Sub
 
@@ -336,6 +345,7 @@ Partial Module mod_DatabaseFunctions
         ' Mode=12 opens the copy exclusively, which Jet requires before the database password can
         ' be changed.
         If CNCPS_FarmFilePathName <> "" Then CNCPS_Farm_CN = New OleDbConnection(CNCPS_Farm_CN_Provider)
+        Try
         If CNCPS_Farm_CN.State = ConnectionState.Closed Then CNCPS_Farm_CN.Open()
 
         'First fix up the password:
@@ -352,7 +362,7 @@ Partial Module mod_DatabaseFunctions
         'Add the fields CNCPS Farms need to the CompositeFeedData1 table:
         sqlString = "ALTER TABLE CompositeFeedData1 ADD COLUMN LastUpdateDate DATE, LastEditedBy STRING"
         ' From here on, each step rethrows as ApplicationException with only the message. The
-        ' half-converted copy then stays on disk and the connection stays open.
+        ' half-converted copy then stays on disk; the connection is closed.
         DBCmd = New OleDbCommand(sqlString, CNCPS_Farm_CN)
         Try
             DBCmd.ExecuteNonQuery()
@@ -437,12 +447,20 @@ Partial Module mod_DatabaseFunctions
         End Try
 
         'Delete the other Optimizer Tables:
-        sqlString = "DROP TABLE OptimizerFeedConstraints, OptimizerSettings, RecipeOutputs"
-        DBCmd = New OleDbCommand(sqlString, CNCPS_Farm_CN)
-        Try
-            DBCmd.ExecuteNonQuery()
-        Catch ex As Exception
-            Throw New ApplicationException(ex.Message)
+        For Each tableName As String In New String() {"OptimizerFeedConstraints", "OptimizerSettings", "RecipeOutputs"}
+            sqlString = "DROP TABLE " & tableName
+            DBCmd = New OleDbCommand(sqlString, CNCPS_Farm_CN)
+            Try
+                DBCmd.ExecuteNonQuery()
+            Catch ex As Exception
+                Throw New ApplicationException(ex.Message)
+            End Try
+        Next
+
+        Catch
+            CNCPS_Farm_CN.Close()
+            MainForm.EndProgress("")
+            Throw
         End Try
 
         CNCPS_Farm_CN.Close()

@@ -25,6 +25,11 @@ Namespace Global.System.Data.OleDb
             Me.Connection = Connection
         End Sub
 
+        Public Sub New(ByVal CommandText As String, ByVal Connection As OleDbConnection, ByVal Transaction As OleDbTransaction)
+            Me.New(CommandText, Connection)
+            Me.Transaction = Transaction
+        End Sub
+
         ''' <summary>Runs every SQLite statement the Jet statement turns into; returns the rows the
         ''' last one changed.</summary>
         Public Function ExecuteNonQuery() As Integer
