@@ -46,6 +46,7 @@ Partial Module mod_DatabaseFunctions
                 If newFarmFilePathAndName <> "" Then
                     conn = New OleDbConnection(ConnectionString)
                 End If
+                Try
                 If conn.State = ConnectionState.Closed Then conn.Open()
 
                 ' Jet takes the new password first and the old one second. If this fails, the file
@@ -370,9 +371,10 @@ Partial Module mod_DatabaseFunctions
                 If LocationList.Count > 0 Then
                     For i = 0 To LocationList.Count - 1
                         ' RecipeFeeds is queried only for groups with a non-blank recipe.
+                        CurrentLocation = LocationList(i)
+                        CurrentCattleGroup = CattleList(i)
+                        CurrentRecipeFeedIDs = Nothing
                         If Trim(RecipeList(i)) <> "" Then
-                            CurrentLocation = LocationList(i)
-                            CurrentCattleGroup = CattleList(i)
 
                             CurrentRecipeFeedIDs = New List(Of String)
                             sql = "SELECT FeedName, Source, SourceID FROM RecipeFeeds WHERE RecipeName = ?"
@@ -495,6 +497,9 @@ Partial Module mod_DatabaseFunctions
                         FarmDB_Set_Ration_Outputs(CurrentLocation, CurrentCattleGroup, RatOuts)
                     Next
                 End If
+                Finally
+                    If conn IsNot Nothing Then conn.Close()
+                End Try
             End If
         End With
     End Sub
@@ -509,11 +514,13 @@ Partial Module mod_DatabaseFunctions
         MainForm.StartProgress("Creating Settings File", 100)
         MainForm.IncrementProgress(10, "")
         Try
-            ' The copy overwrites an existing file at the target path. A failed copy only shows a
-            ' message, and the adjust step below still runs on that path.
+            ' The copy overwrites an existing file at the target path. A failed copy shows a
+            ' message and stops before the adjust step below.
             My.Computer.FileSystem.CopyFile(currentFarm, SF_PathAndName, True)
         Catch ex As Exception
             MsgBox(ex.Message)
+            MainForm.EndProgress("")
+            Exit Sub
         End Try
         MainForm.IncrementProgress(30, "")
         Adjust_SettingsFile_DB(SF_PathAndName, SF_Settings, RO_Location, RO_Cattle)
