@@ -83,6 +83,7 @@ Partial Module mod_DatabaseFunctions
 
         ' Create the table
         cnn.Open()
+        Try
         With NewCommand
             Try
                 .Connection = cnn
@@ -153,7 +154,9 @@ Partial Module mod_DatabaseFunctions
                 Throw New ApplicationException("Error deleting unnecessary Recipe Outputs columns: " & Except.Message)
             End Try
         End With
-        cnn.Close()
+        Finally
+            cnn.Close()
+        End Try
     End Sub
 
     Public Sub Delete_Feed_Analysis(FeedAnalysisName As String)
