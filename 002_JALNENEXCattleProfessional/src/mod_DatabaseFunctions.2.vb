@@ -13,7 +13,7 @@ Partial Module mod_DatabaseFunctions
     Public Sub LoadUserSettings(FilePathName As String)
         Dim OleDbConn_temp As System.Data.OleDb.OleDbConnection
         Dim OleDbCmd_temp As System.Data.OleDb.OleDbCommand
-        Dim OleDbDR_temp As System.Data.OleDb.OleDbDataReader
+        Dim OleDbDR_temp As System.Data.OleDb.OleDbDataReader = Nothing
 
         'always going to be a read-only operation, connecting to the orig path
         Dim ConnString_temp As String = DB_Provider & "Data Source=" & FilePathName & ";Jet OLEDB:Database Password=" & SettingsDBsPwd
@@ -24,6 +24,7 @@ Partial Module mod_DatabaseFunctions
 
         DateToday = #12:00:00 AM#
         OleDbConn_temp.Open()
+        Try
         With OleDbCmd_temp
             .Connection = OleDbConn_temp
             ' The dictionary is cleared only after ExecuteReader succeeds. If the table cannot be
@@ -414,6 +415,10 @@ Partial Module mod_DatabaseFunctions
             ' The reader is closed before the connection is closed at 379.
             OleDbDR_temp.Close()
         End With
+        Finally
+            If OleDbDR_temp IsNot Nothing Then OleDbDR_temp.Close()
+            OleDbConn_temp.Close()
+        End Try
 
         OleDbConn_temp.Close()
         OleDbCmd_temp.Dispose()
@@ -458,6 +463,8 @@ Partial Module mod_DatabaseFunctions
         ' every later connection to this feedbank.
         ConnString = DB_Provider & "Data Source=" & FeedbankNamePath & "; Jet OLEDB:Engine Type=5; Jet OLEDB:Database Password=" & Feedbanks_PWD
         MyCatalog.Create(ConnString)
+        If System.Runtime.InteropServices.Marshal.IsComObject(MyCatalog) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(MyCatalog)
+        MyCatalog = Nothing
 
         ' The tables are added only after Create has written the empty database file they go into.
         Create_Feedbank_Tables(FeedbankNamePath)
