@@ -31,7 +31,7 @@ Public Sub Create_Feedbank_Tables(FeedbankPathName As String)
     ' error and without doing anything, so a caller cannot tell that outcome from success.
     If System.IO.File.Exists(FeedbankPathName) = True Then
         ' Feedbanks_PWD must match the database password of the existing file, or the open below
-        ' fails and the application ends.
+        ' fails and the error is passed to the caller.
         Dim _ConnectionString As String = DB_Provider & "Data Source=" & FeedbankPathName & "; Jet OLEDB:Database Password=" & Feedbanks_PWD
         Dim connect As New OleDb.OleDbConnection(_ConnectionString)
         Dim cmd As New OleDb.OleDbCommand
@@ -704,19 +704,20 @@ Public Sub Create_Feedbank_Tables(FeedbankPathName As String)
                                            "GF_Opt_Max SINGLE, " &
                                            "DP_Opt_Min SINGLE, " &
                                            "DP_Opt_Max SINGLE)"
-        ' A failed open shows the message and then End stops the whole application at once.
-        ' Callers never receive an exception for this case, and nothing after this point runs. A
-        ' wrong Feedbanks_PWD or a file that is not a Jet database ends here.
+        ' A failed open shows the message and then rethrows the exception to the caller, so
+        ' nothing after this point runs. A wrong Feedbanks_PWD or a file that is not a Jet
+        ' database ends here.
         Try
             'open the database connection
             connect.Open()
         Catch ex As Exception
             MsgBox(RM.GetString("Error") & ": " & ex.Message)
-            End
+            Throw
         Finally
         End Try
         ' One command object is reused for every statement. Each step replaces CommandText before
         ' executing, and only the final insert uses parameters.
+        Try
         With cmd
             .Connection = connect
             ' Each table is created by its own statement in a fixed order. The first failure
@@ -836,8 +837,10 @@ Public Sub Create_Feedbank_Tables(FeedbankPathName As String)
             End Try
 
         End With
+        Finally
         'close the conection
         connect.Close()
+        End Try
     End If
 
 End Sub
