@@ -163,6 +163,7 @@ Partial Module mod_DatabaseFunctions
                         Catch ex_sub As Exception
                             ' This exception leaves the loop, so the remaining files are not
                             ' evaluated.
+                            cnn.Close()
                             Throw New ApplicationException("Error creating Feedbank_Properties table.")
                         End Try
 
@@ -182,6 +183,7 @@ Partial Module mod_DatabaseFunctions
                             cmdTableCreate.Parameters.AddWithValue("@Created_By", If(My.Settings.UserName, ""))
                             cmdTableCreate.ExecuteNonQuery()
                         Catch ex_sub As Exception
+                            cnn.Close()
                             Throw New ApplicationException("Error creating Feedbank_Properties table.")
                         End Try
 
@@ -354,6 +356,7 @@ Partial Module mod_DatabaseFunctions
         ' reach the caller.
         cnn = New OleDbConnection(cnnStr)
 
+        Try
         'First check that the feedbank opens OK and updated file structure if necessary...
         cnn.Open()
 
@@ -450,7 +453,9 @@ Partial Module mod_DatabaseFunctions
 
         End Try
 
+        Finally
         cnn.Close()
+        End Try
 
         'Now evaluate the expiration status.
         Dim FB_shortName = IO.Path.GetFileName(FB)
