@@ -49,7 +49,8 @@ Partial Module mod_DatabaseFunctions
         selectCMD.Parameters.AddWithValue("@feedName", Name)
         selectCMD.Parameters.AddWithValue("@millID", Mill_ID)
 
-        Dim myreader As OleDbDataReader
+        Dim myreader As OleDbDataReader = Nothing
+        Try
         Try
             myreader = selectCMD.ExecuteReader()
 
@@ -214,6 +215,7 @@ Partial Module mod_DatabaseFunctions
                 HTFeed.Add("LabSubmissionDate", #1/1/1900#)
             End If
         End If
+        myreader.Close()
 
         ' If no Feeds row matched, HTFeed is empty and this lookup returns Nothing. CStr turns
         ' that into an empty string, so the single-feed branch runs. Only the exact text
@@ -408,6 +410,7 @@ Partial Module mod_DatabaseFunctions
                 HTFeed.Add("Inputted_DCAD2", myreader("Inputted_DCAD2"))
                 HTFeed.Add("NEl_3X", myreader("NEl_3X"))
             End If
+            myreader.Close()
 
             'Feeds_Chemical_II
             selectSQL = "SELECT * FROM Feeds_Chemical_II WHERE FeedName = @feedName AND Source = @source" & _
@@ -512,6 +515,7 @@ Partial Module mod_DatabaseFunctions
                 HTFeed.Add("FPN", myreader("FPN"))
 
             End If
+            myreader.Close()
 
 
             'Feeds_DefaultJalnenex
@@ -557,6 +561,7 @@ Partial Module mod_DatabaseFunctions
                 HTFeed.Add("DP_Opt_Min", myreader("DP_Opt_Min"))
                 HTFeed.Add("DP_Opt_Max", myreader("DP_Opt_Max"))
             End If
+            myreader.Close()
 
             ' The connection closes before the feed is built, so everything the single feed
             ' needs must already be in HTFeed.
@@ -585,6 +590,10 @@ Partial Module mod_DatabaseFunctions
 
             Return TempFeed
         End If
+        Finally
+            If myreader IsNot Nothing Then myreader.Close()
+            con.Close()
+        End Try
 
     End Function
 End Module
