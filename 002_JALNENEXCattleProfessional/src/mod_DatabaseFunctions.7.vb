@@ -49,6 +49,7 @@ Partial Module mod_DatabaseFunctions
             cmd.Parameters.AddWithValue("@FeedType", If(FeedType, ""))
         End If
         Conn.Open()
+        Try
 
         Try
             dr = cmd.ExecuteReader()
@@ -79,7 +80,9 @@ Partial Module mod_DatabaseFunctions
             Next
         End If
 
-        Conn.Close()
+        Finally
+            Conn.Close()
+        End Try
 
         Return AllFeeds
 
@@ -377,12 +380,10 @@ Partial Module mod_DatabaseFunctions
                     cmd.Parameters.AddWithValue("@Source", AllSources.Item(i))
                     cmd.Parameters.AddWithValue("@SourceID", AllSourceID.Item(i))
 
-                    ' These locals are declared without initialisers, so VB keeps their values
-                    ' from the previous loop iteration. If the query finds no row, the amounts
-                    ' from the previous nested composite are passed on, or zeros on the first
-                    ' one.
-                    Dim MinAmt As Single, MaxAmt As Single, LDC_Default As Single, LBC_Default As Single, DC_Default As Single, RHG_Default As Single, GF_Default As Single, DP_Default As Single
-                    Dim LDC_Min As Single, LDC_Max As Single, LBC_Min As Single, LBC_Max As Single, DC_Min As Single, DC_Max As Single, RH_Min As Single, RH_Max As Single, GF_Min As Single, GF_Max As Single, DP_Min As Single, DP_Max As Single
+                    ' These locals are reset to zero on every loop iteration. If the query finds
+                    ' no row, zeros are passed on.
+                    Dim MinAmt As Single = 0, MaxAmt As Single = 0, LDC_Default As Single = 0, LBC_Default As Single = 0, DC_Default As Single = 0, RHG_Default As Single = 0, GF_Default As Single = 0, DP_Default As Single = 0
+                    Dim LDC_Min As Single = 0, LDC_Max As Single = 0, LBC_Min As Single = 0, LBC_Max As Single = 0, DC_Min As Single = 0, DC_Max As Single = 0, RH_Min As Single = 0, RH_Max As Single = 0, GF_Min As Single = 0, GF_Max As Single = 0, DP_Min As Single = 0, DP_Max As Single = 0
 
                     Try
                         dr = cmd.ExecuteReader()
@@ -415,13 +416,15 @@ Partial Module mod_DatabaseFunctions
                         DP_Max = CSng(dr("DP_Opt_Max"))
 
                     End While
+                    dr.Close()
+                    cmd.Dispose()
 
                     ' This recursion goes as deep as composites are nested in the library.
                     ' Each level reuses Conn, so the reader above must stay closed until the
                     ' nested call returns.
                     Dim Composite_Feed As New clsComposite(Get_Composite_From_Feedbank(Conn, AllFeedNames.Item(i), AllSources.Item(i), AllSourceID.Item(i), All_Mill_ID.Item(i),
                                                                                All_TAG_ID.Item(i), All_Alt_ID_1.Item(i), All_Alt_ID_2.Item(i), All_Alt_ID_3.Item(i), All_Alt_ID_4.Item(i),
-                                                                               All_Product_Type.Item(i), All_FeedDataSources.Item(i), All_PWD.Item(i), AllFeed_Notes.Item(i), WorkingPrice, IndependentWorkingPrice, Display_Formula, AvailableInMill, Not (Density = 0), Unlocks.Item(i),
+                                                                               All_Product_Type.Item(i), All_FeedDataSources.Item(i), All_PWD.Item(i), AllFeed_Notes.Item(i), All_WorkingPrices.Item(i), IndependentWorkingPrice, Display_Formula, AvailableInMill, Not (Density = 0), Unlocks.Item(i),
                                                                                MinAmt, MaxAmt, LDC_Default, LBC_Default, DC_Default, RHG_Default, GF_Default, DP_Default,
                                                                                LDC_Min, LDC_Max, LBC_Min, LBC_Max, DC_Min, DC_Max, RH_Min, RH_Max, GF_Min, GF_Max, DP_Min, DP_Max))
 
@@ -468,6 +471,8 @@ Partial Module mod_DatabaseFunctions
         Composite.GF_Opt_Max = CSng(dr("GF_Opt_Max"))
         Composite.DP_Opt_Min = CSng(dr("DP_Opt_Min"))
         Composite.DP_Opt_Max = CSng(dr("DP_Opt_Max"))
+        dr.Close()
+        cmd.Dispose()
 
 
         Return Composite
