@@ -410,30 +410,29 @@ Partial Module mod_DatabaseFunctions
                         Throw New ApplicationException(Error_String)
                     End Try
 
-                    ' These are declared inside the loop without an initializer, so VB keeps their
-                    ' values from one pass to the next. If no CompositeFeeds_DefaultJalnenex row
-                    ' matches, they still hold the previous nested mix's amounts, or 0 for the
-                    ' first one.
-                    Dim Sub_MinCompAmt As Single
-                    Dim Sub_MaxCompAmt As Single
-                    Dim Sub_LDC_DefaultAmt As Single
-                    Dim Sub_LBC_DefaultAmt As Single
-                    Dim Sub_DC_DefaultAmt As Single
-                    Dim Sub_RH_DefaultAmt As Single
-                    Dim Sub_GF_DefaultAmt As Single
-                    Dim Sub_DP_DefaultAmt As Single
-                    Dim Sub_LDC_Opt_Min As Single
-                    Dim Sub_LDC_Opt_Max As Single
-                    Dim Sub_LBC_Opt_Min As Single
-                    Dim Sub_LBC_Opt_Max As Single
-                    Dim Sub_DC_Opt_Min As Single
-                    Dim Sub_DC_Opt_Max As Single
-                    Dim Sub_RH_Opt_Min As Single
-                    Dim Sub_RH_Opt_Max As Single
-                    Dim Sub_GF_Opt_Min As Single
-                    Dim Sub_GF_Opt_Max As Single
-                    Dim Sub_DP_Opt_Min As Single
-                    Dim Sub_DP_Opt_Max As Single
+                    ' These are declared inside the loop with an initializer of 0, so each pass
+                    ' starts from 0. If no CompositeFeeds_DefaultJalnenex row matches, the nested
+                    ' mix gets 0 amounts.
+                    Dim Sub_MinCompAmt As Single = 0
+                    Dim Sub_MaxCompAmt As Single = 0
+                    Dim Sub_LDC_DefaultAmt As Single = 0
+                    Dim Sub_LBC_DefaultAmt As Single = 0
+                    Dim Sub_DC_DefaultAmt As Single = 0
+                    Dim Sub_RH_DefaultAmt As Single = 0
+                    Dim Sub_GF_DefaultAmt As Single = 0
+                    Dim Sub_DP_DefaultAmt As Single = 0
+                    Dim Sub_LDC_Opt_Min As Single = 0
+                    Dim Sub_LDC_Opt_Max As Single = 0
+                    Dim Sub_LBC_Opt_Min As Single = 0
+                    Dim Sub_LBC_Opt_Max As Single = 0
+                    Dim Sub_DC_Opt_Min As Single = 0
+                    Dim Sub_DC_Opt_Max As Single = 0
+                    Dim Sub_RH_Opt_Min As Single = 0
+                    Dim Sub_RH_Opt_Max As Single = 0
+                    Dim Sub_GF_Opt_Min As Single = 0
+                    Dim Sub_GF_Opt_Max As Single = 0
+                    Dim Sub_DP_Opt_Min As Single = 0
+                    Dim Sub_DP_Opt_Max As Single = 0
 
                     'Load default amounts
                     While myOleDbDataReader.Read() = True
@@ -459,7 +458,8 @@ Partial Module mod_DatabaseFunctions
                         Sub_DP_Opt_Max = myOleDbDataReader.Item("DP_Opt_Max")
 
                     End While
-
+                    myOleDbDataReader.Close()
+                    myOleDbCommand.Dispose()
 
                     Dim ThisComp As clsComposite
                     ' Each nested mix is loaded by this same function, so the stored mixes must
@@ -469,7 +469,7 @@ Partial Module mod_DatabaseFunctions
                     ThisComp = New clsComposite(Get_Composite_From_Feedbank(Conn, FeedNames(i), FeedSources(i), FeedSourceIDs(i), FeedMill_IDs(i),
                                     FeedTAG_IDs(i), FeedAlt_ID_1s(i), FeedAlt_ID_2s(i), FeedAlt_ID_3s(i), FeedAlt_ID_4s(i),
                                     FeedProduct_Types(i),
-                                    FeedDataSources(i), FeedPWDs(i), FeedNotes(i), FeedWorkingPrice, IndependentWorkingPrice,
+                                    FeedDataSources(i), FeedPWDs(i), FeedNotes(i), FeedWorkingPrices(i), IndependentWorkingPrice,
                                     Display_Formula, AvailableInMill, Density, FeedUnlockables(i),
                                     Sub_MinCompAmt, Sub_MaxCompAmt, Sub_LDC_DefaultAmt, Sub_LBC_DefaultAmt, Sub_DC_DefaultAmt, Sub_RH_DefaultAmt, Sub_GF_DefaultAmt, Sub_DP_DefaultAmt,
                                     Sub_LDC_Opt_Min, Sub_LDC_Opt_Max, Sub_LBC_Opt_Min, Sub_LBC_Opt_Max, Sub_DC_Opt_Min, Sub_DC_Opt_Max, Sub_RH_Opt_Min, Sub_RH_Opt_Max, Sub_GF_Opt_Min, Sub_GF_Opt_Max, Sub_DP_Opt_Min, Sub_DP_Opt_Max))
