@@ -59,7 +59,7 @@ Partial Module mod_DatabaseFunctions
         Feed_Specs.Add("FeedName", FeedName)
         Feed_Specs.Add("Source", FeedSource)
         Feed_Specs.Add("SourceID", FeedSourceID)
-        Feed_Specs.Add("Mill_ID", Mill_ID)
+        Feed_Specs.Add("Mill_ID", FeedMill_ID)
 
         'Names
         Feed_Specs.Add("JALNENEX_Name", JALNENEX_Name)
@@ -273,6 +273,7 @@ Partial Module mod_DatabaseFunctions
             Feed_Specs.Add("Inputted_DCAD2", Dr.Item("Inputted_DCAD2"))
             Feed_Specs.Add("NEl_3X", Dr.Item("NEl_3X"))
         End While
+        Dr.Close()
 
         'SECOND STATEMENT
         '~~~~~~~~~~~~~~~~
@@ -389,6 +390,7 @@ Partial Module mod_DatabaseFunctions
             Feed_Specs.Add("FPN", Dr.Item("FPN"))
 
         End While
+        Dr.Close()
 
         'THIRD STATEMENT
         '~~~~~~~~~~~~~~~
@@ -429,6 +431,7 @@ Partial Module mod_DatabaseFunctions
             Feed_Specs.Add("DP_Opt_Min", Dr.Item("DP_Opt_Min"))
             Feed_Specs.Add("DP_Opt_Max", Dr.Item("DP_Opt_Max"))
         End While
+        Dr.Close()
 
         ' The feed is built only after all three readers have been read to the end, so clsFeed
         ' sees every key that was found. Compute_CHO_B3_kd then runs on the finished object, so it
