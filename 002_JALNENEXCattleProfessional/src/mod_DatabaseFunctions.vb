@@ -66,6 +66,7 @@ Partial Module mod_DatabaseFunctions
                 End
             End Try
 
+            Try
             With set_cmd
                 .Connection = set_Cnn
                 Try
@@ -90,7 +91,9 @@ Partial Module mod_DatabaseFunctions
                 End Try
             End With
 
-            set_Cnn.Close()
+            Finally
+                set_Cnn.Close()
+            End Try
         End If
     End Sub
 
@@ -132,6 +135,7 @@ Partial Module mod_DatabaseFunctions
 
 
         'Remove all rows from table
+        Try
         set_cmd.CommandText = "DELETE * FROM CattleInputs_Defaults"
         ' The table is emptied and then rebuilt from ProgramSettings.CattleInputsDefaults, so an
         ' empty collection leaves the table empty.
@@ -179,7 +183,9 @@ Partial Module mod_DatabaseFunctions
             End With
         Next
 
-        set_Cnn.Close()
+        Finally
+            set_Cnn.Close()
+        End Try
 
     End Sub
 
@@ -213,6 +219,7 @@ Partial Module mod_DatabaseFunctions
         End Try
 
         'Remove all rows from table
+        Try
         set_cmd.CommandText = "DELETE * FROM RecipeOutputs"
         set_cmd.ExecuteNonQuery()
 
@@ -242,7 +249,9 @@ Partial Module mod_DatabaseFunctions
             Next
         End If
 
-        set_Cnn.Close()
+        Finally
+            set_Cnn.Close()
+        End Try
 
     End Sub
 
@@ -287,6 +296,7 @@ Partial Module mod_DatabaseFunctions
         End With
 
         'Remove all rows from table
+        Try
         set_cmd.CommandText = "DELETE * FROM OptimizerSettings"
         set_cmd.ExecuteNonQuery()
         sql = "INSERT INTO OptimizerSettings (OptType, SearchType, NumSolutions, PenaltyFunction, PopulationSize, MutationRate, PenaltyFunctionC1, PenaltyFunctionC2, ResultsInDM) VALUES ("
@@ -297,7 +307,9 @@ Partial Module mod_DatabaseFunctions
         set_cmd.Parameters.AddWithValue("@SearchType", If(p2, ""))
         set_cmd.Parameters.AddWithValue("@PenaltyFunction", If(p4, ""))
         set_cmd.ExecuteNonQuery()
-        set_Cnn.Close()
+        Finally
+            set_Cnn.Close()
+        End Try
 
     End Sub
 
