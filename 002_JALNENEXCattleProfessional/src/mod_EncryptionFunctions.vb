@@ -10,7 +10,7 @@ Module mod_EncryptionFunctions
     Public Function FilenameIsOK(fileNameAndPath As String) As Boolean
 
         ' Get just the file name portion if a full path and file name is provided
-        Dim fileName As String = String.Empty
+        Dim fileName As String = fileNameAndPath
         Dim folderPath As String = fileNameAndPath
         Dim sep = Path.DirectorySeparatorChar
         Dim pieces() As String = fileNameAndPath.Split(sep)
@@ -206,7 +206,7 @@ Module mod_EncryptionFunctions
         Try
 
 
-            plainText.Replace(Chr(0), "")
+            plainText = plainText.Replace(Chr(0), "")
             'get the plain text in bytes
             plainBytes = Encoding.UTF8.GetBytes(plainText)
             'generate the key from the passphrase
