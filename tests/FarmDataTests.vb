@@ -241,4 +241,21 @@ Public Class FarmDataTests
         Assert.Equal(OnFarm.WorkingPrice, Saved.WorkingPrice)
     End Sub
 
+    <Fact>
+    Public Sub A_farm_mix_whose_name_has_an_apostrophe_is_saved_to_a_feedbank_with_its_feeds()
+        ProgramStart.Start()
+        Build_Farm("Mix To Feedbank", {12, 6, 2})
+        Create_Feedbank("Mix Feeds")
+        Dim MixID = Action__Transfer_Feed_To_Farm(New clsComposite("Farmer's Mix", JALNENEX.Cattle.Professional.My.MySettings.Default.UserID, "C030303", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim Mix As clsComposite = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Action__Edit_Farm_Composite(Mix.Name, Mix.Source, Mix.SourceID, Mix.Mill_ID, New ArrayList({FarmDB_Get_Feed(Farm(Farm.FeedIDs(0))), FarmDB_Get_Feed(Farm(Farm.FeedIDs(2)))}), New List(Of Single)({7, 3}), "", Action_Caller.Composites_Screen)
+        Mix = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Assert.Equal("OK", Action__Transfer_Feeds("Farm", "Mix Feeds.jalnenex_feedbank", {Mix.Name}.ToList, {Mix.Source}.ToList,
+                                                  {Mix.SourceID}.ToList, {Mix.Mill_ID}.ToList, Action_Caller.Feedbank_Manager_Screen))
+
+        Dim Saved As clsComposite = Get_Feed_From_Feedbank(Feedbanks_Folder_Path & "\Mix Feeds.jalnenex_feedbank", Feedbanks_PWD, Mix.Name, Mix.Source, Mix.SourceID, Mix.Mill_ID)
+        Assert.Equal({Mix.FeedID(0), Mix.FeedID(1)}, {Saved.FeedID(0), Saved.FeedID(1)})
+        Assert.Equal(Mix.CP, Saved.CP, 3)
+    End Sub
+
 End Class
