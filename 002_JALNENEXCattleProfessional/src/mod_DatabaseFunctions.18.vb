@@ -25,6 +25,7 @@ Partial Module mod_DatabaseFunctions
             If IO.File.Exists(RefPath) Then IO.File.Delete(RefPath)
             Dim Cat As New ADOX.Catalog
             Cat.Create(DB_Provider & "Data Source=" & RefPath & "; Jet OLEDB:Engine Type=5; Jet OLEDB:Database Password=" & Feedbanks_PWD)
+            If System.Runtime.InteropServices.Marshal.IsComObject(Cat) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(Cat)
             Cat = Nothing
             Create_Feedbank_Tables(RefPath)
             Add_Missing_Tables_And_Columns(CN, RefPath, Feedbanks_PWD)
