@@ -671,6 +671,7 @@ CLOSE_ME:
                   "; Jet OLEDB:Database Password=" & Feedbanks_PWD
 
         CAT.Create(CS_String)
+        If System.Runtime.InteropServices.Marshal.IsComObject(CAT) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(CAT)
         CAT = Nothing
 
         ' Stops before opening a connection if no file was produced.
