@@ -35,6 +35,7 @@ Partial Module mod_Farm_DB_Functions
         ' the connection below does.
         Dim ConnectStr As String = DB_Provider & "Data Source=" & FilePathAndName & "; Jet OLEDB:Engine Type=5; Jet OLEDB:Database Password=" & FarmFilePwd
         cat.Create(ConnectStr)
+        If System.Runtime.InteropServices.Marshal.IsComObject(cat) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(cat)
         cat = Nothing
         If Not System.IO.File.Exists(FilePathAndName) Then
             Throw New ApplicationException("Unable to create Farm DB File:  " & FilePathAndName & ".")
