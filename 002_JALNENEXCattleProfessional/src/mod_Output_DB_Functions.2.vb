@@ -41,6 +41,7 @@ Partial Module mod_Output_DB_Functions
         cat.Create(sConnection)
         ' Only the file itself is needed from the catalog; all further work goes through the OleDb
         ' connection below.
+        If System.Runtime.InteropServices.Marshal.IsComObject(cat) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(cat)
         cat = Nothing
 
         ' This guards the creation step. If no file appears at the path, the method fails here
