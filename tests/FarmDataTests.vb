@@ -258,4 +258,26 @@ Public Class FarmDataTests
         Assert.Equal(Mix.CP, Saved.CP, 3)
     End Sub
 
+    <Fact>
+    Public Sub A_mix_inside_a_priced_mix_keeps_its_own_price_in_the_feedbank()
+        ProgramStart.Start()
+        Build_Farm("Inner Mix", {12, 6, 2})
+        Create_Feedbank("Inner Mixes")
+        Dim User = JALNENEX.Cattle.Professional.My.MySettings.Default.UserID
+        Dim InnerID = Action__Transfer_Feed_To_Farm(New clsComposite("Inner", User, "C040404", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim OuterID = Action__Transfer_Feed_To_Farm(New clsComposite("Outer", User, "C050505", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim Inner As clsComposite = FarmDB_Get_Composite(Farm(InnerID), Nothing), Meal As clsFeed = FarmDB_Get_Feed(Farm(Farm.FeedIDs(2)))
+        Action__Edit_Farm_Composite(Inner.Name, Inner.Source, Inner.SourceID, Inner.Mill_ID, New ArrayList({FarmDB_Get_Feed(Farm(Farm.FeedIDs(0))), FarmDB_Get_Feed(Farm(Farm.FeedIDs(1)))}), New List(Of Single)({5, 5}), "", Action_Caller.Composites_Screen)
+        Inner = FarmDB_Get_Composite(Farm(InnerID), Nothing)
+        Dim Outer As clsComposite = FarmDB_Get_Composite(Farm(OuterID), Nothing)
+        Action__Edit_Farm_Composite(Outer.Name, Outer.Source, Outer.SourceID, Outer.Mill_ID, New ArrayList({Inner, Meal}), New List(Of Single)({5, 5}), "", Action_Caller.Composites_Screen)
+        Action__Edit_Feed("Farm", Outer.Name, Outer.Source, Outer.SourceID, Outer.Mill_ID, "Independent Working Price", False, True, Action_Caller.Mixes_Screen)
+        Assert.Equal("OK", Action__Transfer_Feeds("Farm", "Inner Mixes.jalnenex_feedbank", {Outer.Name}.ToList, {Outer.Source}.ToList,
+                                                  {Outer.SourceID}.ToList, {Outer.Mill_ID}.ToList, Action_Caller.Feedbank_Manager_Screen))
+
+        Dim Saved As clsComposite = Get_Feed_From_Feedbank(Feedbanks_Folder_Path & "\Inner Mixes.jalnenex_feedbank", Feedbanks_PWD, Outer.Name, Outer.Source, Outer.SourceID, Outer.Mill_ID)
+        Assert.NotEqual(Inner.WorkingPrice, Meal.WorkingPrice, 2)
+        Assert.Equal(Inner.WorkingPrice, CType(Saved.Feeds(0), clsComposite).WorkingPrice, 2)
+    End Sub
+
 End Class
