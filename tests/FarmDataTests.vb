@@ -239,6 +239,9 @@ Public Class FarmDataTests
         Assert.Equal(OnFarm.Lys, Saved.Lys)
         Assert.Equal(OnFarm.P, Saved.P)
         Assert.Equal(OnFarm.WorkingPrice, Saved.WorkingPrice)
+        ' A tag typed on the feedbank grid is kept as typed.
+        Action__Edit_Feed("Herd Feeds.jalnenex_feedbank", Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID, "TAG_ID", "", "007", Action_Caller.Feedbank_Manager_Screen)
+        Assert.Equal("007", CType(Get_Feed_From_Feedbank(Bank, Feedbanks_PWD, Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID), clsFeed).TAG_ID)
     End Sub
 
     <Fact>
