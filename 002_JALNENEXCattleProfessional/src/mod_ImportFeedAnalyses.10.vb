@@ -39,14 +39,13 @@ Partial Module mod_ImportFeedAnalyses
 
         End If
 
-        FileContents = IO.File.ReadAllText(XML_File)
-        Dim temp = FileContents.IndexOf("JALNENEX_Cattle_Feeds")
-
-        JALNENEX_Format = False
-
-        If temp >= 0 Then JALNENEX_Format = True
-
         Try
+            FileContents = IO.File.ReadAllText(XML_File)
+            Dim temp = FileContents.IndexOf("JALNENEX_Cattle_Feeds")
+
+            JALNENEX_Format = False
+
+            If temp >= 0 Then JALNENEX_Format = True
 
             If JALNENEX_Format Then
                 ALA = ImportFeedData_JALNENEX_Format(XML_File)
