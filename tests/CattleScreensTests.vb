@@ -461,6 +461,13 @@ Public Class CattleScreensTests
         Near(40, C.Ration.Recipe.perDM(1))
         Near(20, C.TotalDMFed)
 
+        ' Opened again, the session's feeds are found on the farm: each Overwrite box starts
+        ' unticked and can be ticked, and the row's hidden ID is the farm feed's.
+        Run(F, "Load_CPM_File", Ssn)
+        Dim G = F.fpFeeds.Sheets(0)
+        Assert.Equal({False, False}, {CBool(G.Cells(0, 4).Value), G.Cells(0, 4).Locked})
+        Assert.True(Farm.Contains_Feed(G.Cells(0, 5).Text))
+
         ' The same session into another barn: its recipe name is taken, so nothing is added.
         F.txtNewLocationName.Text = "Cows 2"
         F.chkAcknowledgement.Checked = True
