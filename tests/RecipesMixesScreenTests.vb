@@ -215,6 +215,9 @@ Public Class RecipesMixesScreenTests
                     S.clbNutrientsSelector.SelectedIndex = S.clbNutrientsSelector.Items.IndexOf(N)
                 Next
                 S.btnAnalyzeFeeds.PerformClick()
+                ' The first three result columns are dry-matter prices, and their units say so.
+                Dim DMUnits = " (" & MySettings.Default.CurrencyUnits & "/" & RM.GetString(If(MySettings.Default.Metric, "MT", "Ton")) & " " & RM.GetString("(dm)") & ")"
+                Assert.Equal(DMUnits, CStr(S.fpsvFeeds.ColumnHeader.Cells(3, CInt(Field(S, "FeedAnalysisStartColNum"))).Value))
                 S.btnPrint.PerformClick()
                 Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Single()
                 ' The 17-column table is split into parts, each led by the feed names, with the basis
@@ -222,6 +225,7 @@ Public Class RecipesMixesScreenTests
                 ' breaks inside its cell.
                 Dim T = X.Doc.Body.Children.OfType(Of C1.C1Preview.RenderTable)().Single(Function(Tb) Tb.Cols.Count = 17)
                 Dim Texts = Cell_Texts(T)
+                Assert.Equal(3, Texts.Where(Function(Tx) Tx = DMUnits).Count)
                 Dim G = Drawing.Graphics.FromImage(New Drawing.Bitmap(1, 1))
                 G.PageUnit = Drawing.GraphicsUnit.Pixel
                 G.ScaleTransform(150 / 72.0F, 150 / 72.0F)
@@ -237,7 +241,7 @@ Public Class RecipesMixesScreenTests
                         Assert.True(H <= G.MeasureString(Text, Font).Height, Text & " is broken in a box " & Box.Width & " wide")
                         Drawn.Add(Text)
                     Next
-                    If Names.All(Function(N) Drawn.Contains(N)) AndAlso Drawn.Contains(RM.GetString("As Fed Basis")) Then Parts += 1
+                    If Names.All(Function(N) Drawn.Contains(N)) AndAlso (Drawn.Contains(RM.GetString("Dry Matter Basis")) OrElse Drawn.Contains(RM.GetString("As Fed Basis"))) Then Parts += 1
                 Next
                 Assert.Equal(2, Parts)
             End Sub)
