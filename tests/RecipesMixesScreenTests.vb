@@ -247,4 +247,24 @@ Public Class RecipesMixesScreenTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Feed_pricing_screen_opens_on_the_groups_own_recipe_and_group_not_one_named_alike()
+        New_Farm_With_Feeds("Pricing Names Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        ' A recipe and a group whose names begin with those of the group priced come first.
+        Assert.Equal("OK", Action__Create_Recipe("R1 Dry", ""))
+        Assert.Equal("OK", Action__Create_Recipe("R1", ""))
+        For Each G In {"Dry|R1 Dry", "Cows 2|R1", "Cows|R1"}
+            Dim P = G.Split("|"c)
+            Assert.Equal("OK", Action__Create_Cattle("Barn", P(0), "Lactating Dairy Cow"))
+            Assert.Equal("OK", Action__Assign_Recipe(P(1), "Barn", P(0)))
+        Next
+        With_Main_Shown(
+            Sub()
+                Show_Feed_Pricing_Form(FarmDB_Get_Cattle("Barn", "Cows"))
+                Dim S = FeedPricingAnalysisForm
+                Assert.Equal({"R1", "Barn.Cows"}, {S.cboRecipe.Text, S.cboFedTo.Text})
+            End Sub)
+    End Sub
+
 End Class
