@@ -174,7 +174,7 @@ Public Class frmMixOutputTemplateDesigner
             If Trim(Name) = "" Then Return ""
             If Name.IndexOfAny(IO.Path.GetInvalidFileNameChars) >= 0 Then
                 MsgBox(RM.GetString("The name you entered is invalid.") & "  " & RM.GetString("Please try again."), MsgBoxStyle.Information, RM.GetString("Invalid Template Name"))
-            ElseIf Get_Mix_Outputs_Template(Name) IsNot Nothing Then
+            ElseIf MO_Templates.Exists(Function(T) String.Equals(T.Name, Name, StringComparison.OrdinalIgnoreCase)) Then
                 MsgBox(RM.GetString("A template with this name already exists.") & "  " & RM.GetString("Please select another."), MsgBoxStyle.Information, RM.GetString("Invalid Template Name"))
             Else
                 Return Name
