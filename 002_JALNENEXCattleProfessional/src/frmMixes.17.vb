@@ -38,7 +38,7 @@ Partial Public Class frmMixes
                         For Each MOT As clsMixOutputTemplate In MO_Templates
                             ' The first template with the same name decides the outcome. Accepting
                             ' the overwrite saves the new template under that name.
-                            If MOT.Name = TemplateName Then
+                            If String.Equals(MOT.Name, TemplateName, StringComparison.OrdinalIgnoreCase) Then
                                 Dim Response = MsgBox(RM.GetString("A template with this name already exists.") & "  " &
                                                       RM.GetString("Do you wish to overwrite it?"),
                                                       MsgBoxStyle.Question Or MsgBoxStyle.YesNo,
