@@ -531,6 +531,12 @@ Public Class CattleScreensTests
         Dim Free As Single = CornPerDay()
         With_Modals(Sub() F.btnOptimize.PerformClick())
         Dim Limited As Single = CornPerDay()
+        ' The inventory outputs report shows the formulated amounts of the Inventory Outputs tab.
+        Dim Outs As SheetView = F.fpInventoryOutputs.ActiveSheet
+        Dim Report = F.InvOutputsTable(CType(Field(F, "MGO"), clsMultiGroupOptimizer), False)
+        For r = 0 To IDs.Count - 1
+            Assert.Equal(Format(Outs.Cells(r, 1).Value, "0.00"), Report.Cells(r + 2, 2).Text)
+        Next
         Dim Fed = CType(Field(F, "MGO"), clsMultiGroupOptimizer).optCattle
         With_Modals(Sub() F.Close())
 
