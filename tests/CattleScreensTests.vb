@@ -258,6 +258,9 @@ Public Class CattleScreensTests
         Try
             Dim G As New frmSettingsFileGenerator
             G.Show()
+            ' The defaults choose the language by the regional settings; the current settings don't.
+            S.UseRegionalSettings = False
+            G.btnDefaultSettings.PerformClick()
             G.btnImportCurrentSettings.PerformClick()
             G.txtCompanyName.Text = "Hill Farm Co"
             G.chkNoExpiration.Checked = False
@@ -271,6 +274,7 @@ Public Class CattleScreensTests
             Assert.Equal("Hill Farm Co", Read.Company_Name)
             Assert.Equal(Today.AddDays(1), Read.ExpirationDate.Date)
             Assert.Equal(S.Metric, Read.Metric)
+            Assert.False(Read.UseRegionalSettings)
 
             Dim Titles = With_Modals(Sub() Import_dotCattle_Settings(Read))
             Assert.Equal("Hill Farm Co", S.CompanyName)
