@@ -38,4 +38,34 @@ Public Class ProgramWideTests
         Close_Screen(Program_Settings_Screen)
     End Sub
 
+    <Fact>
+    Public Sub The_Settings_screen_keeps_the_global_password_when_its_clear_prompt_is_closed_empty()
+        ProgramStart.Start()
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        S.GlobalPassword = "herd"
+        Try
+            Show_Program_Settings_Screen()
+            Dim Screen = Program_Settings_Screen
+            ' The passwords are viewed with the global password, then clearing it is begun and its
+            ' prompt closed without an entry, and cancelled when it comes back.
+            Dim Prompts = 0
+            Dim Answer = Function(D As Windows.Forms.Form)
+                             If TypeOf D IsNot frmInputPassword Then Return False
+                             Dim P = CType(D, frmInputPassword)
+                             Prompts += 1
+                             If Prompts = 1 Then P.txtPassword.Text = "herd" : P.btnOK.PerformClick()
+                             If Prompts = 2 Then P.Close()
+                             If Prompts = 3 Then P.btnCancel.PerformClick()
+                             Return True
+                         End Function
+            ' The main window stays hidden, so the buttons are clicked by their Click event.
+            With_Modals(Sub() Run(Screen.btnShowHidePasswords, "OnClick", EventArgs.Empty), Answer)
+            With_Modals(Sub() Run(Screen.btnClearGlobalPassword, "OnClick", EventArgs.Empty), Answer)
+            Assert.Equal("herd", S.GlobalPassword)
+            Close_Screen(Screen)
+        Finally
+            S.GlobalPassword = ""
+        End Try
+    End Sub
+
 End Class
