@@ -894,6 +894,8 @@ Partial Module mod_ReportsCode
             ' CA_Report_Additives_Table returns.
             CA_Report_Get_Additives(Comp, AdditiveNames, AdditiveDMValues, AdditiveAFValues)
             WA_Rpt4 = CA_Report_Additives_Table(ReportDoc, Comp, AdditiveNames, AdditiveDMValues, AdditiveAFValues, My.Settings.ProgramFont.Name, 10)
+            ' A mix with no constituent feeds gets no additives table, so an empty one stands in.
+            If IsNothing(WA_Rpt4) Then WA_Rpt4 = New C1.C1Preview.RenderTable
 
             ' Every row is fixed at 0.5 cm and the table height is set to the sum; for example, 9
             ' rows give 4.5 cm. The placement code reads Height.Value to stack the tables and to
@@ -1436,6 +1438,8 @@ Partial Module mod_ReportsCode
             Try
                 .Generate()
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                Exit Sub
             End Try
 
             ' DefaultZoom is a percentage; for example, 125 becomes a factor of 1.25.
