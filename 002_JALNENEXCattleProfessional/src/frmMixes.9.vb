@@ -426,9 +426,9 @@ Partial Public Class frmMixes
             End If
             .Cells(Row, 8).Value = Visible : .Cells(Row, 8).Locked = False
             ' When outputs are filtered, banding is applied by hand through LastVisibleRowEven, so
-            ' hidden rows do not break the odd/even pattern. Visible rows lock columns 3 and 4,
-            ' leave column 7 as set by ProhibitChanges, and unlock the rest. Hidden rows are fully
-            ' locked.
+            ' hidden rows do not break the odd/even pattern. Visible rows lock columns 3 and 4 and
+            ' any missing limit, leave column 7 as set by ProhibitChanges, and unlock the rest.
+            ' Hidden rows are fully locked.
             If ShowAllOutputs = False Then
                 'Suppress Rows
                 .Rows(Row).Visible = mo.Visible
@@ -444,6 +444,14 @@ Partial Public Class frmMixes
                         Select Case i
                             Case 3 To 4
                                 .Cells(Row, i).Locked = True
+                            Case 1
+                                .Cells(Row, i).Locked = (SafeMinVal = -999)
+                            Case 2
+                                .Cells(Row, i).Locked = (MinVal = -999)
+                            Case 5
+                                .Cells(Row, i).Locked = (MaxVal = -999)
+                            Case 6
+                                .Cells(Row, i).Locked = (SafeMaxVal = -999)
                             Case 7
                                 Continue For
                             Case Else
@@ -507,7 +515,7 @@ Partial Public Class frmMixes
 
             'Min
             If .Columns(1).Visible = True Then
-                .Columns(1).Width = 1.2 * .GetPreferredColumnWidth(0, False)
+                .Columns(1).Width = 1.2 * .GetPreferredColumnWidth(1, False)
                 TotalWidth = TotalWidth + .Columns(1).Width
             End If
             .Columns(2).Width = 1.2 * .GetPreferredColumnWidth(2, False)
@@ -520,13 +528,13 @@ Partial Public Class frmMixes
             End If
             .Columns(4).Width = 1.2 * .GetPreferredColumnWidth(4, False) : TotalWidth = TotalWidth + .Columns(4).Width
             .Columns(5).Width = 1.2 * .GetPreferredColumnWidth(5, False) : TotalWidth = TotalWidth + .Columns(5).Width
-            .Columns(6).Width = 1.2 * .GetPreferredColumnWidth(5, False) : TotalWidth = TotalWidth + .Columns(6).Width
+            .Columns(6).Width = 1.2 * .GetPreferredColumnWidth(6, False) : TotalWidth = TotalWidth + .Columns(6).Width
 
             'Show Column
             If .Columns(7).Visible = True Then
-                .Columns(7).Width = 1.2 * .GetPreferredColumnWidth(6, False) : TotalWidth = TotalWidth + .Columns(7).Width
+                .Columns(7).Width = 1.2 * .GetPreferredColumnWidth(7, False) : TotalWidth = TotalWidth + .Columns(7).Width
             End If
-            .Columns(8).Width = 1.2 * .GetPreferredColumnWidth(7, False) : TotalWidth = TotalWidth + .Columns(8).Width
+            .Columns(8).Width = 1.2 * .GetPreferredColumnWidth(8, False) : TotalWidth = TotalWidth + .Columns(8).Width
 
             ' Centers every cell, including any padding rows already present.
             If .Columns.Count > 0 Then
