@@ -32,11 +32,10 @@ Partial Module mod_ReportsCode
         Dim YStart As Single
         Dim XData As Single
         Dim YData As Single
-        Dim YMax As Single
         Dim PageHeight As Single
 
         ' This is the bottom limit in cm for placing the feed table; a table that would run past
-        ' it moves to a second column.
+        ' it moves up to YStart.
         PageHeight = 26.9!
 
         ' WA_Rpt4 gets no font here; its font name and size are passed to
@@ -53,9 +52,6 @@ Partial Module mod_ReportsCode
             Xstart = 2!
         End If
         YStart = 3!
-        ' YMax is used as an X position: the left edge of the second column for a feed table that
-        ' does not fit.
-        YMax = 11.34!
 
         Dim FeedName As String
         Dim SourceID As String
@@ -1287,7 +1283,6 @@ Partial Module mod_ReportsCode
                 If CFCosts Then TempColSpan = TempColSpan + 1
                 CF_Rpt.Cells(2, 0).Text = RM.GetString("NO CONSTITUENT FEEDS")
                 CF_Rpt.Cells(2, 0).SpanCols = TempColSpan
-                Exit Sub
             End If
 
             CF_Rpt.Style.TextAlignHorz = C1.C1Preview.AlignHorzEnum.Center
@@ -1333,12 +1328,12 @@ Partial Module mod_ReportsCode
             ' The feed table starts 1.25 cm below YStart, at 4.25 cm.
             YData = (YStart + 1.25!)
             If selCF Then
-                ' If the feed table would run past PageHeight, it moves to the top of a second
-                ' column at X = YMax (11.34 cm). XData was set to Xstart just above, so an
-                ' overflowing table always takes this column move.
+                ' If the feed table would run past PageHeight, it moves up to YStart, at the
+                ' same left edge. XData was set to Xstart just above, so an overflowing table
+                ' always takes this move.
                 If (YData + CF_Rpt.Height.Value) > PageHeight Then
                     If XData = Xstart Then
-                        XData = YMax
+                        XData = Xstart
                         YData = YStart
                     Else
                         Empty_Render.BreakBefore = C1.C1Preview.BreakEnum.Page
