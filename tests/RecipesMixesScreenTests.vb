@@ -171,6 +171,55 @@ Public Class RecipesMixesScreenTests
         End Try
     End Sub
 
+    ' The mixes screen on a mix of the three feeds, in lb and MJ.
+    Private Shared Sub On_Mixes_Screen_In_Pounds(Farm_Name As String, Body As Action(Of frmMixes, String))
+        Dim IDs = New_Farm_With_Feeds(Farm_Name)
+        UserID = MySettings.Default.UserID
+        Dim MixID = Action__Transfer_Feed_To_Farm(New clsComposite("Mix P", UserID, "C010101", DefaultMillID), Action_Caller.Mixes_Screen, False, True)
+        Dim M = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Action__Edit_Farm_Composite(M.Name, M.Source, M.SourceID, M.Mill_ID, New ArrayList(IDs.Select(Function(x) FarmDB_Get_Feed(Farm(x))).ToList), New List(Of Single) From {5, 3, 2}, "", Action_Caller.Mixes_Screen)
+        MySettings.Default.Mixes_Screen_New_Version = True
+        MySettings.Default.Metric = False
+        MySettings.Default.EnergyUnits = "MJ"
+        Try
+            With_Main_Shown(Sub()
+                                Show_Mixes_Screen(MixID)
+                                Body(Mixes_Screen, MixID)
+                            End Sub)
+        Finally
+            MySettings.Default.Mixes_Screen_New_Version = False
+            MySettings.Default.Metric = True
+            MySettings.Default.EnergyUnits = "Mcal"
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub A_default_amount_typed_in_pounds_on_the_mixes_screen_is_saved_in_kg()
+        On_Mixes_Screen_In_Pounds("Default Amount Farm",
+            Sub(Screen, MixID)
+                With_Modals(Sub() Type_In(Screen.fpCompData, 0, 0, "10"))
+                Near(RetrieveWeight(10), FarmDB_Get_Composite(Farm(MixID), Nothing).LDC_DefaultAmt)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub An_energy_output_picked_in_the_mixes_screens_search_keeps_its_limits()
+        On_Mixes_Screen_In_Pounds("Search Output Farm",
+            Sub(Screen, MixID)
+                Dim Row = CType(Field(Screen, "Mix"), clsComposite).MixOutputs.FindIndex(Function(x) x.Output = "NEl_3X")
+                With_Modals(Sub() Run(Screen, "con_tsmSearch_MOs_Click", Nothing, EventArgs.Empty),
+                            Function(F)
+                                If Not TypeOf F Is frmSearchMixOutputs Then Return False
+                                Run(F, "Picked", Row)
+                                F.Close()
+                                Return True
+                            End Function)
+                Dim O = FarmDB_Get_Composite(Farm(MixID), Nothing).MixOutputs.Find(Function(x) x.Output = "NEl_3X")
+                Assert.True(O.Visible)
+                Assert.Equal(1000, O.MaxVal, 1)
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub Adv_Optimizer_tab_paints_its_violation_bars()
         Dim IDs = New_Recipe_Farm("Adv Opt Farm")
