@@ -221,6 +221,22 @@ Public Class RecipesMixesScreenTests
     End Sub
 
     <Fact>
+    Public Sub An_output_dragged_to_the_end_of_the_mixes_screens_outputs_is_saved_last_and_a_limit_typed_next_is_saved()
+        On_Mixes_Screen_In_Pounds("Drag Output Farm",
+            Sub(Screen, MixID)
+                Dim Outs = CType(Field(Screen, "Mix"), clsComposite).MixOutputs
+                Dim N = Outs.Count, First = Outs(0).Output
+                ' The first output's row dropped below the last one.
+                Run(Screen, "fpOutputs_RowDragMove", Screen.fpMixOutputs, New FarPoint.Win.Spread.DragMoveEventArgs)
+                Run(Screen, "fpOutputs_RowDragMoveCompleted", Screen.fpMixOutputs, Activator.CreateInstance(GetType(FarPoint.Win.Spread.DragMoveCompletedEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {0, N}, Nothing))
+                Assert.Equal(First, FarmDB_Get_Composite(Farm(MixID), Nothing).MixOutputs(N - 1).Output)
+                Dim Row = Outs.FindIndex(Function(x) x.Output = "CP")
+                Type_In(Screen.fpMixOutputs, Row, 5, "55")
+                Assert.Equal(55, FarmDB_Get_Composite(Farm(MixID), Nothing).MixOutputs(Row).MaxVal, 2)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Adv_Optimizer_tab_paints_its_violation_bars()
         Dim IDs = New_Recipe_Farm("Adv Opt Farm")
         ' The option as a confirmed licence sets it.
