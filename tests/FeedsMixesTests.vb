@@ -218,6 +218,19 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub Mix_analysis_report_of_a_mix_that_holds_no_feed_shows_its_tables()
+        NewFarm("Empty Mix Report")
+        Dim CompID = NewMix("Empty")
+        Composite_Analysis_Report(Stored(CompID), 2, False, False, 1000, "", "", True, True, False)
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        Close_Screen(X)
+        Dim T = X.Doc.Body.Children.OfType(Of C1.C1Preview.RenderTable)().ToList()
+        ' The feed table with its message, then the four analysis tables.
+        Assert.Equal(5, T.Count)
+        Assert.Equal(RM.GetString("NO CONSTITUENT FEEDS"), T(0).Cells(2, 0).Text)
+    End Sub
+
+    <Fact>
     Public Sub Mixes_job_amounts_set_on_the_mixes_screen_give_the_saved_mix_and_its_outputs()
         NewFarm("Mixes Job")
         Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Barley Grain Rolled", "JAL005")
