@@ -231,6 +231,20 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub Mixes_screens_analysis_report_of_a_mix_that_holds_no_feed_shows_its_tables()
+        NewFarm("Empty Mix Tab")
+        Dim Screen As New frmMixes(0)
+        Try
+            Screen.Show_Mix_Analysis_Report(Stored(NewMix("Empty")), 2, False, False, 1000, "", "", True, True, False)
+            Dim T = Screen.Doc.Body.Children.OfType(Of C1.C1Preview.RenderTable)().ToList()
+            Assert.Equal(5, T.Count)
+            Assert.Equal(RM.GetString("NO CONSTITUENT FEEDS"), T(0).Cells(2, 0).Text)
+        Finally
+            Close_Screen(Screen)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Mixes_job_amounts_set_on_the_mixes_screen_give_the_saved_mix_and_its_outputs()
         NewFarm("Mixes Job")
         Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Barley Grain Rolled", "JAL005")
