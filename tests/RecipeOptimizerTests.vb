@@ -70,6 +70,21 @@ Public Class RecipeOptimizerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub A_total_DM_typed_on_the_Total_row_becomes_the_groups_DM_fed()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            Dim Total = CInt(Field(Screen, "TotalsRow"))
+            Type_In(Screen.fpRecipe, Total, 2, CStr(DisplayWeight(33)))
+            Assert.Equal(33, Screen.workingC.TotalDMFed, 2)
+            Assert.Equal(15, Screen.workingC.Ration.DMFed(IDs(0)), 2)
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
     ' The limits as entered on the screen: DMI 21..23 kg (safe 20..24) and CP 16..17 % of DM
     ' (safe 15..18) the only nutrients in the optimizer; feed limits in kg DM.
     Private Sub Set_Limits(Screen As frmRecipes, IDs As List(Of String), Mins() As Single, Maxs() As Single, Selected() As Boolean)
