@@ -340,8 +340,8 @@ Partial Public Class frmMixes
         OptFCs_SettingUp = False
     End Sub
     ''' <summary>
-    ''' Pads the grid with blank locked rows so the visible area is filled. Only visible rows before
-    ''' the "Last Row" tag are counted.
+    ''' Pads the grid with blank locked rows so the visible area is filled. Only visible rows up to
+    ''' and including the "Last Row" tag are counted.
     ''' </summary>
     Public Sub SetUp_OptFCs_Excess_Rows()
         Dim Rows_in_Sheet As Integer
@@ -359,6 +359,7 @@ Partial Public Class frmMixes
                         Rows_Count += 1
                     End If
                 Else
+                    If Me.fpOptFCs.ActiveSheet.Rows(Row).Visible = True Then Rows_Count += 1
                     Row_Last = Row
                     Exit For
                 End If
