@@ -85,6 +85,34 @@ Public Class RecipeOptimizerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub LYS_MET_put_in_the_optimizer_puts_MET_and_LYS_in_it_too()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            ' LYS:MET shown on the Ration Outputs tab; it, MET and LYS not yet in the optimizer.
+            Dim ROs As New List(Of RationOutput)
+            For Each RO In Screen.workingC.RecipeOutputs
+                If {"LYS:MET", "MET (%MP)", "LYS (%MP)"}.Contains(RO.Output) Then RO.Visible = (RO.Output = "LYS:MET") : RO.InOpt = False
+                ROs.Add(RO)
+            Next
+            Assert.Equal("OK", Action__Edit_Ration_Outputs("Barn", "Cows", Screen.workingC.RecipeOutputs, ROs))
+            Dim S = Screen.fpOutputs.Sheets(0)
+            Screen.fpOutputs.ActiveSheet = S
+            Dim Row = Enumerable.Range(0, S.RowCount).First(Function(i) Get_Ration_Output_Variable(S.Rows(i).Label) = "LYS:MET")
+            S.SetActiveCell(Row, 7)
+            S.Cells(Row, 7).Value = True
+            Run(Screen, "fpOutputs_ButtonClicked", Screen.fpOutputs, Cell_Event(Row, 7))
+            Dim Saved As New clsCattle(FarmDB_Get_Cattle("Barn", "Cows"), "N/A", True)
+            For Each O In {"LYS:MET", "MET (%MP)", "LYS (%MP)"}
+                Assert.True(Saved.RecipeOutputs(O).InOpt, O)
+            Next
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
     ' The limits as entered on the screen: DMI 21..23 kg (safe 20..24) and CP 16..17 % of DM
     ' (safe 15..18) the only nutrients in the optimizer; feed limits in kg DM.
     Private Sub Set_Limits(Screen As frmRecipes, IDs As List(Of String), Mins() As Single, Maxs() As Single, Selected() As Boolean)
