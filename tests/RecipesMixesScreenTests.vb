@@ -97,6 +97,36 @@ Public Class RecipesMixesScreenTests
     End Sub
 
     <Fact>
+    Public Sub A_recipe_also_fed_to_sheep_with_sheep_off_loads_the_cattle_group_chosen()
+        Dim IDs = New_Farm_With_Feeds("Fed To Farm")
+        Dim Fold As New Loc("Fold")
+        Fold.AnimalType = "Lactating Sheep"
+        Assert.Equal("OK", Action__Create_Location("Fold", Fold))
+        Assert.Equal("OK", Action__Create_Cattle("Fold", "Ewes", "Lactating Sheep"))
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Heifers", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Recipe("R1", ""))
+        For Each G In {"Fold.Ewes", "Barn.Cows", "Barn.Heifers"}
+            Assert.Equal("OK", Action__Assign_Recipe("R1", G.Split("."c)(0), G.Split("."c)(1)))
+        Next
+        For Each ID In IDs
+            Assert.Equal("OK", Action__Add_Recipe_Feed("R1", FarmDB_Get_Feed(Farm(ID))))
+        Next
+        ' Sheep and goats are off, so only the two cattle groups are listed as fed R1.
+        Dim Screen As New frmRecipes("Barn", "Cows")
+        Screen.Show()
+        Try
+            For Each G In {"Barn.Heifers", "Barn.Cows"}
+                Screen.cboFedTo.SelectedItem = G
+                Assert.Equal(G, Screen.workingC.Location & "." & Screen.workingC.Name)
+            Next
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Magnifier_on_an_output_row_opens_its_nutrient_contributions()
         Dim IDs = New_Recipe_Farm("Magnifier Farm")
         With_Main_Shown(
