@@ -86,6 +86,28 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub CHO_pools_tab_in_grams_shows_zeros_for_a_feed_fed_no_DM()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Dim Settings = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim Org = Settings.CHOPoolsTabOption
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 0})
+            Settings.CHOPoolsTabOption = "2"
+            Screen.SetUp_CHO_Pools_Tab()
+            ' Feed i is on row i + 5; the third feed's grams are above zero, the fourth's all zero.
+            Dim S = Screen.fpOutputs.Sheets(9)
+            Assert.NotEqual("0.00", S.Cells(7, 2).Text)
+            For Each Col In {2, 4, 5, 6, 7, 8, 9, 11, 12, 14, 15}
+                Assert.Equal("0.00", S.Cells(8, Col).Text)
+            Next
+        Finally
+            Settings.CHOPoolsTabOption = Org
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LYS_MET_put_in_the_optimizer_puts_MET_and_LYS_in_it_too()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)
