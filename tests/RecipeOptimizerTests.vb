@@ -108,6 +108,29 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub Fatty_acids_tab_fecal_view_has_its_7_rows_and_the_next_view_its_Fat_ID_column()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Dim Settings = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim Org = Settings.FattyAcidsTabOption
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            Dim S = Screen.fpOutputs.Sheets(12)
+            ' The fecal view after a per-feed one has its own 7 rows; a per-feed view after it
+            ' shows the Fat-ID column again.
+            For Each View In {"0", "4", "0"}
+                Settings.FattyAcidsTabOption = View
+                Screen.SetUp_Fatty_Acids_Tab()
+                If View = "4" Then Assert.Equal(7, S.RowCount)
+            Next
+            Assert.True(S.Columns(2).Visible)
+        Finally
+            Settings.FattyAcidsTabOption = Org
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LYS_MET_put_in_the_optimizer_puts_MET_and_LYS_in_it_too()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)
