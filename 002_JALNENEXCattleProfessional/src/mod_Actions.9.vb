@@ -34,7 +34,7 @@ Partial Module mod_Actions
             For Each fm As Form In Application.OpenForms
                 If TypeOf (fm) Is frmRecipes Then
                     Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                    If rsf.workingC.RecipeName = RecipeName Then
+                    If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName Then
                         rsf.Update_Recipes_Screen("", False)
                     End If
                     rsf = Nothing
@@ -60,7 +60,7 @@ Partial Module mod_Actions
         For Each fm As Form In Application.OpenForms
             If TypeOf (fm) Is frmRecipes Then
                 Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                If rsf.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName Then
                     rsf.workingC.Ration.Recipe.Notes = Notes
                 End If
                 rsf = Nothing
@@ -109,7 +109,7 @@ Partial Module mod_Actions
         For Each fm As Form In Application.OpenForms
             If TypeOf (fm) Is frmRecipes Then
                 Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                If rsf.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName Then
                     rsf.Update_Recipes_Screen("", True)
                 End If
                 rsf = Nothing
@@ -146,7 +146,7 @@ Partial Module mod_Actions
         For Each fm As Form In Application.OpenForms
             If TypeOf (fm) Is frmRecipes Then
                 Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                If rsf.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName Then
                     rsf.Update_Recipes_Screen("", True)
                 End If
                 rsf = Nothing
@@ -182,7 +182,7 @@ Partial Module mod_Actions
             For Each fm As Form In Application.OpenForms
                 If TypeOf (fm) Is frmRecipes Then
                     Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                    If rsf.workingC.RecipeName = RecipeName Then
+                    If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName Then
                         rsf.Update_Recipes_Screen("", True)
                     End If
                     rsf = Nothing
@@ -295,7 +295,7 @@ Partial Module mod_Actions
         For Each fm As Form In Application.OpenForms
             If TypeOf (fm) Is frmRecipes Then
                 Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                If rsf.workingC.RecipeName = RecipeName And rsf.Cattle_In_Use(LName, CName) = False Then
+                If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName And rsf.Cattle_In_Use(LName, CName) = False Then
                     rsf.Recipe_Edited()
                 End If
                 rsf = Nothing
@@ -446,7 +446,7 @@ Partial Module mod_Actions
         For Each fm As Form In Application.OpenForms
             If TypeOf (fm) Is frmRecipes Then
                 Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                If rsf.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName Then
                     rsf.Update_Recipes_Screen("", False)
                 End If
                 rsf = Nothing
@@ -477,7 +477,7 @@ Partial Module mod_Actions
         For Each fm As Form In Application.OpenForms
             If TypeOf (fm) Is frmRecipes Then
                 Dim rsf As frmRecipes = DirectCast(fm, frmRecipes)
-                If rsf.workingC.RecipeName = RecipeName Then
+                If Not IsNothing(rsf.workingC) AndAlso rsf.workingC.RecipeName = RecipeName Then
                     rsf.Update_Recipes_Screen("", False)
                 End If
                 rsf = Nothing
