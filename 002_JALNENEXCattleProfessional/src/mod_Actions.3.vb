@@ -267,7 +267,7 @@ Partial Module mod_Actions
         Dim rs As frmRecipes = CType(Screen, frmRecipes)
         ' A recipe screen working on this group gets the same template applied to its working
         ' copy, so it matches what was saved to the database.
-        If rs.workingC.Cattle_Match(LocationName, CattleName) Then
+        If Not IsNothing(rs.workingC) AndAlso rs.workingC.Cattle_Match(LocationName, CattleName) Then
           ' If Animal Type was changed apply the default Ration Output template to the cattle.
           If Variable = "Animal Type" AndAlso Not IsNothing(NewTemplate) Then
             Apply_Ration_Output_Template(rs.workingC, NewTemplate, True)
