@@ -77,7 +77,7 @@ Partial Module mod_Actions
         For Each frm As Form In Application.OpenForms
             If TypeOf frm Is frmRecipes Then
                 ' Only the first open recipe screen showing this group is updated.
-                If CType(frm, frmRecipes).workingC.Cattle_Match(LocationName, CattleName) Then
+                If Not IsNothing(CType(frm, frmRecipes).workingC) AndAlso CType(frm, frmRecipes).workingC.Cattle_Match(LocationName, CattleName) Then
                     CType(frm, frmRecipes).workingC.Set_Ration_Output(new_RO)
 
                     ' When the recipe screen itself is the caller, only its working group is
@@ -124,7 +124,7 @@ Partial Module mod_Actions
         'If opened by user and Recipe Screen is open update Column info
         For Each frm As Form In Application.OpenForms
             If TypeOf frm Is frmRecipes Then
-                If CType(frm, frmRecipes).workingC.Cattle_Match(LocationName, CattleName) Then
+                If Not IsNothing(CType(frm, frmRecipes).workingC) AndAlso CType(frm, frmRecipes).workingC.Cattle_Match(LocationName, CattleName) Then
                     CType(frm, frmRecipes).workingC.Set_Ration_Outputs(new_ROs)
                     CType(frm, frmRecipes).SetUp_Output(False)
                     Exit For
