@@ -735,9 +735,9 @@ Partial Module mod_Output_DB_Functions
                                          CSng(hash("Breed_3_Table_MilkProtein")), _
                                          CSng(hash("Breed_3_Table_Target_1st_Breeding")), _
                                          CSng(hash("Breed_3_Table_HideThickness")), _
-                                         CSng(hash("Breed_3_Table_z")) <> 0, _
+                                         CSng(hash("Breed_3_Table_z")), _
                                          CSng(hash("Breed_3_Table_r")), _
-                                         -1, _
+                                         My.Settings.MVA_kp_Switch, _
                                          CSng(hash("Coeff_Standing")), _
                                          CSng(hash("Coeff_Position")), _
                                          CSng(hash("Coeff_Flat")), _
