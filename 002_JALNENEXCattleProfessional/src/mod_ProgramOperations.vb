@@ -777,14 +777,20 @@ Module mod_ProgramOperations
             Else
                 File_Copy_Exists = True
             End If
-            Try
-                System.IO.File.Copy(currentFarm, DestFilePath, True)
-            Catch ex As Exception
-            End Try
+            If currentFarm <> DestFilePath Then
+                Try
+                    System.IO.File.Copy(currentFarm, DestFilePath, True)
+                Catch ex As Exception
+                    ' The chosen file is kept in its place and the load ends.
+                    MsgBox(RM.GetString("Error") & ":  " & ex.Message & vbCrLf & vbCrLf & RM.GetString("Load Canceled.  Please contact technical support."), MsgBoxStyle.Critical, RM.GetString("Error Loading Farm File"))
+                    currentFarm = OrigFarmFilePath
+                    Exit Sub
+                End Try
+            End If
             'Check that the current_farmfilepath has been copied successfully to the orig_farms folder
             'If successful, then delete the current_farmfilepath and copy the new file to replace it
             If Not File_Copy_Exists Then
-                ' The source is deleted only after both copies were attempted, and never when it
+                ' The source is deleted only after both copies were made, and never when it
                 ' is the same path as the new working file.
                 If currentFarm <> DestFilePath Then
                     Try
