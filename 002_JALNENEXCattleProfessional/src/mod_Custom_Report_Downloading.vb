@@ -85,14 +85,20 @@ Module mod_Custom_Report_Downloading
                     ' downloaded.
                     If MsgBox(Message, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RM.GetString("Overwrite Existing Report?")) = MsgBoxResult.No Then Continue For
                 End If
-                ' Local path first, then the remote name relative to ServerDirectory. This call is
-                ' outside the Try, so a transfer failure propagates to the caller and ends the
-                ' run, keeping files already fetched.
-                Con.DownloadFile(Custom_Reports_Folder_Path & "\" & Updated_Files(F), Updated_Files(F))
+                ' Local path first, then the remote name relative to ServerDirectory. A transfer
+                ' failure closes the connection and propagates to the caller, ending the run and
+                ' keeping files already fetched.
+                Try
+                    Con.DownloadFile(Custom_Reports_Folder_Path & "\" & Updated_Files(F), Updated_Files(F))
+                Catch
+                    Con.Close()
+                    Throw
+                End Try
                 New_Reports.Add(All_Reports(F))
                 Updated_File_Count = Updated_File_Count + 1
             Next
         End If
+        Con.Close()
 
         If Show_Messages = True Then
             ' Plural and singular wording differ; zero downloads shows no message.
@@ -217,11 +223,17 @@ Module mod_Custom_Report_Downloading
                     Message = RM.GetString("You already have the report:") & vbNewLine & vbNewLine & vbTab & All_Reports(F) & vbNewLine & vbNewLine & RM.GetString("Would you like to overwrite it?")
                     If MsgBox(Message, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RM.GetString("Overwrite Existing Report?")) = MsgBoxResult.No Then Continue For
                 End If
-                Con.DownloadFile(Captured_Data_Folder_Path & "\" & Updated_Files(F), Updated_Files(F))
+                Try
+                    Con.DownloadFile(Captured_Data_Folder_Path & "\" & Updated_Files(F), Updated_Files(F))
+                Catch
+                    Con.Close()
+                    Throw
+                End Try
                 New_Reports.Add(All_Reports(F))
                 Updated_File_Count = Updated_File_Count + 1
             Next
         End If
+        Con.Close()
         If Show_Messages = True Then
             If Updated_File_Count > 1 Then
                 Message = RM.GetString("The following reports have been downloaded:") & vbNewLine
