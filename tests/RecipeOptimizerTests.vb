@@ -86,6 +86,23 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub DM_amounts_entered_for_one_group_show_on_the_screen_of_another_group_fed_the_same_recipe()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Heifers", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Assign_Recipe("R1", "Barn", "Heifers"))
+        Dim Other As New frmRecipes("Barn", "Heifers")
+        Other.Show()
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            Assert.Equal(10 / 22 * 100, Other.workingC.Ration.Recipe.perDM(IDs(0)), 2)
+        Finally
+            Other.Close()
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CHO_pools_tab_in_grams_shows_zeros_for_a_feed_fed_no_DM()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)
@@ -154,6 +171,28 @@ Public Class RecipeOptimizerTests
                 Assert.True(Saved.RecipeOutputs(O).InOpt, O)
             Next
         Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Recipe_feeds_are_reordered_and_removed_while_a_recipe_screen_without_a_group_is_open()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Assert.Equal("OK", Action__Create_Recipe("R2", ""))
+        ' A second recipes screen on the unfed recipe R2, so on no group.
+        Dim Empty As New frmRecipes()
+        Empty.Show()
+        Empty.cboRecipe.SelectedIndex = Empty.cboRecipe.FindString("R2")
+        Assert.Null(Empty.workingC)
+        Try
+            Dim Reversed = Enumerable.Reverse(IDs).ToList
+            Assert.Equal("OK", Action__Reorder_Recipe_Feeds("R1", Reversed, Enumerable.Range(0, IDs.Count).ToList))
+            Assert.Equal(Reversed, Enumerable.Range(0, IDs.Count).Select(Function(i) Screen.workingC.Ration.Recipe.FeedID(i)).ToList)
+            Assert.Equal("OK", Action__Remove_Recipe_Feed("R1", IDs(0)))
+            Assert.Equal(IDs.Count - 1, Screen.workingC.Ration.Recipe.Feeds.Count)
+        Finally
+            Empty.Close()
             Screen.Close()
         End Try
     End Sub
