@@ -60,7 +60,7 @@ Partial Module mod_Actions
                     Fd = New Fd(CType(objFeed, clsComposite).ID)
                     With CType(objFeed, clsComposite)
                         Fd.FeedType = "Composite"
-                        Fd.IsComposite = False
+                        Fd.IsComposite = True
                         Fd.WorkingPrice = .WorkingPrice
                         Fd.IWP = .IndependentWorkingPrice
                         Fd.Unlockable = .Unlockable
