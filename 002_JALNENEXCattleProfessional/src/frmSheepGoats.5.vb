@@ -157,6 +157,7 @@ Partial Public Class frmSheepGoats
                         }
 
                         AddHandler locBttn.Click, AddressOf tbtnPasteGroupLocation_Click
+                        tbtnPasteGroup.SubItems.Add(locBttn)
 
                     Next
                 End If
@@ -185,6 +186,9 @@ Partial Public Class frmSheepGoats
             While Not isValid
                 If sheetName = RM.GetString("All Barns & Lots") Then
                     locName = SG_clipGroup.Location
+                    If Not Farm.Location_Names.Contains(locName) Then
+                        Exit Sub
+                    End If
                 Else
                     locName = sheetName
                     ' This changes the clipboard group's own Location, so a later paste from the
@@ -198,7 +202,7 @@ Partial Public Class frmSheepGoats
                 ' A generated name holding the "Copy" text means the original name clashed. The
                 ' user is then asked for a name, with another unique name offered as the default.
                 If newName.Contains(RM.GetString("Copy")) Then
-                    newName = InputBox(RM.GetString("Enter this new Group's name:"), RM.GetString("Create New Group"), GetUniqueGroupName(SG_clipGroup.Location, SG_clipGroup.Name))
+                    newName = Trim(InputBox(RM.GetString("Enter this new Group's name:"), RM.GetString("Create New Group"), GetUniqueGroupName(SG_clipGroup.Location, SG_clipGroup.Name)))
                 End If
                 If newName = "" Then
                     Exit Sub
@@ -319,11 +323,13 @@ Partial Public Class frmSheepGoats
                     End While
                 End If
             Else
-                ' Takes the text after the first 8 characters as the base name and drops a
+                ' Takes the text after a leading copy prefix as the base name and drops a
                 ' trailing " (n)" counter, so the new counter replaces the old one instead of
                 ' stacking. "Copy of Ewes (2)" gives base "Ewes", and the loop then tries "Copy of
                 ' Ewes (2)", "Copy of Ewes (3)" and so on.
-                Dim grpNameBase As String = GroupName.Substring(8)
+                Dim copyPrefix As String = RM.GetString("Copy of") & " "
+                Dim grpNameBase As String = GroupName
+                If GroupName.StartsWith(copyPrefix) Then grpNameBase = GroupName.Substring(copyPrefix.Length)
                 If grpNameBase.EndsWith(")") Then
                     Dim parenStart As Integer = grpNameBase.LastIndexOf(" (")
                     If parenStart >= 0 Then grpNameBase = grpNameBase.Remove(parenStart)
@@ -469,7 +475,7 @@ Partial Public Class frmSheepGoats
                     con_tsmRenameGroup.Enabled = True
                     con_tsmCutGroup.Enabled = True
                     con_tsmCopyGroup.Enabled = True
-                    If IsNothing(clipGroup) Then
+                    If IsNothing(SG_clipGroup) Then
                         con_tsmPasteGroup.Enabled = False
                     Else
                         con_tsmPasteGroup.Enabled = True
@@ -482,7 +488,7 @@ Partial Public Class frmSheepGoats
                     con_tsmRenameGroup.Enabled = False
                     con_tsmCutGroup.Enabled = False
                     con_tsmCopyGroup.Enabled = False
-                    If IsNothing(clipGroup) Then
+                    If IsNothing(SG_clipGroup) Then
                         con_tsmPasteGroup.Enabled = False
                     Else
                         con_tsmPasteGroup.Enabled = True
@@ -495,7 +501,7 @@ Partial Public Class frmSheepGoats
                 con_tsmRenameGroup.Enabled = False
                 con_tsmCutGroup.Enabled = False
                 con_tsmCopyGroup.Enabled = False
-                If IsNothing(clipGroup) Then
+                If IsNothing(SG_clipGroup) Then
                     con_tsmPasteGroup.Enabled = False
                 Else
                     con_tsmPasteGroup.Enabled = True
@@ -506,7 +512,7 @@ Partial Public Class frmSheepGoats
             ElseIf Not e.RowHeader And e.ColumnHeader Then
                 dafID = fpSheepGoats.ActiveSheet.Cells(0, selCol).Value
                 grpName = fpSheepGoats.ActiveSheet.Columns(selCol).Label
-                If IsNothing(clipGroup) Then
+                If IsNothing(SG_clipGroup) Then
                     con_tsmPasteGroup.Enabled = False
                 Else
                     con_tsmPasteGroup.Enabled = True
