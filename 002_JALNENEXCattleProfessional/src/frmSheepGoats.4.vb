@@ -517,9 +517,9 @@ Partial Public Class frmSheepGoats
                     End If
                 Next
             End If
-            ' Paste is enabled on the menu, the toolbar and the context menu only while clipGroup
+            ' Paste is enabled on the menu, the toolbar and the context menu only while SG_clipGroup
             ' holds a cut or copied group.
-            If IsNothing(clipGroup) Then
+            If IsNothing(SG_clipGroup) Then
                 tsmPasteGroup.Enabled = False : tbtnPasteGroup.Enabled = False
                 con_tsmPasteGroup.Enabled = False
             Else
