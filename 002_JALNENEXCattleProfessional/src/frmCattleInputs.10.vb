@@ -34,6 +34,7 @@ Partial Public Class frmCattleInputs
 
         Dim newReorderCattle As New frmReorderCattle(barnLotName, "CATTLE")
         newReorderCattle.ShowDialog()
+        newReorderCattle.Dispose()
 
     End Sub
 
