@@ -23,9 +23,9 @@ Partial Public Class frmCattleInputs
         If fpCattleInputs.ActiveSheet.Rows.Count > 0 Then
             RowCount = 0
             For loopCntr As Integer = 0 To fpCattleInputs.ActiveSheet.Rows.Count - 1
-                ' Only visible rows before LastRow are counted, so hidden rows and earlier padding
+                ' Only visible rows up to LastRow are counted, so hidden rows and earlier padding
                 ' don't count toward filling the view.
-                If loopCntr < LastRow Then
+                If loopCntr <= LastRow Then
                     If fpCattleInputs.ActiveSheet.Rows(loopCntr).Visible = True Then
                         RowCount += 1
                     End If
