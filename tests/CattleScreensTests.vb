@@ -81,6 +81,23 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Sheep_screen_stores_an_age_at_first_birthing_within_the_sheep_limits()
+        New_Farm("Birthing Farm")
+        Dim Fold As New Loc("Fold")
+        Fold.AnimalType = "Lactating Sheep"
+        Assert.Equal("OK", Action__Create_Location("Fold", Fold))
+        Assert.Equal("OK", Action__Create_Cattle("Fold", "Ewes", "Lactating Sheep"))
+        Show_SheepGoats_Screen()
+        curScreen = "Sheep/Goat Inputs"
+        ' 66 months is within the 12-72 allowed for a first birthing (though above a birthing
+        ' interval's 60).
+        Dim Titles = With_Modals(Sub() Type_In(SheepGoats_Screen.fpSheepGoats, "Fold", "Ewes", "Age of First Calving (months)", "66"))
+        Close_Screen(SheepGoats_Screen)
+        Assert.Empty(Titles)
+        Assert.Equal(66.0F, Stored("Fold", "Ewes").AOFC)
+    End Sub
+
+    <Fact>
     Public Sub Cattle_screen_keeps_the_period_dates_and_the_days_in_period_in_step()
         New_Farm("Period Farm")
         Assert.Equal("OK", Action__Create_Location("Barn"))
@@ -117,6 +134,28 @@ Public Class CattleScreensTests
         Assert.Equal({"Lot", "Pen"}, Farm.Location_Names)
         Assert.Empty(Farm.Locations("Lot").Cattle_Names)
         Assert.Empty(Farm.Locations("Pen").Cattle_Names)
+    End Sub
+
+    <Fact>
+    Public Sub Sheep_screen_paste_on_the_all_sheet_of_a_group_whose_fold_was_deleted_adds_nothing()
+        New_Farm("Fold Paste Farm")
+        For Each N In {"Fold", "Pen", "Lot"}
+            Dim L As New Loc(N)
+            L.AnimalType = "Lactating Sheep"
+            Assert.Equal("OK", Action__Create_Location(N, L))
+        Next
+        Assert.Equal("OK", Action__Create_Cattle("Fold", "Ewes", "Lactating Sheep"))
+        Show_SheepGoats_Screen()
+        curScreen = "Sheep/Goat Inputs"
+        SheepGoats_Screen.Group_Copy("Fold", "Ewes")
+        Action__Delete_Location("Fold")
+        SheepGoats_Screen.fpSheepGoats.ActiveSheetIndex = 0
+        Assert.Equal(RM.GetString("All Barns & Lots"), SheepGoats_Screen.fpSheepGoats.ActiveSheet.SheetName)
+        SheepGoats_Screen.Group_Paste()
+        Close_Screen(SheepGoats_Screen)
+        Assert.Equal({"Pen", "Lot"}, Farm.Location_Names)
+        Assert.Empty(Farm.Locations("Pen").Cattle_Names)
+        Assert.Empty(Farm.Locations("Lot").Cattle_Names)
     End Sub
 
     <Fact>
