@@ -1,0 +1,42 @@
+Imports System.Windows.Forms
+Imports FarPoint.Win.Spread
+Imports JALNENEX.Cattle.Professional.My
+
+''' <summary>The component/robot feeding screen, driven through its own handlers.</summary>
+Public Class RobotFeedingTests
+
+    <Fact>
+    Public Sub Robot_screen_picking_a_feed_already_in_the_ration_keeps_the_pellet_list_on_the_recipe_feeds()
+        New_Farm("Robot Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Recipe("R1", ""))
+        Assert.Equal("OK", Action__Assign_Recipe("R1", "Barn", "Cows"))
+        For Each N In {"Corn Silage", "Alfalfa Hay Mid Maturity"}
+            Dim F = Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\JALNENEX Feeds.jalnenex_feedbank", Feedbanks_PWD).Find(Function(x) x.Name = N)
+            Dim ID = Action__Transfer_Feed("JALNENEX Feeds", "Farm", F.Name, F.Source, F.SourceID, F.Mill_ID, Action_Caller.Feeds_Screen)
+            Assert.Equal("OK", Action__Add_Recipe_Feed("R1", FarmDB_Get_Singleton_Feed(Farm(ID), Nothing), 50))
+        Next
+        Action__Edit_Cattle("Barn", "Cows", "TotalDMFed", 0, 22.0F)
+
+        Dim Screen As New frmRobot_Feeding
+        Screen.Show()
+        Dim S As SheetView = Screen.fpRecipe.Sheets(0)
+        ' The user clicks "Click to add..." and picks Corn Silage, which the ration already has.
+        Dim Click = Activator.CreateInstance(GetType(CellClickEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing,
+                                             New Object() {Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = "Auto Search"), 0, False, False}, Nothing)
+        Dim Titles = With_Modals(Sub() Run(Screen, "fpRecipe_CellClick", Screen.fpRecipe, Click),
+                                 Function(D)
+                                     If TypeOf D IsNot frmSearchAddRationFeed Then Return False
+                                     D.Controls.Find("txtSearch", True).Single.Text = "Corn Silage"
+                                     CType(D.Controls.Find("btnSelect", True).Single, Button).PerformClick()
+                                     Return True
+                                 End Function)
+        Assert.Equal({RM.GetString("Add Feed to Ration")}, Titles)
+        ' The pellet list stays one item per recipe feed, in recipe order, as the simulation reads it.
+        Assert.Equal({"Corn Silage", "Alfalfa Hay Mid Maturity"}, Screen.cboPellet.Items.Cast(Of String))
+        Assert.Equal(2, Screen.workingC.Ration.Recipe.Feeds.Count)
+        Close_Screen(Screen)
+    End Sub
+
+End Class
