@@ -291,6 +291,29 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub Feed_limits_set_around_the_ration_on_an_as_fed_basis_are_kept_in_kg_DM()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim OldFactor = S.Set_Optimizer_FCs_Factor, OldDM = S.Set_Optimizer_FCs_DM_Basis
+        Try
+            Dim Amts() As Single = {10, 5, 5, 2}
+            Set_DM_Amounts(Screen, IDs, Amts)
+            ' 20 % either side of each feed's as-fed amount: in DM, 20 % either side of its DM amount.
+            S.Set_Optimizer_FCs_Factor = 20 : S.Set_Optimizer_FCs_DM_Basis = False
+            With_Modals(Sub() Run(Screen, "dlgSetOptFCs_Factor_OptFCs_Factor_Set", Nothing, EventArgs.Empty))
+            For i = 0 To IDs.Count - 1
+                Dim FC = FarmDB_Get_Optimizer_Feed_Constraint("Barn", "Cows", IDs(i))
+                Assert.Equal(0.8 * Amts(i), FC.MinVal, 2)
+                Assert.Equal(1.2 * Amts(i), FC.MaxVal, 2)
+            Next
+        Finally
+            S.Set_Optimizer_FCs_Factor = OldFactor : S.Set_Optimizer_FCs_DM_Basis = OldDM
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Mix_optimizer_meets_the_batch_and_the_CP_minimum_at_least_cost()
         Dim IDs As List(Of String) = Nothing
         Open_Recipe_Screen(IDs).Close()
