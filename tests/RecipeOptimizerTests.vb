@@ -86,6 +86,29 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub A_group_chosen_in_Fed_To_after_others_are_deleted_is_the_one_opened()
+        Dim IDs As List(Of String) = Nothing
+        Open_Recipe_Screen(IDs).Close()
+        For Each G In {"Heifers", "Calves"}
+            Assert.Equal("OK", Action__Create_Cattle("Barn", G, "Lactating Dairy Cow"))
+            Assert.Equal("OK", Action__Assign_Recipe("R1", "Barn", G))
+        Next
+        Dim Screen As New frmRecipes("Barn", "Cows")
+        Screen.Show()
+        Try
+            ' A copy made while the screen is open joins its list; it and another group are deleted.
+            Assert.Equal("OK", Action__Copy_Cattle("Barn", "Cows", "Barn", "Cows2"))
+            Assert.Equal("OK", Action__Delete_Cattle("Barn", "Cows2"))
+            Assert.Equal("OK", Action__Delete_Cattle("Barn", "Heifers"))
+            Screen.cboFedTo.SelectedItem = "Barn.Calves"
+            Assert.Equal("Barn.Calves", Screen.Text)
+            Assert.Equal("Calves", Screen.workingC.Name)
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DM_amounts_entered_for_one_group_show_on_the_screen_of_another_group_fed_the_same_recipe()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)
