@@ -314,6 +314,32 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub Linear_optimizer_weighs_a_mix_amino_acid_in_MP_by_its_MP_as_for_a_feed()
+        Dim IDs As List(Of String) = Nothing
+        Dim First = Open_Recipe_Screen(IDs)
+        Set_DM_Amounts(First, IDs, {10, 5, 5, 2})
+        First.Close()
+        Dim User = JALNENEX.Cattle.Professional.My.MySettings.Default.UserID
+        Assert.Equal("OK", Action__Create_Composite_From_Recipe("R1", "Mix1", User, "C000000", DefaultMillID, New List(Of String) From {IDs(0), IDs(3)}, New List(Of Single) From {500, 500}, 50))
+        Dim Screen As New frmRecipes("Barn", "Cows")
+        Screen.Show()
+        Try
+            Dim Mix = Screen.workingC.Ration.Recipe.Feeds.Cast(Of Object).Single(Function(x) TypeOf x Is clsComposite)
+            Dim optC As New clsCattle(Screen.workingC, "Cows - Optimized", False)
+            optC.Evaluate()
+            Screen.GetType.GetField("optC", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Screen, optC)
+            ' A mix's MET and LYS rows as % of MP take the same weight per kg DM as their grams, as a feed's do.
+            For Each AA In {"MET", "LYS"}
+                Dim Grams = CSng(Screen.GetNutrientCoefficient(AA & " (g)", Mix))
+                Assert.NotEqual(0, Grams)
+                Assert.Equal(Grams, CSng(Screen.GetNutrientCoefficient(AA & " (%MP)", Mix)), 5)
+            Next
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Feed_limits_set_around_the_ration_on_an_as_fed_basis_are_kept_in_kg_DM()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)
