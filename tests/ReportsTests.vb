@@ -441,6 +441,33 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Feeding_sheet_on_the_recipe_screen_rounds_each_feed_by_its_type_past_a_fully_top_dressed_one()
+        MakeGroup("Top Dress Screen Farm")
+        Dim Screen As P.frmRecipes = Nothing
+        Try
+            With_Modals(Sub()
+                            Screen = New P.frmRecipes("Barn", "Fresh Cows")
+                            Screen.Show()
+                            Dim C = Screen.workingC
+                            C.Ration.Recipe.Set_per_Topdress(C.Ration.Recipe.FeedID(0), 100)
+                            C.NumAnimals = 100 : C.FeedingSheet_By = 0 : C.FeedingSheet_NumIncrements = 1 : C.FeedingSheet_perIntake = 100
+                            ' Forages to the nearest 100, concentrates to 2 decimals.
+                            C.FeedingSheet_ForageRounding = 0 : C.FeedingSheet_ConcentrateRounding = 6
+                            Screen.SetUp_Feeding_Sheet_Tab()
+                        End Sub)
+            Dim R = Screen.workingC.Ration.Recipe, Total = Screen.workingC.TotalDMFed
+            Dim Sh = Screen.fpFeedingSheet.Sheets(0)
+            Dim Cow_Column = Function(ID As String) CDbl(Sh.Cells(Enumerable.Range(0, Sh.RowCount).First(Function(k) CStr(Sh.Rows(k).Tag) = ID), 2).Value)
+            ' Corn grain, a concentrate, once the top-dressed silage has left the mix.
+            Near(R.Get_AFamt(R.FeedID(2), Total) * 100, Cow_Column(R.FeedID(2)), 0.00001)
+            ' The top-dressed silage for 100 cows, a forage.
+            Assert.Equal(Math.Round(R.Get_AFamt(R.FeedID(0), Total) * 100 / 100) * 100, Cow_Column(R.FeedID(0)))
+        Finally
+            If Screen IsNot Nothing Then Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Captured_outputs_are_read_back_for_the_historical_report()
         Dim C = MakeGroup("Captured Farm")
         Dim Before = Now.AddSeconds(-1)
