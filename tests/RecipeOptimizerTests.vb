@@ -214,6 +214,7 @@ Public Class RecipeOptimizerTests
             Assert.Equal(Reversed, Enumerable.Range(0, IDs.Count).Select(Function(i) Screen.workingC.Ration.Recipe.FeedID(i)).ToList)
             Assert.Equal("OK", Action__Remove_Recipe_Feed("R1", IDs(0)))
             Assert.Equal(IDs.Count - 1, Screen.workingC.Ration.Recipe.Feeds.Count)
+            Assert.Equal("OK", Action__Rename_Cattle("Barn", "Cows", "Cows1"))
         Finally
             Empty.Close()
             Screen.Close()
