@@ -19,6 +19,8 @@ Public Module ProgramStart
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", IO.Path.Combine(DataFolder, "settings"))
         Dim S = MySettings.Default
         S.JALNENEX_dotCattle_FolderPath = DataFolder
+        ' A CPM folder an earlier run saved is not this run's.
+        S.CPM_Files_Last_Path = ""
         S.UserID = "tester"
         ' As frmMain's Load sets it before the licence check.
         UserID = S.UserID
