@@ -195,13 +195,13 @@ Partial Public Class frmAminoAcidConversion_v_6_5
         Feed_Record_Collection = cmd.ExecuteReader
 
         While Feed_Record_Collection.Read
-            ' Item returns Object and is assigned to String, so a Null in any of these five
-            ' columns makes the conversion throw.
-            Feed_Name = Feed_Record_Collection.Item("FeedName")
-            Source_Type = Feed_Record_Collection.Item("Source")
-            Source_ID = Feed_Record_Collection.Item("SourceID")
-            Mill_ID = Feed_Record_Collection.Item("Mill_ID")
-            FeedType = Feed_Record_Collection.Item("FeedType")
+            ' These five columns are read as text; an empty (DBNull) column is read as an empty
+            ' string.
+            Feed_Name = Feed_Record_Collection.Item("FeedName").ToString()
+            Source_Type = Feed_Record_Collection.Item("Source").ToString()
+            Source_ID = Feed_Record_Collection.Item("SourceID").ToString()
+            Mill_ID = Feed_Record_Collection.Item("Mill_ID").ToString()
+            FeedType = Feed_Record_Collection.Item("FeedType").ToString()
             ' The ID is built from the four fields; ButtonClicked passes it to GetFeedName,
             ' GetSource, GetSourceID and GetMill_ID to look the feed up again.
             FeedID = GetFeedID(Feed_Name, Source_Type, Source_ID, Mill_ID)
