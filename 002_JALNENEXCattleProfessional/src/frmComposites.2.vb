@@ -317,11 +317,11 @@ Partial Public Class frmComposites
                 ' display results
                 Do While strReader.Read = True
                     'Note that this returns the source name!  The Feedbank_Name is just for FeedID purposes.
-                    FeedName = strReader.Item("FeedName")
-                    Source = strReader.Item("Source")
-                    SourceID = strReader.Item("SourceID")
-                    Mill_ID = strReader.Item("Mill_ID")
-                    FeedType = strReader.Item("FeedType")
+                    FeedName = strReader.Item("FeedName").ToString()
+                    Source = strReader.Item("Source").ToString()
+                    SourceID = strReader.Item("SourceID").ToString()
+                    Mill_ID = strReader.Item("Mill_ID").ToString()
+                    FeedType = strReader.Item("FeedType").ToString()
                     ' The query returns no ID column, so the Feed ID is composed from name,
                     ' source, Source ID and mill ID.
                     FeedID = GetFeedID(FeedName, Source, SourceID, Mill_ID)
