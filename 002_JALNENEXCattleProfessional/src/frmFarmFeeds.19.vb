@@ -485,14 +485,14 @@ Partial Public Class frmFarmFeeds
                 ' search order, and by SourceID within each feedbank.
                 With fbDaReader
                     Do While .Read
-                        FN = CStr(.Item("FeedName"))
-                        Src = CStr(.Item("Source"))
-                        SID = CStr(.Item("SourceID"))
-                        MID = CStr(.Item("Mill_ID"))
-                        ' CStr and CDate throw on DBNull and nothing here catches it, so each of
-                        ' these columns must be non-null.
+                        FN = .Item("FeedName").ToString()
+                        Src = .Item("Source").ToString()
+                        SID = .Item("SourceID").ToString()
+                        MID = .Item("Mill_ID").ToString()
+                        ' CDate throws on DBNull and nothing here catches it, so the date must be
+                        ' non-null; an empty text column is read as an empty string.
                         FD_On = CDate(.Item("LastUpdateDate"))
-                        FT = CStr(.Item("FeedType"))
+                        FT = .Item("FeedType").ToString()
 
                         FeedID = GetFeedID(FN, Src, SID, MID)
 
