@@ -216,9 +216,9 @@ Partial Public Class clsCattle
         ByVal Breed_3_Table_MilkProtein As Single, _
         ByVal Breed_3_Table_Target_1st_Breeding As Single, _
         ByVal Breed_3_Table_HideThickness As Single, _
-        ByVal MVA_kp_Switch As Boolean, _
         ByVal Breed_3_Table_z As Single, _
         ByVal Breed_3_Table_r As Single, _
+        ByVal MVA_kp_Switch As Boolean, _
         ByVal Coeff_Standing As Single, _
         ByVal Coeff_Position As Single, _
         ByVal Coeff_Flat As Single, _

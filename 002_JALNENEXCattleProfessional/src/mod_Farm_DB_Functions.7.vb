@@ -894,7 +894,7 @@ Partial Module mod_Farm_DB_Functions
                                                         Settings("Breed_3_Table_NEm"), Settings("Breed_3_Table_BirthWt"), Settings("Breed_3_Table_PeakMilk"), _
                                                         Settings("Breed_3_Table_MilkFat"), Settings("Breed_3_Table_MilkProtein"), Settings("Breed_3_Table_Target_1st_Breeding"), _
                                                         Settings("Breed_3_Table_HideThickness"), _
-                                                        CSng(Settings("Breed_3_Table_z")) <> 0, Settings("Breed_3_Table_r"), -1, _
+                                                        CSng(Settings("Breed_3_Table_z")), Settings("Breed_3_Table_r"), My.Settings.MVA_kp_Switch, _
                                                         Settings("Coeff_Standing"), Settings("Coeff_Position"), Settings("Coeff_Flat"), Settings("Coeff_Slope"), _
                                                         Settings("Bell_Preg_NE_to_ME"), Settings("Bell_Preg_NP_to_MP"), _
                                                         Settings("BeefNRC_Preg_NE_to_ME"), Settings("BeefNRC_Preg_NP_to_MP"), _
