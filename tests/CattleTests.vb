@@ -220,6 +220,15 @@ Public Class CattleTests
     End Sub
 
     <Fact>
+    Public Sub A_group_loaded_from_the_farm_gets_its_third_breed_z_and_r()
+        NewGroup("Lactating Dairy Cow")
+        Dim C = FarmDB_Get_Cattle("Barn", "Cows")
+        Dim B3 = ProgramSettings.Item(If(C.Breed_3 = "-", C.Breed_1, C.Breed_3))
+        Assert.Equal(B3.z, C.Breed_3_Table_z)
+        Assert.Equal(B3.r, C.Breed_3_Table_r)
+    End Sub
+
+    <Fact>
     Public Sub Income_intake_and_emissions_of_a_milking_cow_follow_their_equations()
         Dim C = NewGroup("Lactating Dairy Cow", 8, 4, 6, 3)
         C.IOFC_Calculation = "Predicted"
