@@ -245,6 +245,39 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub Mixes_screen_lists_a_feedbank_feed_whose_mill_id_is_empty()
+        NewFarm("Empty Mill ID")
+        Dim F = Bring("Corn Silage", "JAL001")
+        Create_Feedbank("Empty Mill IDs")
+        Assert.Equal("OK", Action__Transfer_Feeds("Farm", "Empty Mill IDs.jalnenex_feedbank", {F.Name}.ToList, {F.Source}.ToList, {F.SourceID}.ToList, {F.Mill_ID}.ToList, Action_Caller.Feedbank_Manager_Screen))
+        ' The feedbank's copy loses its mill ID, through the program's own OleDb classes.
+        Dim OleDb = GetType(frmMixes).Assembly
+        Dim CN As Object = Activator.CreateInstance(OleDb.GetType("System.Data.OleDb.OleDbConnection"), DB_Provider & "Data Source=" & Feedbanks_Folder_Path & "\Empty Mill IDs.jalnenex_feedbank;Jet OLEDB:Database Password=" & Feedbanks_PWD)
+        CN.Open()
+        Activator.CreateInstance(OleDb.GetType("System.Data.OleDb.OleDbCommand"), "UPDATE Feeds SET Mill_ID = NULL", CN).ExecuteNonQuery()
+        CN.Close()
+        MySettings.Default.ActiveFeedbanks.Add("Empty Mill IDs")
+        Get_Active_Feedbanks()
+        Dim Screen As New frmMixes(0)
+        Try
+            Dim Titles = With_Modals(Sub()
+                                         Screen.SetUp_Feedbanks_List()
+                                         Screen.SetUp_Feedbank_Feeds()
+                                         Screen.cboSearchIn.SelectedItem = "Empty Mill IDs"
+                                         Screen.Get_Feedbank_Feeds()
+                                     End Sub)
+            Assert.Empty(Titles)
+            Assert.True(Screen.txtSearchFor.Enabled)
+            Dim S = Screen.fpFeedbankFeeds.Sheets(0)
+            Assert.Contains(F.Name, Enumerable.Range(0, S.RowCount).SelectMany(Function(r) Enumerable.Range(0, S.ColumnCount).Select(Function(c) S.Cells(r, c).Text)))
+        Finally
+            Close_Screen(Screen)
+            MySettings.Default.ActiveFeedbanks.Remove("Empty Mill IDs")
+            Get_Active_Feedbanks()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Mixes_job_amounts_set_on_the_mixes_screen_give_the_saved_mix_and_its_outputs()
         NewFarm("Mixes Job")
         Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Barley Grain Rolled", "JAL005")
