@@ -301,17 +301,23 @@ Partial Public Class frmRecipes
 
             If index >= 0 Then
                 cboFedTo.Items.RemoveAt(index)
-                ' A group added since the list was built sits after the prompt entries, so the
-                ' lists are searched rather than indexed by the combo position.
-                For k As Integer = 0 To FedToLocation.Count - 1
-                    If FedToLocation(k) = LocationName AndAlso FedToCattle(k) = CattleName Then
-                        FedToLocation.RemoveAt(k)
-                        FedToCattle.RemoveAt(k)
-                        Exit For
-                    End If
-                Next
+                Remove_FedTo_Group(LocationName, CattleName)
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' A group added since the lists were built sits after the prompt entries, so the lists are
+    ''' searched rather than indexed by the combo position.
+    ''' </summary>
+    Private Sub Remove_FedTo_Group(ByVal LocationName As String, ByVal CattleName As String)
+        For k As Integer = 0 To FedToLocation.Count - 1
+            If FedToLocation(k) = LocationName AndAlso FedToCattle(k) = CattleName Then
+                FedToLocation.RemoveAt(k)
+                FedToCattle.RemoveAt(k)
+                Exit For
+            End If
+        Next
     End Sub
 
     Public Sub Feed_Added(ByVal Name As String, ByVal Source As String, ByVal SourceID As String, ByVal Mill_ID As String)
@@ -531,13 +537,7 @@ Partial Public Class frmRecipes
             End If
             If index >= 0 Then
                 cboFedTo.Items.RemoveAt(index)
-                For k As Integer = 0 To FedToLocation.Count - 1
-                    If FedToLocation(k) = assignedTo_Location AndAlso FedToCattle(k) = assignedTo_GrpName Then
-                        FedToLocation.RemoveAt(k)
-                        FedToCattle.RemoveAt(k)
-                        Exit For
-                    End If
-                Next
+                Remove_FedTo_Group(assignedTo_Location, assignedTo_GrpName)
             End If
         End If
     End Sub
