@@ -215,7 +215,7 @@ Module HistoricalReport_Functions
 
     End Function   ' This routine will create an historical report database with foce schema.
 
-    Private Function SQL_Text(ByVal Value As Object) As String
+    Friend Function SQL_Text(ByVal Value As Object) As String
 
         Return Replace(CStr(Value), "'", "''")
 

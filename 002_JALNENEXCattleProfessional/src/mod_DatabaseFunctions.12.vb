@@ -48,9 +48,9 @@ Partial Module mod_DatabaseFunctions
             If .Feeds.Count > 0 Then
                 For i As Integer = 0 To .Feeds.Count - 1
                     If TypeOf (.Feeds(i)) Is clsFeed Then
-                        SQLS = "DELETE FROM CompositeFeeds WHERE CompositeName = '" & Sql_Quote_Text(.Name) & "' AND Source = '" & Sql_Quote_Text(.Source) & "' AND SourceID = '" & Sql_Quote_Text(.SourceID) & "' AND Mill_ID = '" & Sql_Quote_Text(.Mill_ID) & "' AND " & _
-                          "FeedName = '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Name) & "' AND FeedSource = '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Source) & "' AND " & _
-                         "FeedSourceID = '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).SourceID) & "' AND FeedMill_ID = '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Mill_ID) & "'"
+                        SQLS = "DELETE FROM CompositeFeeds WHERE CompositeName = '" & SQL_Text(.Name) & "' AND Source = '" & SQL_Text(.Source) & "' AND SourceID = '" & SQL_Text(.SourceID) & "' AND Mill_ID = '" & SQL_Text(.Mill_ID) & "' AND " & _
+                          "FeedName = '" & SQL_Text(CType(.Feeds(i), clsFeed).Name) & "' AND FeedSource = '" & SQL_Text(CType(.Feeds(i), clsFeed).Source) & "' AND " & _
+                         "FeedSourceID = '" & SQL_Text(CType(.Feeds(i), clsFeed).SourceID) & "' AND FeedMill_ID = '" & SQL_Text(CType(.Feeds(i), clsFeed).Mill_ID) & "'"
                         FileCmd = New OleDbCommand(SQLS, FileCnx)
                         FileCmd.ExecuteNonQuery()
 
@@ -76,28 +76,28 @@ Partial Module mod_DatabaseFunctions
                         Else
                             SQLS = SQLS & "Purchased, Unlockable, Notes, Lab, LabSampleID, LabSubmissionDate, TAG_ID, Alt_ID_1, Alt_ID_2, Alt_ID_3, Alt_ID_4, Product_Type, Display_Formula) VALUES ('"
                         End If
-                        SQLS = SQLS & Sql_Quote_Text(.Name) & "', '" & Sql_Quote_Text(.Source) & "', '" & Sql_Quote_Text(.SourceID) & "', '" & Sql_Quote_Text(.Mill_ID) & "', '" & _
-                           Sql_Quote_Text(CType(.Feeds(i), clsFeed).Name) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Source) & "', '" & _
-                           Sql_Quote_Text(CType(.Feeds(i), clsFeed).SourceID) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Mill_ID) & "', '" & _
-                            Sql_Quote_Text(CType(.Feeds(i), clsFeed).JALNENEX_Name) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).JALNENEX_SourceID) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).JALNENEX_CreateDate) & "#, '" & _
-                           Sql_Quote_Text(CType(.Feeds(i), clsFeed).FeedType) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).LastUpdateDate) & "#, "
+                        SQLS = SQLS & SQL_Text(.Name) & "', '" & SQL_Text(.Source) & "', '" & SQL_Text(.SourceID) & "', '" & SQL_Text(.Mill_ID) & "', '" & _
+                           SQL_Text(CType(.Feeds(i), clsFeed).Name) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Source) & "', '" & _
+                           SQL_Text(CType(.Feeds(i), clsFeed).SourceID) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Mill_ID) & "', '" & _
+                            SQL_Text(CType(.Feeds(i), clsFeed).JALNENEX_Name) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).JALNENEX_SourceID) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).JALNENEX_CreateDate) & "#, '" & _
+                           SQL_Text(CType(.Feeds(i), clsFeed).FeedType) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).LastUpdateDate) & "#, "
                         If Trim(NewLastEditedBy) <> "" Then
-                            SQLS = SQLS & "'" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).LastEditedBy) & "', "
+                            SQLS = SQLS & "'" & SQL_Text(CType(.Feeds(i), clsFeed).LastEditedBy) & "', "
                         End If
                         SQLS = SQLS & CType(.Feeds(i), clsFeed).BasePrice.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsFeed).WorkingPrice.ToString(CultureInfo.InvariantCulture) & ", " & .DMper(i).ToString(CultureInfo.InvariantCulture) & ", " & False & ", "
                         If Trim(NewFeedDataSource) <> "" Then
-                            SQLS = SQLS & "'" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).FeedDataSource) & "', "
+                            SQLS = SQLS & "'" & SQL_Text(CType(.Feeds(i), clsFeed).FeedDataSource) & "', "
                         End If
                         If Trim(NewPassword) <> "" Then
-                            SQLS = SQLS & CType(.Feeds(i), clsFeed).Purchased & ", " & CType(.Feeds(i), clsFeed).Unlockable & ", '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Password) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Notes) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Lab) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).LabSampleID) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).LabSubmissionDate) & "#, '" & _
-                               Sql_Quote_Text(CType(.Feeds(i), clsFeed).TAG_ID) & "', '" & _
-                               Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_1) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_2) & "', '" & _
-                               Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_3) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_4) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Product_Type) & "', " & NewDisplay_Formula & ")"
+                            SQLS = SQLS & CType(.Feeds(i), clsFeed).Purchased & ", " & CType(.Feeds(i), clsFeed).Unlockable & ", '" & SQL_Text(CType(.Feeds(i), clsFeed).Password) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Notes) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Lab) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).LabSampleID) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).LabSubmissionDate) & "#, '" & _
+                               SQL_Text(CType(.Feeds(i), clsFeed).TAG_ID) & "', '" & _
+                               SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_1) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_2) & "', '" & _
+                               SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_3) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_4) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Product_Type) & "', " & NewDisplay_Formula & ")"
                         Else
-                            SQLS = SQLS & CType(.Feeds(i), clsFeed).Purchased & ", " & CType(.Feeds(i), clsFeed).Unlockable & ", '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Notes) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Lab) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).LabSampleID) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).LabSubmissionDate) & "#, '" & _
-                                Sql_Quote_Text(CType(.Feeds(i), clsFeed).TAG_ID) & "', '" & _
-                                Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_1) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_2) & "', '" & _
-                                Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_3) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Alt_ID_4) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsFeed).Product_Type) & "', " & NewDisplay_Formula & ")"
+                            SQLS = SQLS & CType(.Feeds(i), clsFeed).Purchased & ", " & CType(.Feeds(i), clsFeed).Unlockable & ", '" & SQL_Text(CType(.Feeds(i), clsFeed).Notes) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Lab) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).LabSampleID) & "', #" & To_US_Date_Format(CType(.Feeds(i), clsFeed).LabSubmissionDate) & "#, '" & _
+                                SQL_Text(CType(.Feeds(i), clsFeed).TAG_ID) & "', '" & _
+                                SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_1) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_2) & "', '" & _
+                                SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_3) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Alt_ID_4) & "', '" & SQL_Text(CType(.Feeds(i), clsFeed).Product_Type) & "', " & NewDisplay_Formula & ")"
                         End If
 
                         FileCmd = New OleDbCommand(SQLS, FileCnx)
@@ -107,9 +107,9 @@ Partial Module mod_DatabaseFunctions
                         Add_Composite_Singleton_Feed_To_Feedbank(FeedLibPathName, Pwd, .Name, .Source, .SourceID, .Mill_ID, CType(.Feeds(i), clsFeed))
                     ElseIf TypeOf (.Feeds(i)) Is clsComposite Then
                         'First delete the feed if it exists already
-                        SQLS = "DELETE FROM CompositeFeeds WHERE CompositeName = '" & Sql_Quote_Text(.Name) & "' AND Source = '" & Sql_Quote_Text(.Source) & "' AND SourceID = '" & Sql_Quote_Text(.SourceID) & "' AND Mill_ID = '" & Sql_Quote_Text(.Mill_ID) & "' AND " & _
-                        "FeedName = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Name) & "' AND FeedSource = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Source) & "' AND " & _
-                        "FeedSourceID = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).SourceID) & "' AND FeedMill_ID = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "'"
+                        SQLS = "DELETE FROM CompositeFeeds WHERE CompositeName = '" & SQL_Text(.Name) & "' AND Source = '" & SQL_Text(.Source) & "' AND SourceID = '" & SQL_Text(.SourceID) & "' AND Mill_ID = '" & SQL_Text(.Mill_ID) & "' AND " & _
+                        "FeedName = '" & SQL_Text(CType(.Feeds(i), clsComposite).Name) & "' AND FeedSource = '" & SQL_Text(CType(.Feeds(i), clsComposite).Source) & "' AND " & _
+                        "FeedSourceID = '" & SQL_Text(CType(.Feeds(i), clsComposite).SourceID) & "' AND FeedMill_ID = '" & SQL_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "'"
                         FileCmd = New OleDbCommand(SQLS, FileCnx)
                         FileCmd.ExecuteNonQuery()
 
@@ -133,27 +133,27 @@ Partial Module mod_DatabaseFunctions
                         Else
                             SQLS = SQLS & "Purchased, Unlockable, Notes, LabSubmissionDate, TAG_ID, Alt_ID_1, Alt_ID_2, Alt_ID_3, Alt_ID_4, Product_Type, Display_Formula) VALUES ('"
                         End If
-                        SQLS = SQLS & Sql_Quote_Text(.Name) & "', '" & Sql_Quote_Text(.Source) & "', '" & Sql_Quote_Text(.SourceID) & "', '" & Sql_Quote_Text(.Mill_ID) & "', '" & _
-                           Sql_Quote_Text(CType(.Feeds(i), clsComposite).Name) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Source) & "', '" & _
-                           Sql_Quote_Text(CType(.Feeds(i), clsComposite).SourceID) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "', '" & _
-                            Sql_Quote_Text(NewJALNENEX_Name) & "', '" & Sql_Quote_Text(NewJALNENEX_SourceID) & "', #" & To_US_Date_Format(NewJALNENEX_CreateDate) & "#, 'Composite', #" & To_US_Date_Format(CType(.Feeds(i), clsComposite).LastUpdateDate) & "#, "
+                        SQLS = SQLS & SQL_Text(.Name) & "', '" & SQL_Text(.Source) & "', '" & SQL_Text(.SourceID) & "', '" & SQL_Text(.Mill_ID) & "', '" & _
+                           SQL_Text(CType(.Feeds(i), clsComposite).Name) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Source) & "', '" & _
+                           SQL_Text(CType(.Feeds(i), clsComposite).SourceID) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "', '" & _
+                            SQL_Text(NewJALNENEX_Name) & "', '" & SQL_Text(NewJALNENEX_SourceID) & "', #" & To_US_Date_Format(NewJALNENEX_CreateDate) & "#, 'Composite', #" & To_US_Date_Format(CType(.Feeds(i), clsComposite).LastUpdateDate) & "#, "
                         If Trim(NewLastEditedBy) <> "" Then
-                            SQLS = SQLS & "'" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).LastEditedBy) & "', "
+                            SQLS = SQLS & "'" & SQL_Text(CType(.Feeds(i), clsComposite).LastEditedBy) & "', "
                         End If
                         SQLS = SQLS & CType(.Feeds(i), clsComposite).BasePrice.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).WorkingPrice.ToString(CultureInfo.InvariantCulture) & ", " & .DMper(i).ToString(CultureInfo.InvariantCulture) & ", " & True & ", "
                         If Trim(NewFeedDataSource) <> "" Then
-                            SQLS = SQLS & "'" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).FeedDataSource) & "', "
+                            SQLS = SQLS & "'" & SQL_Text(CType(.Feeds(i), clsComposite).FeedDataSource) & "', "
                         End If
                         If Trim(NewPassword) <> "" Then
-                            SQLS = SQLS & CType(.Feeds(i), clsComposite).Purchased & ", " & CType(.Feeds(i), clsComposite).Unlockable & ", '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Password) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Notes) & "', #1/1/1900#, " & _
-                               "'" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).TAG_ID) & "', '" & _
-                               Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_1) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_2) & "', '" & _
-                               Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_3) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_4) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Product_Type) & "', " & NewDisplay_Formula & ")"
+                            SQLS = SQLS & CType(.Feeds(i), clsComposite).Purchased & ", " & CType(.Feeds(i), clsComposite).Unlockable & ", '" & SQL_Text(CType(.Feeds(i), clsComposite).Password) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Notes) & "', #1/1/1900#, " & _
+                               "'" & SQL_Text(CType(.Feeds(i), clsComposite).TAG_ID) & "', '" & _
+                               SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_1) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_2) & "', '" & _
+                               SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_3) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_4) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Product_Type) & "', " & NewDisplay_Formula & ")"
                         Else
-                            SQLS = SQLS & CType(.Feeds(i), clsComposite).Purchased & ", " & CType(.Feeds(i), clsComposite).Unlockable & ", '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Notes) & "', #1/1/1900#, " & _
-                               "'" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).TAG_ID) & "', '" & _
-                               Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_1) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_2) & "', '" & _
-                               Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_3) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Alt_ID_4) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Product_Type) & "', " & NewDisplay_Formula & ")"
+                            SQLS = SQLS & CType(.Feeds(i), clsComposite).Purchased & ", " & CType(.Feeds(i), clsComposite).Unlockable & ", '" & SQL_Text(CType(.Feeds(i), clsComposite).Notes) & "', #1/1/1900#, " & _
+                               "'" & SQL_Text(CType(.Feeds(i), clsComposite).TAG_ID) & "', '" & _
+                               SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_1) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_2) & "', '" & _
+                               SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_3) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Alt_ID_4) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Product_Type) & "', " & NewDisplay_Formula & ")"
                         End If
                         FileCmd = New OleDbCommand(SQLS, FileCnx)
                         Try
@@ -162,18 +162,18 @@ Partial Module mod_DatabaseFunctions
                             Throw New ApplicationException(ex.Message)
                         End Try
 
-                        SQLS = "DELETE FROM CompositeFeeds_DefaultJalnenex WHERE CompositeName = '" & Sql_Quote_Text(.Name) & "' AND Source = '" & Sql_Quote_Text(.Source) & "' AND SourceID = '" & Sql_Quote_Text(.SourceID) & "' AND Mill_ID = '" & Sql_Quote_Text(.Mill_ID) & "' AND " & _
-                        "FeedName = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Name) & "' AND FeedSource = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Source) & "' AND " & _
-                        "FeedSourceID = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).SourceID) & "' AND FeedMill_ID = '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "'"
+                        SQLS = "DELETE FROM CompositeFeeds_DefaultJalnenex WHERE CompositeName = '" & SQL_Text(.Name) & "' AND Source = '" & SQL_Text(.Source) & "' AND SourceID = '" & SQL_Text(.SourceID) & "' AND Mill_ID = '" & SQL_Text(.Mill_ID) & "' AND " & _
+                        "FeedName = '" & SQL_Text(CType(.Feeds(i), clsComposite).Name) & "' AND FeedSource = '" & SQL_Text(CType(.Feeds(i), clsComposite).Source) & "' AND " & _
+                        "FeedSourceID = '" & SQL_Text(CType(.Feeds(i), clsComposite).SourceID) & "' AND FeedMill_ID = '" & SQL_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "'"
                         FileCmd = New OleDbCommand(SQLS, FileCnx)
                         FileCmd.ExecuteNonQuery()
 
                         SQLS = "INSERT INTO CompositeFeeds_DefaultJalnenex (CompositeName, Source, SourceID, Mill_ID, FeedName, FeedSource, FeedSourceID, FeedMill_ID, " & _
                            "MinCompAmt, MaxCompAmt, LDC_DefaultAmt, LBC_DefaultAmt, DC_DefaultAmt, RH_DefaultAmt, GF_DefaultAmt, DP_DefaultAmt, " & _
                            "LDC_Opt_Min, LDC_Opt_Max, LBC_Opt_Min, LBC_Opt_Max, DC_Opt_Min, DC_Opt_Max, RH_Opt_Min, RH_Opt_Max, GF_Opt_Min, GF_Opt_Max, DP_Opt_Min, DP_Opt_Max) " & _
-                           "VALUES ('" & Sql_Quote_Text(.Name) & "', '" & Sql_Quote_Text(.Source) & "', '" & Sql_Quote_Text(.SourceID) & "', '" & Sql_Quote_Text(.Mill_ID) & "', '" & _
-                           Sql_Quote_Text(CType(.Feeds(i), clsComposite).Name) & "', '" & _
-                           Sql_Quote_Text(CType(.Feeds(i), clsComposite).Source) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).SourceID) & "', '" & Sql_Quote_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "', " & _
+                           "VALUES ('" & SQL_Text(.Name) & "', '" & SQL_Text(.Source) & "', '" & SQL_Text(.SourceID) & "', '" & SQL_Text(.Mill_ID) & "', '" & _
+                           SQL_Text(CType(.Feeds(i), clsComposite).Name) & "', '" & _
+                           SQL_Text(CType(.Feeds(i), clsComposite).Source) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).SourceID) & "', '" & SQL_Text(CType(.Feeds(i), clsComposite).Mill_ID) & "', " & _
                 CType(.Feeds(i), clsComposite).MinCompAmt.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).MaxCompAmt.ToString(CultureInfo.InvariantCulture) & ", " & _
                 CType(.Feeds(i), clsComposite).LDC_DefaultAmt.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).LBC_DefaultAmt.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).DC_DefaultAmt.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).RH_DefaultAmt.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).GF_DefaultAmt.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).DP_DefaultAmt.ToString(CultureInfo.InvariantCulture) & ", " & _
                 CType(.Feeds(i), clsComposite).LDC_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).LDC_Opt_Max.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).LBC_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).LBC_Opt_Max.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).DC_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).DC_Opt_Max.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).RH_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).RH_Opt_Max.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).GF_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).GF_Opt_Max.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).DP_Opt_Min.ToString(CultureInfo.InvariantCulture) & ", " & CType(.Feeds(i), clsComposite).DP_Opt_Max.ToString(CultureInfo.InvariantCulture) & ")"
@@ -195,10 +195,6 @@ Partial Module mod_DatabaseFunctions
         End Try
 
 	End Sub
-
-	Private Function Sql_Quote_Text(ByVal s As String) As String
-		Return Replace(s, "'", "''")
-	End Function
 
 #End Region
 

@@ -1333,7 +1333,6 @@ Partial Module mod_ReportsCode
                 ' always takes this move.
                 If (YData + CF_Rpt.Height.Value) > PageHeight Then
                     If XData = Xstart Then
-                        XData = Xstart
                         YData = YStart
                     Else
                         Empty_Render.BreakBefore = C1.C1Preview.BreakEnum.Page
