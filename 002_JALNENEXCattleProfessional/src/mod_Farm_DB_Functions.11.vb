@@ -48,7 +48,7 @@ Partial Module mod_Farm_DB_Functions
                 SQLVal = "'" & Replace(CStr(Val), "'", "''") & "'"
 
             Case "Farm Type"
-                FieldName = "Farm Type"
+                FieldName = "FarmType"
                 SQLVal = "'" & Replace(CStr(Val), "'", "''") & "'"
 
             Case "Number of Animals"
@@ -274,6 +274,7 @@ Partial Module mod_Farm_DB_Functions
 
             Case "Water Source", "WaterSource"
                 FieldName = "WaterSource"
+                SQLVal = "'" & Replace(CStr(Val), "'", "''") & "'"
 
             Case "FeedingSheetNotes"
                 FieldName = "FeedingSheetNotes"
@@ -319,7 +320,7 @@ Partial Module mod_Farm_DB_Functions
         ' This second Select keys on the label passed in, not on FieldName, so which branch runs
         ' depends on the exact spelling.
         Select Case Variable
-            Case "Name", "LocationName", "Location"
+            Case "Name", "CattleName", "Cattle Name", "LocationName", "Location Name", "Location"
                 ' The key columns are changed in four tables one after another, each matched by
                 ' the old names held in the parameters. No transaction wraps them, so an exception
                 ' partway leaves the earlier tables already changed.
@@ -379,12 +380,12 @@ Partial Module mod_Farm_DB_Functions
                 cmd = Nothing
 
             Case Else
-                ' A non-numeric value takes one of three forms. Unquoted text that is not a
+                ' A non-numeric or quoted value takes one of three forms. Unquoted text that is not a
                 ' Boolean is bound as a parameter, and an empty string goes this way too. Text
                 ' that parses as a Boolean is written as the Access literal True or False. Text
-                ' already quoted or a date literal is inlined as is.
+                ' already quoted, digits such as 007 too, or a date literal is inlined as is.
                 Dim bindValue As Boolean = False
-                If Not IsNumeric(Val) Then
+                If Not IsNumeric(Val) OrElse SQLVal <> CStr(Val) Then
                     Dim boolVal As Boolean
                     ' Boolean.TryParse accepts "true" or "FALSE" regardless of case.
                     If SQLVal = CStr(Val) AndAlso Not Boolean.TryParse(SQLVal, boolVal) Then
