@@ -320,6 +320,7 @@ Partial Module mod_Farm_DB_Functions
 
         ' A Null in Selected, Cost, MinVal or MaxVal throws when it is converted to Boolean or
         ' Single.
+        Try
         If RS.HasRows Then
             RS.Read()
             Sel = RS("Selected")
@@ -339,6 +340,9 @@ Partial Module mod_Farm_DB_Functions
         Else
             Return Nothing
         End If
+        Finally
+            RS.Close()
+        End Try
 
     End Function
 
@@ -445,6 +449,7 @@ Partial Module mod_Farm_DB_Functions
             Else
                 RecipeIndex = -1
             End If
+            RS.Close()
 
         End If
 
@@ -555,6 +560,7 @@ Partial Module mod_Farm_DB_Functions
             Else
                 RecipeIndex = -1
             End If
+            RS.Close()
 
         End If
 
