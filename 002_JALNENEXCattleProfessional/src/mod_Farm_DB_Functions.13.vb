@@ -33,14 +33,15 @@ Partial Module mod_Farm_DB_Functions
         Dim FdID As String
 
         Dim Price As Single
+        Dim Price_Found As Boolean = False
         Dim Working_Price_Update As String
         Dim Price_Update As String
         Dim Last_Updated As String
         Dim Created_Date As String
 
         ' A negative FdIndex means the caller gave no position. The first feed with the same ID
-        ' supplies the index. With no match, the index is the last existing slot, so 5 feeds give
-        ' 4. With an empty list it is 0.
+        ' supplies the index. With no match, the index is one past the last existing slot, so 5
+        ' feeds give 5. With an empty list it is 0.
         If FdIndex < 0 Then
             'Add the feed to the very bottom of the list
             If mod_Main.Farm.Feeds.Count > 0 Then
@@ -58,8 +59,8 @@ Partial Module mod_Farm_DB_Functions
                         Exit For
                     End If
                 Next i
-                ' Count - 1 is the index of the last existing feed, not one past it.
-                If FdIndex < 0 Then FdIndex = mod_Main.Farm.Feeds.Count - 1
+                ' Count is one past the index of the last existing feed.
+                If FdIndex < 0 Then FdIndex = mod_Main.Farm.Feeds.Count
             Else
                 FdIndex = 0
             End If
@@ -69,7 +70,7 @@ Partial Module mod_Farm_DB_Functions
             Dim f As clsFeed = CType(newFd, clsFeed)
 
             ' The saved working price has to be read before the DELETE below, since that DELETE
-            ' removes the row holding it. If no row matches, Price stays 0.
+            ' removes the row holding it. If no row matches, nothing is restored below.
             If Not Replace_Price_Info Then
                 'Save the new working price info for this feed.  This is for when the price is changed through the business transactions area of JALNENEX Cattle
                 SQL2 = "SELECT WorkingPrice, Price_LastUpdateDate FROM FarmFeeds" & " WHERE FeedName = ? AND Source = ?" & " AND SourceID = ? AND Mill_ID = ?"
@@ -84,6 +85,7 @@ Partial Module mod_Farm_DB_Functions
                 End Try
                 If sim_db_reader.HasRows Then
                     sim_db_reader.Read()
+                    Price_Found = True
                     If Not IsDBNull(sim_db_reader.Item("WorkingPrice")) Then
                         Price = CSng(sim_db_reader.Item("WorkingPrice"))
                     Else
@@ -99,6 +101,7 @@ Partial Module mod_Farm_DB_Functions
                         Working_Price_Update = Now.ToShortDateString.Replace(".", "/")
                     End If
                 End If
+                sim_db_reader.Close()
             End If
 
             'Now remove this feed from the DB before re-adding it again.
@@ -167,7 +170,7 @@ Partial Module mod_Farm_DB_Functions
 
             ' This runs after the INSERT, so the saved price and date replace the f.WorkingPrice
             ' and price date that were just written.
-            If Not Replace_Price_Info Then
+            If Not Replace_Price_Info AndAlso Price_Found Then
                 '  Now update the pricing information from earlier due to an artifact of the feed import process (need to save pricing before adding the feed to the farm to avoid the price update alert)
                 SQL2 = "UPDATE FarmFeeds SET WorkingPrice = " & Price.ToString(Globalization.CultureInfo.InvariantCulture) & ", Price_LastUpdateDate = #" & mod_Misc_Functions.To_US_Date_Format(Working_Price_Update) & "#" &
                 " WHERE FeedName = ? AND Source = ?" &
@@ -228,6 +231,7 @@ Partial Module mod_Farm_DB_Functions
                 End Try
                 If sim_db_reader.HasRows Then
                     sim_db_reader.Read()
+                    Price_Found = True
                     ' A null stored price is treated as 0.
                     If Not IsDBNull(sim_db_reader.Item("WorkingPrice")) Then
                         Price = CSng(sim_db_reader.Item("WorkingPrice"))
@@ -240,6 +244,7 @@ Partial Module mod_Farm_DB_Functions
                         Working_Price_Update = Now.ToShortDateString.Replace(".", "/")
                     End If
                 End If
+                sim_db_reader.Close()
             End If
 
             'Now remove this feed from the DB before re-adding it again.  OR Doing that if it already existed but it had been edited earlier.
@@ -306,7 +311,7 @@ Partial Module mod_Farm_DB_Functions
                 Throw New ApplicationException(ex.Message)
             End Try
 
-            If Not Replace_Price_Info Then
+            If Not Replace_Price_Info AndAlso Price_Found Then
                 '  Now update the pricing information from earlier due to an artifact of the feed import process (need to save pricing before adding the feed to the farm to avoid the price update alert)
                 SQL2 = "UPDATE FarmFeeds SET WorkingPrice = " & Price.ToString(Globalization.CultureInfo.InvariantCulture) & ", Price_LastUpdateDate = #" & mod_Misc_Functions.To_US_Date_Format(Working_Price_Update) & "#" &
                 " WHERE FeedName = ? AND Source = ?" &
@@ -350,7 +355,7 @@ Partial Module mod_Farm_DB_Functions
             For Each i As MixOutput In Mix_Outputs
                 SQL4 = "INSERT INTO MixOutputs" &
                     "(FeedName, Source, SourceID, Mill_ID, OutputName, SafeMinVal, MinVal, MaxVal, SafeMaxVal, InOptimizer, Visible)" &
-                    " VALUES (? , ? , ?, ?, ?, " & i.SafeMinVal & ", " & i.MinVal & ", " & i.MaxVal & ", " & i.SafeMaxVal & ", " & i.InOpt & ", " & i.Visible & ")"
+                    " VALUES (? , ? , ?, ?, ?, " & i.SafeMinVal.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & i.MinVal.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & i.MaxVal.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & i.SafeMaxVal.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & i.InOpt & ", " & i.Visible & ")"
                 sim_db_command3 = New System.Data.OleDb.OleDbCommand(SQL4, Sim_CN)
                 Add_FarmFeed_SQL_Parameters(sim_db_command3, f.Name, f.Source, f.SourceID, f.Mill_ID, i.Output)
                 Try
