@@ -35,6 +35,8 @@ Partial Module mod_Farm_DB_Functions
         ' is, and this method never closes it. Sim_CN is shared, so its lifetime belongs to the
         ' code that owns it.
         If Sim_CN.State = ConnectionState.Closed Then Sim_CN.Open()
+        Dim tx As OleDbTransaction = Sim_CN.BeginTransaction()
+        Try
 
         ' Inside this block, members written with a leading dot are read from newFd. Both the SQL
         ' text and the values come from this one object, so all five rows describe the same state
@@ -45,28 +47,28 @@ Partial Module mod_Farm_DB_Functions
             ' the four keys, the delete affects zero rows and the method carries on to the inserts
             ' as normal.
             CmdString1 = "DELETE FROM FeedData1 WHERE FeedName = '" & FdName & "' AND Source = '" & FdSource & "' AND SourceID = '" & FdSource_ID & "' AND Mill_ID = '" & FdMillID & "'"
-            Dim comm1 As OleDbCommand = New OleDbCommand(CmdString1, Sim_CN)
+            Dim comm1 As OleDbCommand = New OleDbCommand(CmdString1, Sim_CN, tx)
             comm1.ExecuteNonQuery()
 
             ' Every table is keyed by the same four columns. A feed that differs from another in
             ' any one of name, source, source id or mill id is a separate feed, and its rows are
             ' not touched.
             CmdString2 = "DELETE FROM FeedData2 WHERE FeedName = '" & FdName & "' AND Source = '" & FdSource & "' AND SourceID = '" & FdSource_ID & "' AND Mill_ID = '" & FdMillID & "'"
-            Dim comm2 As OleDbCommand = New OleDbCommand(CmdString2, Sim_CN)
+            Dim comm2 As OleDbCommand = New OleDbCommand(CmdString2, Sim_CN, tx)
             comm2.ExecuteNonQuery()
 
             CmdString3 = "DELETE FROM FeedData3 WHERE FeedName = '" & FdName & "' AND Source = '" & FdSource & "' AND SourceID = '" & FdSource_ID & "' AND Mill_ID = '" & FdMillID & "'"
-            Dim comm3 As OleDbCommand = New OleDbCommand(CmdString3, Sim_CN)
+            Dim comm3 As OleDbCommand = New OleDbCommand(CmdString3, Sim_CN, tx)
             comm3.ExecuteNonQuery()
 
             CmdString4 = "DELETE FROM FeedData4 WHERE FeedName = '" & FdName & "' AND Source = '" & FdSource & "' AND SourceID = '" & FdSource_ID & "' AND Mill_ID = '" & FdMillID & "'"
-            Dim comm4 As OleDbCommand = New OleDbCommand(CmdString4, Sim_CN)
+            Dim comm4 As OleDbCommand = New OleDbCommand(CmdString4, Sim_CN, tx)
             comm4.ExecuteNonQuery()
 
             ' The default amounts and optimisation limits are removed with the feed's other rows.
             ' The insert below then writes fresh values taken from the feed object.
             CmdString5 = "DELETE FROM Default_Opt_and_Amounts WHERE FeedName = '" & FdName & "' AND Source = '" & FdSource & "' AND SourceID = '" & FdSource_ID & "' AND Mill_ID = '" & FdMillID & "'"
-            Dim comm5 As OleDbCommand = New OleDbCommand(CmdString5, Sim_CN)
+            Dim comm5 As OleDbCommand = New OleDbCommand(CmdString5, Sim_CN, tx)
             comm5.ExecuteNonQuery()
 
             ' now insert the feed
@@ -113,11 +115,11 @@ Partial Module mod_Farm_DB_Functions
             'Set and execute SQL commands
             Try
                 ' The inserts run in table order, and each one has its own Try. If one fails, the
-                ' later inserts do not run. The deletes and any earlier inserts have already run
-                ' on the connection by then, so after a failure a feed can be found in some tables
-                ' and missing from others. Callers get an ApplicationException whose text is
+                ' later inserts do not run. The deletes and all inserts share one transaction,
+                ' which is rolled back after a failure, so the stored feed is left as it was.
+                ' Callers get an ApplicationException whose text is
                 ' "Error: " followed by the provider message.
-                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString1, Sim_CN)
+                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString1, Sim_CN, tx)
                 dbComm1.ExecuteNonQuery()
                 dbComm1.Dispose()
             Catch ex As Exception
@@ -125,7 +127,7 @@ Partial Module mod_Farm_DB_Functions
             End Try
 
             Try
-                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString2, Sim_CN)
+                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString2, Sim_CN, tx)
                 dbComm1.ExecuteNonQuery()
                 dbComm1.Dispose()
             Catch ex As Exception
@@ -133,7 +135,7 @@ Partial Module mod_Farm_DB_Functions
             End Try
 
             Try
-                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString3, Sim_CN)
+                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString3, Sim_CN, tx)
                 dbComm1.ExecuteNonQuery()
                 dbComm1.Dispose()
             Catch ex As Exception
@@ -141,7 +143,7 @@ Partial Module mod_Farm_DB_Functions
             End Try
 
             Try
-                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString4, Sim_CN)
+                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString4, Sim_CN, tx)
                 dbComm1.ExecuteNonQuery()
                 dbComm1.Dispose()
             Catch ex As Exception
@@ -149,7 +151,7 @@ Partial Module mod_Farm_DB_Functions
             End Try
 
             Try
-                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString5, Sim_CN)
+                Dim dbComm1 As OleDbCommand = New OleDbCommand(InsertString5, Sim_CN, tx)
                 dbComm1.ExecuteNonQuery()
                 dbComm1.Dispose()
             Catch ex As Exception
@@ -157,6 +159,11 @@ Partial Module mod_Farm_DB_Functions
             End Try
 
         End With
+            tx.Commit()
+        Catch
+            tx.Rollback()
+            Throw
+        End Try
 
     End Sub
 
