@@ -124,6 +124,8 @@ Partial Module mod_Farm_DB_Functions
 
       End If
 
+      FDR.Close()
+
     End If
 
 
@@ -505,7 +507,7 @@ Partial Module mod_Farm_DB_Functions
 
     ' This has to run after the INSERT, so that the price read earlier overwrites the
     ' fd.WorkingPrice and fd.Price_LastUpdateDate just written.
-    If Replace_Price_Info = False Then
+    If Replace_Price_Info = False AndAlso PriceDate IsNot Nothing Then
       str = "UPDATE CompositeFeeds SET " & _
              "WorkingPrice = " & Price.ToString(CultureInfo.InvariantCulture) & ", " & _
              "Price_LastUpdateDate = #" & To_US_Date_Format(PriceDate) & "# " & _
