@@ -183,7 +183,7 @@ Partial Module mod_Farm_DB_Functions
             strSQL = "SELECT * FROM CompositeFeeds" & " WHERE FeedName = '" & Replace(theFeed.Name, "'", "''") & "'" _
                       & " AND FeedSource = '" & Replace(theFeed.Source, "'", "''") & "'" _
                       & " AND FeedSourceID = '" & Replace(theFeed.SourceID, "'", "''") & "'" _
-                      & " AND Mill_ID = '" & Replace(theFeed.Mill_ID, "'", "''") & "'"
+                      & " AND FeedMill_ID = '" & Replace(theFeed.Mill_ID, "'", "''") & "'"
             cmdSQL = New OleDbCommand(strSQL, Sim_CN)
             Try
                 mySDR1 = cmdSQL.ExecuteReader()
