@@ -43,7 +43,8 @@ Partial Module mod_Farm_DB_Functions
         Feed_Data.Add("Notes", Notes)
 
         Dim StrCmd As String
-        Dim Rdr As OleDb.OleDbDataReader
+        Dim Rdr As OleDb.OleDbDataReader = Nothing
+        Try
         ' The four key parts identify one feed in every table below. OleDb binds "?" placeholders
         ' by position, not by name, so the parameters must be added in the same order as the WHERE
         ' clause.
@@ -425,6 +426,9 @@ Partial Module mod_Farm_DB_Functions
         Feed_Data.Add("GPN", Rdr("GPN"))
         Feed_Data.Add("FPN", Rdr("FPN"))
         Rdr.Close()
+        Finally
+            If Rdr IsNot Nothing AndAlso Not Rdr.IsClosed Then Rdr.Close()
+        End Try
 
         Rdr = Nothing
         Rdr = Nothing
