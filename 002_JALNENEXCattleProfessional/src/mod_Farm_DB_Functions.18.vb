@@ -143,6 +143,7 @@ Partial Module mod_Farm_DB_Functions
         Default_Opt_and_Amounts_Command.Parameters.AddWithValue("@SourceID", If(SourceID, ""))
         Default_Opt_and_Amounts_Command.Parameters.AddWithValue("@Mill_ID", If(Mill_ID, ""))
         Default_Opt_and_Amounts_Reader = Default_Opt_and_Amounts_Command.ExecuteReader
+        Try
 
         ' A Default_Opt_and_Amounts row must exist for this key. The return value of Read is not
         ' checked, so with no row the field reads below throw.
@@ -173,7 +174,9 @@ Partial Module mod_Farm_DB_Functions
         Ret_Comp.DP_Opt_Min = Default_Opt_and_Amounts_Reader("DP_Opt_Min")
         Ret_Comp.DP_Opt_Max = Default_Opt_and_Amounts_Reader("DP_Opt_Max")
 
-        Default_Opt_and_Amounts_Reader.Close()
+        Finally
+            Default_Opt_and_Amounts_Reader.Close()
+        End Try
 
         Feeds_Query = "SELECT * FROM CompositeFeeds WHERE CompositeName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ? ORDER BY FdIndex"
         Feeds_Command = New OleDb.OleDbCommand(Feeds_Query, CN)
@@ -501,6 +504,8 @@ Partial Module mod_Farm_DB_Functions
 
             Temp_MixOutputs.Add(MO)
         End While
+        MixOutputs_Reader.Close()
+        MixOutputs_Command.Dispose()
         ' Reconciliation runs only when the stored row count differs from 151. A set of exactly
         ' 151 rows is used as stored, even if some names differ from the defaults. Duplicate names
         ' that both match a default are both kept.
