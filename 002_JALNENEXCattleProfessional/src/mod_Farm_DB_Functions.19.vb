@@ -99,6 +99,7 @@ Module mod_Farm_DB_Functions
         Next
         ' Each reader is closed before the next query, so only one reader is open on CN at a time.
         Dim OleDbFeedDataReader1 As OleDbDataReader = OleDbFeedDataCommand1.ExecuteReader()
+        Try
         ' Only the first matching row is used. If the key matches several rows, any rows after the
         ' first are ignored.
         OleDbFeedDataReader1.Read()
@@ -124,7 +125,10 @@ Module mod_Farm_DB_Functions
         Else
             Feed_Properties.Add("LabSubmissionDate", OleDbFeedDataReader1.Item("LabSubmissionDate"))
         End If
-        OleDbFeedDataReader1.Close()
+        Finally
+            OleDbFeedDataReader1.Close()
+            OleDbFeedDataCommand1.Dispose()
+        End Try
 
         ' The lock state is settled here, after the first table has been read and before the other
         ' three. A non-blank password leaves the feed unlocked only when Feed_Password_Present
@@ -161,6 +165,7 @@ Module mod_Farm_DB_Functions
             OleDbFeedDataCommand2.Parameters.AddWithValue("?", If(KeyValue, ""))
         Next
         Dim OleDbFeedDataReader2 As OleDbDataReader = OleDbFeedDataCommand2.ExecuteReader()
+        Try
         OleDbFeedDataReader2.Read()
 
         ' As with the first table, NULL columns from here on are stored as DBNull.Value with no
@@ -265,7 +270,10 @@ Module mod_Farm_DB_Functions
         ' Variables for "L1 Nutrient Composition.prg"
         Feed_Properties.Add("NEl_3X", OleDbFeedDataReader2.Item("NEl_3X"))
         ' Closed before the third query is run on the same connection.
-        OleDbFeedDataReader2.Close()
+        Finally
+            OleDbFeedDataReader2.Close()
+            OleDbFeedDataCommand2.Dispose()
+        End Try
 
         '*************CompositeFeedData3*****************************************************
 
@@ -286,6 +294,7 @@ Module mod_Farm_DB_Functions
             OleDbFeedDataCommand3.Parameters.AddWithValue("?", If(KeyValue, ""))
         Next
         Dim OleDbFeedDataReader3 As OleDbDataReader = OleDbFeedDataCommand3.ExecuteReader()
+        Try
         OleDbFeedDataReader3.Read()
 
         'This has: Minerals, Vitamins, InputtedDCAD's
@@ -379,7 +388,10 @@ Module mod_Farm_DB_Functions
         Feed_Properties.Add("Inputted_DCAD2", OleDbFeedDataReader3.Item("Inputted_DCAD2"))
 
         ' Closed before the fourth query is run on the same connection.
-        OleDbFeedDataReader3.Close()
+        Finally
+            OleDbFeedDataReader3.Close()
+            OleDbFeedDataCommand3.Dispose()
+        End Try
 
         '*************CompositeFeedData4*****************************************************
 
@@ -400,6 +412,7 @@ Module mod_Farm_DB_Functions
             OleDbFeedDataCommand4.Parameters.AddWithValue("?", If(KeyValue, ""))
         Next
         Dim OleDbFeedDataReader4 As OleDbDataReader = OleDbFeedDataCommand4.ExecuteReader()
+        Try
         OleDbFeedDataReader4.Read()
 
         Feed_Properties.Add("RUP", OleDbFeedDataReader4.Item("RUP"))
@@ -511,7 +524,10 @@ Module mod_Farm_DB_Functions
         Feed_Properties.Add("GPN", OleDbFeedDataReader4.Item("GPN"))    'Added 7/29/2019
         Feed_Properties.Add("FPN", OleDbFeedDataReader4.Item("FPN"))    'Added 7/29/2019
 
-        OleDbFeedDataReader4.Close()
+        Finally
+            OleDbFeedDataReader4.Close()
+            OleDbFeedDataCommand4.Dispose()
+        End Try
 
         ' These lines only release the variables. All four readers were already closed after their
         ' last Item call.
