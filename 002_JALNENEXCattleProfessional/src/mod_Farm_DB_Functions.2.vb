@@ -592,6 +592,8 @@ Partial Module mod_Farm_DB_Functions
                 ' Farm is cleared before throwing so callers see no farm rather than the "Default
                 ' Farm" placeholder created above.
                 Farm = Nothing
+                FarmRdr.Close()
+                FarmCmd.Dispose()
                 Throw New ApplicationException(RM.GetString("Load Farm failed.  Please try again."))
             End If
 
@@ -818,6 +820,7 @@ Partial Module mod_Farm_DB_Functions
         Dim TempMudDepth As Single
         Dim TempRainfall As Single
 
+        Try
         Do While ReturnReader.Read
 
             TempLocName = ReturnReader("LocationName")
@@ -874,6 +877,11 @@ Partial Module mod_Farm_DB_Functions
             returnVal.Add(TempLoc)
 
         Loop
+        Catch ex As Exception
+            ReturnReader.Close()
+            LocationCmd.Dispose()
+            Throw
+        End Try
 
         ReturnReader.Close()
         LocationCmd.Dispose()
