@@ -104,8 +104,8 @@ Partial Module mod_Farm_DB_Functions
             Case "LastEditedBy", "Last Edited By", "Edited By", "EditedBy"
                 Varname = "LastEditedBy"
                 newvalue = "'" & Replace(CStr(Val), "'", "''") & "'"
-                ' DataType -1 has no table write below. With Update_Date True, the stamp step sets
-                ' LastEditedBy to the current user name.
+                ' DataType -1 has no table write below. With Update_Date True, the stamp step stores
+                ' the supplied name in LastEditedBy.
                 DataType = -1
             Case "Price_LastUpdateDate"
                 Varname = "Price_LastUpdateDate"
@@ -150,6 +150,7 @@ Partial Module mod_Farm_DB_Functions
                 DataType = 0
             Case "Notes"
                 Varname = "Notes"
+                newvalue = "'" & Replace(CStr(Val), "'", "''") & "'"
                 DataType = 0
             Case "Purchased", "Purchased?"
                 Varname = "Purchased"
@@ -167,20 +168,23 @@ Partial Module mod_Farm_DB_Functions
                 DataType = 1
             Case "Feed Data Source", "Data Source", "FeedDataSource", "DataSource"
                 Varname = "FeedDataSource"
+                newvalue = "'" & Replace(CStr(Val), "'", "''") & "'"
                 DataType = 1
             Case "Lab"
                 Varname = "Lab"
+                newvalue = "'" & Replace(CStr(Val), "'", "''") & "'"
                 DataType = 1
             Case "LabSampleID"
                 Varname = "LabSampleID"
+                newvalue = "'" & Replace(CStr(Val), "'", "''") & "'"
                 DataType = 1
             Case "LabSubmissionDate"
                 Varname = "LabSubmissionDate"
-                ' Setting IsPrice here means saving this date stamps Price_LastUpdateDate, not
-                ' LastUpdateDate. The # literal is embedded only when Val is not numeric.
+                ' IsPrice stays False here, so saving this date stamps LastUpdateDate and
+                ' LastEditedBy. The # literal is embedded in the SQL text.
                 newvalue = "#" & To_US_Date_Format(CDate(Val)) & "#"
                 newvalue = newvalue.Replace(".", "/")
-                IsPrice = True
+                IsPrice = False
                 DataType = 1
 
             ' Composite amounts and the per-group default and optimisation limits below go to
@@ -1004,17 +1008,17 @@ Partial Module mod_Farm_DB_Functions
         Dim BindValue As Boolean = (newvalue = CStr(Val))
 
         ' BindValue is True only when the case above left newvalue as the plain CStr(Val). For
-        ' example, Notes = "dry" stays "dry" and is sent as a ? parameter, while TAG_ID = "A1"
+        ' example, VaryDM = "True" stays "True" and is sent as a ? parameter, while TAG_ID = "A1"
         ' became "'A1'" and goes into the SQL text as that literal. DataType -1 has no branch
         ' here, so LastUpdateDate, LastEditedBy and Price_LastUpdateDate are written only by the
         ' stamp step, and not at all when Update_Date is False.
         Select Case DataType
             Case 0
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse Not BindValue Then
                     cmd = "UPDATE FarmFeeds SET " & Varname & " = " & If(BindValue, "?", newvalue) & " WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
                 Else
-                    ' When Val passes IsNumeric, the number itself goes into the SQL text and any
-                    ' quoted or # literal built above is not used. It is printed with the
+                    ' When Val passes IsNumeric and no quoted or # literal was built above, the
+                    ' number itself goes into the SQL text. It is printed with the
                     ' invariant culture so the decimal mark is always a dot. On a comma-decimal
                     ' system "12,5" passes IsNumeric, CDbl gives 12.5, and the SQL gets 12.5.
                     cmd = "UPDATE FarmFeeds SET " & Varname & " = " & CDbl(Val).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
@@ -1031,7 +1035,7 @@ Partial Module mod_Farm_DB_Functions
                 cc.ExecuteNonQuery()
                 cc.Dispose()
             Case 1
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse Not BindValue Then
                     cmd = "UPDATE FeedData1 SET " & Varname & " = " & If(BindValue, "?", newvalue) & " WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
                 Else
                     ' Every table except FarmFeeds goes through CSng, so only about 7 significant
@@ -1103,6 +1107,8 @@ Partial Module mod_Farm_DB_Functions
                 If Varname = "LastUpdateDate" Then
                     Start_Date = newvalue
                 End If
+                ' Likewise, an edit of LastEditedBy stores the supplied name.
+                If Varname = "LastEditedBy" Then UserName = CStr(Val)
                 ' The stamp always goes to FarmFeeds, whichever table received the value, using
                 ' the same four-part key.
                 cmd = "UPDATE FarmFeeds SET LastUpdateDate = " & Start_Date & ", LastEditedBy = ? WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?"
