@@ -135,10 +135,10 @@ Partial Module mod_Farm_DB_Functions
                 tmpValIsLiteral = True
                 tmpVarType = 0
             Case "Password"
-                tmpVar = "Password"
+                tmpVar = "PWD"
                 tmpVal = "'" & Replace(CStr(Val), "'", "''") & "'"
                 tmpValIsLiteral = True
-                tmpVarType = 1
+                tmpVarType = 0
             Case "Feed Type", "FeedType"
                 tmpVar = "FeedType"
                 tmpVal = "'" & Replace(CStr(Val), "'", "''") & "'"
@@ -174,15 +174,21 @@ Partial Module mod_Farm_DB_Functions
                 tmpVarType = 1
             Case "Feed Data Source", "Data Source", "FeedDataSource", "DataSource"
                 tmpVar = "FeedDataSource"
+                tmpVal = "'" & Replace(CStr(Val), "'", "''") & "'"
+                tmpValIsLiteral = True
                 tmpVarType = 1
             Case "Lab"
                 tmpVar = "Lab"
+                tmpVal = "'" & Replace(CStr(Val), "'", "''") & "'"
+                tmpValIsLiteral = True
                 tmpVarType = 1
             Case "LabSampleID"
                 tmpVar = "LabSampleID"
+                tmpVal = "'" & Replace(CStr(Val), "'", "''") & "'"
+                tmpValIsLiteral = True
                 tmpVarType = 1
-            ' The date itself goes to CompositeFeedData1. The flag set below also stamps
-            ' Price_LastUpdateDate and leaves LastUpdateDate and LastEditedBy as they were.
+            ' The date itself goes to CompositeFeedData1. With no flag set, the edit stamps
+            ' LastUpdateDate and LastEditedBy.
             Case "LabSubmissionDate"
 
                 tmpVar = "LabSubmissionDate"
@@ -191,13 +197,13 @@ Partial Module mod_Farm_DB_Functions
                 tmpVal = "#" & To_US_Date_Format(CDate(Val)) & "#"
                 tmpVal = tmpVal.Replace(".", "/")
 
-                tmpRecalcNeeded = True
-
                 tmpVarType = 1
-            ' Notes sets no literal, so non-numeric text is bound as a parameter and needs no
-            ' quote doubling. A note made only of a number is written as a number.
+            ' Notes is a quoted literal with doubled quotes, so a note made only of digits stays
+            ' text.
             Case "Notes"
                 tmpVar = "Notes"
+                tmpVal = "'" & Replace(CStr(Val), "'", "''") & "'"
+                tmpValIsLiteral = True
                 tmpVarType = 0
             Case "MinCompAmt", "Min Composite Amt"
                 tmpVar = "MinCompAmt"
@@ -262,8 +268,8 @@ Partial Module mod_Farm_DB_Functions
             Case "DP_Opt_Max"
                 tmpVar = "DP_Opt_Max"
                 tmpVarType = 0
-            ' The ID and type fields below are quoted literals with doubled quotes. An ID made
-            ' only of digits still takes the numeric branch.
+            ' The ID and type fields below are quoted literals with doubled quotes, even when an
+            ' ID is made only of digits.
             Case "TAG_ID"
                 tmpVar = "TAG_ID"
                 tmpVal = "'" & Replace(CStr(Val), "'", "''") & "'"
@@ -1078,16 +1084,15 @@ Partial Module mod_Farm_DB_Functions
         ' the trailing stamp below writes to the row.
         Select Case tmpVarType
             Case 0
-                If Not IsNumeric(Val) Then
+                If Not IsNumeric(Val) OrElse tmpValIsLiteral Then
                     ' A non-numeric value goes in either as the prepared literal or as a single ?
                     ' placeholder bound below. The eight WHERE columns together pick one
                     ' ingredient row of one composite. If none matches, zero rows change and no
                     ' error is raised.
                     strUpdateCommand = "UPDATE CompositeFeeds SET " & tmpVar & " = " & If(tmpValIsLiteral, tmpVal, "?") & " WHERE CompositeName = '" & CompositeName & "' AND Source = '" & Source & "' AND SourceID = '" & SourceID & "' AND Mill_ID = '" & Mill_ID & "' AND FeedName = '" & FeedName & "' AND FeedSource = '" & FeedSource & "' AND FeedSourceID = '" & FeedSourceID & "' AND FeedMill_ID = '" & FeedMill_ID & "'"
                 Else
-                    ' IsNumeric is tested before tmpValIsLiteral, so a numeric value always lands
-                    ' here, even for a field that prepared a quoted literal above. CSng keeps
-                    ' about seven significant digits: 123456.789 is written as 123456.8. The
+                    ' A numeric value lands here unless the field prepared a literal above. CSng
+                    ' keeps about seven significant digits: 123456.789 is written as 123456.8. The
                     ' invariant culture always emits a dot as the decimal sign, whatever the
                     ' user's locale.
                     strUpdateCommand = "UPDATE CompositeFeeds SET " & tmpVar & " = " & CSng(Val).ToString(Globalization.CultureInfo.InvariantCulture) & " WHERE CompositeName = '" & CompositeName & "' AND Source = '" & Source & "' AND SourceID = '" & SourceID & "' AND Mill_ID = '" & Mill_ID & "' AND FeedName = '" & FeedName & "' AND FeedSource = '" & FeedSource & "' AND FeedSourceID = '" & FeedSourceID & "' AND FeedMill_ID = '" & FeedMill_ID & "'"
@@ -1106,7 +1111,7 @@ Partial Module mod_Farm_DB_Functions
                 ' after a single run.
                 objUpdateCommand.Dispose()
             Case 1
-                If Not IsNumeric(Val) Then
+                If Not IsNumeric(Val) OrElse tmpValIsLiteral Then
                     strUpdateCommand = "UPDATE CompositeFeedData1 SET " & tmpVar & " = " & If(tmpValIsLiteral, tmpVal, "?") & " WHERE CompositeName = '" & CompositeName & "' AND Source = '" & Source & "' AND SourceID = '" & SourceID & "' AND Mill_ID = '" & Mill_ID & "' AND FeedName = '" & FeedName & "' AND FeedSource = '" & FeedSource & "' AND FeedSourceID = '" & FeedSourceID & "' AND FeedMill_ID = '" & FeedMill_ID & "'"
                 Else
                     strUpdateCommand = "UPDATE CompositeFeedData1 SET " & tmpVar & " = " & CSng(Val).ToString(Globalization.CultureInfo.InvariantCulture) & " WHERE CompositeName = '" & CompositeName & "' AND Source = '" & Source & "' AND SourceID = '" & SourceID & "' AND Mill_ID = '" & Mill_ID & "' AND FeedName = '" & FeedName & "' AND FeedSource = '" & FeedSource & "' AND FeedSourceID = '" & FeedSourceID & "' AND FeedMill_ID = '" & FeedMill_ID & "'"
@@ -1172,12 +1177,16 @@ Partial Module mod_Farm_DB_Functions
             If tmpVar = "LastUpdateDate" Then
                 tmpThisDate = tmpVal
             End If
+            ' Likewise, an edit of LastEditedBy stores the supplied name.
+            If tmpVar = "LastEditedBy" Then
+                tmpUserName = Replace(CStr(Val), "'", "''")
+            End If
 
             strUpdateCommand = "UPDATE CompositeFeeds SET LastUpdateDate = " & tmpThisDate & ", LastEditedBy = '" & tmpUserName & "' WHERE CompositeName = '" & CompositeName & "' AND Source = '" & Source & "' AND SourceID = '" & SourceID & "' AND Mill_ID = '" & Mill_ID & "' AND FeedName = '" & FeedName & "' AND FeedSource = '" & FeedSource & "' AND FeedSourceID = '" & FeedSourceID & "' AND FeedMill_ID = '" & FeedMill_ID & "'"
 
         Else
-            ' An edit of Price_LastUpdateDate likewise stores the supplied date. For BasePrice or
-            ' LabSubmissionDate, the price date becomes now.
+            ' An edit of Price_LastUpdateDate likewise stores the supplied date. For BasePrice,
+            ' the price date becomes now.
             If tmpVar = "Price_LastUpdateDate" Then
                 tmpThisDate2 = tmpVal
             End If
