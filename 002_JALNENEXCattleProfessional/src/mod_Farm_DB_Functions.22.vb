@@ -32,8 +32,8 @@ Partial Module mod_Farm_DB_Functions
         Dim sSQL As String = ""
         Dim DB_Variable As String
         ' This is the default literal for the value; cases that need a specific form overwrite
-        ' it. It is used only when Val fails IsNumeric, and numbers are formatted separately
-        ' below.
+        ' it. It is used when Val fails IsNumeric or the column holds text, and numbers are
+        ' formatted separately below.
         Dim sVal As String = Composite_Feed_SQL_Value(Val)
         ' Every listed case sets TableNo explicitly, so this starting value never chooses a
         ' table on its own.
@@ -108,8 +108,7 @@ Partial Module mod_Farm_DB_Functions
                 DB_Variable = "LastEditedBy"
                 sVal = "'" & Replace(CStr(Val), "'", "''") & "'"
                 ' With TableNo -1 and a general stamp, LastEditedBy is written only by the
-                ' stamp below, and that stamp uses the settings user name. The Val passed in
-                ' is therefore not what lands in the column.
+                ' stamp below, which stores the Val passed in.
                 TableNo = -1
 
             Case "Price_LastUpdateDate"  ' price update date
@@ -189,9 +188,8 @@ Partial Module mod_Farm_DB_Functions
                 DB_Variable = "LabSubmissionDate"
                 sVal = "#" & To_US_Date_Format(CDate(Val)) & "#"
                 sVal = sVal.Replace(".", "/")
-                ' Setting Update_Price_Date here makes a lab submission date edit refresh
-                ' Price_LastUpdateDate rather than LastUpdateDate and LastEditedBy.
-                Update_Price_Date = True
+                ' Update_Price_Date stays False, so a lab submission date edit refreshes
+                ' LastUpdateDate and LastEditedBy.
                 TableNo = 1
 
             Case "MinCompAmt", "Min Composite Amt"
@@ -1306,14 +1304,16 @@ Partial Module mod_Farm_DB_Functions
         ' Cases that set TableNo to -1 (LastUpdateDate, LastEditedBy, Price_LastUpdateDate)
         ' match nothing in this Select. Their only write is the stamp below, so with
         ' Update_Date False such a call changes nothing in the database.
+        Dim Is_Text As Boolean = Array.IndexOf(New String() {"PWD", "Notes", "FeedType", "FeedDataSource", "Lab", "LabSampleID", "TAG_ID", "Alt_ID_1", "Alt_ID_2", "Alt_ID_3", "Alt_ID_4", "Product_Type"}, DB_Variable) >= 0
+
         Select Case TableNo
 
             Case 0
 
-                ' The numeric test runs on Val, not on sVal. Any value IsNumeric accepts takes
-                ' the numeric branch, and the per-case quoting above is not used. For example,
-                ' the text "007" goes out as the literal 7.
-                If IsNumeric(Val) = False Then
+                ' The numeric test runs on Val, not on sVal. Text columns always use the
+                ' quoted sVal, so the text "007" stays '007'. Any other value IsNumeric
+                ' accepts takes the numeric branch.
+                If IsNumeric(Val) = False OrElse Is_Text Then
                     sSQL = "UPDATE CompositeFeeds SET " & DB_Variable & " = " & sVal & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
                 Else
                     ' CSng narrows the value to single precision, and the invariant culture
@@ -1331,7 +1331,7 @@ Partial Module mod_Farm_DB_Functions
                 OleDbCommand02.Dispose()
 
             Case 1
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse Is_Text Then
                     sSQL = "UPDATE CompositeFeedData1 SET " & DB_Variable & " = " & sVal & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
                 Else
                     sSQL = "UPDATE CompositeFeedData1 SET " & DB_Variable & " = " & CSng(Val).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
@@ -1342,7 +1342,7 @@ Partial Module mod_Farm_DB_Functions
                 OleDbCommand12.Dispose()
 
             Case 2
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse Is_Text Then
                     sSQL = "UPDATE CompositeFeedData2 SET " & DB_Variable & " = " & sVal & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
                 Else
                     sSQL = "UPDATE CompositeFeedData2 SET " & DB_Variable & " = " & CSng(Val).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
@@ -1353,7 +1353,7 @@ Partial Module mod_Farm_DB_Functions
                 OleDbCommand22.Dispose()
 
             Case 3
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse Is_Text Then
                     sSQL = "UPDATE CompositeFeedData3 SET " & DB_Variable & " = " & sVal & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
                 Else
                     sSQL = "UPDATE CompositeFeedData3 SET " & DB_Variable & " = " & CSng(Val).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
@@ -1364,7 +1364,7 @@ Partial Module mod_Farm_DB_Functions
                 OleDbCommand32.Dispose()
 
             Case 4
-                If IsNumeric(Val) = False Then
+                If IsNumeric(Val) = False OrElse Is_Text Then
                     sSQL = "UPDATE CompositeFeedData4 SET " & DB_Variable & " = " & sVal & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
                 Else
                     sSQL = "UPDATE CompositeFeedData4 SET " & DB_Variable & " = " & CSng(Val).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
@@ -1382,14 +1382,15 @@ Partial Module mod_Farm_DB_Functions
         ' value update already stands.
         If Update_Date = True Then
             ' Price-related fields (WorkingPrice, IndependentWorkingPrice, BasePrice,
-            ' LabSubmissionDate, Price_LastUpdateDate) stamp only Price_LastUpdateDate and
+            ' Price_LastUpdateDate) stamp only Price_LastUpdateDate and
             ' leave LastUpdateDate and LastEditedBy untouched. Every other field stamps those
             ' two and not the price date.
             If Update_Price_Date = False Then
                 ' A LastUpdateDate edit writes no data table, so this stamp is its only write.
-                ' Reusing sVal makes it store the supplied date instead of today. LastEditedBy
-                ' is still set to the current settings user name.
+                ' Reusing sVal makes it store the supplied date instead of today. Likewise a
+                ' LastEditedBy edit stores the supplied name instead of the settings user name.
                 If DB_Variable = "LastUpdateDate" Then Today_US_String1 = sVal
+                If DB_Variable = "LastEditedBy" Then UserName = Replace(CStr(Val), "'", "''")
                 ' The stamp always targets CompositeFeeds, whichever data table held the
                 ' field, and it uses the same four-key match as the value update.
                 sSQL = "UPDATE CompositeFeeds SET LastUpdateDate = " & Today_US_String1 & ", LastEditedBy = " & "'" & UserName & "'" & " WHERE FeedName = " & "'" & FeedName & "'" & " AND FeedSource = " & "'" & FeedSource & "'" & " AND FeedSourceID = " & "'" & FeedSourceID & "'" & " AND FeedMill_ID = " & "'" & FeedMill_ID & "'"
@@ -1409,14 +1410,14 @@ Partial Module mod_Farm_DB_Functions
     End Sub
 
     ''' <summary>
-    ''' Gives the default SQL literal for a non-numeric value. Nothing gives Nothing. Text that
+    ''' Gives the default SQL literal for a non-numeric value. Nothing gives NULL. Text that
     ''' Boolean.TryParse accepts after trimming (True, false, " TRUE ") is returned as it came
     ''' in, without quotes. Anything else is wrapped in apostrophes with inner apostrophes
     ''' doubled, so It's becomes 'It''s'. CStr throws on DBNull. Because this runs at the top of
     ''' the edit method, a DBNull value fails before any field is chosen.
     ''' </summary>
     Private Function Composite_Feed_SQL_Value(ByVal Val As Object) As String
-        If Val Is Nothing Then Return Nothing
+        If Val Is Nothing Then Return "NULL"
         Dim sText As String = CStr(Val)
         Dim bVal As Boolean
         If Boolean.TryParse(sText.Trim(), bVal) Then Return sText
