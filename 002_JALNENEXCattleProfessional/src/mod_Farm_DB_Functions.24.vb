@@ -141,9 +141,12 @@ Partial Module mod_Farm_DB_Functions
                 ' The WHERE clause names both the composite key and the singleton key. Only the
                 ' row for this ingredient inside this composite is changed, and rows for the
                 ' composite's other ingredients keep their values. This update runs before the
-                ' data tables are rebuilt and stays in place even if a later step fails.
-                Dim tCmd3C As New OleDbCommand(tQ5, Sim_CN)
-                tCmd3C.ExecuteNonQuery()
+                ' data tables are rebuilt and is undone with them if a later step fails.
+                Dim tTrans As OleDbTransaction = Sim_CN.BeginTransaction()
+                Try
+                Using tCmd3C As New OleDbCommand(tQ5, Sim_CN, tTrans)
+                    tCmd3C.ExecuteNonQuery()
+                End Using
 
                 ' The matching rows are deleted first because the inserts below add a row without
                 ' checking for an existing one. Without the delete, the old and new rows for this
@@ -156,11 +159,12 @@ Partial Module mod_Farm_DB_Functions
                                                            "FeedSource = '" & tSglSource & "' AND " &
                                                            "FeedSourceID = '" & tSglSID & "' AND " &
                                                            "FeedMill_ID = '" & tSglMillID & "'"
-                ' Deletes and inserts run as separate commands with no transaction around them. If
-                ' a later insert fails, the row this delete removed is already gone and is not
-                ' restored.
-                Dim tCmd4C As New OleDbCommand(tQ1, Sim_CN)
-                tCmd4C.ExecuteNonQuery()
+                ' Deletes and inserts run as separate commands inside one transaction per
+                ' composite. If a later insert fails, the row this delete removed is restored by
+                ' the rollback.
+                Using tCmd4C As New OleDbCommand(tQ1, Sim_CN, tTrans)
+                    tCmd4C.ExecuteNonQuery()
+                End Using
 
                 tQ2 = "DELETE FROM CompositeFeedData2 WHERE CompositeName = '" & tCompFdName & "' AND " &
                                                            "Source = '" & tCompFdSource & "' AND " &
@@ -170,8 +174,9 @@ Partial Module mod_Farm_DB_Functions
                                                            "FeedSource = '" & tSglSource & "' AND " &
                                                            "FeedSourceID = '" & tSglSID & "' AND " &
                                                            "FeedMill_ID = '" & tSglMillID & "'"
-                Dim tCmd5C As New OleDbCommand(tQ2, Sim_CN)
-                tCmd5C.ExecuteNonQuery()
+                Using tCmd5C As New OleDbCommand(tQ2, Sim_CN, tTrans)
+                    tCmd5C.ExecuteNonQuery()
+                End Using
 
                 tQ3 = "DELETE FROM CompositeFeedData3 WHERE CompositeName = '" & tCompFdName & "' AND " &
                                                            "Source = '" & tCompFdSource & "' AND " &
@@ -181,8 +186,9 @@ Partial Module mod_Farm_DB_Functions
                                                            "FeedSource = '" & tSglSource & "' AND " &
                                                            "FeedSourceID = '" & tSglSID & "' AND " &
                                                            "FeedMill_ID = '" & tSglMillID & "'"
-                Dim tCmd6C As New OleDbCommand(tQ3, Sim_CN)
-                tCmd6C.ExecuteNonQuery()
+                Using tCmd6C As New OleDbCommand(tQ3, Sim_CN, tTrans)
+                    tCmd6C.ExecuteNonQuery()
+                End Using
 
                 tQ4 = "DELETE FROM CompositeFeedData4 WHERE CompositeName = '" & tCompFdName & "' AND " &
                                                            "Source = '" & tCompFdSource & "' AND " &
@@ -192,8 +198,9 @@ Partial Module mod_Farm_DB_Functions
                                                            "FeedSource = '" & tSglSource & "' AND " &
                                                            "FeedSourceID = '" & tSglSID & "' AND " &
                                                            "FeedMill_ID = '" & tSglMillID & "'"
-                Dim tCmd7C As New OleDbCommand(tQ4, Sim_CN)
-                tCmd7C.ExecuteNonQuery()
+                Using tCmd7C As New OleDbCommand(tQ4, Sim_CN, tTrans)
+                    tCmd7C.ExecuteNonQuery()
+                End Using
 
                 ' An empty FeedDataSource is written as a single space, so this column never
                 ' receives a zero-length string from this routine.
@@ -208,7 +215,7 @@ Partial Module mod_Farm_DB_Functions
                       tCompFdName & "', '" & tCompFdSource & "', '" & tCompFdSID & "', '" & tCompFdMID & "', '" & Replace(tFd.Name, "'", "''") & "', '" & Replace(tFd.Source, "'", "''") & "', '" & Replace(tFd.SourceID, "'", "''") & "', '" & Replace(tFd.Mill_ID, "'", "''") & "', '" & Replace(tFd.FeedType, "'", "''") & "', " &
                       CStr(tFd.VaryDM) & ", " & CSng(tFd.BasePrice).ToString(Globalization.CultureInfo.InvariantCulture) & ", " & CStr(tFd.Purchased) & ", " &
                       CStr(tFd.OnFarm) & ", " & CStr(tFd.Available) & ", " & CSng(tFd.Density).ToString(Globalization.CultureInfo.InvariantCulture) & ", '" & Replace(tStr, "'", "''") & "', '" & Replace(tFd.Lab, "'", "''") & "', '" & Replace(tFd.LabSampleID, "'", "''") & "', " &
-                      "#" & To_US_Date_Format(tFd.LabSubmissionDate) & "#)"
+                      "#" & To_US_Date_Format(tFd.LabSubmissionDate).Replace(".", "/") & "#)"
                 ' This statement carries about ninety columns. If a value is shifted by one, every
                 ' later value lands in the wrong column, with no error as long as the types still
                 ' fit. Edit the column list and the value list together.
@@ -360,38 +367,45 @@ Partial Module mod_Farm_DB_Functions
                 ' failure is rethrown as an ApplicationException that carries only the message
                 ' text, without the original exception attached. The loop stops there. Composites
                 ' handled in earlier passes keep their changes and later composites are not
-                ' touched. The current composite keeps its updated CompositeFeeds row, has lost
-                ' all four old data rows, and has only the inserts that ran before the failure.
+                ' touched. The current composite's update, deletes and inserts are rolled back,
+                ' so it keeps its old CompositeFeeds row and data rows.
                 Try
-                    Dim oCmd As New OleDbCommand(tQ1, Sim_CN)
-                    oCmd.ExecuteNonQuery()
-                    oCmd.Dispose()
+                    Using oCmd As New OleDbCommand(tQ1, Sim_CN, tTrans)
+                        oCmd.ExecuteNonQuery()
+                    End Using
                 Catch ex As Exception
                     Throw New ApplicationException("Error: " & ex.Message)
                 End Try
 
                 Try
-                    Dim oCmd As New OleDbCommand(tQ2, Sim_CN)
-                    oCmd.ExecuteNonQuery()
-                    oCmd.Dispose()
+                    Using oCmd As New OleDbCommand(tQ2, Sim_CN, tTrans)
+                        oCmd.ExecuteNonQuery()
+                    End Using
                 Catch ex As Exception
                     Throw New ApplicationException("Error: " & ex.Message)
                 End Try
 
                 Try
-                    Dim oCmd As New OleDbCommand(tQ3, Sim_CN)
-                    oCmd.ExecuteNonQuery()
-                    oCmd.Dispose()
+                    Using oCmd As New OleDbCommand(tQ3, Sim_CN, tTrans)
+                        oCmd.ExecuteNonQuery()
+                    End Using
                 Catch ex As Exception
                     Throw New ApplicationException(RM.GetString("Error") & ": " & ex.Message)
                 End Try
 
                 Try
-                    Dim oCmd As New OleDbCommand(tQ4, Sim_CN)
-                    oCmd.ExecuteNonQuery()
-                    oCmd.Dispose()
+                    Using oCmd As New OleDbCommand(tQ4, Sim_CN, tTrans)
+                        oCmd.ExecuteNonQuery()
+                    End Using
                 Catch ex As Exception
                     Throw New ApplicationException(RM.GetString("Error") & ": " & ex.Message)
+                End Try
+                tTrans.Commit()
+                Catch
+                    tTrans.Rollback()
+                    Throw
+                Finally
+                    tTrans.Dispose()
                 End Try
                 ' This clears only the local reference; newFd and the caller's object are
                 ' unaffected.

@@ -11,6 +11,7 @@ Namespace Global.System.Data.OleDb
     End Enum
 
     Public Class OleDbCommand
+        Implements IDisposable
 
         Public Property CommandText As String = ""
         Public Property Connection As OleDbConnection
@@ -52,7 +53,7 @@ Namespace Global.System.Data.OleDb
             End Using
         End Function
 
-        Public Sub Dispose()
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
 
         Private Function Single_Statement() As String

@@ -96,6 +96,10 @@ Namespace Global.System.Data.OleDb
             Sqlite.Rollback()
         End Sub
 
+        Public Sub Dispose()
+            Sqlite.Dispose()
+        End Sub
+
     End Class
 
 End Namespace
