@@ -519,9 +519,9 @@ Partial Module mod_Farm_DB_Functions
         If Sim_CN.State = ConnectionState.Closed Then
             Sim_CN.Open()
         End If
-        Sim_Trans = Sim_CN.BeginTransaction()
         ' FailCount runs from 0 to 5, so there are at most six attempts before giving up.
         Do While Success = False And FailCount <= 5
+            Sim_Trans = Sim_CN.BeginTransaction()
             Try
                 SQL = "DELETE FROM Activity_TieStall" _
                     & " WHERE LocationName = ?"
@@ -618,8 +618,8 @@ Partial Module mod_Farm_DB_Functions
         If Sim_CN.State = ConnectionState.Closed Then
             Sim_CN.Open()
         End If
-        Sim_Trans = Sim_CN.BeginTransaction()
         Do While Success = False And FailCount <= 5
+            Sim_Trans = Sim_CN.BeginTransaction()
             Try
                 SQL = "DELETE FROM Activity_FreeStall" _
                     & " WHERE LocationName = ?"
