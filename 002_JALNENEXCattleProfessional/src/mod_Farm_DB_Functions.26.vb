@@ -79,6 +79,8 @@ Partial Module mod_Farm_DB_Functions
             Catch ex As Exception
                 'rollback the transaction
                 OleDbTrans_DryLots.Rollback()
+                'start a new transaction for the next try
+                OleDbTrans_DryLots = Sim_CN.BeginTransaction
 
                 'Set transaction to false
                 bTransSuccessful = False
@@ -232,6 +234,8 @@ Partial Module mod_Farm_DB_Functions
             Catch ex As Exception
                 'rollback the transaction
                 OleDbTrans_DryLots.Rollback()
+                'start a new transaction for the next try
+                OleDbTrans_DryLots = Sim_CN.BeginTransaction
 
                 'Set transaction to false
                 bTransSuccessful = False
@@ -363,6 +367,8 @@ Partial Module mod_Farm_DB_Functions
             Catch ex As Exception
                 'rollback the transaction
                 OleDbTrans_DryLots.Rollback()
+                'start a new transaction for the next try
+                OleDbTrans_DryLots = Sim_CN.BeginTransaction
 
                 'Set transaction to false
                 bTransSuccessful = False
@@ -510,6 +516,8 @@ Partial Module mod_Farm_DB_Functions
             Catch ex As Exception
                 'rollback the transaction
                 OleDbTrans_DryLots.Rollback()
+                'start a new transaction for the next try
+                OleDbTrans_DryLots = Sim_CN.BeginTransaction
 
                 'Set transaction to false
                 bTransSuccessful = False
@@ -645,6 +653,8 @@ Partial Module mod_Farm_DB_Functions
             Catch ex As Exception
                 'rollback the transaction
                 OleDbTrans_DryLots.Rollback()
+                'start a new transaction for the next try
+                OleDbTrans_DryLots = Sim_CN.BeginTransaction
 
                 'Set transaction to false
                 bTransSuccessful = False
