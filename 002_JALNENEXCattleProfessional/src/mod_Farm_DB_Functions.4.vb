@@ -76,6 +76,7 @@ Partial Module mod_Farm_DB_Functions
                     Throw New ApplicationException(RM.GetString("Load Farm Error (FarmFeeds)") & ":  " & excError.Message)
                 End Try
 
+                Try
                 While rdr.Read
                     dWaterSource = rdr("WaterSource")
                     ' The date goes to text and back to Date at the assignment below, both in the
@@ -105,6 +106,10 @@ Partial Module mod_Farm_DB_Functions
                                                        dMn, dMo, dTDS)
                     source_water_sample.Samples.Add(sample)
                 End While
+                Finally
+                    rdr.Close()
+                    cmnd.Dispose()
+                End Try
 
                 water_sources.Add(source_water_sample)
             Next
@@ -321,11 +326,17 @@ Partial Module mod_Farm_DB_Functions
             Sim_CN.Open()
         End If
 
-        ' Not in a transaction with the insert. If the insert fails, the table is left with no
-        ' Farm row.
+        ' In one transaction with the insert, so if the insert fails the previous Farm row is
+        ' kept.
+        Dim trans As OleDbTransaction = Sim_CN.BeginTransaction()
         Dim sCommand As String = "DELETE FROM Farm"
-        Dim cmnd As New OleDbCommand(sCommand, Sim_CN)
-        cmnd.ExecuteNonQuery()
+        Dim cmnd As New OleDbCommand(sCommand, Sim_CN, trans)
+        Try
+            cmnd.ExecuteNonQuery()
+        Catch
+            trans.Rollback()
+            Throw
+        End Try
 
         ' Single quotes in text are doubled for Jet SQL literals. Numbers use the invariant
         ' culture so the decimal separator is always ".", for example 12,5 under a German locale
@@ -371,11 +382,13 @@ Partial Module mod_Farm_DB_Functions
                    "#" & To_US_Date_Format(newFarm.Access_Expiration_Date) & "#, '" & _
                    Replace(newFarm.Farm_ID, "'", "''") & "', '" & _
                    Replace(newFarm.DMT_ID, "'", "''") & "')"
-        cmnd = New OleDbCommand(sCommand, Sim_CN)
+        cmnd = New OleDbCommand(sCommand, Sim_CN, trans)
 
         Try
             cmnd.ExecuteNonQuery()
+            trans.Commit()
         Catch excError As Exception
+            trans.Rollback()
             ' Only the message text of the underlying error is kept.
             Throw New ApplicationException("Error: " & excError.Message)
         End Try
