@@ -90,7 +90,9 @@ Partial Module mod_Farm_DB_Functions
             ElseIf ColumnName = "DMT_ID" Then
                 qryString = "UPDATE Farm SET DMT_ID = '" & Replace(CStr(newValue), "'", "''") & "'"
             Else
-                If Not IsNumeric(newValue) Then
+                If Not IsNumeric(newValue) OrElse ColumnName = "FarmName" OrElse ColumnName = "OwnerName" OrElse ColumnName = "ContactName" OrElse
+                   ColumnName = "Address" OrElse ColumnName = "City" OrElse ColumnName = "State" OrElse ColumnName = "Country" OrElse
+                   ColumnName = "Email" OrElse ColumnName = "Comments" OrElse ColumnName = "Formulator" Then
                     qryString = "UPDATE Farm SET " & ColumnName & " = " & tempVal_forString
                 Else
                     ' Invariant culture keeps "." as the decimal mark. Under a culture such as
