@@ -432,6 +432,7 @@ Partial Module mod_Farm_DB_Functions
             CattleReader = CattleCmd.ExecuteReader()
         Catch ex As Exception
             MsgBox(mod_RegionalSettingsCode.RM.GetString("Error:") & "  " & ex.Message)
+            Throw
         End Try
 
         While CattleReader.Read()
