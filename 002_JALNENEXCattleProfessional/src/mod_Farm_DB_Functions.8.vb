@@ -57,9 +57,9 @@ Partial Module mod_Farm_DB_Functions
             ' Only the provider's message is kept. The original exception type and stack trace are
             ' not carried on.
             Throw New ApplicationException("Error: " + ex.Message)
+        Finally
+            Cmd.Dispose()
         End Try
-
-        Cmd.Dispose()
 
     End Sub
 
@@ -98,9 +98,9 @@ Partial Module mod_Farm_DB_Functions
 
         Catch ex As Exception
             Throw New ApplicationException("Error: " + ex.Message)
+        Finally
+            Cmd.Dispose()
         End Try
-
-        Cmd.Dispose()
 
     End Sub
 
