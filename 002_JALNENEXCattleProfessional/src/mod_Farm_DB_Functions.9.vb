@@ -41,7 +41,11 @@ Partial Module mod_Farm_DB_Functions
 
         dr = cmd.ExecuteReader()
         ' Only the first matching row is used for the group's inputs.
-        dr.Read()
+        If Not dr.Read() Then
+            dr.Close()
+            cmd.Dispose()
+            Throw New InvalidOperationException("No Cattle_Inputs row for " & LocationName & " / " & CattleName)
+        End If
 
         ' Each key is spelled exactly like its column and is read back by name in the constructor
         ' call below. A typo there makes C.Item return Nothing rather than fail.
@@ -184,6 +188,8 @@ Partial Module mod_Farm_DB_Functions
                 Farm_AA_Supp_Feeds.Add(clsAA_Supp_Fd)
             End If
         End If
+        dr.Close()
+        cmd.Dispose()
 
         Try
 
