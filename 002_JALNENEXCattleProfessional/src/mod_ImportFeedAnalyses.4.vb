@@ -121,11 +121,11 @@ Partial Module mod_ImportFeedAnalyses
             Case "CHO_B2_kd" : Return TheFeed.CHO_B2_kd
             Case "CHO_B3_kd" : Return TheFeed.CHO_B3_kd
             Case "CHO_C_kd" : Return TheFeed.CHO_C_kd
-            Case "Prot_A1_kd" : Return TheFeed.Prot_A_kd
-            Case "Prot_A2_kd" : Return TheFeed.Prot_B1_kd
-            Case "Prot_B1_kd" : Return TheFeed.Prot_B2_kd
-            Case "Prot_B2_kd" : Return TheFeed.Prot_B3_kd
-            Case "Prot_C_kd" : Return TheFeed.Prot_C_kd
+            Case "Prt_A1_kd" : Return TheFeed.Prot_A_kd
+            Case "Prt_A2_kd" : Return TheFeed.Prot_B1_kd
+            Case "Prt_B1_kd" : Return TheFeed.Prot_B2_kd
+            Case "Prt_B2_kd" : Return TheFeed.Prot_B3_kd
+            Case "Prt_C_kd" : Return TheFeed.Prot_C_kd
             Case "LipolysisRate" : Return TheFeed.LipolysisRate
             Case "AdjFactor" : Return TheFeed.AdjFactor
             Case "CHO_A1_ID" : Return TheFeed.CHO_A1_ID
@@ -136,11 +136,11 @@ Partial Module mod_ImportFeedAnalyses
             Case "CHO_B2_ID" : Return TheFeed.CHO_B2_ID
             Case "CHO_B3_ID" : Return TheFeed.CHO_B3_ID
             Case "CHO_C_ID" : Return TheFeed.CHO_C_ID
-            Case "Prot_A1_ID" : Return TheFeed.Prot_A_ID
-            Case "Prot_A2_ID" : Return TheFeed.Prot_B1_ID
-            Case "Prot_B1_ID" : Return TheFeed.Prot_B2_ID
-            Case "Prot_B2_ID" : Return TheFeed.Prot_B3_ID
-            Case "Prot_C_ID" : Return TheFeed.Prot_C_ID
+            Case "Prt_A1_ID" : Return TheFeed.Prot_A_ID
+            Case "Prt_A2_ID" : Return TheFeed.Prot_B1_ID
+            Case "Prt_B1_ID" : Return TheFeed.Prot_B2_ID
+            Case "Prt_B2_ID" : Return TheFeed.Prot_B3_ID
+            Case "Prt_C_ID" : Return TheFeed.Prot_C_ID
             Case "Fat_ID" : Return TheFeed.Fat_ID
             Case "Ash_ID" : Return TheFeed.Ash_ID
             Case "C12_0_ID" : Return TheFeed.C12_0_ID
