@@ -18,11 +18,12 @@ Partial Module mod_ImportFeedAnalyses
             ' while the file is read.
             reader.XmlResolver = Nothing
         Catch ex As Exception
-
+            Throw
         End Try
         TemAnalyses.Format = "Standard"
         TemAnalyses.Analyses = New List(Of FeedAnalysis)
 
+        Try
         Do While reader.Read()
             TagName = ""
             TagVal = ""
@@ -169,7 +170,9 @@ Partial Module mod_ImportFeedAnalyses
 
         Loop
 
-        reader.Close()
+        Finally
+            reader.Close()
+        End Try
 
 
         'Clean up ambiguous duplicate importables within each analysis
@@ -434,7 +437,7 @@ Partial Module mod_ImportFeedAnalyses
                 Return AnalysisVal / 1000 * 2.205F '1,000 IU/kg for 1 KIU/kg
 
             Case "VitEIUlb"
-                Return AnalysisVal / 2.205F
+                Return AnalysisVal * 2.205F
 
             Case "uNDFom_IV_12", "uNDFDom_IV_12hr"
                 If NDF > 0 Then
