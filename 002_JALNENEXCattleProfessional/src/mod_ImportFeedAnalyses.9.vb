@@ -128,6 +128,7 @@ Partial Module mod_ImportFeedAnalyses
             Case "Butyric" : Return NewFeed.Butyric
             Case "Lactic" : Return NewFeed.Lactic
             Case "iNDF" : Return NewFeed.uNDF
+            Case "uNDF" : Return NewFeed.uNDF
             Case "DON" : Return NewFeed.Vomitoxin
             Case "StarchCB" : Return NewFeed.Calibrate_Starch
             Case "NDFCB" : Return NewFeed.Calibrate_Fiber
