@@ -34,6 +34,7 @@ Partial Module mod_ImportFeedAnalyses
         s.Format = "JALNENEX"
         s.Analyses = New List(Of FeedAnalysis)
 
+        Try
         Do While xtr.Read
 
             Select Case xtr.NodeType
@@ -127,8 +128,9 @@ Partial Module mod_ImportFeedAnalyses
             End Select
 
         Loop
-
-        xtr.Close()
+        Finally
+            If xtr IsNot Nothing Then xtr.Close()
+        End Try
         ImportFeedData_JALNENEX_Format = s
     End Function
 
