@@ -124,7 +124,7 @@ Partial Module mod_LinearOptimizer
 
             'Adjustments to the AMINO ACID RESTRICTIONS:
             Dim idxAA As Integer = -1
-            If NC.Name.Contains("MET") Then
+            If NC.Name.ToUpper.Contains("MET") Then
                 idxAA = 0
             ElseIf NC.Name.ToUpper.Contains("LYS") Then
                 idxAA = 1
