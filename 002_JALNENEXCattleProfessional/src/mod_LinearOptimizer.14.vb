@@ -553,7 +553,7 @@ Partial Module mod_LinearOptimizer
                 Case "Vit-E Added (IU/kg)"
                     ncValue = (optC.GIT.VitE_Added / optC.TotalDMFed)
                 Case "Vit-E Added (KIU)"
-                    ncValue = (optC.GIT.VitE_Added)
+                    ncValue = (optC.GIT.VitE_Added / 1000)
                 Case "Milk Urea (mg/dl)"
                     ncValue = optC.Milk_Urea
                 Case "ADF (%DM)"
