@@ -347,10 +347,12 @@ Partial Module mod_LinearOptimizer
         ' The list is cut back to just the DMI entry, and everything after this is rebuilt. NCs(0)
         ' exists only if the block above ran, which needs at least one row in C.RecipeOutputs.
         Dim tempLinNC As linNC
-        tempLinNC = NCs(0)
-        tempLinNC.Base = Base_DMI
-        NCs.Clear()
-        NCs.Add(tempLinNC)
+        If NCs.Count > 0 Then
+            tempLinNC = NCs(0)
+            tempLinNC.Base = Base_DMI
+            NCs.Clear()
+            NCs.Add(tempLinNC)
+        End If
 
         Dim include_bs As Boolean
         Dim includePending As Boolean
@@ -481,46 +483,46 @@ Partial Module mod_LinearOptimizer
                             If Not MtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "LYS (g)", "LYS (MP)", "LYS (%Rqd)"
+                        Case "LYS (g)", "LYS (MP)", "LYS (%Rqd)", "LYS (%MP)"
                             If Not LtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "ARG (g)", "ARG (MP)", "ARG (%Rqd)"
+                        Case "ARG (g)", "ARG (MP)", "ARG (%Rqd)", "ARG (%MP)"
                             If Not RtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "THR (g)", "THR (MP)", "THR (%Rqd)"
+                        Case "THR (g)", "THR (MP)", "THR (%Rqd)", "THR (%MP)"
                             If Not TtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "LEU (g)", "LEU (MP)", "LEU (%Rqd)"
+                        Case "LEU (g)", "LEU (MP)", "LEU (%Rqd)", "LEU (%MP)"
                             If Not LLtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "ILE (g)", "ILE (MP)", "ILE (%Rqd)"
+                        Case "ILE (g)", "ILE (MP)", "ILE (%Rqd)", "ILE (%MP)"
                             If Not ILtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "VAL (g)", "VAL (MP)", "VAL (%Rqd)"
+                        Case "VAL (g)", "VAL (MP)", "VAL (%Rqd)", "VAL (%MP)"
                             If Not VtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "HIS (g)", "HIS (MP)", "HIS (%Rqd)"
+                        Case "HIS (g)", "HIS (MP)", "HIS (%Rqd)", "HIS (%MP)"
                             If Not HtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "PHE (g)", "PHE (MP)", "PHE (%Rqd)"
+                        Case "PHE (g)", "PHE (MP)", "PHE (%Rqd)", "PHE (%MP)"
                             If Not FtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
-                        Case "TRP (g)", "TRP (MP)", "TRP (%Rqd)"
+                        Case "TRP (g)", "TRP (MP)", "TRP (%Rqd)", "TRP (%MP)"
                             If Not WtoE AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
                         ' This is also skipped when the LYS:MET-derived MET (%MP) entry will be
                         ' added at the end.
                         Case "MET (%MP)"
-                            If (Not MtoE And Not MetObj) AndAlso base_val >= 0 Then
+                            If (Not MtoE And Not (MetObj And LysObj)) AndAlso base_val >= 0 Then
                                 NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                             End If
                         ' Ratio rows add no entry themselves; they were converted to gram limits
@@ -533,11 +535,11 @@ Partial Module mod_LinearOptimizer
                             NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, base_val, include_bs, -1, -1))
                         Case "DM (%)"
                             ' The intake limits are converted to total weight at the given
-                            ' dry-matter percent, pairing Max_DMI with the DM maximum and Min_DMI
+                            ' dry-matter percent, pairing Min_DMI with the DM maximum and Max_DMI
                             ' with the DM minimum. For example, DMI 20..24 and DM 45..50 give
-                            ' 24/0.50 = 48 and 20/0.45 ≈ 44.4.
-                            Dim DM_fromMax As Single = Max_DMI / (C.RecipeOutputs(k).MaxVal / 100)
-                            Dim DM_fromMin As Single = Min_DMI / (C.RecipeOutputs(k).MinVal / 100)
+                            ' 20/0.50 = 40 and 24/0.45 ≈ 53.3.
+                            Dim DM_fromMax As Single = Min_DMI / (C.RecipeOutputs(k).MaxVal / 100)
+                            Dim DM_fromMin As Single = Max_DMI / (C.RecipeOutputs(k).MinVal / 100)
                             NCs.Add(New_linNC(C.RecipeOutputs(k).Output, C.RecipeOutputs(k).MinVal, C.RecipeOutputs(k).MaxVal, -999, False, DM_fromMax, DM_fromMin))
                         Case "Ca (%DM)", "P (%DM)", "K (%DM)", "Mg (%DM)", "S (%DM)", "Na (%DM)", "Cl (%DM)", "Ca Added (%DM)", "P Added (%DM)", "K Added (%DM)", "Mg Added (%DM)", "S Added (%DM)", "Na Added (%DM)", "Cl Added (%DM)"
                             ' For example, Ca 0.6..0.8 with DMI 20..24 gives 0.006*20*1000 = 120
@@ -586,7 +588,7 @@ Partial Module mod_LinearOptimizer
                 Dim SP_Idx As Integer = -1
 
                 For i As Integer = 0 To C.RecipeOutputs.Count - 1
-                    If C.RecipeOutputs(i).Output = "SP" Then
+                    If (C.RecipeOutputs(i).Output = "SP" Or C.RecipeOutputs(i).Output = "SP (%CP)") And C.RecipeOutputs(i).Visible And C.RecipeOutputs(i).InOpt = True Then
                         CP_Idx = i
                         Exit For
                     End If
@@ -598,7 +600,7 @@ Partial Module mod_LinearOptimizer
                     End If
                 Next
 
-                If CP_Idx > 0 And SP_Idx > 0 Then
+                If CP_Idx >= 0 And SP_Idx >= 0 Then
                     Dim Nc As New linNC
                     Nc.Name = "SP"
                     Nc.perMin = C.RecipeOutputs(CP_Idx).MinVal 'This should be the SP (% CP) constraint values!
