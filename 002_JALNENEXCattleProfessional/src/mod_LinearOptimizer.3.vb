@@ -25,9 +25,9 @@ Partial Module mod_LinearOptimizer
         Dim Feed_LBs As New List(Of Single)
         Dim Feed_UBs As New List(Of Single)
 
-        ' Static, so it is kept across calls, and only the first ME row this method sees sets it.
-        ' It is separate from the static of the same name in Run_Linear_Optimizer_Iterations.
-        Static THE_MAX_ME As Single = -1
+        ' Set by the first ME row seen in this call.
+        ' It is separate from the variable of the same name in Run_Linear_Optimizer_Iterations.
+        Dim THE_MAX_ME As Single = -1
         Dim TotalLP As String = ""
         Dim MAX_DMI As Single = 0
         Dim PASSED_MAX_DMI As Single = 0
@@ -259,7 +259,7 @@ Partial Module mod_LinearOptimizer
                     optC.Set_Recipe(optRecipe)
 
                     'Check if the parametric nutrient constraints were met
-                    If optTotalDMFed > MAX_DMI Then
+                    If DM_Constraint_Index >= 0 AndAlso optTotalDMFed > MAX_DMI Then
                         ' Gives up lowering after 20 adjustments in a pass.
                         If cntAdjust_MaxDMI < 20 Then
                             ' The excess over the DMI maximum, at least 1, lowers the ME minimum
@@ -399,9 +399,9 @@ Partial Module mod_LinearOptimizer
                 ' A full pass is recognised by matching the resource text returned for a solution
                 ' that meets every constraint.
                 If EvaluateSolution(optC, NCs) = RM.GetString("This solution meets all of the specified constraints.") Then
-                    ' totCostBest is shared with the branch below. A try that meets every
-                    ' constraint replaces an earlier failing try only if it is also cheaper.
-                    If totCost < totCostBest Then
+                    ' totCostBest is shared with the branch below. The first try that meets every
+                    ' constraint replaces any earlier failing try, whatever its cost.
+                    If Not passedECfirst OrElse totCost < totCostBest Then
                         totCostBest = totCost
                         iBest = i
                         passedECfirst = True
@@ -448,10 +448,9 @@ Partial Module mod_LinearOptimizer
                                         Optional ByVal P2 As Single = -1, Optional ByVal PC2_Index As Integer = -1) As String
         'This is the iterative ddt sensitivity approach
         Dim TotalLP As String = ""
-        ' Static, so it keeps its value across calls. Only the first ME row this method ever sees
-        ' sets it, and every later call starts its ME minimum from that same number, whatever its
-        ' own ME row says.
-        Static THE_MAX_ME As Single = -1
+        ' Set by the first ME row seen in this call, and every pass of this call starts its ME
+        ' minimum from that same number.
+        Dim THE_MAX_ME As Single = -1
         Dim MAX_DMI As Single = 0
         Dim PASSED_MAX_DMI As Single = 0
         Dim FoundBottom As Boolean = False
@@ -642,7 +641,7 @@ Partial Module mod_LinearOptimizer
                     optC.Set_Recipe(optRecipe)
 
                     'Check if the parametric nutrient constraints were met 
-                    If optTotalDMFed > MAX_DMI Then
+                    If DM_Constraint_Index >= 0 AndAlso optTotalDMFed > MAX_DMI Then
                         ' At most 20 lowerings per pass. After that the last solution is kept even
                         ' if intake is still over the maximum.
                         If cntAdjust_MaxDMI < 20 Then
