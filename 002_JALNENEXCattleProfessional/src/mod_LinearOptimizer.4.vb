@@ -156,10 +156,10 @@ Partial Module mod_LinearOptimizer
                         j_max += 1
                     Next
 
-                    'now the two rows for REL and GAP (1,0) (0,1) repeat for each
+                    'now the two rows for REL and GAP (1,0) (0,-1) repeat for each
                     For j = 0 To NCs.Count - 1
                         ' Each constraint fills entries for every slack pair, but only its own
-                        ' pair gets a 1, so each row touches just its own slack.
+                        ' pair gets 1 (GE row) or -1 (LE row), so each row touches just its own slack.
                         colno(j_max) = j_max + 1
                         colno2(j_max) = j_max + 1
                         If j = i Then
@@ -176,7 +176,7 @@ Partial Module mod_LinearOptimizer
                         colno2(j_max) = j_max + 1
                         If j = i Then
                             row(j_max) = 0.0
-                            row2(j_max) = 1.0
+                            row2(j_max) = -1.0
                         Else
                             row(j_max) = 0.0
                             row2(j_max) = 0.0
