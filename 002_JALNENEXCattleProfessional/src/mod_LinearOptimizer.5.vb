@@ -217,14 +217,17 @@ Partial Module mod_LinearOptimizer
                 If Value = dmi Then 'This is a % of Diet in Terms of Feed Components and should added in Terms of Ingredients.
                     Dim min As Single
                     Dim mAX As Single
+                    ' Without a DMI row in optimisation both ends use the predicted intake.
+                    Dim dmiMin As Single = If(mMinVal = -999, CSng(C.PredDMI), mMinVal)
+                    Dim dmiMax As Single = If(mMaxVal = -999, CSng(C.PredDMI), mMaxVal)
                     If LowVal = True Then
                         ' The lower bound scales with the DMI lower bound and the upper with the
                         ' DMI upper bound. For example, 30% with DMI 20 and 24 gives 6 and 7.2.
-                        min = (RO.MinVal / 100) * mMinVal
-                        mAX = (RO.MaxVal / 100) * mMaxVal
+                        min = (RO.MinVal / 100) * dmiMin
+                        mAX = (RO.MaxVal / 100) * dmiMax
                     Else
-                        min = RO.MinVal * mMinVal
-                        mAX = RO.MaxVal * mMaxVal
+                        min = RO.MinVal * dmiMin
+                        mAX = RO.MaxVal * dmiMax
                     End If
                     ' Value is -999 and Multiply False here, so the solver reads only the scaled
                     ' bounds.
