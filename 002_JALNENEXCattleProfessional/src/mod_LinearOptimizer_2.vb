@@ -295,6 +295,7 @@ Module mod_LinearOptimizer_2
                 objStream = System.IO.File.OpenRead(FilePathName)
                 'Object used to deserialize the data
                 Dim binFormat As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                binFormat.Binder = New RecipeTypeBinder()
                 'Read the stream using the binary formatter
                 'and copy the data to the clsRecipe object
                 Dim obj As New clsRecipe(DirectCast(binFormat.Deserialize(objStream), JALNENEX.Cattle_Class_Library.clsRecipe), "")
@@ -315,4 +316,35 @@ Module mod_LinearOptimizer_2
             Return Nothing
         End If
     End Function
+
+    Private Class RecipeTypeBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim t As Type = Nothing
+            Try
+                t = System.Reflection.Assembly.Load(assemblyName).GetType(typeName)
+            Catch
+            End Try
+            If t Is Nothing Then t = Type.GetType(typeName & ", " & New System.Reflection.AssemblyName(assemblyName).Name)
+            If t Is Nothing OrElse Not IsAllowedType(t) Then
+                Throw New System.Runtime.Serialization.SerializationException("Type not permitted in recipe file: " & typeName)
+            End If
+            Return t
+        End Function
+
+        Private Shared Function IsAllowedType(ByVal t As Type) As Boolean
+            If t.IsArray Then Return IsAllowedType(t.GetElementType())
+            If t.IsGenericType Then
+                For Each a As Type In t.GetGenericArguments()
+                    If Not IsAllowedType(a) Then Return False
+                Next
+            End If
+            If t.Assembly Is GetType(clsRecipe).Assembly Then Return True
+            If t.Assembly IsNot GetType(String).Assembly Then Return False
+            If GetType([Delegate]).IsAssignableFrom(t) Then Return False
+            If t Is GetType(String) OrElse t.IsValueType Then Return True
+            Return t.Namespace = "System.Collections" OrElse t.Namespace = "System.Collections.Generic"
+        End Function
+    End Class
 End Module
