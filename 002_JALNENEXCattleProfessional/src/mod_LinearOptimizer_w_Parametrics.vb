@@ -120,11 +120,10 @@ Module mod_LinearOptimizer_w_Parametrics
                         DualsTill = New List(Of Single)
 
                         ' Only an exact "OPTIMAL SOLUTION FOUND" keeps the point; any other status
-                        ' drops it without notice. This two-constraint sweep calls
-                        ' Run_Linear_Optimizer_OLD, while the one-constraint sweep calls
-                        ' Run_Linear_Optimizer. The iteration count comes from My.Settings, not
-                        ' from NumIterations.
-                        If Run_Linear_Optimizer_OLD(orgC, optC, optRecipe, FCs, NCs, My.Settings.Opt_Num_Iterations, optDMamts, ObjFrom,
+                        ' drops it without notice. Both the two-constraint and the one-constraint
+                        ' sweeps call Run_Linear_Optimizer. The iteration count comes from
+                        ' My.Settings, not from NumIterations.
+                        If Run_Linear_Optimizer(orgC, optC, optRecipe, FCs, NCs, My.Settings.Opt_Num_Iterations, optDMamts, ObjFrom,
                                                ObjTill, ObjFromVal, ObjTillVal, Duals, DualsFrom, DualsTill,
                                                optTotalDMFed, PC1, i, PC1_Ind, PC2, j, PC2_Ind) = "OPTIMAL SOLUTION FOUND" Then
                             tempOptCs.Add(optC)
@@ -219,9 +218,9 @@ Module mod_LinearOptimizer_w_Parametrics
             Case "DM (%)"
                 ' With a newMinMaxVal of 0 the division gives Infinity for both bounds rather than
                 ' an error, because Single division does not throw. Note that minval is built from
-                ' DMI_Max and maxval from DMI_Min.
-                minval = DMI_Max / (newMinMaxVal / 100)
-                maxval = DMI_Min / (newMinMaxVal / 100)
+                ' DMI_Min and maxval from DMI_Max.
+                minval = DMI_Min / (newMinMaxVal / 100)
+                maxval = DMI_Max / (newMinMaxVal / 100)
                 Return New_linNC(curNC.Name, newMinMaxVal, newMinMaxVal, -999, False, minval, maxval)
 
             Case "Ca (%DM)", "P (%DM)", "K (%DM)", "Mg (%DM)", "S (%DM)", "Na (%DM)", "Cl (%DM)"
@@ -357,7 +356,7 @@ Module mod_LinearOptimizer_w_Parametrics
                         DualsFrom = New List(Of Single)
                         DualsTill = New List(Of Single)
 
-                        ' Unlike the newer version, both sweeps here call Run_Linear_Optimizer.
+                        ' As in the newer version, both sweeps here call Run_Linear_Optimizer.
                         If Run_Linear_Optimizer(orgC, optC, optRecipe, FCs, NCs, My.Settings.Opt_Num_Iterations, optDMamts, ObjFrom,
                                                ObjTill, ObjFromVal, ObjTillVal, Duals, DualsFrom, DualsTill,
                                                optTotalDMFed, PC1, i, PC1_Ind, PC2, j, PC2_Ind) = "OPTIMAL SOLUTION FOUND" Then
