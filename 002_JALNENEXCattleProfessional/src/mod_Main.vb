@@ -898,6 +898,8 @@ Module mod_Main
 
         If Not IsNothing(ex.InnerException) Then
             ConfigPath = CType(ex.InnerException, ConfigurationException).Filename
+        Else
+            ConfigPath = ex.Filename
         End If
 
         If MsgBox("Your user settings file has become corrupted.  This may be due to a crash, power failure, or improper exiting of the program.  JALNENEX.Cattle.Professional must reset your user settings in order to continue." & vbCrLf & vbCrLf &
@@ -1194,6 +1196,10 @@ Module mod_Main
             For i As Integer = 0 To CorruptedFBIDs.Count - 1
                 Expired_Feedbanks_Msg &= vbCrLf & vbTab & CorruptedFBIDs.Item(i)
             Next
+        End If
+
+        If Expired_Feedbanks_Msg <> "" Then
+            MsgBox(Expired_Feedbanks_Msg, MsgBoxStyle.Exclamation, "Inaccessible Feedbanks")
         End If
 
         ' *** If the Active Feedbanks setting has not been created yet... 
