@@ -1574,5 +1574,8 @@ Partial Module mod_MixOutputFunctions
                 Create_Mix_Output.Visible = False
         End Select
 
+        ' A caller passing Visible = False hides the output even where the case default shows it.
+        Create_Mix_Output.Visible = Create_Mix_Output.Visible And Visible
+
     End Function
 End Module
