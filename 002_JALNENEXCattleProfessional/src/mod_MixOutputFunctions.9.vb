@@ -15,10 +15,11 @@ Partial Module mod_MixOutputFunctions
         'Create a new Mix Output Templates list
         MO_Templates = New List(Of clsMixOutputTemplate)
 
-        MO_Templates_Folder_Path.Replace("\\", "\")
+        ' Doubled backslashes are made single, but a leading \\ (a network path) is kept.
+        Dim MO_Folder_Path As String = Left(MO_Templates_Folder_Path, 1) & Mid(MO_Templates_Folder_Path, 2).Replace("\\", "\")
         'Get the file catalog information from the hard drive
         Dim MO_FileList As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-        MO_FileList = My.Computer.FileSystem.GetFiles(MO_Templates_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_mo_template")
+        MO_FileList = My.Computer.FileSystem.GetFiles(MO_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_mo_template")
 
         For Each MO_Template_PathName As String In MO_FileList
             MO_Templates.Add(Load_Mix_Outputs_Template(MO_Template_PathName))
@@ -32,20 +33,22 @@ Partial Module mod_MixOutputFunctions
     Public Sub Save_Mix_Outputs_Template(ByVal MO_Template As clsMixOutputTemplate)
         Dim MO_Template_PathName As String = MO_Templates_Folder_Path & "\" & _
                                                 MO_Template.Name & ".jalnenex_mo_template"
-        Dim fs As New FileStream(MO_Template_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
+        Using fs As New FileStream(MO_Template_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
         Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         formater.Serialize(fs, MO_Template)
         fs.Close()
+        End Using
     End Sub
 
     Public Function Load_Mix_Outputs_Template(ByVal MO_Template_PathName As String) As clsMixOutputTemplate
         If File.Exists(MO_Template_PathName) Then
-            Dim MO_Template_Stream As FileStream = File.OpenRead(MO_Template_PathName)
+            Using MO_Template_Stream As FileStream = File.OpenRead(MO_Template_PathName)
             Dim MO_Template_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             Dim MO_Template As clsMixOutputTemplate = _
                     CType(MO_Template_FormatterL.Deserialize(MO_Template_Stream), clsMixOutputTemplate)
             MO_Template_Stream.Close()
             Return MO_Template
+            End Using
         Else
             Return Nothing
         End If
