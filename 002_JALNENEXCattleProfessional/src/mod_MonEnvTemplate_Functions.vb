@@ -4,22 +4,25 @@ Imports System.IO
 Module mod_MonEnvTemplate_Functions
     Public Sub Load_Monthly_Environmental_Templates_OLD()
         METs = New List(Of clsMonthlyEnvironmentalTemplate)
-        MonEnv_Templates_Folder_Path.Replace("\\", "\")
+        ' Doubled backslashes are made single, but a leading \\ (a network path) is kept.
+        Dim MET_Folder_Path As String = Left(MonEnv_Templates_Folder_Path, 1) & Mid(MonEnv_Templates_Folder_Path, 2).Replace("\\", "\")
         Dim files As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-        files = My.Computer.FileSystem.GetFiles(MonEnv_Templates_Folder_Path,
+        files = My.Computer.FileSystem.GetFiles(MET_Folder_Path,
                             Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_env_template")
         For Each MET_PathName As String In files
-            METs.Add(Load_Monthly_Environmental_Template_OLD(MET_PathName))
+            Dim Loaded_MET As clsMonthlyEnvironmentalTemplate = Load_Monthly_Environmental_Template_OLD(MET_PathName)
+            If Loaded_MET IsNot Nothing Then METs.Add(Loaded_MET)
         Next
     End Sub
     Public Sub Save_Monthly_Environmental_Template_OLD(MET As clsMonthlyEnvironmentalTemplate)
         Dim MET_PathName As String
         MET_PathName = MonEnv_Templates_Folder_Path + "\" + MET.Name + ".jalnenex_env_template"
 
-        Dim fs As New FileStream(MET_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
+        Using fs As New FileStream(MET_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
         Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         bf.Serialize(fs, MET)
         fs.Close()
+        End Using
 
     End Sub
     Public Function Load_Monthly_Environmental_Template_OLD(MET_PathName As String) As clsMonthlyEnvironmentalTemplate
