@@ -15,10 +15,11 @@ Module mod_Monthly_Template_Functions
         'Create a new Environmental Templates list
         Env_Templates = New List(Of clsMonthly_ENV_Template)
 
-        Monthly_Templates_Folder_Path.Replace("\\", "\")
+        ' Doubled backslashes are made single, but a leading \\ (a network path) is kept.
+        Dim MET_Folder_Path As String = Left(Monthly_Templates_Folder_Path, 1) & Mid(Monthly_Templates_Folder_Path, 2).Replace("\\", "\")
         'Get the file catalog information from the hard drive
         Dim METs_FileList As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-        METs_FileList = My.Computer.FileSystem.GetFiles(Monthly_Templates_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_env_template")
+        METs_FileList = My.Computer.FileSystem.GetFiles(MET_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_env_template")
 
         For Each MET_PathName As String In METs_FileList
             Env_Templates.Add(Load_Monthly_Environmental_Template(MET_PathName))
@@ -29,20 +30,24 @@ Module mod_Monthly_Template_Functions
     Public Sub Save_Monthly_Environmental_Template(ByVal MET As clsMonthly_ENV_Template)
         Dim MET_PathName As String = Monthly_Templates_Folder_Path & "\" & _
                                                 MET.Name & ".jalnenex_env_template"
-        Dim fs As New FileStream(MET_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
+        Using fs As New FileStream(MET_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
         Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         formater.Serialize(fs, MET)
         fs.Close()
+        End Using
     End Sub
 
     Public Function Load_Monthly_Environmental_Template(ByVal MET_PathName As String) As clsMonthly_ENV_Template
         If File.Exists(MET_PathName) Then
             Dim MET_Stream As FileStream = File.OpenRead(MET_PathName)
-            Dim MET_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Dim MET As clsMonthly_ENV_Template = _
-                    CType(MET_FormatterL.Deserialize(MET_Stream), clsMonthly_ENV_Template)
-            MET_Stream.Close()
-            Return MET
+            Try
+                Dim MET_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim MET As clsMonthly_ENV_Template = _
+                        CType(MET_FormatterL.Deserialize(MET_Stream), clsMonthly_ENV_Template)
+                Return MET
+            Finally
+                MET_Stream.Close()
+            End Try
         Else
             Return Nothing
         End If
@@ -66,10 +71,11 @@ Module mod_Monthly_Template_Functions
         'Create a new Monthly Activity Templates list
         Act_Templates = New List(Of clsMonthly_ACT_Template)
 
-        Monthly_Templates_Folder_Path.Replace("\\", "\")
+        ' Doubled backslashes are made single, but a leading \\ (a network path) is kept.
+        Dim ACT_Folder_Path As String = Left(Monthly_Templates_Folder_Path, 1) & Mid(Monthly_Templates_Folder_Path, 2).Replace("\\", "\")
         'Get the file catalog information from the hard drive
         Dim ACTs_FileList As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-        ACTs_FileList = My.Computer.FileSystem.GetFiles(Monthly_Templates_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_act_template")
+        ACTs_FileList = My.Computer.FileSystem.GetFiles(ACT_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_act_template")
 
         For Each ACT_PathName As String In ACTs_FileList
             Act_Templates.Add(Load_Monthly_Activity_Template(ACT_PathName))
@@ -80,20 +86,24 @@ Module mod_Monthly_Template_Functions
     Public Sub Save_Monthly_Activity_Template(ByVal ACT As clsMonthly_ACT_Template)
         Dim ACT_PathName As String = Monthly_Templates_Folder_Path & "\" & _
                                                 ACT.Name & ".jalnenex_act_template"
-        Dim fs As New FileStream(ACT_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
+        Using fs As New FileStream(ACT_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
         Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         formater.Serialize(fs, ACT)
         fs.Close()
+        End Using
     End Sub
 
     Public Function Load_Monthly_Activity_Template(ByVal ACT_PathName As String) As clsMonthly_ACT_Template
         If File.Exists(ACT_PathName) Then
             Dim ACT_Stream As FileStream = File.OpenRead(ACT_PathName)
-            Dim ACT_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Dim ACT As clsMonthly_ACT_Template = _
-                    CType(ACT_FormatterL.Deserialize(ACT_Stream), clsMonthly_ACT_Template)
-            ACT_Stream.Close()
-            Return ACT
+            Try
+                Dim ACT_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim ACT As clsMonthly_ACT_Template = _
+                        CType(ACT_FormatterL.Deserialize(ACT_Stream), clsMonthly_ACT_Template)
+                Return ACT
+            Finally
+                ACT_Stream.Close()
+            End Try
         Else
             Return Nothing
         End If
