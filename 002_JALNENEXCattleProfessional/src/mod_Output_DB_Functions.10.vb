@@ -21,6 +21,7 @@ Module mod_Output_DB_Functions
         Dim zFds As List(Of Fd) = OutputsDB_Get_Feeds(Capture_Date, CN)
 
         Dim Fds As ArrayList = New ArrayList
+        Dim Fd_DMFeds As List(Of Single) = New List(Of Single)
         Dim CMD As OleDbCommand = New OleDbCommand
 
         '*****************************************************************************************************************
@@ -31,7 +32,7 @@ Module mod_Output_DB_Functions
             "FROM Rations " &
             "WHERE LocationName = ? " &
             "AND CattleName = ? " &
-            "AND CaptureDate = #" & Capture_Date & "#"
+            "AND CaptureDate = #" & To_US_Date_Format(Capture_Date) & "#"
 
         ' OLE DB binds ? placeholders by position, not by name, so the AddWithValue calls must
         ' stay in the same order as the ? marks in SQL. The capture date is put into the SQL text
@@ -49,15 +50,17 @@ Module mod_Output_DB_Functions
             Mill_IDs.Add(DR.Item("Mill_ID"))
             DMFeds.Add(DR.Item("DMFed"))
         End While
+        DR.Close()
+        CMD2.Dispose()
 
         '*****************************************************************************************************************
         'MATCH UP FEEDS IN CURRENT ARRAY LIST TO COMPLETE FEED LIST AND RETURN FEED OBJECT ARRAY
         '*****************************************************************************************************************
         If Feeds.Count > 0 Then
             ' Each ration line is matched to farm feeds on all four keys: name, source, source ID
-            ' and mill ID. A line with no match adds nothing, so Fds can end up shorter than
-            ' DMFeds. A line matching several entries adds one object per match. In either case
-            ' the positions in Fds and DMFeds no longer line up.
+            ' and mill ID. A line with no match adds nothing to Fds or Fd_DMFeds. A line matching
+            ' several entries uses only the first match, so the positions in Fds and Fd_DMFeds
+            ' line up.
             For j As Integer = 0 To Feeds.Count - 1
                 Feed_Name = CStr(Feeds.Item(j))
                 Feed_Source = CStr(Sources.Item(j))
@@ -70,12 +73,14 @@ Module mod_Output_DB_Functions
                             ' Fds holds whatever OutputsDB_Get_Feed returns, either a singleton
                             ' feed or a composite, which is why it is an untyped ArrayList.
                             Fds.Add(OutputsDB_Get_Feed(zFds.Item(k), CN))
+                            Fd_DMFeds.Add(DMFeds.Item(j))
+                            Exit For
                         End If
                     Next k
                 End If
             Next j
         End If
-        Return New clsRation(RecipeName, Fds, DMFeds)
+        Return New clsRation(RecipeName, Fds, Fd_DMFeds)
 
     End Function
 
@@ -98,7 +103,7 @@ Module mod_Output_DB_Functions
         "AND A.Source = B.Source " &
         "AND A.SourceID = B.SourceID " &
         "AND A.Mill_ID = B.Mill_ID " &
-        "AND A.CaptureDate = #" & Caputre_Date & "# AND B.CaptureDate = #" & Caputre_Date & "# " &
+        "AND A.CaptureDate = #" & To_US_Date_Format(Caputre_Date) & "# AND B.CaptureDate = #" & To_US_Date_Format(Caputre_Date) & "# " &
         "ORDER BY A.FdIndex"
         Dim CMD As OleDbCommand = New OleDbCommand(SQL, CN)
         Dim DR As OleDbDataReader
@@ -182,7 +187,7 @@ Module mod_Output_DB_Functions
         'Add composite feeds
         SQL = "SELECT FeedName, Source, SourceID, Mill_ID, IsComposite, Unlockable, WorkingPrice, IndependentWorkingPrice, LastUpdateDate, LastEditedBy, Price_LastUpdateDate, PWD, InventoryAmount, InventoryDays, ShrinkPercentage, MinPercentageUsed, Notes " &
             "FROM FarmFeeds " &
-            "WHERE IsComposite = TRUE AND CaptureDate = #" & Caputre_Date & "# " &
+            "WHERE IsComposite = TRUE AND CaptureDate = #" & To_US_Date_Format(Caputre_Date) & "# " &
             "ORDER BY FdIndex"
         CMD = New OleDbCommand(SQL, CN)
 
