@@ -63,6 +63,7 @@ Partial Module mod_Output_DB_Functions
 
         'Open the connection to the database.
         cnOutputs.Open()
+        Try
         'Create a transaction.
         tran = cnOutputs.BeginTransaction(IsolationLevel.ReadCommitted)
 
@@ -1259,9 +1260,14 @@ Partial Module mod_Output_DB_Functions
             tran.Commit()
         Catch ex
             tran.Rollback()
+            Throw New ApplicationException(ex.Message)
         End Try
 
-        cnOutputs.Close()
+        Finally
+            ' Closing the connection also rolls back a transaction that is still pending.
+            cmd.Dispose()
+            cnOutputs.Close()
+        End Try
 
     End Sub
 
