@@ -22,6 +22,7 @@ Partial Module mod_Output_DB_Functions
         Dim trans As OleDb.OleDbTransaction = CN.BeginTransaction(IsolationLevel.ReadCommitted)
         cmd.Connection = CN
         cmd.Transaction = trans
+        Try
 
         '''Cattle
         '   inputs
@@ -58,16 +59,20 @@ Partial Module mod_Output_DB_Functions
         Capture_Output_Table_Row(cmd, "Fecal", LocationName, CattleName, AsOf, C.GIT.Fecal.Export)
 
         Capture_Ration_Feeds(cmd, C.Ration, AsOf)
+        Catch
+            trans.Rollback()
+            Throw
+        End Try
 
         ' ''commit all records as one
         Try
             ' Commit is the only point where the deletes and inserts for every table take effect
-            ' together. If it throws, the rollback undoes all of them and the caller gets no
-            ' exception.
+            ' together. If it throws, the rollback undoes all of them and the exception is passed
+            ' on to the caller.
             trans.Commit()
         Catch ex As Exception
             trans.Rollback()
-            Exit Sub
+            Throw
         End Try
 
     End Sub
@@ -184,7 +189,12 @@ Partial Module mod_Output_DB_Functions
                 If TypeOf O.Value Is Integer Then
                     SQL = SQL & ", " & CInt(O.Value).ToString(System.Globalization.CultureInfo.InvariantCulture)
                 Else
-                    SQL = SQL & ", " & CSng(O.Value).ToString(System.Globalization.CultureInfo.InvariantCulture)
+                    Dim V As Single = CSng(O.Value)
+                    If Single.IsInfinity(V) Or Single.IsNaN(V) Then
+                        SQL = SQL & ", 0"
+                    Else
+                        SQL = SQL & ", " & V.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                    End If
                 End If
 
             Else
