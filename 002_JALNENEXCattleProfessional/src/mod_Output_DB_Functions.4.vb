@@ -551,8 +551,8 @@ Partial Module mod_Output_DB_Functions
             'Now time to add it in
             If Not Fd_C.Password = "" Then
                 ' This is the composite counterpart of the PWD insert above, with the same 18
-                ' columns and order. The only difference is that Booleans here go through
-                ' CStr, which also gives the text True or False.
+                ' columns and order. IsComposite is True here, and Booleans go through CStr,
+                ' which also gives the text True or False.
                 CmdText = "INSERT INTO FarmFeeds " & _
                            "(FeedName, " & _
                            "Source, " & _
@@ -578,7 +578,7 @@ Partial Module mod_Output_DB_Functions
                            "'" & Farm_Feed_Text(Fd_C.SourceID) & "', " & _
                            "'" & Farm_Feed_Text(Fd_C.Mill_ID) & "', " & _
                            "#" & To_US_Date_Format(CaptureDate) & "#, " & _
-                           "" & CStr(False) & ", " & _
+                           "" & CStr(True) & ", " & _
                            "" & CStr(Fd_C.Unlockable) & ", " & _
                            "" & Fd_C.WorkingPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & _
                            "" & CStr(True) & ", " & _
@@ -618,7 +618,7 @@ Partial Module mod_Output_DB_Functions
                            "'" & Farm_Feed_Text(Fd_C.SourceID) & "', " & _
                            "'" & Farm_Feed_Text(Fd_C.Mill_ID) & "', " & _
                            "#" & To_US_Date_Format(CaptureDate) & "#, " & _
-                           "" & CStr(False) & ", " & _
+                           "" & CStr(True) & ", " & _
                            "" & CStr(Fd_C.Unlockable) & ", " & _
                            "" & Fd_C.WorkingPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & _
                            "" & CStr(True) & ", " & _
