@@ -269,6 +269,7 @@ Partial Module mod_Output_DB_Functions
         RDR = CMD.ExecuteReader
         ' With no matching row the dictionary is returned empty. If more than one row matches, Add
         ' meets a key that is already present and throws.
+        Try
         While RDR.Read()
 
             ' Enum values for each column in each row and assign to object variables. Assign value to output.
@@ -300,8 +301,8 @@ Partial Module mod_Output_DB_Functions
                         Else
 
                             ' A null field is DBNull, not Nothing. It fails IsNumeric and IsDate,
-                            ' reaches this conversion and throws.
-                            Outputs.Add(Field_Name, CType(Field_Value, String))
+                            ' reaches this conversion and is stored as an empty string.
+                            Outputs.Add(Field_Name, Convert.ToString(Field_Value))
 
                         End If
 
@@ -310,9 +311,10 @@ Partial Module mod_Output_DB_Functions
                 Next
             End If
         End While
-
+        Finally
         ' Close data reader before returning.
         RDR.Close()
+        End Try
 
 
         Return Outputs
@@ -348,6 +350,7 @@ Partial Module mod_Output_DB_Functions
 
         ' Get data reader and read query.
         RDR = CMD.ExecuteReader
+        Try
         While RDR.Read()
 
             ' Enum values for each column in each row and assign to object variables. Assign value to output.
@@ -362,18 +365,19 @@ Partial Module mod_Output_DB_Functions
                         Field_Value = Nothing
                     End Try
 
-                    If Not IsNothing(Field_Value) Then
-                        ' A null field reaches this point as DBNull, which cannot be converted to
-                        ' Single, so the function throws.
+                    If Not IsNothing(Field_Value) AndAlso Not IsDBNull(Field_Value) Then
+                        ' A null field arrives as DBNull, which cannot be converted to Single,
+                        ' so it is left out of the dictionary.
                         Outputs.Add(Field_Name, CType(Field_Value, Single))
                     End If
 
                 Next
             End If
         End While
-
+        Finally
         ' Close data reader before returning.
         RDR.Close()
+        End Try
 
         Return Outputs
 
@@ -412,24 +416,27 @@ Partial Module mod_Output_DB_Functions
 
         ' Get data reader and read query.
         RDR = CMD.ExecuteReader
+        Try
         While RDR.Read()
 
             ' Enum values for each column in each row and assign to object variables. Assign value to output.
-            Feed_Name = RDR.Item("FeedName")
-            Feed_Source = RDR.Item("Source")
-            Feed_Source_ID = RDR.Item("SourceID")
-            Mill_ID = RDR.Item("Mill_ID")
+            Feed_Name = Convert.ToString(RDR.Item("FeedName"))
+            Feed_Source = Convert.ToString(RDR.Item("Source"))
+            Feed_Source_ID = Convert.ToString(RDR.Item("SourceID"))
+            Mill_ID = Convert.ToString(RDR.Item("Mill_ID"))
+            If IsDBNull(RDR.Item("DMFed")) Then Continue While
             Feed_DMI = RDR.Item("DMFed")
             ' Feeds are keyed by the ID built from name, source, source ID and mill ID, so two
-            ' ration rows that give the same ID throw on Add. A null in any of the five columns
-            ' read above throws on assignment.
+            ' ration rows that give the same ID throw on Add. A null text column is read as an
+            ' empty string, and a row with a null DMFed is skipped.
             Feed_ID = GetFeedID(Feed_Name, Feed_Source, Feed_Source_ID, Mill_ID)
             Outputs.Add(Feed_ID, Feed_DMI)
 
         End While
-
+        Finally
         ' Close data reader before returning.
         RDR.Close()
+        End Try
 
         Return Outputs
 
@@ -563,8 +570,10 @@ Partial Module mod_Output_DB_Functions
 
             ' Get data reader.
             RDR = CMD.ExecuteReader
+            Dim Has_Rows As Boolean = RDR.HasRows
+            RDR.Close()
 
-            If RDR.HasRows Then Return True
+            If Has_Rows Then Return True
 
             ' Return false when no rows exist.
             Return False
