@@ -89,7 +89,7 @@ Module mod_Program_Updates_S3
                 Response = MsgBox(Msg, Style, Title)
                 If Response = MsgBoxResult.Yes Then
                     Try
-                        Process.Start("http://s3.amazonaws.com/files.vendor.example/assets/JALNENEX.Cattle.Professional%20Setup.exe")
+                        Process.Start("https://s3.amazonaws.com/files.vendor.example/assets/JALNENEX.Cattle.Professional%20Setup.exe")
                     Catch
                         Msg = RM.GetString("Could not open link.") & "  " & RM.GetString("Please ensure that you have a valid internet connection, and try again.")
                         Style = MsgBoxStyle.Information
