@@ -8,7 +8,8 @@ Partial Module mod_RationOuputFunctions
 
     Public Sub Load_Ration_Output_Templates()
         RO_Templates = New List(Of clsRationOutputTemplate)
-        RO_Templates_Folder_Path.Replace("\\", "\")
+        ' The first character is kept as it is, so a network path keeps its leading "\\".
+        RO_Templates_Folder_Path = Left(RO_Templates_Folder_Path, 1) & Mid(RO_Templates_Folder_Path, 2).Replace("\\", "\")
         'Load Ration Ouput Tempate Info
         For Each File As String In My.Computer.FileSystem.GetFiles(RO_Templates_Folder_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jalnenex_ro_template")
             RO_Templates.Add(Load_Ration_Outputs_Template(File))
@@ -18,21 +19,22 @@ Partial Module mod_RationOuputFunctions
 
     Public Sub Save_Ration_Outputs_Template(RO_Template As clsRationOutputTemplate)
         Dim RO_Template_Path As String = RO_Templates_Folder_Path & "\" & RO_Template.Name & ".jalnenex_ro_template"
-        Dim FS As New FileStream(RO_Template_Path, FileMode.Create, FileAccess.Write, FileShare.None)
-        Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
-        BF.Serialize(FS, RO_Template)
-        FS.Close()
+        Using FS As New FileStream(RO_Template_Path, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            BF.Serialize(FS, RO_Template)
+            FS.Close()
+        End Using
     End Sub
 
     Public Function Load_Ration_Outputs_Template(RO_Template_PathName As String) As clsRationOutputTemplate
 
         If File.Exists(RO_Template_PathName) Then
-            Dim FS As FileStream
-            FS = File.OpenRead(RO_Template_PathName)
-            Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Dim Template As clsRationOutputTemplate = BF.Deserialize(FS)
-            FS.Close()
-            Return Template
+            Using FS As FileStream = File.OpenRead(RO_Template_PathName)
+                Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim Template As clsRationOutputTemplate = BF.Deserialize(FS)
+                FS.Close()
+                Return Template
+            End Using
         Else
             Return Nothing
         End If
