@@ -607,7 +607,7 @@ Partial Module mod_RationOuputFunctions
             Case "K Added (g)"
                 Return CInt(Ration_Outputs_Enum.K_Added)
             Case "Mg Added (g)"
-                Return CInt(Ration_Outputs_Enum.Mn_Added)
+                Return CInt(Ration_Outputs_Enum.Mg_Added)
             Case "S Added (g)"
                 Return CInt(Ration_Outputs_Enum.S_Added)
             Case "Na Added (g)"
