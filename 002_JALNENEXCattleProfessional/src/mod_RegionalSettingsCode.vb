@@ -126,7 +126,7 @@ Partial Module mod_RegionalSettingsCode
             ' system culture either way.
             If curCulture.Parent.EnglishName.Contains("Chinese") Then
                 If CompanyID = "Contoso Asia" OrElse SecondaryCompanyID = "Contoso Asia" Then
-                    My.Settings.Language = curCulture.Parent.EnglishName
+                    My.Settings.Language = "Chinese"
                     My.Settings.Save()
                 Else
                     My.Settings.Language = "English"
