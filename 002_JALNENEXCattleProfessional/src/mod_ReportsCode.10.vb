@@ -153,8 +153,16 @@ Partial Module mod_ReportsCode
                 Else
                     ' Without milk, cost is per unit of gain. The first figure uses inputted ADG
                     ' and the second uses the lower of the ME- and MP-allowable gains.
-                    strCostPerUnit = My.Settings.CurrencyUnits & " " & Format(C.Ration.Recipe.TotalCost(C.TotalDMFed) / DisplayWeight(C.ADG), "0.00")
-                    strECMFG = My.Settings.CurrencyUnits & " " & Format(C.Ration.Recipe.TotalCost(C.TotalDMFed) / DisplayWeight(Math.Min(C.ME_AllowableGain, C.MP_AllowableGain)), "0.00")
+                    If C.ADG > 0 Then
+                        strCostPerUnit = My.Settings.CurrencyUnits & " " & Format(C.Ration.Recipe.TotalCost(C.TotalDMFed) / DisplayWeight(C.ADG), "0.00")
+                    Else
+                        strCostPerUnit = RM.GetString("N/A")
+                    End If
+                    If Math.Min(C.ME_AllowableGain, C.MP_AllowableGain) > 0 Then
+                        strECMFG = My.Settings.CurrencyUnits & " " & Format(C.Ration.Recipe.TotalCost(C.TotalDMFed) / DisplayWeight(Math.Min(C.ME_AllowableGain, C.MP_AllowableGain)), "0.00")
+                    Else
+                        strECMFG = RM.GetString("N/A")
+                    End If
                 End If
             Else
                 strCostPerHeadPerDay = RM.GetString("N/A")
@@ -877,7 +885,7 @@ Partial Module mod_ReportsCode
                         HeightTemp = HeightTemp + 0.4
                     Else
                         .Rows(i).Height = New Unit(0.6, UnitTypeEnum.Inch)
-                        HeightTemp = HeightTemp + 0.4
+                        HeightTemp = HeightTemp + 0.6
                     End If
                 Next
                 .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Left
