@@ -433,10 +433,10 @@ Partial Module mod_ReportsCode
             .Cols(10).Style.TextAlignHorz = AlignHorzEnum.Right
             .Cols(11).Style.TextAlignHorz = AlignHorzEnum.Right
 
-            ' A zero-width white left border is set on columns 2 and 8. The grid lines applied at
+            ' A zero-width white left border is set on columns 2 and 9. The grid lines applied at
             ' the end of the method are set separately.
             .Cols(2).Style.Borders.Left = New LineDef(New Unit(0, UnitTypeEnum.Inch), Color.White)
-            .Cols(8).Style.Borders.Left = New LineDef(New Unit(0, UnitTypeEnum.Inch), Color.White)
+            .Cols(9).Style.Borders.Left = New LineDef(New Unit(0, UnitTypeEnum.Inch), Color.White)
             Dim Height As Single = 0
             ' Every row is 0.5 in tall and the total is summed in step, so 25 rows give a 12.5 in
             ' table height.
