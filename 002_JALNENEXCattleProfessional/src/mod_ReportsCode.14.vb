@@ -18,12 +18,12 @@ Partial Public Module mod_ReportsCode
                 .Cells(0, 0).Text = RM.GetString("Additive")
                 .Cells(0, 1).Text = RM.GetString("Total Dietary Amount")
                 .Cells(0, 2).Text = RM.GetString("Diet Concentration")
-                .Cells(0, 2).SpanCols = 2
+                .Cells(0, 2).SpanCols = 1
             Else
                 .Cells(0, 0).Text = RM.GetString("Additive")
                 .Cells(0, 1).Text = RM.GetString("Total")
                 .Cells(0, 2).Text = RM.GetString("Diet Conc.")
-                .Cells(0, 2).SpanCols = 2
+                .Cells(0, 2).SpanCols = 1
             End If
 
             'Center text Additive
@@ -89,7 +89,7 @@ Partial Public Module mod_ReportsCode
                 .Cells(15, 1).Text = Format(C.GIT.Amprolium_Total, "0.00") & " " & RM.GetString("mg")
                 .Cells(16, 1).Text = Format(C.GIT.Bambermycin_Total, "0.00") & " " & RM.GetString("mg")
                 .Cells(17, 1).Text = Format(C.GIT.Fenbendazole_Total, "0.00") & " " & RM.GetString("mg")
-                .Cells(18, 1).Text = Format(C.GIT.MGA_Total, "0.00") & " " & RM.GetString("cfu")
+                .Cells(18, 1).Text = Format(C.GIT.MGA_Total, "0.00") & " " & RM.GetString("mg")
                 .Cells(19, 1).Text = Format(C.GIT.Neomycin_Base_Total, "0.00") & " " & RM.GetString("mg")
                 .Cells(20, 1).Text = Format(C.GIT.Rabon_Total, "0.00") & " " & RM.GetString("mg")
                 .Cells(21, 1).Text = Format(C.GIT.Rumatel_Total, "0.00") & " " & RM.GetString("mg")
@@ -119,7 +119,7 @@ Partial Public Module mod_ReportsCode
                 .Cells(15, 2).Text = Format(C.GIT.Amprolium_DietConc, "0.00") & " " & RM.GetString("ppm")
                 .Cells(16, 2).Text = Format(C.GIT.Bambermycin_DietConc, "0.00") & " " & RM.GetString("ppm")
                 .Cells(17, 2).Text = Format(C.GIT.Fenbendazole_DietConc, "0.00") & " " & RM.GetString("ppm")
-                .Cells(18, 2).Text = Format(C.GIT.MGA_DietConc, "0.00") & " " & RM.GetString("cfu/kg")
+                .Cells(18, 2).Text = Format(C.GIT.MGA_DietConc, "0.00") & " " & RM.GetString("ppm")
                 .Cells(19, 2).Text = Format(C.GIT.Neomycin_Base_DietConc, "0.00") & " " & RM.GetString("ppm")
                 .Cells(20, 2).Text = Format(C.GIT.Rabon_DietConc, "0.00") & " " & RM.GetString("ppm")
                 .Cells(21, 2).Text = Format(C.GIT.Rumatel_DietConc, "0.00") & " " & RM.GetString("ppm")
