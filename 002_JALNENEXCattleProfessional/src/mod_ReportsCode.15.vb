@@ -29,11 +29,11 @@ Partial Module mod_ReportsCode
 
             .Cells(0, 0).SpanRows = 3
             .Cells(0, 3).Text = RM.GetString("MP")
-            .Cells(0, 3).SpanCols = 2
-            .Cells(0, 5).Text = RM.GetString("MP AA Supply")
-            .Cells(0, 5).SpanCols = 4
-            .Cells(0, 9).Text = RM.GetString("Duodenal AA Flow")
-            .Cells(0, 9).SpanCols = 3
+            .Cells(0, 3).SpanCols = 3
+            .Cells(0, 6).Text = RM.GetString("MP AA Supply")
+            .Cells(0, 6).SpanCols = 4
+            .Cells(0, 10).Text = RM.GetString("Duodenal AA Flow")
+            .Cells(0, 10).SpanCols = 3
 
             .Cells(1, 1).Text = RM.GetString("Recommended") : .Cells(2, 1).Text = ""
             .Cells(1, 2).Text = RM.GetString("Rulquin Ratio") : .Cells(2, 2).Text = ""
