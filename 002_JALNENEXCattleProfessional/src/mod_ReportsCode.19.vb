@@ -105,6 +105,8 @@ Partial Module mod_ReportsCode
                     ElseIf TypeOf (RR.Feeds(AA)) Is clsComposite Then
                         ID = CType(RR.Feeds(AA), clsComposite).ID
                         ingredText = CType(RR.Feeds(AA), clsComposite).Name
+                    Else
+                        Continue For
                     End If
 
                     A = A + 1
@@ -354,11 +356,19 @@ Partial Module mod_ReportsCode
                             Case 1
                                 ' This is the share of crude protein. For example, Prot_A 4 with
                                 ' CP 16 gives 25.
-                                A_Acc = feeds.Prot_A / feeds.CP * 100
-                                B1_Acc = feeds.Prot_B1 / feeds.CP * 100
-                                B2_Acc = feeds.Prot_B2 / feeds.CP * 100
-                                B3_Acc = feeds.Prot_B3 / feeds.CP * 100
-                                C_Acc = feeds.Prot_C / feeds.CP * 100
+                                If feeds.CP = 0 Then
+                                    A_Acc = 0
+                                    B1_Acc = 0
+                                    B2_Acc = 0
+                                    B3_Acc = 0
+                                    C_Acc = 0
+                                Else
+                                    A_Acc = feeds.Prot_A / feeds.CP * 100
+                                    B1_Acc = feeds.Prot_B1 / feeds.CP * 100
+                                    B2_Acc = feeds.Prot_B2 / feeds.CP * 100
+                                    B3_Acc = feeds.Prot_B3 / feeds.CP * 100
+                                    C_Acc = feeds.Prot_C / feeds.CP * 100
+                                End If
                             Case 2
                                 ' The gram amount is the percent of DM times DM_Value times 1000.
                                 ' For example, Prot_A 4 and DM_Value 2.5 give 0.04 * 2.5 * 1000 =
@@ -387,6 +397,8 @@ Partial Module mod_ReportsCode
                         ' C_Acc keep the previous feed's values, but they are not printed on this
                         ' row.
                         UseFeedTotals = True
+                    Else
+                        Continue For
                     End If
 
                     N = N + 1
