@@ -336,6 +336,7 @@ Partial Module mod_ReportsCode
 
                     Else
                         '-- residues
+                        Continue For
                     End If
 
                     '-- Add feed (or composite animal) name to table
