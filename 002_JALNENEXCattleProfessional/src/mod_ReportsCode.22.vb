@@ -150,12 +150,12 @@ Partial Module mod_ReportsCode
                     ' These guards keep a zero intake or zero flow from printing Infinity or NaN,
                     ' since Single division by zero does not throw.
                     If DMIntake > 0 Then
-                        DPDM = (DuoPrt / DMIntake) * 100
+                        DPDM = (DuoPrt / (DMIntake * 1000)) * 100
                     Else
                         DPDM = 0
                     End If
                     If DMIntake > 0 Then
-                        RUPDM = (DuoDig / DMIntake) * 100
+                        RUPDM = (DuoDig / (DMIntake * 1000)) * 100
                     Else
                         RUPDM = 0
                     End If
