@@ -456,10 +456,10 @@ Partial Module mod_ReportsCode
                     ' change too.
                     Case 1, 5, 12, 18
                         .Rows(i).Height = New Unit(0.15, UnitTypeEnum.Inch)
-                        TableHeight = TableHeight + 0.1
+                        TableHeight = TableHeight + 0.15
                     Case Else
                         .Rows(i).Height = New Unit(0.5, UnitTypeEnum.Inch)
-                        TableHeight = TableHeight + 0.45
+                        TableHeight = TableHeight + 0.5
                 End Select
             Next
             .Width = New Unit(5.5, UnitTypeEnum.Inch)
