@@ -35,7 +35,11 @@ Partial Module mod_ReportsCode
         ' The summed A4, B1, B2 and B3 totals are divided by 1000 before dividing by TotalDMFed,
         ' as the EE, LCFA and TDN rows also do. For example, totals of 5000 with 20 fed give 5 /
         ' 20 * 100 = 25.0.
-        Concs.Add(Format(((C.GIT.Rumen.TotalRDCA4 + C.GIT.Rumen.TotalRDCB1 + C.GIT.Rumen.TotalRDCB2 + C.GIT.Rumen.TotalRDCB3) / 1000) / C.TotalDMFed * 100, "0.0"))
+        If C.TotalDMFed > 0 Then
+            Concs.Add(Format(((C.GIT.Rumen.TotalRDCA4 + C.GIT.Rumen.TotalRDCB1 + C.GIT.Rumen.TotalRDCB2 + C.GIT.Rumen.TotalRDCB3) / 1000) / C.TotalDMFed * 100, "0.0"))
+        Else
+            Concs.Add("0.0")
+        End If
         ConcUnits.Add(RM.GetString("%DM"))
         '----------------------------------------
         ComponentNames.Add(RM.GetString("CHO Ferm."))
