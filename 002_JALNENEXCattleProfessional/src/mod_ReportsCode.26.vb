@@ -135,6 +135,8 @@ Partial Module mod_ReportsCode
                     ElseIf TypeOf Ration.Feeds(I) Is clsComposite Then
                         ID = CType(Ration.Feeds(I), clsComposite).ID
                         Feed = "Composite"
+                    Else
+                        Continue For
                     End If
                     Select Case Feed
                         Case "Forage"
@@ -263,7 +265,7 @@ Partial Module mod_ReportsCode
                         ht += 0.5
                     Case Else
                         .Rows(I).Height = New Unit(0.75, UnitTypeEnum.Inch)
-                        ht += 0.5
+                        ht += 0.75
                 End Select
             Next
 
@@ -272,7 +274,7 @@ Partial Module mod_ReportsCode
             If Show_Cost_per_Head And Show_Price_per_Ton Then
                 .Width = New Unit(9.59 * WidFactor, UnitTypeEnum.Inch)
             ElseIf Not Show_Cost_per_Head And Not Show_Price_per_Ton Then
-                .Width = New Unit(7.59 * WidFactor, UnitTypeEnum.Inch)
+                .Width = New Unit(7.49 * WidFactor, UnitTypeEnum.Inch)
             ElseIf Show_Cost_per_Head Then
                 .Width = New Unit(8.59 * WidFactor, UnitTypeEnum.Inch)
             Else
