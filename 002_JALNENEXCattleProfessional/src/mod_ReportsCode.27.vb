@@ -106,7 +106,7 @@ Partial Module mod_ReportsCode
 
         Names.Add(RM.GetString("Forage") & " " & RM.GetString("(%NDF)"))
         DM_Values.Add(Format(C.GIT.per_Forage_of_NDF * 100, "0.00"))
-        AF_Values.Add(Format(C.GIT.per_Forage_of_NDF * f * 100, "0.00"))
+        AF_Values.Add(Format(C.GIT.per_Forage_of_NDF * 100, "0.00"))
 
         Names.Add(RM.GetString("Forage NDF") & " " & RM.GetString("(%)"))
         DM_Values.Add(Format(C.GIT.ForageNDFConc * 100, "0.00"))
@@ -114,7 +114,7 @@ Partial Module mod_ReportsCode
 
         Names.Add(RM.GetString("Forage NDF") & " " & RM.GetString("(%BW)"))
         DM_Values.Add(Format(C.GIT.per_Forage_of_BW * 100, "0.00"))
-        AF_Values.Add(Format(C.GIT.per_Forage_of_BW * f * 100, "0.00"))
+        AF_Values.Add(Format(C.GIT.per_Forage_of_BW * 100, "0.00"))
 
         Names.Add(RM.GetString("peNDF") & " " & RM.GetString("(%)"))
         DM_Values.Add(Format(C.GIT.peNDFConc * 100, "0.00"))
@@ -122,7 +122,7 @@ Partial Module mod_ReportsCode
 
         Names.Add(RM.GetString("Lignin") & " (%NDF)")
         DM_Values.Add(Format(C.GIT.LigninConc * 100, "0.00"))
-        AF_Values.Add(Format(C.GIT.LigninConc * f * 100, "0.00"))
+        AF_Values.Add(Format(C.GIT.LigninConc * 100, "0.00"))
 
         Names.Add(RM.GetString("NFC") & " " & RM.GetString("(%)"))
         DM_Values.Add(Format(C.GIT.DietNFCConc * 100, "0.00"))
