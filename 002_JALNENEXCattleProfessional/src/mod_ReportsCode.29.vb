@@ -100,7 +100,7 @@ Partial Module mod_ReportsCode
                 .Cells(10, 0).Text = RM.GetString("C18:2")
                 .Cells(11, 0).Text = RM.GetString("C18:3")
                 .Cells(12, 0).Text = RM.GetString("Other")
-                .Cells(12, 0).Text = RM.GetString("Ration")
+                .Cells(13, 0).Text = RM.GetString("Ration")
                 .Cells(15, 0).Text = RM.GetString("Total Unsaturate")
                 .Cells(16, 0).Text = RM.GetString("Total Unsaturate") + " " + RM.GetString("(%DM)")
                 .Cells(17, 0).Text = RM.GetString("Total Saturate Intake")
@@ -123,15 +123,10 @@ Partial Module mod_ReportsCode
                 Dim Total_Unsaturate As Single = C.GIT.Total_C16_1_Intake + C.GIT.Total_C18_1_Trans_Intake + _
                                                         C.GIT.Total_C18_1_Cis_Intake + C.GIT.Total_C18_2_Intake + _
                                                         C.GIT.Total_C18_3_Intake
-                ' Saturate intake is the sum of every intake value in rows 3 to 13 of column 1,
-                ' minus the unsaturated total above. For example, a sum of 520 g/d with 210 g/d
-                ' unsaturated leaves 310 g/d.
-                Dim Total_SFA_Intake As Single = C.GIT.Total_C12_0_Intake + C.GIT.Total_C14_0_Intake + _
-                                            C.GIT.Total_C16_0_Intake + C.GIT.Total_C16_1_Intake + _
-                                            C.GIT.Total_C18_0_Intake + C.GIT.Total_C18_1_Trans_Intake + _
-                                            C.GIT.Total_C18_1_Cis_Intake + C.GIT.Total_C18_2_Intake + _
-                                            C.GIT.Total_C18_3_Intake + C.GIT.Total_OtherLipid_Intake + _
-                                            C.GIT.Total_LCFA_Intake - Total_Unsaturate
+                ' Saturate intake is the long-chain fatty acid total (row 13 of column 1) minus
+                ' the unsaturated total above, as on the recipe screen. For example, 520 g/d
+                ' LCFA with 210 g/d unsaturated leaves 310 g/d.
+                Dim Total_SFA_Intake As Single = C.GIT.Total_LCFA_Intake - Total_Unsaturate
                 ' Grams of unsaturated acid over grams of dry matter fed, as a percent. For
                 ' example, 250 g/d unsaturated on 20 kg DM gives 250 / 20000 * 100 = 1.25 %DM.
                 ' This is Single division, so zero dry matter gives Infinity or NaN rather than an
@@ -422,7 +417,7 @@ Partial Module mod_ReportsCode
                                 ' plain feed, prints as "n/a_" in column 1.
                                 FatID = -999
 
-                                Select Case My.Settings.FattyAcidsTabOption
+                                Select Case TableType
                                     Case 0
                                         C12_0 = (Composite.C12_0 / 100) * (Composite.TFA_DM / 100) * (FeedAmount * 1000)
                                         C14_0 = (Composite.C14_0 / 100) * (Composite.TFA_DM / 100) * (FeedAmount * 1000)
@@ -484,6 +479,8 @@ Partial Module mod_ReportsCode
                                         otherLipid = (C.GIT.LowerTract.Absorbed_Other(FeedKey) / C.GIT.LowerTract.Duodenal_Other(FeedKey)) * 100
                                         Total = (C.GIT.LowerTract.Absorbed_FA(FeedKey) / C.GIT.LowerTract.Duodenal_FA(FeedKey)) * 100
                                 End Select
+                            Else
+                                Continue For
                             End If
                             ' Feed i goes in row i + 2 because row 0 holds the title and row 1 the
                             ' column headers.
