@@ -250,7 +250,7 @@ Partial Module mod_ReportsCode
             Doc.PageLayout = PgLay
             ' DefaultZoom is a percentage: a setting of 100 gives a zoom factor of 1.0.
             F.PrintPreview.PreviewPane.ZoomFactor = CDbl(My.Settings.DefaultZoom) / 100
-            F.Text = RM.GetString("Batch Report") & " (" & C.Name & ")"
+            F.Text = RM.GetString("Batch Report")
 
             ' The page layout is assigned before the body is built, because ReportTitle reads
             ' Doc.PageLayout.PageSettings.Landscape.
