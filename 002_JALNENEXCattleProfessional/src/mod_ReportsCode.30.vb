@@ -64,8 +64,8 @@ Partial Module mod_ReportsCode
             Dim loc As clsLocation
             Dim CN As clsCattle
 
-            'Span the header cells into two rows
-            For c As Integer = 0 To 9
+            'Span the first header cell into two rows
+            For c As Integer = 0 To 0
                 .Cells(0, c).SpanRows = 2
             Next
 
