@@ -677,7 +677,7 @@ Partial Module mod_ReportsCode
 
             With frmReport
                 ' The title is appended to the form's existing text.
-                .Text &= RM.GetString("Feeding Sheet") & ": " & C.Name & " (" & C.Ration.Recipe.Name & ")"
+                .Text &= RM.GetString("Feeding Sheet") & ": " & C.Name & If(IsNothing(C.Ration.Recipe), "", " (" & C.Ration.Recipe.Name & ")")
                 ' The preview takes 85% of the main form's width and 88% of its height, so a 1000
                 ' × 800 client area gives 850 × 704.
                 .Size = New Size(0.85 * MainForm.ClientSize.Width, 0.88 * MainForm.ClientSize.Height)
