@@ -26,6 +26,7 @@ Partial Module mod_ReportsCode
         Dim myGroups As New List(Of Group_FeedReqs)
         Dim AllGrpsNum_int As Integer
         Dim myLocations As New List(Of Location_FeedReqs)
+        Dim allLocations As New List(Of Location_FeedReqs)
         Dim mFarm As New Farm_FeedReqs(Farm.Name)
         Dim LocationName_str As String
         Dim CattleGroupName_str As String
@@ -332,6 +333,7 @@ Partial Module mod_ReportsCode
 
             ' The farm head count includes every barn, not only the selected ones.
             mFarm.NumAnimals += tmpLoc.NumAnimals
+            allLocations.Add(tmpLoc)
 
         Next
 
@@ -340,16 +342,15 @@ Partial Module mod_ReportsCode
         'And make it so but adding their ydays together, then dividing by the number of Locations
         If TimeIncr = "per Cycle" Then
             Dim days_int As Integer = 0
-            ' This walks barn positions 0 to Farm.Locations.Count - 1 but reads myLocations, which
-            ' holds only the selected barns, so it relies on every barn being selected and kept in
-            ' farm order.
+            ' This walks barn positions 0 to Farm.Locations.Count - 1 and reads allLocations, which
+            ' holds every barn in farm order, selected or not.
             For index = 0 To Farm.Locations.Count - 1
                 If index = 0 Then
-                    days_int = myLocations(index).NumDays
+                    days_int = allLocations(index).NumDays
                 Else
-                    If days_int <> myLocations(index).NumDays Then mFarm.NumDaysAllSame = False
+                    If days_int <> allLocations(index).NumDays Then mFarm.NumDaysAllSame = False
                 End If
-                mFarm.NumDays += myLocations(index).NumDays
+                mFarm.NumDays += allLocations(index).NumDays
             Next
             ' Average over barns; barns at 120 and 140 days give 260 / 2 = 130.
             mFarm.NumDays = mFarm.NumDays / Farm.Locations.Count
@@ -454,17 +455,18 @@ Partial Module mod_ReportsCode
             'Count the number of 0's for this decimal
             'then use the largest decimalPlacesStr for the format for costs per Cycle total fields
             Select Case decimalPlacesStr
+                Case "0"
                 Case "0.0"
                     If largestDecimalPlaceStr = "0" Then largestDecimalPlaceStr = "0.0"
                 Case "0.00"
                     If largestDecimalPlaceStr = "0" Or largestDecimalPlaceStr = "0.0" Then largestDecimalPlaceStr = "0.00"
                 Case "0.000"
-                    If largestDecimalPlaceStr = "0.0000" Then
+                    If largestDecimalPlaceStr = "0.0000" Or largestDecimalPlaceStr = "0.00000" Or largestDecimalPlaceStr = "0.000000" Then
                     Else
                         largestDecimalPlaceStr = "0.000"
                     End If
                 Case "0.0000"
-                    If largestDecimalPlaceStr = "0.00000" Then
+                    If largestDecimalPlaceStr = "0.00000" Or largestDecimalPlaceStr = "0.000000" Then
                     Else
                         largestDecimalPlaceStr = "0.0000"
                     End If
@@ -1067,7 +1069,7 @@ Partial Module mod_ReportsCode
 
                 'Set the Text Stueff
                 Dim RowEnd_int As Integer
-                If ShowCosts Then RowEnd_int = 3 Else RowEnd_int = 2
+                RowEnd_int = 3
                 For RowNum As Integer = 0 To RowEnd_int
                     For ColNum As Integer = 0 To .Cols.Count - 1
                         .Cells(RowNum, ColNum).Style.TextAlignHorz = AlignHorzEnum.Center
