@@ -41,6 +41,7 @@ Partial Module mod_ReportsCode
 
         Dim GroupArr As New List(Of Group_Excretion)
         Dim LocationArr As New List(Of Location_Excretion)
+        Dim AllLocArr As New List(Of Location_Excretion)
         ' The farm object is named after Farm.Name, which appears as the farm table's row label.
         Dim FarmObj As New Farm_Excretion(Farm.Name)
 
@@ -262,6 +263,8 @@ Partial Module mod_ReportsCode
                     End If
                 End If
 
+                AllLocArr.Add(Loc_Manure)
+
                 'Save Location Totals
                 If Locations.Contains(curLoc) Then
                     LocationArr.Add(Loc_Manure)
@@ -280,18 +283,18 @@ Partial Module mod_ReportsCode
                 End If
             Next
             ' In per Cycle mode, the farm's # Days comes from the location day counts stored in
-            ' LocationArr. NumDaysAllSame is cleared when those counts differ.
+            ' AllLocArr. NumDaysAllSame is cleared when those counts differ.
             If TimeIncr = "per Cycle" Then
                 Dim FarmNumDays As Integer = 0
                 For i = 0 To Farm.Locations.Count - 1
                     If i = 0 Then
-                        FarmNumDays = LocationArr(i).NumDays
-                    ElseIf FarmNumDays <> LocationArr(i).NumDays Then
+                        FarmNumDays = AllLocArr(i).NumDays
+                    ElseIf FarmNumDays <> AllLocArr(i).NumDays Then
                         FarmObj.NumDaysAllSame = False
                     End If
-                    FarmObj.NumDays += LocationArr(i).NumDays
+                    FarmObj.NumDays += AllLocArr(i).NumDays
                 Next
-                FarmObj.NumDays = FarmObj.NumDays / Farm.Locations.Count - 1
+                FarmObj.NumDays = FarmObj.NumDays / Farm.Locations.Count
             End If
             MultiGroupReport.ProgressBar.Value += 1
 
