@@ -381,7 +381,7 @@ Partial Module mod_ReportsCode
                                 FT = "MinVit"
                             ElseIf FT.Contains("Additive") = True Then
                                 FT = "MinVit"
-                            ElseIf FT = "Composites" Then
+                            ElseIf FT.Contains("Composite") = True Then
                                 FT = "Composite"
                             Else
                                 FT = "Conc"
@@ -430,7 +430,7 @@ Partial Module mod_ReportsCode
                     RColAmtWidth = 2
                 Case 2
                     RColWidth = 6
-                    RColAmtWidth = 4
+                    RColAmtWidth = 2
                 Case 3
                     RColWidth = 5.5
                     RColAmtWidth = 1.5
