@@ -46,11 +46,11 @@ Partial Module mod_ReportsCode
 
 
 			Dim j As Integer
+			Dim outputRows As New Dictionary(Of String, Integer)
 			For counter = 0 To n - 1
 				RS = RationShots(counter)
-                ' Rows are numbered again for each scenario, and the label in column 0 is
-                ' rewritten by every scenario. Labels and values line up only when every scenario
-                ' has the same visible outputs in the same order.
+                ' Each visible output keeps one row, shared by all scenarios, in the order the
+                ' outputs first appear, so values line up with their labels.
                 ii = 0
 				If RS.RecipeOutputs.Count > 0 Then
 					For j = 0 To RS.RecipeOutputs.Count - 1
@@ -58,7 +58,10 @@ Partial Module mod_ReportsCode
 						Dim rationOutputName = rationOutput.Output
 						RatLabel = Get_Ration_Output_Label(RS, rationOutputName)                       'get ration output label
 						If rationOutput.Visible = True Then
-							ii += 1                                                    'increment ii
+							If Not outputRows.TryGetValue(rationOutputName, ii) Then
+								ii = outputRows.Count + 1                              'new row for this output
+								outputRows.Add(rationOutputName, ii)
+							End If
 							ValFormat = "0.00"                                        'value format
 							RatValue = Get_Ration_Output_Value(rationOutputName, RS)
 							'----------Entering label and value for rations in custom output and then checking to see if they should be on this list.
