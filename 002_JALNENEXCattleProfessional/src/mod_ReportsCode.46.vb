@@ -83,7 +83,7 @@ Partial Module mod_ReportsCode
 		strReportFooter = strReportFooter.Replace(RM.GetString("_(Fax)_"), My.Settings.UserFax)
 		strReportFooter = strReportFooter.Replace(RM.GetString("_(EMail)_"), My.Settings.UserEmail)
 		strReportFooter = strReportFooter.Replace(RM.GetString("_(Company Fax)_"), My.Settings.CompanyFax)
-		strReportFooter = strReportFooter.Replace(RM.GetString("_(Recipe Name)_"), Farm.Name)
+		strReportFooter = strReportFooter.Replace(RM.GetString("_(Recipe Name)_"), "")
 		strReportFooter = strReportFooter.Replace(RM.GetString("_(Program Version)_"), RM.GetString("Version") & " " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build)
 
 		Dim oTable As New C1.C1Preview.RenderTable
@@ -190,13 +190,15 @@ Partial Module mod_ReportsCode
 
 		CRT = Multi_Group_CR_Table(Groups, CR)
 
-		CRT.X = New Unit(intReportWidth, UnitTypeEnum.Cm)
-		CRT.Y = New Unit(ReportHeaderLines, UnitTypeEnum.Cm)
-		CRT.Style.FlowAlign = FlowAlignEnum.Center
-		' Tall tables break across pages. Wide tables split only when they do not fit.
-		CRT.SplitVertBehavior = SplitBehaviorEnum.SplitIfLarge
-		CRT.SplitHorzBehavior = SplitBehaviorEnum.SplitIfNeeded
-		Report.Body.Children.Add(CRT)
+		If CRT IsNot Nothing Then
+			CRT.X = New Unit(intReportWidth, UnitTypeEnum.Cm)
+			CRT.Y = New Unit(ReportHeaderLines, UnitTypeEnum.Cm)
+			CRT.Style.FlowAlign = FlowAlignEnum.Center
+			' Tall tables break across pages. Wide tables split only when they do not fit.
+			CRT.SplitVertBehavior = SplitBehaviorEnum.SplitIfLarge
+			CRT.SplitHorzBehavior = SplitBehaviorEnum.SplitIfNeeded
+			Report.Body.Children.Add(CRT)
+		End If
 		Report.Generate()
 		If MultiGroupCustomReport.ProgressBar.Value < MultiGroupCustomReport.ProgressBar.Maximum Then
 			' Advances the bar to one below Maximum. For example, with 3 groups Maximum is 18, and
