@@ -61,7 +61,7 @@ Partial Module mod_ReportsCode
             HeaderTable.Cells(5, 0).Text = RM.GetString("Date") & ":  " & Now().ToShortDateString
             HeaderTable.Cells(3, 1).Text = RM.GetString("Sample ID") & ":  " & SampleID
             HeaderTable.Cells(4, 1).Text = RM.GetString("Sample Date") & ":  " & SampleDate
-            For j As Integer = 2 To 5
+            For j As Integer = 3 To 5
                 HeaderTable.Cells(j, 0).Style.Font = New Font(My.Settings.ProgramFont.Name, 12, FontStyle.Regular)
                 HeaderTable.Cells(j, 0).Style.TextAlignHorz = AlignHorzEnum.Center
                 HeaderTable.Cells(j, 0).Style.TextAlignVert = AlignVertEnum.Center
@@ -90,7 +90,7 @@ Partial Module mod_ReportsCode
             HeaderTable.Cells(4, 0).Text = RM.GetString("Date") & ":  " & Now().ToShortDateString
             HeaderTable.Cells(2, 1).Text = RM.GetString("Sample ID") & ":  " & SampleID
             HeaderTable.Cells(3, 1).Text = RM.GetString("Sample Date") & ":  " & SampleDate
-            For j As Integer = 3 To 4
+            For j As Integer = 2 To 4
                 HeaderTable.Cells(j, 0).Style.Font = New Font(My.Settings.ProgramFont.Name, 12, FontStyle.Regular)
                 HeaderTable.Cells(j, 0).Style.TextAlignHorz = AlignHorzEnum.Center
                 HeaderTable.Cells(j, 0).Style.TextAlignVert = AlignVertEnum.Center
@@ -191,7 +191,7 @@ Partial Module mod_ReportsCode
         ' DataCols holds the number of data rows (TableData.Count), and RCn holds the number of
         ' values in each row, taken from the first row.
         DataCols = TableData.Count
-        Dim RCn As Integer = TableData(0).Count
+        Dim RCn As Integer = If(TableData.Count > 0, TableData(0).Count, 0)
         With Tbl
             .Style.Font = New Font(TableFont.Name, TableFont.Size, FontStyle.Regular)
             'Add the row headers
