@@ -122,7 +122,7 @@ Partial Module mod_ReportsCode
         With Doc
             Dim Report_Title_Table As New RenderTable
             Dim Summary_Table As New RenderTable
-            Report_Title_Table = mod_ReportsCode.Report_Title_Table(Doc, RM.GetString("Ration Report") & ":  " & C.Name & " - " & C.Ration.Recipe.Name)
+            Report_Title_Table = mod_ReportsCode.Report_Title_Table(Doc, RM.GetString("Ration Report") & ":  " & C.Name & If(IsNothing(C.Ration.Recipe), "", " - " & C.Ration.Recipe.Name))
             Summary_Table = mod_ReportsCode.Summary_Table(Doc, C)
 
             .Body.Children.Add(Report_Title_Table)
@@ -133,8 +133,10 @@ Partial Module mod_ReportsCode
             Dim RR_Ingredient_Detail_Table As New RenderTable
             RR_Ingredient_Detail_Table = mod_ReportsCode.RR_Ingredient_Detail_Table(Doc, C)
 
-            .Body.Children.Add(RR_Ingredient_Detail_Table)
-            .Body.Children.Add(New RenderEmpty(New Unit(1, UnitTypeEnum.Cm)))
+            If RR_Ingredient_Detail_Table IsNot Nothing Then
+                .Body.Children.Add(RR_Ingredient_Detail_Table)
+                .Body.Children.Add(New RenderEmpty(New Unit(1, UnitTypeEnum.Cm)))
+            End If
 
             Dim Nutrients As List(Of String)
             Dim Units As List(Of String)
