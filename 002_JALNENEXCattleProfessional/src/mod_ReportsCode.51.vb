@@ -32,7 +32,7 @@ Partial Module mod_ReportsCode
 
         If IsNothing(C) Then Return Nothing
         If IsNothing(C.Ration) Then Return Nothing
-        If C.Ration.Feeds.Count = 0 Then Return Nothing
+        If C.Ration.NumFeeds = 0 Then Return Nothing
 
         ' 1000 and 2000 are the kilograms in a metric tonne and the pounds in a short ton.
         If My.Settings.Metric Then
@@ -56,9 +56,9 @@ Partial Module mod_ReportsCode
             AsFeds.Add(DMFed) : AsFedTons.Add(AsFed) : Costs.Add(Cost) : CostPerUnits.Add(CostPerUnit)
             ' AsFeds holds the dry matter fed and AsFedTons the as-fed amount, despite the names.
             ' Every later column and percentage depends on this pairing.
-            CostPers.Add((Cost / C.Ration.TotalCost) * 100)
-            ' A zero total cost makes this Single division give NaN or infinity rather than raise
-            ' an exception.
+            CostPers.Add(If(C.Ration.TotalCost <> 0, (Cost / C.Ration.TotalCost) * 100, 0))
+            ' A zero total cost gives a share of 0 rather than NaN or infinity from the Single
+            ' division.
             TotalFed += DMFed
         Next
 
@@ -66,7 +66,7 @@ Partial Module mod_ReportsCode
 
             ' DM is reused here as this ingredient's share of total dry matter fed. For example, 2
             ' lb out of 10 lb gives 20. AsFedPer is the matching share of the total as-fed amount.
-            DM = (AsFeds(i) / TotalFed) * 100 : AsFedPer = (AsFedTons(i) / TotalAsFed) * 100 : AsFedPers.Add(DM) : AFPers.Add(AsFedPer)
+            DM = If(TotalFed <> 0, (AsFeds(i) / TotalFed) * 100, 0) : AsFedPer = If(TotalAsFed <> 0, (AsFedTons(i) / TotalAsFed) * 100, 0) : AsFedPers.Add(DM) : AFPers.Add(AsFedPer)
 
             TotalDMPer += DM : TotalAsFedPer += AsFedPer
 
