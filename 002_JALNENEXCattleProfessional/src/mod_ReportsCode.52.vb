@@ -132,7 +132,7 @@ Partial Module mod_ReportsCode
             Labels.Add(RM.GetString("Lignin"))
             Units.Add(RM.GetString("%DM"))
             If .TotalDMFed > 0 Then
-                Values.Add(.GIT.Total_Lignin_Intake / .TotalDMFed * 100)
+                Values.Add(.GIT.Total_Lignin_perDM_Intake / .TotalDMFed * 100)
             Else
                 Values.Add(-999)
             End If
@@ -408,7 +408,11 @@ Partial Module mod_ReportsCode
             Units.Add(RM.GetString("%"))
             ' Gram totals are divided by 1000 before dividing by dry matter. For example, 8000 g
             ' over 20 gives 0.4, times 100 gives 40 %.
-            Values.Add(.GIT.Total_NFC_Intake / 1000 / .TotalDMFed * 100)
+            If .TotalDMFed > 0 Then
+                Values.Add(.GIT.Total_NFC_Intake / 1000 / .TotalDMFed * 100)
+            Else
+                Values.Add(-999)
+            End If
 
             Labels.Add(RM.GetString("Sugar (A2)"))
             Units.Add(RM.GetString("%DM"))
@@ -426,7 +430,11 @@ Partial Module mod_ReportsCode
 
             Labels.Add(RM.GetString("Fermentable CHO"))
             Units.Add(RM.GetString("%DM"))
-            Values.Add((.GIT.Rumen.TotalRDCA4 + .GIT.Rumen.TotalRDCB1 + .GIT.Rumen.TotalRDCB2 + .GIT.Rumen.TotalRDCB3) / 1000 / .TotalDMFed * 100)
+            If .TotalDMFed > 0 Then
+                Values.Add((.GIT.Rumen.TotalRDCA4 + .GIT.Rumen.TotalRDCB1 + .GIT.Rumen.TotalRDCB2 + .GIT.Rumen.TotalRDCB3) / 1000 / .TotalDMFed * 100)
+            Else
+                Values.Add(-999)
+            End If
 
             Labels.Add(RM.GetString("Fat Total"))
             Units.Add(RM.GetString("%DM"))
@@ -539,7 +547,11 @@ Partial Module mod_ReportsCode
 
             Labels.Add(RM.GetString("Se Added"))
             Units.Add(RM.GetString("ppm"))
-            Values.Add(.GIT.Se_Added / .TotalDMFed)
+            If .TotalDMFed > 0 Then
+                Values.Add(.GIT.Se_Added / .TotalDMFed)
+            Else
+                Values.Add(-999)
+            End If
 
             Labels.Add(RM.GetString("Vit A"))
             Units.Add(RM.GetString("KIU/day"))
