@@ -253,7 +253,7 @@ Partial Module mod_ReportsCode
             If Labels.Count Mod 2 = 0 Then
                 RowsPerColumn = CInt(Labels.Count / 2)
             Else
-                RowsPerColumn = CInt(Labels.Count / 2) + 1
+                RowsPerColumn = (Labels.Count \ 2) + 1
             End If
 
         End If
