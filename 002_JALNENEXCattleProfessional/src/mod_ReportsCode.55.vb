@@ -219,8 +219,8 @@ Partial Module mod_ReportsCode
                     .Cells.Item(myRowIndex, 7).Text = Format(DisplayPerTon(myPriceAmount(myIndex)), "0.00")
                     .Cells.Item(myRowIndex, 7).Style.TextAlignHorz = AlignHorzEnum.Right
 
-                    ' The closing underline goes on the row of the last feed in CompFeed.Feeds.
-                    If myIndex = CompFeed.Feeds.Count - 1 Then
+                    ' The closing underline goes on the row of the last feed that is printed.
+                    If myIndex = CompFeed.Feeds.Count - 1 OrElse (Exclude_Zero_Inclusion = True AndAlso myIndex = myAFAmount.FindLastIndex(Function(a) a > 0)) Then
 
                         'make the line under last type of result
                         .Cells.Item(myRowIndex, 2).Style.GridLines.Bottom = New LineDef(Color.Black)
@@ -332,10 +332,10 @@ Partial Module mod_ReportsCode
         'compute how many set of 3 are needed
         If Labels.Count Mod 3 = 0 Then
             ' The "/" operator divides as Double and the assignment rounds to Integer. Example: 9
-            ' labels give 3 rows, and 7 labels give 2.33 + 1, stored as 3.
+            ' labels give 3 rows, and 7 labels give 7 \ 3 + 1, which is 3.
             rowNum = Labels.Count / 3
         Else
-            rowNum = (Labels.Count / 3) + 1
+            rowNum = (Labels.Count \ 3) + 1
         End If
 
         Select Case NumDecimalPlaces
