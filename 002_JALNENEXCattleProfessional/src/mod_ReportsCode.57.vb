@@ -57,7 +57,7 @@ Partial Module mod_ReportsCode
             Htable.Rows(2).Height = New Unit(0.75, UnitTypeEnum.Inch)
             Htable.Rows(3).Height = New Unit(0.75, UnitTypeEnum.Inch)
         Else
-            Htable.Cells(0, 0).Text = RM.GetString("Feed Analysis Report") & "  (" & GetSimplestFeedID(FeedID) & ")"
+            Htable.Cells(0, 0).Text = RM.GetString("Edit Feed Dialog Report") & "  (" & GetSimplestFeedID(FeedID) & ")"
             Htable.Cells(0, 0).SpanCols = 2
             Htable.Cells(0, 0).Style.TextAlignHorz = AlignHorzEnum.Center
             Htable.Cells(0, 0).Style.Font = New Font(My.Settings.ProgramFont.Name, 14, FontStyle.Bold)
@@ -162,7 +162,7 @@ Partial Module mod_ReportsCode
         Edit_Feed_Dialog_Table = New RenderTable(Doc)
 
         Dim RowsCount As Integer = TableData.Count
-        Dim ColumnsCount As Integer = TableData(0).Count
+        Dim ColumnsCount As Integer = If(TableData.Count > 0, TableData(0).Count, 0)
         Dim i, j As Integer
 
         With Edit_Feed_Dialog_Table
