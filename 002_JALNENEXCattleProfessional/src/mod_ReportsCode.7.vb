@@ -52,9 +52,8 @@ Partial Module mod_ReportsCode
             Dim RT4 As New RenderTable
 
 
-            ' Integer conversion rounds the 0.75 inch start to 1, so the cost line is placed at 1
-            ' inch rather than at the ration table's left edge.
-            Dim TempX As Integer = curX
+            ' Keep the 0.75 inch start so the cost line is placed at the ration table's left edge.
+            Dim TempX As Single = curX
 
             RT3 = OPSRation(Doc, C, 1, My.Settings.OPS_Ration_Show_Cost_per_Head, False, True)
 
