@@ -29,9 +29,9 @@ Partial Module mod_ReportsCode
             .Cells(0, 2).Text = RM.GetString("Value")
             .Cells(0, 3).Text = RM.GetString("Max")
             ' The Status header is written only when the status setting is on. The loop below
-            ' styles column 4 in either case.
+            ' styles column 4 only in that case too.
             If My.Settings.ShowRationResultsReportStatus = True Then .Cells(0, 4).Text = RM.GetString("Status")
-            For i As Integer = 0 To 4
+            For i As Integer = 0 To If(My.Settings.ShowRationResultsReportStatus = True, 4, 3)
                 .Cells(0, i).Style.TextAlignHorz = AlignHorzEnum.Center
                 .Cells(0, i).Style.TextAlignVert = AlignVertEnum.Center
                 .Cells(0, i).Style.Font = New System.Drawing.Font(My.Settings.ProgramFont.Name, 8, System.Drawing.FontStyle.Regular)
@@ -82,7 +82,7 @@ Partial Module mod_ReportsCode
                                 Case "DMI" : Val = DisplayWeight(.TotalDMFed) : Min = DisplayWeight(RO.MinVal) : Max = DisplayWeight(RO.MaxVal)
                                 Case "DMI_NRC" : Val = DisplayWeight(.PredDMI_NRC) : Min = DisplayWeight(RO.MinVal) : Max = DisplayWeight(RO.MaxVal)
                                 Case "ForageNDF (%BW)" : If .FBW > 0 Then Val = .GIT.Total_ForageNDF_Intake / .FBW * 100 Else Val = -999
-                                Case "Forage (%DM)" : Val = .GIT.Total_Forage_Intake / .TotalDMFed * 100
+                                Case "Forage (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Total_Forage_Intake / .TotalDMFed * 100 Else Val = -999
                                 ' Here the bounds are stored as percentages of the animal's milk
                                 ' yield or ADG and are turned into weights. Example: MinVal 95
                                 ' with 30 kg milk gives Min 28.5. The Lactating test is a
@@ -101,8 +101,8 @@ Partial Module mod_ReportsCode
                                 ' TotalDMFed and some are not. Keep each branch's scaling as
                                 ' written when adding a similar row. Example: 8000 / 1000 / 20 kg
                                 ' * 100 = 40%.
-                                Case "NFC" : Val = .GIT.Total_NFC_Intake / 1000 / .TotalDMFed * 100
-                                Case "peNDF" : Val = .GIT.Total_peNDF_Intake / .TotalDMFed * 100
+                                Case "NFC" : If .TotalDMFed > 0 Then Val = .GIT.Total_NFC_Intake / 1000 / .TotalDMFed * 100 Else Val = -999
+                                Case "peNDF" : If .TotalDMFed > 0 Then Val = .GIT.Total_peNDF_Intake / .TotalDMFed * 100 Else Val = -999
                                 Case "NDF (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Total_NDF_Intake / .TotalDMFed * 100 Else Val = -999
                                 Case "ADF (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Total_ADF_Intake / .TotalDMFed * 100 Else Val = -999
                                 Case "Lactic" : Val = .GIT.CHO_A2_Conc * 100
@@ -114,19 +114,19 @@ Partial Module mod_ReportsCode
                                 ' This percentage is of total carbohydrate intake, not of DM,
                                 ' unlike the rows that follow.
                                 Case "Ferm. CHO" : Val = .GIT.Rumen.Total_FermentableCHO / 1000 / .GIT.Total_CHO_Intake * 100
-                                Case "Ferm. CHO (%DM)" : Val = .GIT.Rumen.Total_FermentableCHO / 1000 / .TotalDMFed * 100
-                                Case "Ferm. Fiber (%DM)" : Val = .GIT.Rumen.TotalRDCB3 / 1000 / .TotalDMFed * 100
-                                Case "Ferm. Starch (%DM)" : Val = .GIT.Rumen.TotalRDCB1 / 1000 / .TotalDMFed * 100
-                                Case "Ferm. Sugar (%DM)" : Val = .GIT.Rumen.TotalRDCA4 / 1000 / .TotalDMFed * 100
-                                Case "Ferm. Sol. Fiber (%DM)" : Val = .GIT.Rumen.TotalRDCB2 / 1000 / .TotalDMFed * 100
+                                Case "Ferm. CHO (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Rumen.Total_FermentableCHO / 1000 / .TotalDMFed * 100 Else Val = -999
+                                Case "Ferm. Fiber (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Rumen.TotalRDCB3 / 1000 / .TotalDMFed * 100 Else Val = -999
+                                Case "Ferm. Starch (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Rumen.TotalRDCB1 / 1000 / .TotalDMFed * 100 Else Val = -999
+                                Case "Ferm. Sugar (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Rumen.TotalRDCA4 / 1000 / .TotalDMFed * 100 Else Val = -999
+                                Case "Ferm. Sol. Fiber (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Rumen.TotalRDCB2 / 1000 / .TotalDMFed * 100 Else Val = -999
                                 Case "DTC_BCS" : Val = .Days_To_Change_BCS
                                 Case "MUN" : Val = .MUN
                                 Case "Urea Cost" : Val = DisplayEnergy(.Urea_Cost)
-                                Case "EE" : Val = .GIT.Total_EE_Intake / 1000 / .TotalDMFed * 100
-                                Case "LCFA" : Val = .GIT.Total_LCFA_Intake / 1000 / .TotalDMFed * 100
+                                Case "EE" : If .TotalDMFed > 0 Then Val = .GIT.Total_EE_Intake / 1000 / .TotalDMFed * 100 Else Val = -999
+                                Case "LCFA" : If .TotalDMFed > 0 Then Val = .GIT.Total_LCFA_Intake / 1000 / .TotalDMFed * 100 Else Val = -999
                                 ' Five fatty-acid intakes are summed and divided by DM scaled by
                                 ' 1000. Example: 600 / (20 * 1000) * 100 = 3%.
-                                Case "Total UNSAT" : Val = (.GIT.Total_C16_1_Intake + .GIT.Total_C18_1_Trans_Intake + .GIT.Total_C18_1_Cis_Intake + .GIT.Total_C18_2_Intake + .GIT.Total_C18_3_Intake) / (.TotalDMFed * 1000) * 100
+                                Case "Total UNSAT" : If .TotalDMFed > 0 Then Val = (.GIT.Total_C16_1_Intake + .GIT.Total_C18_1_Trans_Intake + .GIT.Total_C18_1_Cis_Intake + .GIT.Total_C18_2_Intake + .GIT.Total_C18_3_Intake) / (.TotalDMFed * 1000) * 100 Else Val = -999
                                 ' Index order 0 to 9 is MET, LYS, ARG, THR, LEU, ILE, VAL, HIS,
                                 ' PHE, TRP. The same indices are used for the %MP, gram, ratio and
                                 ' per-ME rows, so all of them must change together.
@@ -197,7 +197,7 @@ Partial Module mod_ReportsCode
                                 Case "Monensin (mg/day)" : Val = .GIT.Monensin_Total
                                 ' Milligrams per kilogram of DM is ppm. Example: 400 mg over 20 kg
                                 ' = 20 ppm.
-                                Case "Monensin (ppm)" : Val = .GIT.Monensin_Total / .TotalDMFed
+                                Case "Monensin (ppm)" : If .TotalDMFed > 0 Then Val = .GIT.Monensin_Total / .TotalDMFed Else Val = -999
                                 Case "DCAD1 (meq/kg)" : Val = .DCAD1
                                 Case "Ca (%Rqd)" : Val = .per_Ca_Req * 100
                                 Case "P (%Rqd)" : Val = .per_P_Req * 100
@@ -418,7 +418,7 @@ Partial Module mod_ReportsCode
                                 Case "Butyric" : Val = .GIT.Total_Butyric_Intake
 
                                 Case "uNDF (%BW)" : Val = .GIT.uNDF_Total / 1000 / .FBW * 100
-                                Case "CHO-C (%DM)" : Val = .GIT.Total_CHO_C_Intake / 1000 / .TotalDMFed * 100
+                                Case "CHO-C (%DM)" : If .TotalDMFed > 0 Then Val = .GIT.Total_CHO_C_Intake / 1000 / .TotalDMFed * 100 Else Val = -999
 
                                 Case "dNDF-12HR (%NDF)" : If .GIT.Total_NDF_Intake > 0 Then Val = .GIT.dNDF_12HR_Total / 1000 / .GIT.Total_NDF_Intake * 100 Else Val = -999
                                 Case "dNDF-30HR (%NDF)" : If .GIT.Total_NDF_Intake > 0 Then Val = .GIT.dNDF_30HR_Total / 1000 / .GIT.Total_NDF_Intake * 100 Else Val = -999
@@ -432,7 +432,7 @@ Partial Module mod_ReportsCode
                                 Case "uNDF-120HR (%BW)" : If .FBW > 0 Then Val = .GIT.uNDF_120HR_Total / 1000 / .FBW * 100 Else Val = -999
                                 Case "uNDF-240HR (%BW)" : If .FBW > 0 Then Val = .GIT.uNDF_240HR_Total / 1000 / .FBW * 100 Else Val = -999
 
-                                Case "Molybdenum (ppm)" : Val = .GIT.Molybdenum_Total / .TotalDMFed
+                                Case "Molybdenum (ppm)" : If .TotalDMFed > 0 Then Val = .GIT.Molybdenum_Total / .TotalDMFed Else Val = -999
 
                                 Case "Inputted Milk Production" : Val = DisplayWeight(.MilkProduction)
 
