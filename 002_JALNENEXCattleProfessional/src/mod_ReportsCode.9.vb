@@ -47,7 +47,7 @@ Partial Module mod_ReportsCode
 		Dim R_TotalDM As Single
 
 		R_TotalDM = Feed_DM_Fed
-		R_TotalAF = R.Get_TotalAsFed(Feed_DM_Fed)
+		If R IsNot Nothing Then R_TotalAF = R.Get_TotalAsFed(Feed_DM_Fed)
 		Dim PercDM As Single = 100
 		Dim PercAF As Single = 100
 		Dim PerMT As Single
@@ -112,8 +112,9 @@ Partial Module mod_ReportsCode
 				AFperDay.Add(Format(DisplayWeight(AFs(i)), NumDecimalsStr_AF_Amt))
 
 				' Keeps the largest number of decimals seen across all feeds. A format string
-				' outside this list, including "0", counts as six.
+				' outside this list counts as six, and "0" adds no decimals.
 				Select Case NumDecimalsStr_AF_Amt
+					Case "0"
 					Case "0.0" : If decimals_AF_Amt < 1 Then decimals_AF_Amt = 1
 					Case "0.00" : If decimals_AF_Amt < 2 Then decimals_AF_Amt = 2
 					Case "0.000" : If decimals_AF_Amt < 3 Then decimals_AF_Amt = 3
