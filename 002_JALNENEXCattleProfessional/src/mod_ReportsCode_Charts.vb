@@ -29,18 +29,22 @@ Module mod_ReportsCode_Charts
 
 
         Dim HerdBook As C1.Win.C1Chart.C1Chart = New C1.Win.C1Chart.C1Chart()
+        Dim HeaderFont, FooterFont, LegendFont As Font
 
         '*** GET THE OVERALL RATION AMOUNT WE HAVE TO WORK WITH
         If Nutrient = "" Then
+            HerdBook.Dispose()
             Return Nothing
         End If
 
         'Get total amount of nutrient contributed by all the ingredients
         If IsNothing(NutrientValues) Then
+            HerdBook.Dispose()
             Return Nothing
         End If
 
         If NutrientValues.Count = 0 Then
+            HerdBook.Dispose()
             Return Nothing
         End If
 
@@ -73,7 +77,8 @@ Module mod_ReportsCode_Charts
             .Style.Border.BorderStyle = C1.Win.C1Chart.BorderStyleEnum.None
             With .Header
                 .Text = RM.GetString(Nutrient) & " (" & NutrientUnits & ")"
-                .Style.Font = New Font("Arial", 12)
+                HeaderFont = New Font("Arial", 12)
+                .Style.Font = HeaderFont
                 .Style.BackColor = Color.White
                 .Style.Border.BorderStyle = C1.Win.C1Chart.BorderStyleEnum.None
                 .Style.Border.Thickness = 1
@@ -84,7 +89,8 @@ Module mod_ReportsCode_Charts
                 Else
                     .Text = ""
                 End If
-                .Style.Font = New Font("Arial Narrow", 8)
+                FooterFont = New Font("Arial Narrow", 8)
+                .Style.Font = FooterFont
                 .LocationDefault = New Point(-1, -1)
                 .Style.Autowrap = False
                 .Visible = False
@@ -126,6 +132,8 @@ Module mod_ReportsCode_Charts
                             End If
                         End If
                     Next
+                    ReDim Preserve values(jj)
+                    ReDim Preserve Series_Colors(jj)
 
                     For I As Integer = 0 To values.Length - 1
                         nser = .SeriesList.AddNewSeries()
@@ -138,7 +146,7 @@ Module mod_ReportsCode_Charts
                         Try
                             nser.Label = mod_Main.GetSimplestFeedID(FeedIDs2.Item(I))
                         Catch
-                            If I < (FeedIDs2.Count - 1) Then
+                            If I < FeedIDs2.Count Then
                                 nser.Label = FeedIDs2.Item(I)
                             Else
                                 nser.Label = ""
@@ -166,7 +174,7 @@ Module mod_ReportsCode_Charts
                         Try
                             flabel.Text = mod_Main.GetSimplestFeedID(FeedIDs2.Item(I))
                         Catch
-                            If I < (FeedIDs2.Count - 1) Then
+                            If I < FeedIDs2.Count Then
                                 flabel.Text = FeedIDs2.Item(I)
                             Else
                                 flabel.Text = ""
@@ -186,7 +194,8 @@ Module mod_ReportsCode_Charts
                 .Style.Border.BorderStyle = C1.Win.C1Chart.BorderStyleEnum.None
                 .Style.Border.Color = Color.WhiteSmoke
                 .Style.Border.Thickness = 1
-                .Style.Font = New Font("Arial Narrow", 10)
+                LegendFont = New Font("Arial Narrow", 10)
+                .Style.Font = LegendFont
                 .Style.HorizontalAlignment = C1.Win.C1Chart.AlignHorzEnum.Near
                 .Text = ""
                 .Visible = True
@@ -196,7 +205,12 @@ Module mod_ReportsCode_Charts
         End With
 
         'save image
-        Return HerdBook.GetImage(ImageFormat.Emf)
+        Dim ChartImage As Image = HerdBook.GetImage(ImageFormat.Emf)
+        HerdBook.Dispose()
+        HeaderFont.Dispose()
+        FooterFont.Dispose()
+        LegendFont.Dispose()
+        Return ChartImage
 
     End Function
 
