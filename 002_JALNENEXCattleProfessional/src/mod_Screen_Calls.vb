@@ -733,6 +733,7 @@ Module mod_Screen_Calls
 			If Is_JALNENEX_User_ID() Then ex_Message &= ex.StackTrace
 			MsgBox(ex_Message, MsgBoxStyle.Critical, "Program Exception")
 		End Try
+		If Recipe Is Nothing Then Exit Sub
 		Recipe.SuspendLayout()
 
 		'Ensure that it is not opened larger than it should be, based on the current screen it is being displayed on
@@ -1405,7 +1406,7 @@ Module mod_Screen_Calls
 		Dim SettingsScreenOpen As Boolean = False
 		
 		' The ElseIf chain counts each form under one type only. The mixes item tracks
-		' frmComposites.
+		' frmComposites and frmMixes.
 		For Each frm As Form In System.Windows.Forms.Application.OpenForms
 			If TypeOf frm Is frmFarm Then
 				FarmOpen = True
@@ -1415,7 +1416,7 @@ Module mod_Screen_Calls
 				CattleScreenOpen = True
 			ElseIf TypeOf frm Is frmFarmFeeds Then
 				FeedsScreenOpen = True
-			ElseIf TypeOf frm Is frmComposites Then
+			ElseIf TypeOf frm Is frmComposites OrElse TypeOf frm Is frmMixes Then
 				MixesScreenOpen = True
 			ElseIf TypeOf frm Is frmRecipes Then
 				RecipesScreenOpen = True
