@@ -17,10 +17,10 @@ Module mod_Serializable_File_Functions
         Else
 
 
-            Dim Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-            Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Use_Serialize.Serialize(Use_File_Stream, User_Default_ROs)
-            Use_File_Stream.Close()
+            Using Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+                Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Use_Serialize.Serialize(Use_File_Stream, User_Default_ROs)
+            End Using
 
         End If
 
@@ -47,7 +47,7 @@ Module mod_Serializable_File_Functions
                 Check_and_Update_User_Default_ROs()
             Catch ex As Exception
 
-                FileStream.Close()
+                If FileStream IsNot Nothing Then FileStream.Close()
                 User_Default_ROs = New List(Of RationOutput)(Create_Default_Ration_Outputs)
                 Save_Default_Ration_Outputs()
 
@@ -299,10 +299,10 @@ Module mod_Serializable_File_Functions
 
         Else
 
-            Dim Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-            Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Use_Serialize.Serialize(Use_File_Stream, User_Default_MOs)
-            Use_File_Stream.Close()
+            Using Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+                Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Use_Serialize.Serialize(Use_File_Stream, User_Default_MOs)
+            End Using
         End If
 
 
@@ -329,7 +329,7 @@ Module mod_Serializable_File_Functions
                 Check_and_Update_User_Default_MOs()
             Catch ex As Exception
 
-                FileStream.Close()
+                If FileStream IsNot Nothing Then FileStream.Close()
                 User_Default_MOs = New List(Of MixOutput)(Create_Default_Mix_Outputs)
                 Save_Default_Mix_Outputs()
 
@@ -364,12 +364,12 @@ Module mod_Serializable_File_Functions
 
         If Not IsNothing(Fd) Then
 
-            Dim File_Name As String = Misc_Folder_Path & "\" & Fd.Name & ".bin"
+            Dim File_Name As String = Misc_Folder_Path & "\" & String.Join("_", Fd.Name.Split(IO.Path.GetInvalidFileNameChars())) & ".bin"
 
-            Dim Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-            Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Use_Serialize.Serialize(Use_File_Stream, Fd)
-            Use_File_Stream.Close()
+            Using Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+                Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Use_Serialize.Serialize(Use_File_Stream, Fd)
+            End Using
 
         End If
 
@@ -379,12 +379,12 @@ Module mod_Serializable_File_Functions
 
         If Not IsNothing(Comp) Then
 
-            Dim File_Name As String = Misc_Folder_Path & "\" & Comp.Name & ".bin"
+            Dim File_Name As String = Misc_Folder_Path & "\" & String.Join("_", Comp.Name.Split(IO.Path.GetInvalidFileNameChars())) & ".bin"
 
-            Dim Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
-            Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Use_Serialize.Serialize(Use_File_Stream, Comp)
-            Use_File_Stream.Close()
+            Using Use_File_Stream As New IO.FileStream(File_Name, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+                Dim Use_Serialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Use_Serialize.Serialize(Use_File_Stream, Comp)
+            End Using
 
         End If
 
