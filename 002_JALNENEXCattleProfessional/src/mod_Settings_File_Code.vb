@@ -320,18 +320,18 @@ Module mod_Settings_File_Code
                 ' --------------------------------
                 New_Passwords = New List(Of String)
 
+                If mod_Main.FeedPasswords.Count > 0 Then
+                    ' Add the current passwords in
+                    ' ----------------------------
+                    For x = 0 To mod_Main.FeedPasswords.Count - 1
+                        New_Passwords.Add(mod_Main.FeedPasswords(x))
+                    Next
+                End If
+
                 ' Check the Settings file passwords
                 ' ---------------------------------
                 For Each New_Password In .FeedPwds
-                    If Not mod_Main.FeedPasswords.Contains(New_Password) Then
-                        If mod_Main.FeedPasswords.Count > 0 Then
-                            ' Add the current passwords in
-                            ' ----------------------------
-                            For x = 0 To mod_Main.FeedPasswords.Count - 1
-                                New_Passwords.Add(mod_Main.FeedPasswords(x))
-                            Next
-                        End If
-
+                    If Not New_Passwords.Contains(New_Password) Then
                         ' Add the new password in
                         ' -----------------------
                         New_Passwords.Add(New_Password)
