@@ -8,7 +8,10 @@ Module mod_v_6_5_Rate_Calculations
                 ' it is fitted to three timed readings.
                 If Fd.uNDF_For_CHO_C = False Then
                     If .Lignin > 0 And .dNDF_x > 0 And .dNDF_In_Vitro_Hours > 0 Then
-                        .CHO_B3_kd = Compute_CHO_B3_kd_With_Single_dNDF_Value(.Lignin, .dNDF_x, .dNDF_In_Vitro_Hours)
+                        Dim Single_kd As Single = Compute_CHO_B3_kd_With_Single_dNDF_Value(.Lignin, .dNDF_x, .dNDF_In_Vitro_Hours)
+                        If Not Single.IsNaN(Single_kd) Then
+                            .CHO_B3_kd = Single_kd
+                        End If
                     End If
                 Else
                     ' Forages use 30, 120 and 240 h readings, and other feeds use 12, 72 and 120
@@ -147,7 +150,8 @@ Module mod_v_6_5_Rate_Calculations
         Catch ex As Exception
         End Try
 
-        ' An exception from any of these commands is swallowed and the sequence carries on.
+        ' An exception from any of these commands before the optimization is swallowed and the
+        ' sequence carries on.
         Try
             vcomstr = "SIMULATE>OPTPARM|" & vmf_Optimised_resultsfile
             vensim_command(vcomstr)
@@ -179,8 +183,11 @@ Module mod_v_6_5_Rate_Calculations
         'optimize
         Try
             vcomstr = "MENU>RUN_OPTIMIZE|O"
-            vensim_command(vcomstr)
+            If vensim_command(vcomstr) = 0 Then
+                Throw New InvalidOperationException("The optimization run did not complete.")
+            End If
         Catch ex As Exception
+            Throw
         End Try
 
         Dim times(500) As Single
