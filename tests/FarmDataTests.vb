@@ -91,6 +91,15 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub A_recipe_named_with_digits_is_assigned_to_a_group_under_its_name()
+        ProgramStart.Start()
+        Build_Farm("Digit Recipe", {12, 6, 2})
+        Action__Create_Recipe("007", "")
+        Action__Assign_Recipe("007", "Barn", "Cows")
+        Assert.Equal("007", FarmDB_Get_Cattle("Barn", "Cows").RecipeName)
+    End Sub
+
+    <Fact>
     Public Sub A_group_is_not_moved_into_a_barn_that_holds_a_group_of_its_name()
         ProgramStart.Start()
         Build_Farm("Move Farm", {12, 6, 2})
