@@ -378,6 +378,21 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub Deleting_a_mix_keeps_its_feed_rows_while_a_mix_of_another_mill_holds_it()
+        NewFarm("Delete Inner Mix")
+        Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Soybean Meal 48 Solvent", "JAL006")
+        Dim InnerID = NewMix("Inner Blend")
+        SetDM(InnerID, {A, B}, {5, 5})
+        Dim OuterID = Action__Transfer_Feed_To_Farm(New clsComposite("Outer", UserID, "C020202", "Mill 2"), Action_Caller.Composites_Screen, False, True)
+        SetDM(OuterID, {Stored(InnerID), A}, {5, 5})
+        Dim Inner = Stored(InnerID)
+        Action__Delete_Feed("Farm", Inner.Name, Inner.Source, Inner.SourceID, Inner.Mill_ID, Action_Caller.Composites_Screen)
+        ' The outer mix still lists it, so the rows of its own feeds stay.
+        Dim Count As Object = Activator.CreateInstance(GetType(frmMixes).Assembly.GetType("System.Data.OleDb.OleDbCommand"), "SELECT COUNT(*) FROM CompositeFeeds WHERE CompositeName = 'Inner Blend'", Sim_CN)
+        Assert.Equal(2, CInt(Count.ExecuteScalar()))
+    End Sub
+
+    <Fact>
     Public Sub Removing_or_reordering_mix_feeds_keeps_each_share_and_an_own_price_stays_put()
         NewFarm("Remove Feed")
         Dim A = Bring("Corn Silage", "JAL001"), B = Bring("Corn Grain Ground", "JAL004"), D = Bring("Soybean Meal 48 Solvent", "JAL006")
