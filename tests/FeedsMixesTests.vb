@@ -313,6 +313,22 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub A_mix_with_a_fractional_output_limit_is_saved_where_the_decimal_mark_is_a_comma()
+        NewFarm("Comma Mix")
+        Dim Outputs = Create_Default_Mix_Outputs(), First = Outputs(0)
+        First.MinVal = 1.5F : Outputs(0) = First
+        Dim Mix As New clsComposite("Comma Mix", UserID, "C060606", DefaultMillID) With {.MixOutputs = Outputs}
+        Dim Prior = Threading.Thread.CurrentThread.CurrentCulture, ID As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            ID = Action__Transfer_Feed_To_Farm(Mix, Action_Caller.Composites_Screen, False, True)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Prior
+        End Try
+        Assert.Equal(1.5F, Stored(ID).MixOutputs(0).MinVal)
+    End Sub
+
+    <Fact>
     Public Sub Feed_pricing_analysis_recovers_prices_that_follow_a_nutrient_exactly()
         NewFarm("Pricing Job")
         Dim Fds = {Bring("Corn Silage", "JAL001"), Bring("Alfalfa Hay Mid Maturity", "JAL002"),
