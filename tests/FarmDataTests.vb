@@ -254,6 +254,26 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub A_farm_feed_tag_and_lab_sample_id_made_of_digits_are_kept_as_typed_in_the_feed_and_its_mix()
+        ProgramStart.Start()
+        Build_Farm("Digit IDs", {12, 6, 2})
+        Dim Meal = Farm(Farm.FeedIDs(2))
+        Dim MixID = Action__Transfer_Feed_To_Farm(New clsComposite("Digit Mix", JALNENEX.Cattle.Professional.My.MySettings.Default.UserID, "C060606", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim Mix As clsComposite = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Action__Edit_Farm_Composite(Mix.Name, Mix.Source, Mix.SourceID, Mix.Mill_ID, New ArrayList({FarmDB_Get_Feed(Meal)}), New List(Of Single)({1}), "", Action_Caller.Composites_Screen)
+
+        Action__Edit_Feed("Farm", Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID, "TAG_ID", "", "007", Action_Caller.Feeds_Screen)
+        Action__Edit_Feed("Farm", Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID, "LabSampleID", "", "123456789012", Action_Caller.Feeds_Screen)
+
+        Dim OnFarm As clsFeed = FarmDB_Get_Feed(Farm(Meal.ID))
+        Assert.Equal("007", OnFarm.TAG_ID)
+        Assert.Equal("123456789012", OnFarm.LabSampleID)
+        Dim InMix = CType(FarmDB_Get_Composite(Farm(MixID), Nothing).Feeds(0), clsFeed)
+        Assert.Equal("007", InMix.TAG_ID)
+        Assert.Equal("123456789012", InMix.LabSampleID)
+    End Sub
+
+    <Fact>
     Public Sub A_farm_mix_whose_name_has_an_apostrophe_is_saved_to_a_feedbank_with_its_feeds()
         ProgramStart.Start()
         Build_Farm("Mix To Feedbank", {12, 6, 2})
