@@ -274,6 +274,22 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub A_lab_date_or_editor_edit_on_a_farm_feed_stamps_the_edit_and_not_the_price_date()
+        ProgramStart.Start()
+        Dim Path = Build_Farm("Lab Stamp", {12, 6, 2})
+        Dim Meal = Farm(Farm.FeedIDs(2))
+        Run("UPDATE FarmFeeds SET LastUpdateDate = #01/02/2020#, Price_LastUpdateDate = #01/02/2020#")
+
+        Action__Edit_Feed("Farm", Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID, "LabSubmissionDate", #1/1/1900#, #3/5/2024#, Action_Caller.Feeds_Screen)
+        Action__Edit_Feed("Farm", Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID, "Last Edited By", Meal.LastEditedBy, "Lab Tech", Action_Caller.Feeds_Screen)
+        Open_Farm(Path)
+
+        Assert.Equal(#1/2/2020#, Farm(Meal.ID).Price_LastUpdateDate)
+        Assert.Equal(Today, Farm(Meal.ID).LastUpdateDate.Date)
+        Assert.Equal("Lab Tech", Farm(Meal.ID).LastEditedBy)
+    End Sub
+
+    <Fact>
     Public Sub A_farm_mix_whose_name_has_an_apostrophe_is_saved_to_a_feedbank_with_its_feeds()
         ProgramStart.Start()
         Build_Farm("Mix To Feedbank", {12, 6, 2})
