@@ -305,10 +305,13 @@ Public Class RecipeOptimizerTests
             LinOpt = Optimize(Screen, IDs, {0, 0, 0, 0}, {14, 6, 8, 4}, {True, False, True, True}, FCs, NCs, Conflicts)
             Assert.True(Checked_Solution(LinOpt, IDs, FCs, NCs) >= Cost - 0.0001)
 
-            ' Feed minimums over the DMI maximum: a conflict before the run, infeasible after it.
+            ' Feed minimums over the DMI maximum: a conflict before the run; after it the DMI maximum
+            ' is passed through its penalised slack, and the solution is reported as breaking it.
             LinOpt = Optimize(Screen, IDs, {12, 6, 8, 0}, {14, 6, 8, 4}, All, FCs, NCs, Conflicts)
             Assert.Contains(RM.GetString("The sum of your minimum feed amount constraints is greater than your maximum Dry Matter Intake constraint."), Conflicts)
-            Assert.Equal("INFEASIBLE", LinOpt.Opt_Result)
+            Assert.Equal("OPTIMAL SOLUTION FOUND", LinOpt.Opt_Result)
+            Assert.True(LinOpt.optTotalDMFed >= 26 - 0.001)
+            Assert.Contains(RM.GetString("This solution violates the following constraints:"), EvaluateSolution(LinOpt.optC, NCs))
         Finally
             Screen.Close()
         End Try
