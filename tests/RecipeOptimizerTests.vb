@@ -318,6 +318,35 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub Optimizer_limits_for_DM_percent_keep_the_as_fed_minimum_below_the_maximum()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            Set_Limits(Screen, IDs, {0, 0, 0, 0}, {14, 6, 8, 4}, {True, True, True, True})
+            ' DM 48..50 % put in the optimizer beside DMI 21..23 kg.
+            Dim ROs As New List(Of RationOutput)
+            For Each RO In Screen.workingC.RecipeOutputs
+                If RO.Output = "DM (%)" Then RO.MinVal = 48 : RO.MaxVal = 50 : RO.InOpt = True : RO.Visible = True
+                ROs.Add(RO)
+            Next
+            Assert.Equal("OK", Action__Edit_Ration_Outputs("Barn", "Cows", Screen.workingC.RecipeOutputs, ROs))
+            Dim NCs As List(Of linNC) = Nothing
+            Initialize_Nutrient_Constraint_Values(New clsCattle(Screen.workingC, "N/A", True), NCs)
+            ' As fed from 21 kg DM at 50 % DM to 23 kg DM at 48 % DM.
+            Dim DM = NCs.Single(Function(x) x.Name = "DM (%)")
+            Assert.Equal(21 / 0.5, DM.Min, 2)
+            Assert.Equal(23 / 0.48, DM.Max, 2)
+            ' A parametric point at 50 % DM: as fed from 21 / 0.5 to 23 / 0.5 kg.
+            Dim Point = Get_Parametric_NC(DM, 50, 21, 23)
+            Assert.Equal(42, Point.Min, 2)
+            Assert.Equal(46, Point.Max, 2)
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Linear_optimizer_weighs_a_mix_amino_acid_in_MP_by_its_MP_as_for_a_feed()
         Dim IDs As List(Of String) = Nothing
         Dim First = Open_Recipe_Screen(IDs)
