@@ -495,4 +495,24 @@ Public Class RecipeOptimizerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub A_feed_whose_lignin_leaves_no_digestible_NDF_keeps_its_CHO_B3_kd()
+        Dim IDs As List(Of String) = Nothing
+        Open_Recipe_Screen(IDs).Close()
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim Org = S.Auto_Compute_CHO_B3_kd_From_Analysis
+        Try
+            S.Auto_Compute_CHO_B3_kd_From_Analysis = True
+            Dim Fd As clsFeed = FarmDB_Get_Feed(Farm(IDs(0)))
+            Fd.uNDF_For_CHO_C = False
+            Fd.CHO_B3_kd = 5
+            ' Lignin 40 % of DM leaves 96 % of NDF indigestible, so 48 % dNDF at 30 h gives no rate.
+            Fd.Lignin = 40 : Fd.dNDF_x = 48 : Fd.dNDF_In_Vitro_Hours = 30
+            Compute_CHO_B3_kd(Fd)
+            Assert.Equal(5, Fd.CHO_B3_kd)
+        Finally
+            S.Auto_Compute_CHO_B3_kd_From_Analysis = Org
+        End Try
+    End Sub
+
 End Class
