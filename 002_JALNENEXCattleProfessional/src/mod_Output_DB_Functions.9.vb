@@ -46,10 +46,14 @@ Partial Module mod_Output_DB_Functions
         cmd.Parameters.Add("@CaptureDate", OleDb.OleDbType.Date).Value = Capture_Date
         Dim r As OleDb.OleDbDataReader
         r = cmd.ExecuteReader
-        ' The result of Read is not checked. If no row matches the location, name and date, the
-        ' first r.Item call below throws. If several rows match, only the first one the provider
-        ' returns is used.
-        r.Read()
+        ' If no row matches the location, name and date, the reader and command are closed and
+        ' an InvalidOperationException is thrown. If several rows match, only the first one the
+        ' provider returns is used.
+        If Not r.Read() Then
+            r.Close()
+            cmd.Dispose()
+            Throw New InvalidOperationException("No saved cattle record matches the location, name and capture date.")
+        End If
 
         'Defaults - by animal type
         Dim AnimalType As String = DBItem(r.Item("AnimalType"))
