@@ -20,4 +20,24 @@ Public Class StartTests
         Assert.Single(ActiveFeedbanks)
     End Sub
 
+    <Fact>
+    Public Sub A_corrupted_feedbank_in_the_Feedbanks_folder_is_named_in_a_warning()
+        ProgramStart.Start()
+        Dim Broken = IO.Path.Combine(DataFolder, "Feedbanks", "Broken.jalnenex_feedbank")
+        IO.File.WriteAllText(Broken, "not a feedbank")
+        Try
+            Dim Texts As New List(Of String)
+            Dim Titles = With_Modals(Sub() Get_Active_Feedbanks(),
+                                     Function(G)
+                                         Texts.Add(CStr(Field(G, "msgbox_text")))
+                                         Return False
+                                     End Function)
+            Assert.Equal({"Inaccessible Feedbanks"}, Titles)
+            Assert.Contains("Broken.jalnenex_feedbank", Texts.Single)
+        Finally
+            IO.File.Delete(Broken)
+            Get_Active_Feedbanks()
+        End Try
+    End Sub
+
 End Class
