@@ -505,6 +505,22 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub A_mix_in_a_captured_ration_is_stored_as_a_composite()
+        MakeGroup("Captured Mix Farm")
+        ' A mix of the farm's corn silage, added to the recipe beside its four feeds.
+        Dim ID = Action__Transfer_Feed_To_Farm(New clsComposite("Barn Mix", UserID, "C010101", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim Mix = FarmDB_Get_Composite(Farm.Feed(ID), Nothing)
+        Action__Edit_Farm_Composite(Mix.Name, Mix.Source, Mix.SourceID, Mix.Mill_ID, New ArrayList From {FarmDB_Get_Feed(Farm.Feed(Farm.FeedIDs(0)))}, New List(Of Single) From {100}, "", Action_Caller.Composites_Screen)
+        Assert.Equal("OK", Action__Add_Recipe_Feed("Fresh TMR", FarmDB_Get_Composite(Farm.Feed(ID), Nothing)))
+        Action__Edit_Recipe("Fresh TMR", DMs.Concat({2.0F}).ToList())
+        Dim Before = Now.AddSeconds(-1)
+        Capture_Outputs(Group(), Outputs_CN)
+        Dim Groups As New List(Of P.Cattle) From {New P.Cattle("Barn", "Fresh Cows")}
+        Dim Feeds = Create_Historical_Report_DataSet(Outputs_CN, Before, Now.AddDays(1), 0, Groups, New List(Of P.Feed)).Tables("FarmFeeds").Rows.Cast(Of DataRow)()
+        Assert.Equal({False, False, False, False, True}, Feeds.OrderBy(Function(r) CStr(r("FeedName")) = "Barn Mix").Select(Function(r) CBool(r("IsComposite"))))
+    End Sub
+
+    <Fact>
     Public Sub Captured_data_reports_screen_opens_on_the_captured_groups_and_dates()
         Dim C = MakeGroup("Captured Screen Farm")
         Capture_Outputs(C, Outputs_CN)
