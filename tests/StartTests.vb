@@ -40,4 +40,18 @@ Public Class StartTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub A_damaged_old_environmental_template_is_left_out_of_the_templates_to_convert()
+        ProgramStart.Start()
+        ' The old templates' folder, as an earlier version left it.
+        IO.Directory.CreateDirectory(MonEnv_Templates_Folder_Path)
+        IO.File.WriteAllText(MonEnv_Templates_Folder_Path & "\Broken.jalnenex_env_template", "not a template")
+        Try
+            Load_Monthly_Environmental_Templates_OLD()
+            Assert.Empty(METs)
+        Finally
+            IO.Directory.Delete(MonEnv_Templates_Folder_Path, True)
+        End Try
+    End Sub
+
 End Class
