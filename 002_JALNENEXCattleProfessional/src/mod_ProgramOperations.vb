@@ -116,6 +116,7 @@ Module mod_ProgramOperations
             Else
                 My.Settings.UserID = Choice
                 My.Settings.Save()
+                UserID = Choice
                 msg = RM.GetString("The User-ID has been set to") & ": '" & Choice & "'."
                 MsgBox(msg, MsgBoxStyle.Information, RM.GetString("User-ID Set"))
             End If
@@ -1313,13 +1314,13 @@ PASS_1:         MainForm.StartProgress("Saving", 100)
                     Dim newFarmFilePath As String = FarmFilePath & "\" & DateTimeAppend
                     'Save the farm file under the new name
                     '---------------------------------------------------
-                    System.IO.File.Copy(currentFarm, newFarmFilePath)
-                    currentFarm = newFarmFilePath
-                    curFarmName = NewFarmName
                     'close the database file that is still open
                     Sim_CN.Close()
                     GC.Collect()
                     GC.WaitForPendingFinalizers()
+                    System.IO.File.Copy(currentFarm, newFarmFilePath)
+                    currentFarm = newFarmFilePath
+                    curFarmName = NewFarmName
                     'Now open the newly saved farm fine
                     '----------------------------------------------------------
                     If NewFarmName <> "" Then Sim_CN = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & currentFarm & ";Jet OLEDB:Database Password=" & FarmFilePwd)
