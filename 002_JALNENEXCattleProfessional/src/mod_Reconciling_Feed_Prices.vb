@@ -53,9 +53,6 @@ Module mod_Reconciling_Feed_Prices
         If ForceDownload = False Then
             'exit sub if we need to
             If DateTime.Compare(My.Settings.FPs_Last_Date_Checked.AddDays(My.Settings.FPs_Check_Num_Days), DateTime.Now) > 0 Then
-                'update last date checked
-                My.Settings.FPs_Last_Date_Checked = Now.Date
-                My.Settings.Save()
                 Exit Sub
             Else
                 My.Settings.FPs_Last_Date_Checked = Now.Date
@@ -357,10 +354,10 @@ Module mod_Reconciling_Feed_Prices
         'write object 
         Dim Save_File_Path_Name As String = mod_Main.Reconcile_Files_Folder_Path & "\" & _
                                             Path.GetFileNameWithoutExtension(My.Settings.FPs_File_Name) & ".bin"
-        Dim aFileStream As New FileStream(Save_File_Path_Name, FileMode.Create, _
+        Using aFileStream As New FileStream(Save_File_Path_Name, FileMode.Create, _
                                            FileAccess.Write, FileShare.None)
-        formatter.Serialize(aFileStream, FPs)
-        aFileStream.Close()
+            formatter.Serialize(aFileStream, FPs)
+        End Using
 
 
     End Sub
@@ -376,8 +373,11 @@ Module mod_Reconciling_Feed_Prices
         ' With no .bin, company_feed_prices becomes Nothing and callers must check for it.
         If File.Exists(Load_File_Path_Name) Then
             Dim aFileStream As FileStream = File.OpenRead(Load_File_Path_Name)
-            company_feed_prices = CType(formatter.Deserialize(aFileStream), clsFeedPrices)
-            aFileStream.Close()
+            Try
+                company_feed_prices = CType(formatter.Deserialize(aFileStream), clsFeedPrices)
+            Finally
+                aFileStream.Close()
+            End Try
         Else
             company_feed_prices = Nothing
         End If
