@@ -122,6 +122,29 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub A_price_check_run_before_it_is_due_leaves_the_last_check_date()
+        ProgramStart.Start()
+        Dim S = MySettings.Default
+        Dim Present = Internet_Connection_Present
+        With S
+            .FPs_Server_Address = "ftp.prices.example"
+            .FPs_User_Name = "buyer"
+            .FPs_File_Name = "prices.csv"
+            .FPs_Check_Num_Days = 7
+            .FPs_Last_Date_Checked = Today.AddDays(-3)
+        End With
+        Internet_Connection_Present = True
+        Try
+            ' Checked 3 days ago, every 7 days: the check is due in 4 days, not 7 from today.
+            Check_For_Pricing_File_Updates(False)
+            Assert.Equal(Today.AddDays(-3), S.FPs_Last_Date_Checked)
+        Finally
+            Internet_Connection_Present = Present
+            S.FPs_Server_Address = ""
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CPM_import_screen_AA_tool_offline_ends_in_a_message()
         New_Farm("CPM AA Farm")
         Dim F As frmImportCPMFile = Nothing
