@@ -340,6 +340,32 @@ Public Class CattleScreensTests
     End Sub
 
     <Fact>
+    Public Sub Settings_file_feed_passwords_are_added_to_the_current_ones_each_once()
+        ProgramStart.Start()
+        Dim S = MySettings.Default
+        Dim Kept = S.Properties.Cast(Of Configuration.SettingsProperty).ToDictionary(Function(p) p.Name, Function(p) S(p.Name))
+        Try
+            Edit_Setting("FeedPasswords", New List(Of String) From {"oat", "rye"})
+            ' A file whose one password is already known leaves the current ones in place.
+            Dim Known As New clsCattle_Settings("", "", "", "")
+            Known.FeedPwds.Add("rye")
+            With_Modals(Sub() Import_dotCattle_Settings(Known))
+            Assert.Equal({"oat", "rye"}, FeedPasswords)
+            ' Two new ones are added once each, after the current ones.
+            Dim Fresh As New clsCattle_Settings("", "", "", "")
+            Fresh.FeedPwds.AddRange({"rye", "barley", "wheat"})
+            With_Modals(Sub() Import_dotCattle_Settings(Fresh))
+            Assert.Equal({"oat", "rye", "barley", "wheat"}, FeedPasswords)
+        Finally
+            For Each K In Kept.Keys
+                S(K) = Kept(K)
+            Next
+            S.Save()
+            Get_Feed_Passwords()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Settings_file_of_an_older_format_reads_back_and_copies_with_empty_monthly_templates()
         New_Farm("Old Settings Farm")
         Dim Folder = IO.Path.Combine(DataFolder, "Settings Files")
