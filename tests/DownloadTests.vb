@@ -145,6 +145,24 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub A_saved_price_list_that_does_not_read_back_can_be_saved_over()
+        ProgramStart.Start()
+        MySettings.Default.FPs_File_Name = "prices.csv"
+        Dim Kept = Company_Feed_Prices
+        IO.Directory.CreateDirectory(Reconcile_Files_Folder_Path)
+        IO.File.WriteAllText(Reconcile_Files_Folder_Path & "\prices.bin", "not a price list")
+        Try
+            Assert.ThrowsAny(Of Exception)(Sub() Load_Feed_Prices_File())
+            ' The next price file processed is saved in its place.
+            Save_Feed_Prices_File(New clsFeedPrices(Today, New DateTime(3000, 1, 1)))
+            Load_Feed_Prices_File()
+            Assert.Equal(Today, Company_Feed_Prices.Prices_Date)
+        Finally
+            Company_Feed_Prices = Kept
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CPM_import_screen_AA_tool_offline_ends_in_a_message()
         New_Farm("CPM AA Farm")
         Dim F As frmImportCPMFile = Nothing
