@@ -201,6 +201,21 @@ Public Class RecipesMixesScreenTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub The_window_menu_lists_the_mixes_screen_while_it_is_open()
+        New_Farm_With_Feeds("Window Menu Farm")
+        MySettings.Default.Mixes_Screen_New_Version = True
+        Try
+            With_Main_Shown(
+                Sub()
+                    Show_Mixes_Screen("")
+                    Assert.True(MainForm.mnuWin_Mixes.Visible)
+                End Sub)
+        Finally
+            MySettings.Default.Mixes_Screen_New_Version = False
+        End Try
+    End Sub
+
     ' The mixes screen on a mix of the three feeds, in lb and MJ.
     Private Shared Sub On_Mixes_Screen_In_Pounds(Farm_Name As String, Body As Action(Of frmMixes, String))
         Dim IDs = New_Farm_With_Feeds(Farm_Name)
