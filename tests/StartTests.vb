@@ -54,4 +54,32 @@ Public Class StartTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub A_User_ID_set_for_the_first_time_is_the_one_in_use()
+        ProgramStart.Start()
+        ' As Main does before the main window's Load asks for the ID.
+        Set_Companies_List()
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim Kept = S.UserID
+        S.UserID = ""
+        UserID = ""
+        Try
+            ' The prompt is answered "Grazer", then OK; the message that follows is answered OK.
+            With_Modals(Sub() SetUserID(),
+                        Function(F)
+                            Dim T = F.Controls.OfType(Of Windows.Forms.TextBox).FirstOrDefault
+                            If T Is Nothing Then Return False
+                            T.Text = "Grazer"
+                            F.Controls.OfType(Of Windows.Forms.Button).First(Function(x) x.Text = "OK").PerformClick()
+                            Return True
+                        End Function)
+            Assert.Equal("Grazer", S.UserID)
+            Assert.Equal("Grazer", UserID)
+        Finally
+            S.UserID = Kept
+            S.Save()
+            UserID = Kept
+        End Try
+    End Sub
+
 End Class
