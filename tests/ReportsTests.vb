@@ -173,6 +173,36 @@ Public Class ReportsTests
         End Using
     End Sub
 
+    ''' <summary>The sum of a table's row heights.</summary>
+    Private Shared Function RowsHeight(T As RenderTable) As Double
+        Return Enumerable.Range(0, T.Rows.Count).Sum(Function(r) T.Rows(r).Height.Value)
+    End Function
+
+    <Fact>
+    Public Sub Summary_tables_are_as_tall_as_their_rows_and_as_wide_as_their_columns()
+        Dim C = MakeGroup("Table Size Farm")
+        ' The Version 1 summary's energy and protein balance, and the pool sizes placed below it.
+        Dim V1 = Tables(ReportDoc(New List(Of String) From {"Version 1 Summary Results"}, C))
+        Dim Balance = V1.Single(Function(t) t.Cells(0, 1).Text = RM.GetString("ME") AndAlso t.Cells(2, 0).Text = RM.GetString("Maintenance"))
+        Dim Pools = V1.Single(Function(t) t.Cells(0, 0).Text = RM.GetString("Pool Sizes"))
+        Near(RowsHeight(Balance), Balance.Height.Value)
+        Assert.True(Pools.Y.Value >= Balance.Y.Value + RowsHeight(Balance))
+        ' The one page summary's ration, with cost and price hidden, and its excretion table.
+        Dim Shown = S.Default.OPS_Ration_Show_Cost_per_Head
+        Dim Ops As List(Of RenderTable)
+        Try
+            S.Default.OPS_Ration_Show_Cost_per_Head = False
+            Ops = Tables(ReportDoc(New List(Of String) From {"One Page Summary"}, C))
+        Finally
+            S.Default.OPS_Ration_Show_Cost_per_Head = Shown
+        End Try
+        Dim Ration = Ops.Single(Function(t) t.Cells(0, 0).Text = RM.GetString("Ration Fed"))
+        Near(RowsHeight(Ration), Ration.Height.Value)
+        Near(Enumerable.Range(0, Ration.Cols.Count).Sum(Function(k) Ration.Cols(k).Width.Value), Ration.Width.Value)
+        Dim Excretion = Ops.Single(Function(t) t.Cells(0, 0).Text = RM.GetString("Excretion"))
+        Near(RowsHeight(Excretion), Excretion.Height.Value)
+    End Sub
+
     ''' <summary>Answers a save dialog with the file name Path.</summary>
     Private Shared Function Save_As(G As Windows.Forms.Form, Path As String) As Boolean
         Dim All As Func(Of Windows.Forms.Control, IEnumerable(Of Windows.Forms.Control)) = Nothing
