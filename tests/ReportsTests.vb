@@ -315,6 +315,23 @@ Public Class ReportsTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub Protein_digestibility_rows_give_percent_of_DM_that_adds_up_to_the_totals()
+        Dim C = MakeGroup("Protein Digestibility Farm")
+        Dim T = Tables(ReportDoc(New List(Of String) From {"Protein Digestibility"}, C)).Last()
+        Dim Names = Column(T, 0)
+        Dim Tot = Names.IndexOf(RM.GetString("Totals"))
+        ' Each feed's RDP and RUP as %DM, weighted by its share of the DM, add up to the ration's.
+        For col = 5 To 6
+            Dim Sum As Double = 0
+            For i = 0 To FeedNames.Length - 1
+                Sum += CSng(T.Cells(Names.IndexOf(FeedNames(i)), col).Text) * DMs(i) / 24
+            Next
+            Assert.True(Sum > 0)
+            Near(CSng(T.Cells(Tot, col).Text), Sum, 0.02)
+        Next
+    End Sub
+
     ' The contributions report made with these nutrients ticked on its options window, as the
     ' recipe screen's menu opens it; an error of Create fails the test instead of hanging it.
     Private Function Contributions_Report(C As clsCattle, Names() As String) As frmReport
