@@ -332,6 +332,18 @@ Public Class ReportsTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub Fatty_acid_summary_labels_the_ration_row_and_counts_saturates_once()
+        Dim C = MakeGroup("Fatty Acid Summary Farm")
+        Dim T = Tables(ReportDoc(New List(Of String) From {"Fatty Acids_Summary"}, C)).Last()
+        Assert.Equal(RM.GetString("Other"), T.Cells(12, 0).Text)
+        Assert.Equal(RM.GetString("Ration"), T.Cells(13, 0).Text)
+        ' Saturate intake is the ration's long-chain fatty acids less the unsaturates.
+        Dim Intake = Function(r As Integer) CSng(T.Cells(r, 1).Text)
+        Assert.True(Intake(13) > Intake(15))
+        Near(Intake(13) - Intake(15), Intake(17), 0.02)
+    End Sub
+
     ' The contributions report made with these nutrients ticked on its options window, as the
     ' recipe screen's menu opens it; an error of Create fails the test instead of hanging it.
     Private Function Contributions_Report(C As clsCattle, Names() As String) As frmReport
