@@ -344,6 +344,23 @@ Public Class ReportsTests
         Near(Intake(13) - Intake(15), Intake(17), 0.02)
     End Sub
 
+    <Fact>
+    Public Sub Diet_summary_as_fed_column_leaves_shares_of_NDF_and_body_weight_unscaled()
+        Dim C = MakeGroup("Diet Summary Farm")
+        Dim Labels = {RM.GetString("Forage") & " " & RM.GetString("(%NDF)"), RM.GetString("Forage NDF") & " " & RM.GetString("(%BW)"), RM.GetString("Lignin") & " (%NDF)"}
+        Dim T = Tables(ReportDoc(New List(Of String) From {"Diet Summary"}, C)).Single(Function(x) Column(x, 0).Contains(Labels(0)))
+        Dim Names = Column(T, 0)
+        ' The ration is moist, so concentrations in DM are smaller as fed; shares of NDF and
+        ' intake per body weight are the same on both bases.
+        Dim CP = Names.IndexOf(RM.GetString("CP") & " " & RM.GetString("(%)"))
+        Assert.True(CSng(T.Cells(CP, 2).Text) < CSng(T.Cells(CP, 1).Text))
+        For Each Label In Labels
+            Dim r = Names.IndexOf(Label)
+            Assert.True(CSng(T.Cells(r, 1).Text) > 0, Label)
+            Assert.Equal(T.Cells(r, 1).Text, T.Cells(r, 2).Text)
+        Next
+    End Sub
+
     ' The contributions report made with these nutrients ticked on its options window, as the
     ' recipe screen's menu opens it; an error of Create fails the test instead of hanging it.
     Private Function Contributions_Report(C As clsCattle, Names() As String) As frmReport
