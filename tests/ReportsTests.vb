@@ -502,6 +502,21 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Version_1_summary_of_a_group_without_milk_or_gain_shows_no_cost_per_gain()
+        MakeGroup("No Gain Farm")
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Dry Cows", "Dry Cow"))
+        Assert.Equal("OK", Action__Assign_Recipe("Fresh TMR", "Barn", "Dry Cows"))
+        Assert.Equal("OK", Action__Edit_Cattle("Barn", "Dry Cows", "TotalDMFed", 0, 12.0F, Action_Caller.Recipe_Screen))
+        Dim C As New clsCattle(FarmDB_Get_Cattle("Barn", "Dry Cows"), "N/A", True)
+        C.Evaluate()
+        Assert.Equal(0.0F, C.MilkProduction)
+        Assert.Equal(0.0F, C.ADG)
+        Dim Label = RM.GetString("Cost/kg Gain") & " (" & RM.GetString("Inputted") & ")"
+        Dim T = Tables(ReportDoc(New List(Of String) From {"Version 1 Summary Results"}, C)).Single(Function(x) Column(x, 0).Contains(Label))
+        Assert.Equal(RM.GetString("N/A"), T.Cells(Column(T, 0).IndexOf(Label), 1).Text)
+    End Sub
+
+    <Fact>
     Public Sub Feeding_sheet_splits_a_partly_top_dressed_feed_without_counting_its_dry_matter_twice()
         Dim C = MakeGroup("Top Dress Farm")
         Dim ID = C.Ration.Recipe.FeedID(0)
