@@ -61,6 +61,7 @@ Partial Module mod_Farm_DB_Functions
         End While
         ' The location reader is closed before the next command runs on the same connection.
         Dbd.Close()
+        cmdd.Dispose()
 
         '*********************************
         Settings.Clear()
@@ -533,9 +534,8 @@ Partial Module mod_Farm_DB_Functions
         Try
             Dbd = cmdd.ExecuteReader
         Catch ex As Exception
-            ' This is the only query whose failure aborts the whole load. The ration output,
-            ' optimizer constraint and optimizer settings queries only show a message box and
-            ' carry on.
+            ' The ration output, optimizer constraint and optimizer settings queries below also
+            ' abort the load, after showing a message box.
             Throw New ApplicationException(mod_RegionalSettingsCode.RM.GetString("Load Farm Error (FarmFeeds)") & ":  " & ex.Message)
         End Try
 
@@ -561,6 +561,8 @@ Partial Module mod_Farm_DB_Functions
                 End If
             End While
         End If
+        Dbd.Close()
+        cmdd.Dispose()
         Dbd = Nothing
 
         Dim Ration_Outputs As New List(Of JALNENEX.Cattle_Class_Library.RationOutput)
@@ -575,6 +577,7 @@ Partial Module mod_Farm_DB_Functions
             Dbd = cmdd.ExecuteReader
         Catch ex As Exception
             MsgBox(mod_RegionalSettingsCode.RM.GetString("Error:") & "  " & ex.Message)
+            Throw
         End Try
         ' With no stored rows, Ration_Outputs stays empty. Its count of 0 then triggers the
         ' reconciliation below, which fills it entirely from the defaults and saves it.
@@ -661,6 +664,8 @@ Partial Module mod_Farm_DB_Functions
                 Ration_Outputs.Add(RO)
             End While
         End If
+        Dbd.Close()
+        cmdd.Dispose()
 
         ' This writes the repaired limits back, so the next load no longer sees -999 for those
         ' outputs. The count check below can save the list a second time.
@@ -727,6 +732,7 @@ Partial Module mod_Farm_DB_Functions
             Dbd = cmdd.ExecuteReader
         Catch ex As Exception
             MsgBox(mod_RegionalSettingsCode.RM.GetString("Error:") & "  " & ex.Message)
+            Throw
         End Try
         If Dbd.HasRows() = True Then
 
@@ -759,6 +765,8 @@ Partial Module mod_Farm_DB_Functions
                 End If
             End While
         End If
+        Dbd.Close()
+        cmdd.Dispose()
 
         ' Every feed in the recipe is given a constraint entry. Feeds with no stored row get a
         ' default one with Selected set to False. That default is saved to the database and added
@@ -792,6 +800,7 @@ Partial Module mod_Farm_DB_Functions
             Dbd = cmdd.ExecuteReader
         Catch ex As Exception
             MsgBox(mod_RegionalSettingsCode.RM.GetString("Error:") & "  " & ex.Message)
+            Throw
         End Try
 
         If Dbd.HasRows() = True Then
@@ -808,6 +817,8 @@ Partial Module mod_Farm_DB_Functions
                 Optimizer_Settings.ResultsInDM = Dbd.Item("ResultsInDM")
             End While
         End If
+        Dbd.Close()
+        cmdd.Dispose()
 
         Dim DMFed As Single = 0 ' to keep track of the db column tht has not been used for years.
         Try
