@@ -50,6 +50,7 @@ Partial Module mod_Farm_DB_Functions
         Dim FarmCmd As New OleDbCommand
 
         FarmConn.Open()
+        Try
         If FilePathAndName <> "" Then
             Create_Farm_Table(FilePathAndName, FarmConn, FarmCmd)
             Create_Feeds_Tables(FilePathAndName, FarmConn, FarmCmd)
@@ -62,8 +63,9 @@ Partial Module mod_Farm_DB_Functions
             Create_Activity_Value_Tables(FilePathAndName, FarmConn, FarmCmd)
 
         End If
-        ' Reached only after every table step has returned without throwing.
-        FarmConn.Close()
+        Finally
+            FarmConn.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Creates the Farm table, which holds the farm, owner, contact and milk pricing fields plus
