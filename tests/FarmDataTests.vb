@@ -100,6 +100,19 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub Farm_text_made_only_of_digits_is_kept_as_typed()
+        ProgramStart.Start()
+        Assert.Equal("OK", Action__Create_Farm("Digit Text"))
+        Action__Edit_Farm("Comments", "", "007")
+        Action__Edit_Farm("Formulator", "", "12345678901")
+
+        ConnectTo_Farm_DB(Farm_File("Digit Text"))
+
+        Assert.Equal("007", Farm.Comments)
+        Assert.Equal("12345678901", Farm.Formulator)
+    End Sub
+
+    <Fact>
     Public Sub A_group_is_not_moved_into_a_barn_that_holds_a_group_of_its_name()
         ProgramStart.Start()
         Build_Farm("Move Farm", {12, 6, 2})
