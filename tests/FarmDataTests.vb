@@ -113,6 +113,18 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub A_farm_row_that_cannot_be_written_leaves_the_stored_one_in_place()
+        ProgramStart.Start()
+        Assert.Equal("OK", Action__Create_Farm("Kept Row"))
+        ' A Farm table the insert cannot fill, so the write fails after the old row is deleted.
+        Run("ALTER TABLE Farm DROP COLUMN DMT_ID")
+
+        Assert.Throws(Of ApplicationException)(Sub() FarmDB_Add_Farm(Farm))
+
+        Assert.Equal("Kept Row", CStr(Run("SELECT FarmName FROM Farm")))
+    End Sub
+
+    <Fact>
     Public Sub A_group_is_not_moved_into_a_barn_that_holds_a_group_of_its_name()
         ProgramStart.Start()
         Build_Farm("Move Farm", {12, 6, 2})
