@@ -256,6 +256,26 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub The_farm_value_beside_an_imported_protein_fraction_or_uNDF_is_the_feeds_own()
+        ProgramStart.Start()
+        Build_Farm("Lab Farm Values", {12, 6, 2})
+        Dim Silage As clsFeed = FarmDB_Get_Feed(Farm(Farm.FeedIDs(0)))
+        Dim XML_File = IO.Path.Combine(DataFolder, "analyses.xml")
+        ' Protein fractions are tagged A1, A2, B1, B2 and C; A2 is the feed's B1 pool.
+        IO.File.WriteAllText(XML_File, "<JALNENEX_Cattle_Feeds><Feed><Identifier>Silage</Identifier>" &
+            "<Prt_A2_kd>9</Prt_A2_kd><Prt_A2_ID>3</Prt_A2_ID></Feed></JALNENEX_Cattle_Feeds>")
+        Dim Vals = ImportFeedData_JALNENEX_Format(XML_File).Analyses.Single.Vals
+
+        Assert.Equal(CObj(Silage.Prot_B1_kd), GetFeedValFromTag_JALNENEX_Format(Silage.ID, Vals(0).Component))
+        Assert.Equal(CObj(Silage.Prot_B1_ID), GetFeedValFromTag_JALNENEX_Format(Silage.ID, Vals(1).Component))
+
+        IO.File.WriteAllText(XML_File, "<Report><Sample_Data><Desc_1 Value=""Silage""/><uNDF Value=""12""/></Sample_Data></Report>")
+        Dim Std = ImportFeedData_Standard_Format(XML_File).Analyses.Single.Vals.Single
+
+        Assert.Equal(CObj(Silage.uNDF), GetFeedValFromTag_Standard_Format(Silage.ID, Std.Component))
+    End Sub
+
+    <Fact>
     Public Sub A_farm_feed_saved_to_a_new_feedbank_is_listed_there_with_its_values()
         ProgramStart.Start()
         Build_Farm("To Feedbank", {12, 6, 2})
