@@ -276,6 +276,20 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub A_malformed_lab_file_can_be_written_again_after_its_import_fails()
+        ProgramStart.Start()
+        Dim XML_File = IO.Path.Combine(DataFolder, "broken analyses.xml")
+        IO.File.WriteAllText(XML_File, "<JALNENEX_Cattle_Feeds><Feed><Identifier>Silage</Identifier><DM>33</Feed></JALNENEX_Cattle_Feeds>")
+        Assert.ThrowsAny(Of Exception)(Function() ImportFeedData_JALNENEX_Format(XML_File))
+        IO.File.WriteAllText(XML_File, "<Report><Sample_Data><Desc_1 Value=""Silage""/></Report>")
+        Assert.ThrowsAny(Of Exception)(Function() ImportFeedData_Standard_Format(XML_File))
+
+        ' The lab's corrected file is saved over the broken one and read.
+        IO.File.WriteAllText(XML_File, "<JALNENEX_Cattle_Feeds><Feed><Identifier>Silage</Identifier><DM>33</DM></Feed></JALNENEX_Cattle_Feeds>")
+        Assert.Equal(33.0F, ImportFeedData_JALNENEX_Format(XML_File).Analyses.Single.Vals.Single.Value)
+    End Sub
+
+    <Fact>
     Public Sub A_farm_feed_saved_to_a_new_feedbank_is_listed_there_with_its_values()
         ProgramStart.Start()
         Build_Farm("To Feedbank", {12, 6, 2})
