@@ -123,6 +123,29 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Ration_report_of_a_ration_not_fed_yet_shows_numbers_or_the_marker()
+        Dim C = MakeGroup("Unfed Ration Farm", {0, 0, 0, 0})
+        Dim Shown = S.Default.Show_Unfed_Recipe_Feeds_On_Reports
+        Try
+            S.Default.Show_Unfed_Recipe_Feeds_On_Reports = True
+            Dim T = Tables(ReportDoc(New List(Of String) From {"Ration Report"}, C))
+            ' Each feed's share of the DM, the as-fed amount and the cost is 0.
+            For r = 2 To FeedNames.Length + 1
+                Assert.Equal({"0.0000", "0.0000", "0.0000"}, {T(2).Cells(r, 7).Text, T(2).Cells(r, 8).Text, T(2).Cells(r, 9).Text})
+            Next
+            ' Analysis rows taken over the dry matter intake show the -999 marker, as the others do.
+            Dim An = T.Last()
+            For Each Name In {"NFC", "Fermentable CHO", "Se Added"}
+                Dim N = RM.GetString(Name)
+                Assert.Equal(Format(-999, "0.0000"), (From r In Enumerable.Range(0, An.Rows.Count), g In {0, 5, 10}
+                                                      Where An.Cells(r, g).Text = N Select An.Cells(r, g + 2).Text).Single())
+            Next
+        Finally
+            S.Default.Show_Unfed_Recipe_Feeds_On_Reports = Shown
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Report_pages_carry_the_header_and_footer_filled_in_for_the_group()
         Dim C = MakeGroup("Header Farm")
         Dim Saved = {S.Default.ReportHeader, S.Default.ReportFooter, S.Default.Disclaimer}
