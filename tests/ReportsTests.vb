@@ -289,6 +289,23 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Ration_outputs_report_without_status_has_four_columns_and_the_cost_line_under_the_ration()
+        Dim C = MakeGroup("Layout Farm")
+        Dim Shown = S.Default.ShowRationResultsReportStatus
+        Try
+            ' Without the status column the outputs table has four columns, and the cost line
+            ' starts at the ration table's left edge.
+            S.Default.ShowRationResultsReportStatus = False
+            Dim Doc = ReportDoc(New List(Of String) From {"Ration Outputs"}, C)
+            Assert.Equal(4, Tables(Doc).Last().Cols.Count)
+            Dim Cost = Doc.Body.Children.OfType(Of RenderText)().Single(Function(t) t.Text.Contains(RM.GetString("Cost/MT As-Fed")))
+            Assert.Equal(Tables(Doc)(2).X.Value, Cost.X.Value, 3)
+        Finally
+            S.Default.ShowRationResultsReportStatus = Shown
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Feed_requirements_report_scales_the_ration_to_the_animals_and_period()
         Dim C = MakeGroup("Requirements Farm")
         Assert.Equal("OK", Action__Edit_Cattle("Barn", "Fresh Cows", "Number of Animals", 1, 10))
