@@ -337,6 +337,35 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Per_cycle_reports_with_a_barn_left_out_give_the_farm_the_average_cycle()
+        Dim C = MakeGroup("Per Cycle Farm")
+        Assert.Equal("OK", Action__Create_Location("Heifer Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Heifer Barn", "Fresh Heifers", "Lactating Dairy Cow"))
+        Assert.Equal(C.DaysInCycle, New clsCattle(FarmDB_Get_Cattle("Heifer Barn", "Fresh Heifers"), "N/A", True).DaysInCycle)
+        For Each Excretion In {False, True}
+            ' Per cycle, by barn and farm, with the second barn unticked.
+            Dim F As New frmMultiGroupReport
+            MultiGroupReport = F
+            F.Show()
+            F.radExcretion.Checked = Excretion
+            F.cboTimeIncr.SelectedIndex = 1
+            F.chkByGroup.Checked = False : F.chkByLocation.Checked = True : F.chkByFarm.Checked = True
+            F.chkPerKG.Checked = True
+            F.clbLocations.SetItemChecked(1, False)
+            F.btnCreate.PerformClick()
+            Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+            X.Close()
+            Dim T = Tables(X.Doc)
+            Assert.NotEmpty(T)
+            If Excretion Then
+                ' Both barns feed cows of the same cycle, so the farm's cycle is that length.
+                Dim Fm = T.Single(Function(Tb) Column(Tb, 0).Contains("Per Cycle Farm"))
+                Assert.Equal(CStr(C.DaysInCycle), Fm.Cells(Column(Fm, 0).IndexOf("Per Cycle Farm"), 2).Text)
+            End If
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Carbohydrate_pools_report_adds_up_by_feed_and_by_pool()
         Dim C = MakeGroup("Pools Farm")
         Dim Pools = Tables(ReportDoc(New List(Of String) From {"Carbohydrate Pools_AMT"}, C)).Last()
