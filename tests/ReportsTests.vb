@@ -586,6 +586,17 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Ration_and_simple_recipe_reports_open_for_a_group_without_a_recipe()
+        MakeGroup("No Recipe Report Farm")
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Dry Cows", "Lactating Dairy Cow"))
+        Dim Dry As New clsCattle(FarmDB_Get_Cattle("Barn", "Dry Cows"), "N/A", True)
+        ' The title names the group alone, and the report window opens.
+        Assert.EndsWith(":  Dry Cows", Tables(ReportDoc(New List(Of String) From {"Ration Report"}, Dry))(0).Cells(0, 0).Text)
+        ' The simple recipe report adds nothing for it, but its window still opens.
+        Assert.Empty(ReportDoc(New List(Of String) From {"Simple Recipe Report"}, Dry).Body.Children)
+    End Sub
+
+    <Fact>
     Public Sub Feeding_sheet_splits_a_partly_top_dressed_feed_without_counting_its_dry_matter_twice()
         Dim C = MakeGroup("Top Dress Farm")
         Dim ID = C.Ration.Recipe.FeedID(0)
