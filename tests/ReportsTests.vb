@@ -597,6 +597,34 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Totals_of_feeds_shown_in_whole_numbers_are_whole_numbers()
+        MakeGroup("Whole Numbers Farm")
+        Dim Saved = {S.Default.ForagesDecimalStr, S.Default.ConcDecimalStr, S.Default.MinVitDecimalStr, S.Default.CompositesDecimalStr}
+        Dim DMShown = S.Default.Show_Recipes_Amt_DM
+        Try
+            S.Default.ForagesDecimalStr = "0" : S.Default.ConcDecimalStr = "0" : S.Default.MinVitDecimalStr = "0" : S.Default.CompositesDecimalStr = "0"
+            S.Default.Show_Recipes_Amt_DM = True
+            ' The simple recipe report's total row.
+            Dim Rcp = Tables(ReportDoc(New List(Of String) From {"Simple Recipe Report"}, Group())).Single(Function(t) Column(t, 0).Contains(RM.GetString("Total")))
+            Assert.Equal("24", Rcp.Cells(Column(Rcp, 0).IndexOf(RM.GetString("Total")), 1).Text)
+            ' The farm total of the feed requirements report, a day in kg DM.
+            Dim F As New frmMultiGroupReport
+            MultiGroupReport = F
+            F.Show()
+            F.chkByGroup.Checked = False : F.chkByLocation.Checked = False : F.chkByFarm.Checked = True
+            F.chkPerKG.Checked = True
+            F.btnCreate.PerformClick()
+            Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+            X.Close()
+            Dim Fm = Tables(X.Doc).Last()
+            Assert.Equal("24", Fm.Cells(Column(Fm, 0).FindIndex(Function(l) l.StartsWith(RM.GetString("Total"))), 1).Text)
+        Finally
+            S.Default.ForagesDecimalStr = Saved(0) : S.Default.ConcDecimalStr = Saved(1) : S.Default.MinVitDecimalStr = Saved(2) : S.Default.CompositesDecimalStr = Saved(3)
+            S.Default.Show_Recipes_Amt_DM = DMShown
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Feeding_sheet_splits_a_partly_top_dressed_feed_without_counting_its_dry_matter_twice()
         Dim C = MakeGroup("Top Dress Farm")
         Dim ID = C.Ration.Recipe.FeedID(0)
