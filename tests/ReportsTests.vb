@@ -289,6 +289,26 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Ration_shot_results_keep_each_output_on_its_own_row()
+        Dim A = MakeGroup("Shots Farm")
+        Dim B = Group()
+        ' The second shot hides the first output the first one shows.
+        Dim k = B.RecipeOutputs.FindIndex(Function(r) r.Visible)
+        Dim Hidden = B.RecipeOutputs(k)
+        Hidden.Visible = False
+        B.RecipeOutputs(k) = Hidden
+        Dim Doc As New C1PrintDocument
+        Dim T = Ration_Shot_Results(Doc, New List(Of clsCattle) From {A, B})
+        ' The hidden output keeps its row, blank for the second shot; the next output's row holds
+        ' the same value for both shots of the same group.
+        Dim Next_ = B.RecipeOutputs.First(Function(r) r.Visible)
+        Assert.Equal({Get_Ration_Output_Label(A, Hidden.Output), ""}, {T.Cells(1, 0).Text, T.Cells(1, 2).Text})
+        Assert.Equal(Get_Ration_Output_Label(B, Next_.Output), T.Cells(2, 0).Text)
+        Assert.Equal(Format(Get_Ration_Output_Value(Next_.Output, B), "0.00"), T.Cells(2, 1).Text)
+        Assert.Equal(T.Cells(2, 1).Text, T.Cells(2, 2).Text)
+    End Sub
+
+    <Fact>
     Public Sub Ration_outputs_report_without_status_has_four_columns_and_the_cost_line_under_the_ration()
         Dim C = MakeGroup("Layout Farm")
         Dim Shown = S.Default.ShowRationResultsReportStatus
