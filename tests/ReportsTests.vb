@@ -176,6 +176,24 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Feed_analysis_and_edit_feed_reports_of_a_sheet_without_data_rows_open()
+        MakeGroup("Blank Sheet Farm")
+        ' The sheet's first row starts with a blank cell, so no row is read.
+        Dim Sh As New FarPoint.Win.Spread.SheetView With {.RowCount = 3, .ColumnCount = 4}
+        Create_Feed_Analysis_Report(Farm.FeedIDs(0), "Lab", "Account", "S-1", "", Sh)
+        Dim X = MainForm.MdiChildren.OfType(Of frmReport)().Last()
+        X.Close()
+        Assert.Contains(RM.GetString("Feed Analysis Report"), X.Text)
+        Assert.Equal(1, Tables(X.Doc).Single().Rows.Count)
+        ' This report's window is not a child of the main window.
+        Create_Edit_Feed_Dialog_Report(MainForm, Farm.FeedIDs(0), Sh)
+        X = Windows.Forms.Application.OpenForms.OfType(Of frmReport)().Last()
+        X.Close()
+        Assert.Contains(RM.GetString("Edit Feed Dialog Report"), X.Text)
+        Assert.Equal(1, Tables(X.Doc).Single().Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Ration_report_saved_as_pictures_keeps_the_summary_on_the_page()
         Dim C = MakeGroup("Saved Report Farm")
         Create_Report(New List(Of String) From {"Ration Report"}, C, False)
