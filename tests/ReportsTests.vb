@@ -344,6 +344,19 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Ration_outputs_report_of_a_ration_not_fed_yet_shows_the_marker_for_shares_of_DM()
+        Dim C = MakeGroup("Unfed Outputs Farm", {0, 0, 0, 0})
+        ' Outputs taken over the dry matter intake show the -999 marker, as NDF (%DM) does.
+        Dim Keys = {"Forage (%DM)", "NFC", "Monensin (ppm)"}
+        C.RecipeOutputs = Keys.Select(Function(k) New RationOutput With {.Output = k, .Visible = True, .MinVal = -999, .MaxVal = -999}).ToList()
+        Dim T = Tables(ReportDoc(New List(Of String) From {"Ration Outputs"}, C)).Last()
+        Assert.Equal(Keys.Length + 1, T.Rows.Count)
+        For r = 1 To Keys.Length
+            Assert.Equal(Format(-999, "0.00"), T.Cells(r, 2).Text)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Feed_requirements_report_scales_the_ration_to_the_animals_and_period()
         Dim C = MakeGroup("Requirements Farm")
         Assert.Equal("OK", Action__Edit_Cattle("Barn", "Fresh Cows", "Number of Animals", 1, 10))
