@@ -203,7 +203,7 @@ Partial Module mod_ReportsCode
 
                 ItemNames.Add(RM.GetString("Forage NDF") & " " & RM.GetString("(%NDF)"))
                 TotVals.Add(Format(C.GIT.per_Forage_of_NDF * 100, "0.00"))
-                D_Factors.Add(Format(C.GIT.per_Forage_of_NDF * DM_Factor * 100, "0.00"))
+                D_Factors.Add(Format(C.GIT.per_Forage_of_NDF * 100, "0.00"))
 
                 ItemNames.Add(RM.GetString("Forage NDF") & " " & RM.GetString("(%)"))
                 TotVals.Add(Format(C.GIT.ForageNDFConc * 100, "0.00"))
@@ -211,7 +211,7 @@ Partial Module mod_ReportsCode
 
                 ItemNames.Add(RM.GetString("Forage NDF") & " " & RM.GetString("(%BW)"))
                 TotVals.Add(Format(C.GIT.per_Forage_of_BW * 100, "0.00"))
-                D_Factors.Add(Format(C.GIT.per_Forage_of_BW * DM_Factor * 100, "0.00"))
+                D_Factors.Add(Format(C.GIT.per_Forage_of_BW * 100, "0.00"))
 
                 ItemNames.Add(RM.GetString("peNDF") & " " & RM.GetString("(%)"))
                 TotVals.Add(Format(C.GIT.peNDFConc * 100, "0.00"))
@@ -219,7 +219,7 @@ Partial Module mod_ReportsCode
 
                 ItemNames.Add(RM.GetString("Lignin") & " " & RM.GetString("(%NDF)"))
                 TotVals.Add(Format(C.GIT.LigninConc * 100, "0.00"))
-                D_Factors.Add(Format(C.GIT.LigninConc * DM_Factor * 100, "0.00"))
+                D_Factors.Add(Format(C.GIT.LigninConc * 100, "0.00"))
 
                 ItemNames.Add(RM.GetString("Lignin") & " " & RM.GetString("(%DM)"))
                 TotVals.Add(Format(C.GIT.Lignin_perDM_Conc * 100, "0.00"))
