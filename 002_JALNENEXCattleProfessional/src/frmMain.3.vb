@@ -845,9 +845,6 @@ Partial Public Class frmMain
             Call Application.DoEvents()
 
             'Keep text a bit after showing to allow read/view time
-            Dim Count As Integer
-            For Count = 0 To 5000
-            Next Count
             Threading.Thread.Sleep(1000)
             labelStatus.Text = ""
         End If

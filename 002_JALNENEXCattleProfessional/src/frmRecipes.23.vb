@@ -159,8 +159,6 @@ NewEnter:
 
         If RecipeName <> "" Then
 
-            ' Validation ran on the trimmed name, so trimming again here changes nothing.
-            RecipeName = Trim(RecipeName)
             ' An empty RName means a brand-new recipe. Otherwise RName is the recipe to copy, and
             ' the copy is assigned to the given group.
             If RName = "" Then

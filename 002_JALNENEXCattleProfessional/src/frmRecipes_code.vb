@@ -347,6 +347,7 @@ Partial Public Class frmRecipes
                 ' OLE DB binds "?" placeholders by position, not by name. Values must be added in
                 ' the same order as the placeholders in Cmd.
                 Dim CmdParams As New List(Of String)
+                Dim Search_Pattern As String = "%" & Trim(txtSearchFor.Text) & "%"
 
                 ' "Non-Composite" is accepted here as well as "Non-Mix". Any other type key is
                 ' matched exactly, through a parameter.
@@ -371,22 +372,22 @@ Partial Public Class frmRecipes
                         ' The same pattern is added twice, once for FeedName and once for
                         ' SourceID. With the text "corn", both LIKE tests get "%corn%". The %
                         ' wildcards are what Jet uses through OLE DB.
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add(Search_Pattern)
+                        CmdParams.Add(Search_Pattern)
                     ElseIf CultureNeutralVal(cboFeedType_FeedbankFeeds.Text) = "Non-Composite" Or CultureNeutralVal(cboFeedType_FeedbankFeeds.Text) = "Non-Mix" Then
                         Cmd = "SELECT Source, SourceID, FeedName, Mill_ID, FeedType, LastUpdateDate FROM Feeds " & _
                                               "WHERE FeedType <> 'Composite' " & _
                                               " AND ((FeedName LIKE ?) OR (SourceID LIKE ?)) " & _
                                               "ORDER BY SourceID"
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add(Search_Pattern)
+                        CmdParams.Add(Search_Pattern)
                     ElseIf CultureNeutralVal(cboFeedType_FeedbankFeeds.Text) = "Mix" Then
                         Cmd = "SELECT Source, SourceID, FeedName, Mill_ID, FeedType, LastUpdateDate FROM Feeds " & _
                                               "WHERE FeedType = 'Composite' " & _
                                               " AND ((FeedName LIKE ?) OR (SourceID LIKE ?)) " & _
                                               "ORDER BY SourceID"
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add(Search_Pattern)
+                        CmdParams.Add(Search_Pattern)
                     Else
                         Cmd = "SELECT Source, SourceID, FeedName, Mill_ID, FeedType, LastUpdateDate FROM Feeds " & _
                                               "WHERE FeedType = ? " & _
@@ -396,8 +397,8 @@ Partial Public Class frmRecipes
                         ' FeedType comes first because its placeholder comes first in the WHERE
                         ' clause, ahead of the two LIKE patterns.
                         CmdParams.Add(CStr(CultureNeutralVal(cboFeedType_FeedbankFeeds.Text)))
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
-                        CmdParams.Add("%" & Trim(txtSearchFor.Text) & "%")
+                        CmdParams.Add(Search_Pattern)
+                        CmdParams.Add(Search_Pattern)
                     End If
                 End If
 

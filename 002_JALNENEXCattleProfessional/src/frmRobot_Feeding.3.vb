@@ -277,9 +277,6 @@ Partial Public Class frmRobot_Feeding
 
         Dim VT As New CellType.TextCellType
 
-        ' Bold headers mark outputs that are in the optimisation; the others use the program font.
-        Dim BoldFont As New Font(My.Settings.ProgramFont.Name, My.Settings.ProgramFont.Size, FontStyle.Bold)
-
         Dim CustomColor As Boolean = False
         Dim backgound As Drawing.Color
 
@@ -297,11 +294,11 @@ Partial Public Class frmRobot_Feeding
                 .RowHeader.Rows(Row + 7).ForeColor = Drawing.Color.Black
             End If
 
+            ' Bold headers mark outputs that are in the optimisation; the others use the program font.
             If InOpt Then
-                .RowHeader.Rows(Row + 7).Font = BoldFont
+                .RowHeader.Rows(Row + 7).Font = New Font(My.Settings.ProgramFont.Name, My.Settings.ProgramFont.Size, FontStyle.Bold)
             Else
                 .RowHeader.Rows(Row + 7).Font = My.Settings.ProgramFont
-                BoldFont.Dispose()
             End If
 
             ' The header colour uses only the target limits: the user's min colour below, the max
