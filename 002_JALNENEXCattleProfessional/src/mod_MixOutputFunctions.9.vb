@@ -36,7 +36,6 @@ Partial Module mod_MixOutputFunctions
         Using fs As New FileStream(MO_Template_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
         Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         formater.Serialize(fs, MO_Template)
-        fs.Close()
         End Using
     End Sub
 
@@ -46,7 +45,6 @@ Partial Module mod_MixOutputFunctions
             Dim MO_Template_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             Dim MO_Template As clsMixOutputTemplate = _
                     CType(MO_Template_FormatterL.Deserialize(MO_Template_Stream), clsMixOutputTemplate)
-            MO_Template_Stream.Close()
             Return MO_Template
             End Using
         Else

@@ -1251,10 +1251,6 @@ Partial Module mod_Output_DB_Functions
             End Try
         End With
 
-        ' Disposing the command before Commit does not affect the transaction, because the
-        ' transaction belongs to the connection, which stays open until the commit is done.
-        cmd.Dispose()
-
         Try
             ' Until this Commit, the Info row inserted above is not yet committed.
             tran.Commit()

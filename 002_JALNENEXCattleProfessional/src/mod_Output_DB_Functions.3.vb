@@ -59,18 +59,13 @@ Partial Module mod_Output_DB_Functions
         Capture_Output_Table_Row(cmd, "Fecal", LocationName, CattleName, AsOf, C.GIT.Fecal.Export)
 
         Capture_Ration_Feeds(cmd, C.Ration, AsOf)
-        Catch
-            trans.Rollback()
-            Throw
-        End Try
 
         ' ''commit all records as one
-        Try
-            ' Commit is the only point where the deletes and inserts for every table take effect
-            ' together. If it throws, the rollback undoes all of them and the exception is passed
-            ' on to the caller.
-            trans.Commit()
-        Catch ex As Exception
+        ' Commit is the only point where the deletes and inserts for every table take effect
+        ' together. If it or any write above throws, the rollback undoes all of them and the
+        ' exception is passed on to the caller.
+        trans.Commit()
+        Catch
             trans.Rollback()
             Throw
         End Try

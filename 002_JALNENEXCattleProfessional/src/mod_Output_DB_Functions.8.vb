@@ -573,10 +573,7 @@ Partial Module mod_Output_DB_Functions
             Dim Has_Rows As Boolean = RDR.HasRows
             RDR.Close()
 
-            If Has_Rows Then Return True
-
-            ' Return false when no rows exist.
-            Return False
+            Return Has_Rows
 
         Catch ex As Exception
 

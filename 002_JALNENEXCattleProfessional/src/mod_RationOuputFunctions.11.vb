@@ -22,7 +22,6 @@ Partial Module mod_RationOuputFunctions
         Using FS As New FileStream(RO_Template_Path, FileMode.Create, FileAccess.Write, FileShare.None)
             Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
             BF.Serialize(FS, RO_Template)
-            FS.Close()
         End Using
     End Sub
 
@@ -32,7 +31,6 @@ Partial Module mod_RationOuputFunctions
             Using FS As FileStream = File.OpenRead(RO_Template_PathName)
                 Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 Dim Template As clsRationOutputTemplate = BF.Deserialize(FS)
-                FS.Close()
                 Return Template
             End Using
         Else

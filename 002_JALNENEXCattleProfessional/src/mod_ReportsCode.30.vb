@@ -65,9 +65,7 @@ Partial Module mod_ReportsCode
             Dim CN As clsCattle
 
             'Span the first header cell into two rows
-            For c As Integer = 0 To 0
-                .Cells(0, c).SpanRows = 2
-            Next
+            .Cells(0, 0).SpanRows = 2
 
             Dim L As New List(Of clsLocation)
             ' Row 2 stays blank because r is raised before each write. The first location heading

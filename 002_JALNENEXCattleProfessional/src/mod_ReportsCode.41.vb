@@ -1068,9 +1068,7 @@ Partial Module mod_ReportsCode
                 End If
 
                 'Set the Text Stueff
-                Dim RowEnd_int As Integer
-                RowEnd_int = 3
-                For RowNum As Integer = 0 To RowEnd_int
+                For RowNum As Integer = 0 To 3
                     For ColNum As Integer = 0 To .Cols.Count - 1
                         .Cells(RowNum, ColNum).Style.TextAlignHorz = AlignHorzEnum.Center
                     Next

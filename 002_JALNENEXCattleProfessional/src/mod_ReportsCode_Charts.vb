@@ -28,23 +28,19 @@ Module mod_ReportsCode_Charts
         Dim Percent_Nutr_Cont As Dictionary(Of String, Single) = New Dictionary(Of String, Single)
 
 
-        Dim HerdBook As C1.Win.C1Chart.C1Chart = New C1.Win.C1Chart.C1Chart()
         Dim HeaderFont, FooterFont, LegendFont As Font
 
         '*** GET THE OVERALL RATION AMOUNT WE HAVE TO WORK WITH
         If Nutrient = "" Then
-            HerdBook.Dispose()
             Return Nothing
         End If
 
         'Get total amount of nutrient contributed by all the ingredients
         If IsNothing(NutrientValues) Then
-            HerdBook.Dispose()
             Return Nothing
         End If
 
         If NutrientValues.Count = 0 Then
-            HerdBook.Dispose()
             Return Nothing
         End If
 
@@ -72,6 +68,7 @@ Module mod_ReportsCode_Charts
 
         ' *** MAKE THE CHART ***
 
+        Dim HerdBook As C1.Win.C1Chart.C1Chart = New C1.Win.C1Chart.C1Chart()
         With HerdBook
             .Style.BackColor = Color.White
             .Style.Border.BorderStyle = C1.Win.C1Chart.BorderStyleEnum.None
