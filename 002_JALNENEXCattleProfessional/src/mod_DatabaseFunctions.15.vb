@@ -457,16 +457,12 @@ Partial Module mod_DatabaseFunctions
             End Try
         Next
 
-        Catch
+        Finally
             CNCPS_Farm_CN.Close()
             MainForm.EndProgress("")
-            Throw
         End Try
 
-        CNCPS_Farm_CN.Close()
         CNCPS_Farm_CN = Nothing
-
-        MainForm.EndProgress("")
 
         Return "OK"
 

@@ -420,7 +420,6 @@ Partial Module mod_DatabaseFunctions
             OleDbConn_temp.Close()
         End Try
 
-        OleDbConn_temp.Close()
         OleDbCmd_temp.Dispose()
         OleDbCmd_temp = Nothing
 

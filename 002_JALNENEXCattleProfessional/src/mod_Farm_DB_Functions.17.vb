@@ -425,9 +425,8 @@ Partial Module mod_Farm_DB_Functions
         Feed_Data.Add("Calibrate_Fiber", Rdr("Calibrate_Fiber"))
         Feed_Data.Add("GPN", Rdr("GPN"))
         Feed_Data.Add("FPN", Rdr("FPN"))
-        Rdr.Close()
         Finally
-            If Rdr IsNot Nothing AndAlso Not Rdr.IsClosed Then Rdr.Close()
+            If Rdr IsNot Nothing Then Rdr.Close()
         End Try
 
         Rdr = Nothing

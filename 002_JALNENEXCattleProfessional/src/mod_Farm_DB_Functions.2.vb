@@ -877,14 +877,10 @@ Partial Module mod_Farm_DB_Functions
             returnVal.Add(TempLoc)
 
         Loop
-        Catch ex As Exception
+        Finally
             ReturnReader.Close()
             LocationCmd.Dispose()
-            Throw
         End Try
-
-        ReturnReader.Close()
-        LocationCmd.Dispose()
 
         ReturnReader = Nothing
         LocationCmd = Nothing

@@ -12,14 +12,10 @@ Partial Module mod_ImportFeedAnalyses
         Dim TagVal As String = ""
         Dim TagUnit As String = ""
 
-        Try
-            reader = New System.Xml.XmlTextReader(FileName)
-            ' Setting the resolver to Nothing stops external DTDs and entities from being fetched
-            ' while the file is read.
-            reader.XmlResolver = Nothing
-        Catch ex As Exception
-            Throw
-        End Try
+        reader = New System.Xml.XmlTextReader(FileName)
+        ' Setting the resolver to Nothing stops external DTDs and entities from being fetched
+        ' while the file is read.
+        reader.XmlResolver = Nothing
         TemAnalyses.Format = "Standard"
         TemAnalyses.Analyses = New List(Of FeedAnalysis)
 

@@ -181,14 +181,10 @@ Module mod_v_6_5_Rate_Calculations
         End Try
 
         'optimize
-        Try
-            vcomstr = "MENU>RUN_OPTIMIZE|O"
-            If vensim_command(vcomstr) = 0 Then
-                Throw New InvalidOperationException("The optimization run did not complete.")
-            End If
-        Catch ex As Exception
-            Throw
-        End Try
+        vcomstr = "MENU>RUN_OPTIMIZE|O"
+        If vensim_command(vcomstr) = 0 Then
+            Throw New InvalidOperationException("The optimization run did not complete.")
+        End If
 
         Dim times(500) As Single
         Dim vals(500) As Single

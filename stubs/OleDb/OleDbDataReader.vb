@@ -34,12 +34,6 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Public ReadOnly Property IsClosed As Boolean
-            Get
-                Return Sqlite.IsClosed
-            End Get
-        End Property
-
         Public Function Read() As Boolean
             Return Sqlite.Read()
         End Function
