@@ -48,6 +48,8 @@ Partial Public Class clsCattle
                 Next
             End If
         End If
+        ' This mix's percent of the ration's dry matter: the recipe's for the top call, perDM below it.
+        Dim compPerDM As Single = If(IsNothing(ParentComp), _Ration.Recipe.perDM(compID), perDM)
         If Comp.Feeds.Count > 0 Then
             For feedIndex As Integer = 0 To Comp.Feeds.Count - 1
                 If TypeOf Comp(feedIndex) Is clsFeed Then
@@ -58,7 +60,7 @@ Partial Public Class clsCattle
                         ' still check that feed.
                         If nutrientValue <> 0.0F Then
                             Dim directDM As Single = _Ration.Recipe.perDM(feedID)
-                            Dim compDM As Single = If(IsNothing(ParentComp), _Ration.Recipe.perDM(compID), perDM) * (Get_Percent_Contribution_Of_Feed_In_Comp(Comp, feedID) / 100.0F)
+                            Dim compDM As Single = compPerDM * (Get_Percent_Contribution_Of_Feed_In_Comp(Comp, feedID) / 100.0F)
                             Dim otherCompsDM As Single = 0.0F
                             If Comps.Count > 0 Then
                                 For compIndex As Integer = 0 To Comps.Count - 1
@@ -77,7 +79,7 @@ Partial Public Class clsCattle
                     Dim subDMper As Single = Comp.DMper(feedIndex)
                     ' subDMper is the sub-mix's percent within its parent; scaled by this
                     ' mix's share of the ration, it is passed as perDM.
-                    total += Get_Composite_Nutrient_Contribution(Nutrient, subComp, If(IsNothing(ParentComp), _Ration.Recipe.perDM(compID), perDM) * (subDMper / 100.0F), Comp, Comps, CompIDs, CheckedFeedIDs)
+                    total += Get_Composite_Nutrient_Contribution(Nutrient, subComp, compPerDM * (subDMper / 100.0F), Comp, Comps, CompIDs, CheckedFeedIDs)
                 End If
             Next
         End If

@@ -20,9 +20,7 @@ Partial Public Class frmCSVImport
         ' "group", e.g. "farm.map" gives "farm.group". dataMapPath must therefore hold at least
         ' three characters.
         If File.Exists(dataMapPath.Substring(0, dataMapPath.Length - 3) & "group") Then
-            Dim fileReader As Microsoft.VisualBasic.FileIO.TextFieldParser
-            fileReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(dataMapPath.Substring(0, dataMapPath.Length - 3) & "group", System.Text.Encoding.UTF8)
-            Try
+            Using fileReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(dataMapPath.Substring(0, dataMapPath.Length - 3) & "group", System.Text.Encoding.UTF8)
             fileReader.TextFieldType = FileIO.FieldType.Delimited
             fileReader.SetDelimiters(",")
             Dim chkH() As String
@@ -127,9 +125,7 @@ Partial Public Class frmCSVImport
                 Next
             End If
             RefreshGroupTabComboBoxes()
-            Finally
-            fileReader.Close()
-            End Try
+            End Using
         End If
     End Sub
     ''' <summary>

@@ -208,7 +208,6 @@ Partial Public Class frmCSVImport
                 End While
                 i += 1
             End While
-            myReader.Close()
             End Using
 
         ElseIf (importFilePath.Substring(importFilePath.Length - 4, 4) = ".xml") And File.Exists(importFilePath) Then

@@ -60,7 +60,6 @@ Partial Class frmCSVImport
 
                         fpsGroupMatch.ActiveSheet.Cells(i, e.Column).Text = current(column)
                     Next
-                    parser.Close()
                     Exit Sub
                 End If
                 End Using

@@ -248,20 +248,13 @@ Feed_Not_Edited:
                     ' appears only when ConfirmFeedRemoval is set.
                     Dim RecipeList As List(Of String) = FarmDB_Get_Recipes_with_FeedID(FeedName, FeedSource, FeedSourceID, FeedMill_ID)
                     If RecipeList.Count > 0 Then
-                        If RecipeList.Count = 1 Then
-                            msg = RM.GetString("This feed is currently used in the following recipes:") & vbCrLf & vbCrLf &
-                              vbTab & RecipeList.Item(0) & vbCrLf & vbCrLf &
-                              RM.GetString("Are you sure you wish to remove it from both the farm and these recipes?")
-                            If MsgBox(msg, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, RM.GetString("Confirm Farm Feed Removal")) = MsgBoxResult.Cancel Then Exit Sub
-                        Else
-                            msg = RM.GetString("This feed is currently used in the following recipes:") & vbCrLf & vbCrLf
-                            For I As Integer = 0 To RecipeList.Count - 1
-                                msg &= vbTab & RecipeList.Item(I) & vbCrLf
-                            Next
-                            msg &= vbCrLf &
-                              RM.GetString("Are you sure you wish to remove it from both the farm and these recipes?")
-                            If MsgBox(msg, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, RM.GetString("Confirm Farm Feed Removal")) = MsgBoxResult.Cancel Then Exit Sub
-                        End If
+                        msg = RM.GetString("This feed is currently used in the following recipes:") & vbCrLf & vbCrLf
+                        For I As Integer = 0 To RecipeList.Count - 1
+                            msg &= vbTab & RecipeList.Item(I) & vbCrLf
+                        Next
+                        msg &= vbCrLf &
+                          RM.GetString("Are you sure you wish to remove it from both the farm and these recipes?")
+                        If MsgBox(msg, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, RM.GetString("Confirm Farm Feed Removal")) = MsgBoxResult.Cancel Then Exit Sub
                     Else
                         If My.Settings.ConfirmFeedRemoval Then
                             msg = RM.GetString("Feeds_Recipe_Removal_1") & " '" & FeedName & "' " & RM.GetString("Feeds_Recipe_Removal_2")

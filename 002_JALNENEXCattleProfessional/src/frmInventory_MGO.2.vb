@@ -113,9 +113,8 @@ Partial Public Class frmInventory_MGO
 
         With fpRecipes.Sheets(0)
             .Columns.Count = 6
-            ' Rows start at zero and grow by one per recipe that has groups. Filled
-            ' rows stay contiguous from row 0 and later rows have an empty recipe cell, which the
-            ' loops that Exit For on a blank recipe rely on.
+            ' Rows start at zero and grow by one per recipe that has groups, so the filled rows run
+            ' contiguously from row 0; the loops that Exit For on a blank recipe rely on this.
             .Rows.Count = 0
 
             .ColumnHeader.Visible = True
@@ -184,8 +183,7 @@ Partial Public Class frmInventory_MGO
                     End If
                 Next
             Else
-                ' Clears any earlier rows and leaves one empty row when there are no recipes.
-                .Rows.Count = 0
+                ' Leaves one empty row when there are no recipes.
                 .Rows.Count = 1
             End If
         End With

@@ -36,8 +36,8 @@ Partial Public Class frmMixes
         fpRecipe.SuspendLayout()
         fpOutputs.SuspendLayout()
         SetUp_Recipe()
-        If Not IsNothing(workingC) Then workingC_w_New_Mix = New clsCattle(workingC, "N/A", True)
-        If Not IsNothing(workingC) = True Then
+        If Not IsNothing(workingC) Then
+            workingC_w_New_Mix = New clsCattle(workingC, "N/A", True)
             Dim editedMix As New clsComposite(Mix)
             Dim FeedIDs As New List(Of String)
             Dim DMFed As New List(Of Single)
