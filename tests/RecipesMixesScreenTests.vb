@@ -5,8 +5,9 @@ Imports JALNENEX.Cattle.Professional.My
 
 ''' <summary>
 ''' The recipes and mixes screens as a user drives them in a main window that is really shown:
-''' the Add/Remove Feeds dialog, the Adv. Optimizer tab, the magnifier on an output row and the
-''' Reorder Mix Feeds dialog; and the Feed Pricing screen's print.
+''' the Add/Remove Feeds dialog, the Adv. Optimizer tab, the magnifier on an output row, the
+''' Reorder Mix Feeds dialog, the mixes screen's grids and the Window menu; and the Feed Pricing
+''' screen's opening and print.
 ''' </summary>
 Public Class RecipesMixesScreenTests
 

@@ -2463,14 +2463,11 @@ Public Class clsCR_GIT
         ' matter fed both are 0.
         If _TotalDMFed > 0.0! Then
             _Inputted_NEg = GIT.Inputted_NEg_Total / _TotalDMFed
-        Else
-            _Inputted_NEg = 0.0!
-        End If
-        ' Same conversion as for NEg: total divided by dry matter fed. Example: Inputted_NEm_Total
-        ' 36 with _TotalDMFed 20 gives 1.8.
-        If _TotalDMFed > 0.0! Then
+            ' Same conversion as for NEg: total divided by dry matter fed. Example:
+            ' Inputted_NEm_Total 36 with _TotalDMFed 20 gives 1.8.
             _Inputted_NEm = GIT.Inputted_NEm_Total / _TotalDMFed
         Else
+            _Inputted_NEg = 0.0!
             _Inputted_NEm = 0.0!
         End If
         _ME_Conc = GIT.ME_Conc

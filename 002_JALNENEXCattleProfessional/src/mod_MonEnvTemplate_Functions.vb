@@ -19,9 +19,8 @@ Module mod_MonEnvTemplate_Functions
         MET_PathName = MonEnv_Templates_Folder_Path + "\" + MET.Name + ".jalnenex_env_template"
 
         Using fs As New FileStream(MET_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
-        Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-        bf.Serialize(fs, MET)
-        fs.Close()
+            Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            bf.Serialize(fs, MET)
         End Using
 
     End Sub

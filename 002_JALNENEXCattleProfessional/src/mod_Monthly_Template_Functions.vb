@@ -31,23 +31,19 @@ Module mod_Monthly_Template_Functions
         Dim MET_PathName As String = Monthly_Templates_Folder_Path & "\" & _
                                                 MET.Name & ".jalnenex_env_template"
         Using fs As New FileStream(MET_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
-        Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-        formater.Serialize(fs, MET)
-        fs.Close()
+            Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            formater.Serialize(fs, MET)
         End Using
     End Sub
 
     Public Function Load_Monthly_Environmental_Template(ByVal MET_PathName As String) As clsMonthly_ENV_Template
         If File.Exists(MET_PathName) Then
-            Dim MET_Stream As FileStream = File.OpenRead(MET_PathName)
-            Try
+            Using MET_Stream As FileStream = File.OpenRead(MET_PathName)
                 Dim MET_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 Dim MET As clsMonthly_ENV_Template = _
                         CType(MET_FormatterL.Deserialize(MET_Stream), clsMonthly_ENV_Template)
                 Return MET
-            Finally
-                MET_Stream.Close()
-            End Try
+            End Using
         Else
             Return Nothing
         End If
@@ -87,23 +83,19 @@ Module mod_Monthly_Template_Functions
         Dim ACT_PathName As String = Monthly_Templates_Folder_Path & "\" & _
                                                 ACT.Name & ".jalnenex_act_template"
         Using fs As New FileStream(ACT_PathName, FileMode.Create, FileAccess.Write, FileShare.None)
-        Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-        formater.Serialize(fs, ACT)
-        fs.Close()
+            Dim formater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            formater.Serialize(fs, ACT)
         End Using
     End Sub
 
     Public Function Load_Monthly_Activity_Template(ByVal ACT_PathName As String) As clsMonthly_ACT_Template
         If File.Exists(ACT_PathName) Then
-            Dim ACT_Stream As FileStream = File.OpenRead(ACT_PathName)
-            Try
+            Using ACT_Stream As FileStream = File.OpenRead(ACT_PathName)
                 Dim ACT_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 Dim ACT As clsMonthly_ACT_Template = _
                         CType(ACT_FormatterL.Deserialize(ACT_Stream), clsMonthly_ACT_Template)
                 Return ACT
-            Finally
-                ACT_Stream.Close()
-            End Try
+            End Using
         Else
             Return Nothing
         End If

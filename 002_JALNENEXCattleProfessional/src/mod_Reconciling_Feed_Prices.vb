@@ -372,12 +372,9 @@ Module mod_Reconciling_Feed_Prices
 
         ' With no .bin, company_feed_prices becomes Nothing and callers must check for it.
         If File.Exists(Load_File_Path_Name) Then
-            Dim aFileStream As FileStream = File.OpenRead(Load_File_Path_Name)
-            Try
+            Using aFileStream As FileStream = File.OpenRead(Load_File_Path_Name)
                 company_feed_prices = CType(formatter.Deserialize(aFileStream), clsFeedPrices)
-            Finally
-                aFileStream.Close()
-            End Try
+            End Using
         Else
             company_feed_prices = Nothing
         End If

@@ -316,17 +316,9 @@ Module mod_Settings_File_Code
             Dim New_Passwords As List(Of String)
             If .FeedPwds.Count > 0 Then
 
-                ' Initialize the New Password List
-                ' --------------------------------
-                New_Passwords = New List(Of String)
-
-                If mod_Main.FeedPasswords.Count > 0 Then
-                    ' Add the current passwords in
-                    ' ----------------------------
-                    For x = 0 To mod_Main.FeedPasswords.Count - 1
-                        New_Passwords.Add(mod_Main.FeedPasswords(x))
-                    Next
-                End If
+                ' Initialize the New Password List with the current passwords
+                ' ------------------------------------------------------------
+                New_Passwords = New List(Of String)(mod_Main.FeedPasswords)
 
                 ' Check the Settings file passwords
                 ' ---------------------------------
