@@ -3,7 +3,7 @@ Imports FarPoint.Win.Spread
 Imports JALNENEX.Cattle.Professional.My
 
 ''' <summary>
-''' Area E: farm feeds, composites, mixes and the feed pricing analysis, run through the actions and
+''' Farm feeds, composites, mixes and the feed pricing analysis, run through the actions and
 ''' functions the Feeds, Mixes and Feed Pricing screens call, on a farm made by Action__Create_Farm
 ''' with feeds from the shipped feedbank.
 ''' </summary>

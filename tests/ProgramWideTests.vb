@@ -1,5 +1,5 @@
 ''' <summary>
-''' Program-wide gaps: the messages read from the language file, the screens' opening sizes and
+''' Program-wide jobs: the messages read from the language file, the screens' opening sizes and
 ''' the program's name and version, and the Settings screen's language list.
 ''' </summary>
 Public Class ProgramWideTests
