@@ -69,7 +69,7 @@ Partial Public Class frmMixes
 
                     ' Column 2 holds the DM amount and column 4 the as-fed amount. Example: 50 DM
                     ' at 88% DM gives about 56.8 as-fed.
-                    If CInt(curCol) = 2 Then
+                    If curCol = 2 Then
                         nDM = CSng(fpMixFeeds.ActiveSheet.ActiveCell.Value())
                         nAF = nDM / (oDM / 100)
 
@@ -142,7 +142,7 @@ Partial Public Class frmMixes
 
                             ' Both columns of the edited row are rebuilt from the value held
                             ' before the edit. The partner column was already overwritten above.
-                            If CInt(curCol) = 2 Then
+                            If curCol = 2 Then
                                 nDM = CSng(holdVal_MixFeeds)
                                 nAF = nDM / (oDM / 100)
 
@@ -202,7 +202,7 @@ Partial Public Class frmMixes
                     ' ingredient amount is touched here.
                     Dim oDM As Single = Mix.DM
 
-                    If CInt(curCol) = 2 Then
+                    If curCol = 2 Then
                         nDM = CSng(fpMixFeeds.ActiveSheet.ActiveCell.Value())
                         nAF = nDM / (oDM / 100)
                     Else
@@ -235,7 +235,7 @@ Partial Public Class frmMixes
 
             Else   ' cost-related stuff
 
-                If CInt(curCol) = 7 Then
+                If curCol = 7 Then
                     Dim nP As Single = CSng(fpMixFeeds.ActiveSheet.ActiveCell.Value())
 
                     Dim fIsComposite As Boolean = TypeOf Mix.Feeds(f) Is clsComposite
