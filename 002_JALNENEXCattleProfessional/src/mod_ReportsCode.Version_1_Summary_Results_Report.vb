@@ -507,8 +507,6 @@ Partial Module mod_ReportsCode
             Dim dblMilkPtn As Single = C.MilkProduction
             Dim dblMP_AllowMilk As Single = C.MP_AllowableMilk
             Dim dblMilkProtein As Single = C.MilkProtein
-            Dim dblLysAAPerMP As Single = C.GIT.AA_to_MP(0)
-            Dim dblMetAAPerMP As Single = C.GIT.AA_to_MP(1)
 
             If My.Settings.Metric Then
                 strExMilk = Format(DisplayWeight(dblMP_AllowMilk), "0.0") & " " & RM.GetString("kg")
