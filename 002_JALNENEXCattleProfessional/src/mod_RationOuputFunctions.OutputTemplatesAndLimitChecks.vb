@@ -30,8 +30,7 @@ Partial Module mod_RationOuputFunctions
         If File.Exists(RO_Template_PathName) Then
             Using FS As FileStream = File.OpenRead(RO_Template_PathName)
                 Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                Dim Template As clsRationOutputTemplate = BF.Deserialize(FS)
-                Return Template
+                Return BF.Deserialize(FS)
             End Using
         Else
             Return Nothing
