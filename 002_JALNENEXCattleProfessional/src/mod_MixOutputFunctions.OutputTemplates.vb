@@ -43,9 +43,7 @@ Partial Module mod_MixOutputFunctions
         If File.Exists(MO_Template_PathName) Then
             Using MO_Template_Stream As FileStream = File.OpenRead(MO_Template_PathName)
             Dim MO_Template_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Dim MO_Template As clsMixOutputTemplate = _
-                    CType(MO_Template_FormatterL.Deserialize(MO_Template_Stream), clsMixOutputTemplate)
-            Return MO_Template
+            Return CType(MO_Template_FormatterL.Deserialize(MO_Template_Stream), clsMixOutputTemplate)
             End Using
         Else
             Return Nothing
