@@ -72,8 +72,8 @@ Partial Module mod_Farm_DB_Functions
                     .AddWithValue("?", Comp.DMper(i)) : .AddWithValue("?", i) : .AddWithValue("?", True)
                     .AddWithValue("?", C.WorkingPrice) : .AddWithValue("?", C.IndependentWorkingPrice)
                     .AddWithValue("?", C.Display_Formula) : .AddWithValue("?", C.Unlockable)
-                    .AddWithValue("?", CDate(C.LastUpdateDate)) : .AddWithValue("?", If(C.LastEditedBy, ""))
-                    .AddWithValue("?", CDate(C.Price_LastUpdateDate)) : .AddWithValue("?", If(C.Password, ""))
+                    .AddWithValue("?", C.LastUpdateDate) : .AddWithValue("?", If(C.LastEditedBy, ""))
+                    .AddWithValue("?", C.Price_LastUpdateDate) : .AddWithValue("?", If(C.Password, ""))
                     .AddWithValue("?", If(C.Notes, ""))
                     For Each V As Single In {C.MinCompAmt, C.MaxCompAmt, C.LDC_DefaultAmt, C.LBC_DefaultAmt, C.DC_DefaultAmt, C.RH_DefaultAmt, _
                                              C.GF_DefaultAmt, C.DP_DefaultAmt, C.LDC_Opt_Min, C.LDC_Opt_Max, C.LBC_Opt_Min, C.LBC_Opt_Max, _
@@ -160,7 +160,7 @@ Partial Module mod_Farm_DB_Functions
     ''' </summary>
     Public Sub FarmDB_Update_All_OptimizerFeedConstraint_Costs(ByVal FeedID As String, ByVal newWorkingPrice As Single)
         Open_Sim_CN()
-        Dim CMD As OleDbCommand = Feed_Key_Command("UPDATE OptimizerFeedConstraints SET Cost = ? WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?", FeedID, CSng(newWorkingPrice))
+        Dim CMD As OleDbCommand = Feed_Key_Command("UPDATE OptimizerFeedConstraints SET Cost = ? WHERE FeedName = ? AND Source = ? AND SourceID = ? AND Mill_ID = ?", FeedID, newWorkingPrice)
         CMD.ExecuteNonQuery()
         CMD.Dispose()
     End Sub
