@@ -218,8 +218,8 @@ Partial Module mod_LinearOptimizer
                     Dim min As Single
                     Dim mAX As Single
                     ' Without a DMI row in optimisation both ends use the predicted intake.
-                    Dim dmiMin As Single = If(mMinVal = -999, CSng(C.PredDMI), mMinVal)
-                    Dim dmiMax As Single = If(mMaxVal = -999, CSng(C.PredDMI), mMaxVal)
+                    Dim dmiMin As Single = If(mMinVal = -999, C.PredDMI, mMinVal)
+                    Dim dmiMax As Single = If(mMaxVal = -999, C.PredDMI, mMaxVal)
                     If LowVal = True Then
                         ' The lower bound scales with the DMI lower bound and the upper with the
                         ' DMI upper bound. For example, 30% with DMI 20 and 24 gives 6 and 7.2.
