@@ -1,6 +1,6 @@
 -- Stands in for the JALNENEX Feed Library.mdb that the Jet/ACE OleDb provider read: it is the SQLite file
 -- that stubs/OleDb opens in its place. It holds the nine feedbank tables, as Create_Feedbank_Tables
--- (mod_DatabaseFunctions.3.vb) makes them, in the SQLite form that stubs/OleDb/JetSql.vb gives Jet's
+-- (mod_DatabaseFunctions.Create_Feedbank_Tables.vb) makes them, in the SQLite form that stubs/OleDb/JetSql.vb gives Jet's
 -- types (STRING and MEMO: TEXT COLLATE NOCASE, SINGLE: REAL, INTEGER: INT, BIT: BIT DEFAULT 0, DATE as it is),
 -- and a few common feeds entered by hand with usual book values:
 -- forages, grains, a protein meal and two minerals. Units as the feed class keeps them: DM as %
