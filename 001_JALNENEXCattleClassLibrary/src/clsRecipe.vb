@@ -1149,9 +1149,9 @@ Public Class clsRecipe
          'swap this index with the one at curIndex-1
          Dim OldFeed As Object = Me.Feeds(curIndex - 1)
          Dim Old_perDM As Single = Me.perDM(curIndex - 1)
-         Me.Feeds(curIndex - 1) = CType(Me.Feeds(curIndex), Object)
+         Me.Feeds(curIndex - 1) = Me.Feeds(curIndex)
          Me.perDM(curIndex - 1) = Me.perDM(curIndex)
-         Me.Feeds(curIndex) = CType(OldFeed, Object)
+         Me.Feeds(curIndex) = OldFeed
          Me.perDM(curIndex) = Old_perDM
       End If
    End Sub
@@ -1167,9 +1167,9 @@ Public Class clsRecipe
          'swap this index with the one at curIndex+1
          Dim OldFeed As Object = Me.Feeds(curIndex + 1)
          Dim Old_perDM As Single = Me.perDM(curIndex + 1)
-         Me.Feeds(curIndex + 1) = CType(Me.Feeds(curIndex), Object)
+         Me.Feeds(curIndex + 1) = Me.Feeds(curIndex)
          Me.perDM(curIndex + 1) = Me.perDM(curIndex)
-         Me.Feeds(curIndex) = CType(OldFeed, Object)
+         Me.Feeds(curIndex) = OldFeed
          Me.perDM(curIndex) = Old_perDM
       End If
    End Sub
