@@ -1007,8 +1007,7 @@ Partial Public Class clsComposite
       _OptFCs = New Hashtable
       If Not IsNothing(.OptFCs) Then
         If .OptFCs.Count > 0 Then
-          Dim en As ICollection = .OptFCs.Keys
-          For Each mfc As String In en
+          For Each mfc As String In .OptFCs.Keys
             _OptFCs.Add(mfc, .OptFCs(mfc))
           Next
         End If
