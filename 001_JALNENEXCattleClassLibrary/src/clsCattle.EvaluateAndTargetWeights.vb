@@ -99,8 +99,7 @@ Partial Public Class clsCattle
             ' changes by the difference; the old composite's amount is 0 when it was not there.
             If _GIT.SingletonFeeds.ContainsKey(Singleton_FeedID) Then
                 org_Singleton_Composite_jalnenex.TryGetValue(Singleton_FeedID, org_Singleton_DM_amt)
-                Dim chg As Single = new_Singleton_DM_amt - org_Singleton_DM_amt
-                Singleton_FeedChgs.Add(Singleton_FeedID, chg)
+                Singleton_FeedChgs.Add(Singleton_FeedID, new_Singleton_DM_amt - org_Singleton_DM_amt)
             Else
                 ' A feed new to the GIT goes to it with its full DM amount, not a change.
                 Singleton_FeedsToAdd.Add(Ration_Fds(Singleton_FeedID))
