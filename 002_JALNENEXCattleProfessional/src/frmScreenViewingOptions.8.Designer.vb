@@ -1,4 +1,0 @@
-Partial Class frmScreenViewingOptions
-    Inherits System.Windows.Forms.Form
-
-End Class
