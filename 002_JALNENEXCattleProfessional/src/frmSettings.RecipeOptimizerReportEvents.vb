@@ -569,7 +569,7 @@ Partial Public Class frmSettings
         ' value.
         nudDMI_Sensitivity.Value = CSng(My.Settings.AdvOpt_DMI_Sensitivity)
 
-        nudOptimizerSensitivity_AdvOpt.Value = CSng(My.Settings.AdvOpt_Optimizer_Sensitivity)
+        nudOptimizerSensitivity_AdvOpt.Value = My.Settings.AdvOpt_Optimizer_Sensitivity
 
         Setting_Up = False
     End Sub

@@ -531,7 +531,7 @@ Partial Public Class frmSettings
 
         Setting_Up = True
 
-        nudNumIterations.Value = CDec(Math.Max(nudNumIterations.Minimum, Math.Min(nudNumIterations.Maximum, CDec(Val(My.Settings.Opt_Num_Iterations)))))
+        nudNumIterations.Value = Math.Max(nudNumIterations.Minimum, Math.Min(nudNumIterations.Maximum, CDec(Val(My.Settings.Opt_Num_Iterations))))
         nudOptimizerSensitivity.Value = CDec(My.Settings.Optimizer_Sensitivity)
         chkShowShadowPrices.Checked = My.Settings.Opt_Show_Shadow_Prices
         chkShowOptimizerHelpButtons.Checked = My.Settings.Opt_Show_Optimizer_Help
@@ -545,8 +545,8 @@ Partial Public Class frmSettings
         nudRandomSeed.Value = My.Settings.AdvOpt_RandomSeed
         chkIncludeCurrentRation.Checked = My.Settings.AdvOpt_Num_Current_Ration_Seeds > 0
         chkUse_DMI_Sensitivity.Checked = My.Settings.AdvOpt_Use_DMI_Sensitivity
-        nudDMI_Sensitivity.Value = CSng(My.Settings.AdvOpt_DMI_Sensitivity)
-        nudOptimizerSensitivity_AdvOpt.Value = CSng(My.Settings.AdvOpt_Optimizer_Sensitivity)
+        nudDMI_Sensitivity.Value = My.Settings.AdvOpt_DMI_Sensitivity
+        nudOptimizerSensitivity_AdvOpt.Value = My.Settings.AdvOpt_Optimizer_Sensitivity
 
         Setting_Up = False
 
