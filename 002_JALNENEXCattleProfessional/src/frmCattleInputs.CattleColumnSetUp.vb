@@ -237,7 +237,7 @@ Partial Public Class frmCattleInputs
             ' If cow is not old enough to have parities, then don't try and calculate it
             If Cattle.Age < Cattle.AOFC Then
                 temp = 0
-                ' ticket #229, added this if-then to avoid dividing by zero.  Since calving interval can be zero in a replacement heifer. 
+                ' The CalvingInterval check below avoids dividing by zero, since calving interval can be zero in a replacement heifer.
             ElseIf Cattle.CalvingInterval > 0 Then
                 ' Parity is one for the first calving plus one per full calving interval since
                 ' then. For example, Age 1100, AOFC 700 and CalvingInterval 365 give 1 + Floor(400
