@@ -295,7 +295,7 @@ Partial Public Class frmSettingsFileGenerator
 
         If IsNothing(Me.lstSettingsFiles.SelectedItem) Then Exit Sub
 
-        Dim FileName As String = CStr(Me.lstSettingsFiles.SelectedItem.ToString)
+        Dim FileName As String = Me.lstSettingsFiles.SelectedItem.ToString
         If FileName <> "" Then
             ' The path is rebuilt with the same extension that SetUp_Settings strips, so the names
             ' shown and the files on disk stay matched.
@@ -338,7 +338,7 @@ Partial Public Class frmSettingsFileGenerator
             Exit Sub
         End If
 
-        Dim FileName As String = CStr(Me.lstSettingsFiles.SelectedItem.ToString)
+        Dim FileName As String = Me.lstSettingsFiles.SelectedItem.ToString
         If FileName <> "" Then
             ' SettingsFilePathName is set before loading, so it points to this file even when the
             ' load fails and the handler exits below.
@@ -370,7 +370,7 @@ Partial Public Class frmSettingsFileGenerator
 
         If IsNothing(Me.lstSettingsFiles.SelectedItem) Then Exit Sub
 
-        Dim FileName As String = CStr(Me.lstSettingsFiles.SelectedItem.ToString)
+        Dim FileName As String = Me.lstSettingsFiles.SelectedItem.ToString
         If FileName <> "" Then
 
             Dim DeleteFilePathName As String = mod_Main.Settings_Files_Folder_Path & "\" & FileName & ".jalnenex_cattle_settings"
