@@ -44,16 +44,14 @@ Partial Class frmCSVImport
                         ' Any index other than 0 is treated as a comma source. The XML branch, by
                         ' contrast, converts only for indexes 0 and 1.
                         If cbDecimalSymbol.SelectedIndex = 0 Then
-                            Dim loopTo1 As Integer = current.Length - 1
-                            For j As Integer = 0 To loopTo1 Step +1
+                            For j As Integer = 0 To current.Length - 1 Step +1
                                 ' Every field of the record is converted, text fields included,
                                 ' though only current(column) is used. For example, "12.5" becomes
                                 ' "12,5" under a culture whose decimal separator is a comma.
                                 current(j) = Replace(current(j), ".", My.Application.Culture.NumberFormat.NumberDecimalSeparator)
                             Next
                         Else
-                            Dim loopTo2 As Integer = current.Length - 1
-                            For j As Integer = 0 To loopTo2 Step +1
+                            For j As Integer = 0 To current.Length - 1 Step +1
                                 current(j) = Replace(current(j), ",", My.Application.Culture.NumberFormat.NumberDecimalSeparator)
                             Next
                         End If
