@@ -39,8 +39,7 @@ Partial Public Class frmSettings
             ' Removing the token before the text is saved below stops the prompt from appearing
             ' again on the next close.
             If txtTestSettings.Text.Contains("MIXOPT_RUNS") Then
-                Dim NewTestSettings As String = txtTestSettings.Text.Replace("MIXOPT_RUNS", "")
-                txtTestSettings.Text = NewTestSettings
+                txtTestSettings.Text = txtTestSettings.Text.Replace("MIXOPT_RUNS", "")
             End If
 
         End If
