@@ -367,12 +367,12 @@ Partial Public Class frmCattleInputs
 #Region " Create NEW Cattle Group "
     Private Sub mnuCreateCattleLocation_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' The clicked item's text is the location name.
-        Dim LocationName = CType(CType(sender, ToolStripMenuItem).Text, String)
+        Dim LocationName = CType(sender, ToolStripMenuItem).Text
         Cattle_Create(LocationName)
     End Sub
 
     Private Sub tbtnCreateCattleLocation_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim LocationName = CType(CType(sender, DevComponents.DotNetBar.ButtonItem).Text, String)
+        Dim LocationName = CType(sender, DevComponents.DotNetBar.ButtonItem).Text
         Cattle_Create(LocationName)
     End Sub
 
@@ -561,7 +561,7 @@ Partial Public Class frmCattleInputs
 
     Private Sub tbtnPasteCattleLocation_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' This will paste into the designated location
-        Dim LocationName = CType(CType(sender, DevComponents.DotNetBar.ButtonItem).Text, String)
+        Dim LocationName = CType(sender, DevComponents.DotNetBar.ButtonItem).Text
 
         ' A blank button text gives no location, so nothing is pasted.
         If LocationName <> "" Then
