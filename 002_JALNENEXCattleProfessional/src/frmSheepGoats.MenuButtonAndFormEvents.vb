@@ -352,7 +352,7 @@ Partial Public Class frmSheepGoats
                         ' Any failed lookup, such as a missing location or group, is treated as no
                         ' note.
                         Try
-                            Note = CType(Farm.Locations(Loc).Cattle(Group).Notes, String)
+                            Note = Farm.Locations(Loc).Cattle(Group).Notes
                         Catch ex As Exception
                             Note = ""
                         End Try
