@@ -481,8 +481,8 @@ Partial Public Class frmInventory_MGO
             ' The table is placed at a fixed 2 by 3.5 inches.
             Dim x As Single = 2
             Dim y As Single = 3.5
-            TheRndrTable.X = New C1.C1Preview.Unit(CSng(x), C1.C1Preview.UnitTypeEnum.Inch)
-            TheRndrTable.Y = New C1.C1Preview.Unit(CSng(y), C1.C1Preview.UnitTypeEnum.Inch)
+            TheRndrTable.X = New C1.C1Preview.Unit(x, C1.C1Preview.UnitTypeEnum.Inch)
+            TheRndrTable.Y = New C1.C1Preview.Unit(y, C1.C1Preview.UnitTypeEnum.Inch)
 
             .Body.Children.Add(TheRndrTable)
 

@@ -716,7 +716,7 @@ Partial Public Class frmInventory_MGO
             Dim tmpLoc As String = tGrp.Location
             Dim tmpGrpName As String = tGrp.Name
 
-            MsgBox(CStr(MGO.opt_Evaluations(CurCol)), MsgBoxStyle.Information, RM.GetString("Evaluation for") & ": " & CStr(tmpGrpName))
+            MsgBox(CStr(MGO.opt_Evaluations(CurCol)), MsgBoxStyle.Information, RM.GetString("Evaluation for") & ": " & tmpGrpName)
 
         Else
 

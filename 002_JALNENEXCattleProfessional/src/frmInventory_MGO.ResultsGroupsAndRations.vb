@@ -198,7 +198,7 @@ Partial Public Class frmInventory_MGO
                 .Rows(Row).Height = New Unit(0.5, UnitTypeEnum.Inch)
                 Height += 0.5
             Next
-            .Height = New Unit(CType(Height, Single), UnitTypeEnum.Inch)
+            .Height = New Unit(Height, UnitTypeEnum.Inch)
             .Style.GridLines.All = New C1.C1Preview.LineDef(Color.Black)
         End With
 
