@@ -54,7 +54,7 @@ Partial Public Class clsGIT
         ' This is the ratio of the new total DMI to the current one, and it is applied to every
         ' feed; for example, going from 20 to 25 gives 1.25. When _TotalDMFed is 0 the Single
         ' division yields infinity or NaN, and that value spreads into every amount below.
-        Dim conv_factor As Single = CType(newTotalDMFed / _TotalDMFed, Single)
+        Dim conv_factor As Single = newTotalDMFed / _TotalDMFed
 
         'loop through feed jalnenex to reset to new DMI
         Dim FeedIDs As New List(Of String)
@@ -84,7 +84,7 @@ Partial Public Class clsGIT
                 DMamt = DMamts(q)
                 ' Every feed is scaled by the same factor, so the ration's proportions stay fixed:
                 ' 12 and 8 of 20 become 15 and 10 of 25.
-                newDMamt = CType(DMamt * conv_factor, Single)
+                newDMamt = DMamt * conv_factor
                 _Singleton_DMamts(FeedID) = newDMamt
                 ' The non-calf total is rebuilt from the scaled amounts and leaves out every feed
                 ' whose type is "Calf Liquid Feed".
