@@ -77,8 +77,7 @@ Partial Public Class clsGIT
                                  _Misc_Settings
                                  )
         Catch ex As System.ApplicationException
-            Dim ErrString As String = "Error creating Rumen object:" & vbCrLf & vbTab & ex.Message
-            Throw New System.ApplicationException(ErrString, ex)
+            Throw New System.ApplicationException("Error creating Rumen object:" & vbCrLf & vbTab & ex.Message, ex)
         End Try
         ' The rumen must be evaluated before the lower tract is built, because the lower tract's
         ' constructor reads the rumen's results.
@@ -104,8 +103,7 @@ Partial Public Class clsGIT
                                            _Pigment_Intake, _Rumen.Pigment_Degraded,
                                            _Misc_Settings)
         Catch ex As System.ApplicationException
-            Dim ErrString As String = "Error creating Lower Tract object:" & vbCrLf & vbTab & ex.Message
-            Throw New System.ApplicationException(ErrString, ex)
+            Throw New System.ApplicationException("Error creating Lower Tract object:" & vbCrLf & vbTab & ex.Message, ex)
         End Try
         ' The lower tract must be evaluated before the fecal object is built from its flows and
         ' absorptions.
@@ -146,8 +144,7 @@ Partial Public Class clsGIT
                                  _LowerTract.EE_Escape, _LowerTract.EE_Absorbed,
                                  _Misc_Settings)
         Catch ex As System.ApplicationException
-            Dim ErrString As String = "Error creating Fecal object:" & vbCrLf & vbTab & ex.Message
-            Throw New System.ApplicationException(ErrString, ex)
+            Throw New System.ApplicationException("Error creating Fecal object:" & vbCrLf & vbTab & ex.Message, ex)
         End Try
         ' The fecal totals read below exist only after this evaluation.
         _Fecal.Evaluate()
