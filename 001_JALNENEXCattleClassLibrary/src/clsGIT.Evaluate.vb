@@ -171,9 +171,7 @@ Partial Public Class clsGIT
         ' diet. Calf-pool energy is added separately as ME further down.
         Dim ProteinDiff_NonCalf As Single = _Total_UreaFree_CP_Intake_NonCalf * 1000.0! - _FecalProtein 'digestable intake of protein in g
         Dim CHODiff_NonCalf As Single = _Total_CHO_Intake_NonCalf * 1000.0! - _FecalCHO 'digestable intake of CHO in g
-        Dim Fat_Intake_NonCalf As Single = _Total_EE_Intake_NonCalf
-        Dim FecalFat_NonCalf As Single = _FecalFat
-        Dim AdjustedFatDiff_NonCalf As Single = _Fat_TDN_Constant * (Fat_Intake_NonCalf - FecalFat_NonCalf)
+        Dim AdjustedFatDiff_NonCalf As Single = _Fat_TDN_Constant * (_Total_EE_Intake_NonCalf - _FecalFat)
 
         _TotalAppTDN = ProteinDiff_NonCalf + CHODiff_NonCalf + AdjustedFatDiff_NonCalf 'total TDN in g, but do not allow TDN to be negative
 
