@@ -377,7 +377,7 @@ Partial Public Class clsCattle
                 Dim MP_Phe As Single = CSng(MP_kg_Amt * (.Phe / 100) + (0.0516 * (FC_BacCP_ID + NFC_BacCP_ID)))
                 Dim MP_Trp As Single = CSng(MP_kg_Amt * (.Trp / 100) + (0.0163 * (FC_BacCP_ID + NFC_BacCP_ID)))
 
-                'Convert AA content to % mass of MP. (note, convert % to actual kg jalnenex by dividing % MP_AAcontent by 100 and converting to by multiplying by 100 strangely cancels)
+                'Convert AA content to % mass of MP. (note, convert % to actual kg amounts by dividing % MP_AAcontent by 100 and converting to by multiplying by 100 strangely cancels)
                 Dim perMet_MP, perLys_MP, PerArg_MP, PerThr_MP, PerLeu_MP, PerIle_MP, PerVal_MP, PerHis_MP, PerPhe_MP, PerTrp_MP As Single
                 ' The amino acids are expressed as a share of total MP. Feeds with no positive MP
                 ' get 0 for all ten.

@@ -32,7 +32,7 @@ Partial Public Class clsCattle
         Dim AFamtChg As Single = newAFamt - orgAFamt
         Dim DMamtChg, DM_Pct_of_Feed As Single
         Dim org_Singleton_DM_amt, new_Singleton_DM_amt As Single
-        Dim org_Singleton_Composite_jalnenex, new_Singleton_Composite_jalnenex, Singleton_Composite_Chgs As New Dictionary(Of String, Single)
+        Dim org_Singleton_Composite_amounts, new_Singleton_Composite_amounts, Singleton_Composite_Chgs As New Dictionary(Of String, Single)
 
         If Not _Ration.Recipe.IsComposite(FeedID) Then
             DM_Pct_of_Feed = DirectCast(_Ration.Recipe(FeedID), clsFeed).DM / 100.0
@@ -45,15 +45,15 @@ Partial Public Class clsCattle
             ' feeds so the GIT can be changed per singleton, in DM.
             org_Singleton_DM_amt = tmpComp.Get_DM_Amt(orgAFamt)
             new_Singleton_DM_amt = tmpComp.Get_DM_Amt(newAFamt)
-            org_Singleton_Composite_jalnenex = DirectCast(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(org_Singleton_DM_amt)
-            new_Singleton_Composite_jalnenex = DirectCast(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(new_Singleton_DM_amt)
+            org_Singleton_Composite_amounts = DirectCast(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(org_Singleton_DM_amt)
+            new_Singleton_Composite_amounts = DirectCast(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(new_Singleton_DM_amt)
 
             Singleton_Composite_Chgs = New Dictionary(Of String, Single)
-            For Each kvp As KeyValuePair(Of String, Single) In new_Singleton_Composite_jalnenex
+            For Each kvp As KeyValuePair(Of String, Single) In new_Singleton_Composite_amounts
                 Dim Singleton_FeedID As String = kvp.Key
                 ' Both dictionaries come from the same composite, so the keys should match; a
                 ' singleton present only in the new amounts would throw KeyNotFoundException here.
-                DMamtChg = new_Singleton_Composite_jalnenex(Singleton_FeedID) - org_Singleton_Composite_jalnenex(Singleton_FeedID)
+                DMamtChg = new_Singleton_Composite_amounts(Singleton_FeedID) - org_Singleton_Composite_amounts(Singleton_FeedID)
                 Singleton_Composite_Chgs.Add(kvp.Key, DMamtChg)
             Next kvp
             ' Adjust the Feed Inventory singleton feeds.
@@ -80,8 +80,8 @@ Partial Public Class clsCattle
         ' Any feeds that stayed in the Composite
         ' Any feeds that are now in the Composite that were not in the Composite before
         ' Any feeds that were in the Composite and are no longer
-        Dim org_Singleton_Composite_jalnenex As Dictionary(Of String, Single) = oldComp.Get_Singleton_DM_Amounts(org_Composite_DMamt)
-        Dim new_Singleton_Composite_jalnenex As Dictionary(Of String, Single) = newComp.Get_Singleton_DM_Amounts(newComp_DMamt)
+        Dim org_Singleton_Composite_amounts As Dictionary(Of String, Single) = oldComp.Get_Singleton_DM_Amounts(org_Composite_DMamt)
+        Dim new_Singleton_Composite_amounts As Dictionary(Of String, Single) = newComp.Get_Singleton_DM_Amounts(newComp_DMamt)
         _Ration.Recipe.ReplaceFeed(CompID, newComp)
         ' Feeds new to the model are taken as a rebuild gives them (CHO-B3 digestibility included).
         Dim Ration_Fds As Dictionary(Of String, clsFeed) = _Ration.Get_Singleton_Feeds
@@ -89,27 +89,27 @@ Partial Public Class clsCattle
         Dim org_Singleton_DM_amt, new_Singleton_DM_amt As Single
         Dim Singleton_FeedChgs As New Dictionary(Of String, Single)
         Dim Singleton_FeedsToAdd As New List(Of clsFeed)
-        Dim Singleton_FeedJalnenexToAdd As New List(Of Single)
+        Dim Singleton_FeedAmountsToAdd As New List(Of Single)
         Dim Singleton_FeedsToRemove As New List(Of String)
 
-        For Each singlekvp As KeyValuePair(Of String, Single) In new_Singleton_Composite_jalnenex
+        For Each singlekvp As KeyValuePair(Of String, Single) In new_Singleton_Composite_amounts
             Singleton_FeedID = singlekvp.Key
             new_Singleton_DM_amt = singlekvp.Value
             ' A feed the GIT already holds (in the old composite, or fed apart from it) only
             ' changes by the difference; the old composite's amount is 0 when it was not there.
             If _GIT.SingletonFeeds.ContainsKey(Singleton_FeedID) Then
-                org_Singleton_Composite_jalnenex.TryGetValue(Singleton_FeedID, org_Singleton_DM_amt)
+                org_Singleton_Composite_amounts.TryGetValue(Singleton_FeedID, org_Singleton_DM_amt)
                 Singleton_FeedChgs.Add(Singleton_FeedID, new_Singleton_DM_amt - org_Singleton_DM_amt)
             Else
                 ' A feed new to the GIT goes to it with its full DM amount, not a change.
                 Singleton_FeedsToAdd.Add(Ration_Fds(Singleton_FeedID))
-                Singleton_FeedJalnenexToAdd.Add(new_Singleton_DM_amt)
+                Singleton_FeedAmountsToAdd.Add(new_Singleton_DM_amt)
             End If
         Next singlekvp
         ' ID the feeds to remove
-        For Each singlekvp As KeyValuePair(Of String, Single) In org_Singleton_Composite_jalnenex
+        For Each singlekvp As KeyValuePair(Of String, Single) In org_Singleton_Composite_amounts
             Singleton_FeedID = singlekvp.Key
-            If Not new_Singleton_Composite_jalnenex.ContainsKey(Singleton_FeedID) Then
+            If Not new_Singleton_Composite_amounts.ContainsKey(Singleton_FeedID) Then
                 ' A feed that the ration still feeds apart from the composite only loses the old amount.
                 If Ration_Fds.ContainsKey(Singleton_FeedID) Then Singleton_FeedChgs.Add(Singleton_FeedID, -singlekvp.Value) Else Singleton_FeedsToRemove.Add(Singleton_FeedID)
             End If
@@ -117,7 +117,7 @@ Partial Public Class clsCattle
         ' Remove feeds from the GIT
         If Singleton_FeedsToRemove.Count > 0 Then _GIT.Remove_Feeds(Singleton_FeedsToRemove, False)
         ' Add feeds to the GIT
-        If Singleton_FeedsToAdd.Count > 0 Then _GIT.Add_Feeds(Singleton_FeedsToAdd, Singleton_FeedJalnenexToAdd)
+        If Singleton_FeedsToAdd.Count > 0 Then _GIT.Add_Feeds(Singleton_FeedsToAdd, Singleton_FeedAmountsToAdd)
         ' Adjust the Feed Inventory singleton feeds.
         If Singleton_FeedChgs.Count > 0 Then _GIT.Edit_DM_Feed_Amounts(Singleton_FeedChgs)
 

@@ -37,14 +37,14 @@ Partial Public Class clsCattle
         _Ration.Recipe = newRecipe
 
         Dim Sgl_Feds As New Dictionary(Of String, clsFeed)
-        Dim Sgl_Feds_DM_Jalnenex As New Dictionary(Of String, Single)
+        Dim Sgl_Feds_DM_Amounts As New Dictionary(Of String, Single)
 
         ' Fills both dictionaries with the ration broken down into single feeds, with composites
         ' expanded to their ingredients. The model below is built only from these.
-        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Jalnenex)
+        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Amounts)
 
         Try
-            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Jalnenex, _WaterSource, _
+            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Amounts, _WaterSource, _
                             Use_WaterSource, _MilkProduction, _Temp, _UseVersion5PeptideModel, _Use_Pitt_CHO_B3_kd_Adj, _FBW, _
                             _PsgRateEquation, _Additive, _km_FC, _km_NFC, _Yld_FC, _Yld_NFC, _Protein_B3_kd, _
                             _N_Feed_Constant, _N_Micro_Constant, _FC_CP, _NFC_CP, _FtCHO_C16_0, _RumenFA_C16_0, _FtCHO_C16_1, _
@@ -92,12 +92,12 @@ Partial Public Class clsCattle
         _Ration.TotalDMFed = newTotalDMFed
 
         Dim Sgl_Feds As New Dictionary(Of String, clsFeed)
-        Dim Sgl_Feds_DM_Jalnenex As New Dictionary(Of String, Single)
+        Dim Sgl_Feds_DM_Amounts As New Dictionary(Of String, Single)
 
-        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Jalnenex)
+        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Amounts)
 
         Try
-            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Jalnenex, _WaterSource, _
+            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Amounts, _WaterSource, _
                             Use_WaterSource, _MilkProduction, _Temp, _UseVersion5PeptideModel, _Use_Pitt_CHO_B3_kd_Adj, _FBW, _
                             _PsgRateEquation, _Additive, _km_FC, _km_NFC, _Yld_FC, _Yld_NFC, _Protein_B3_kd, _
                             _N_Feed_Constant, _N_Micro_Constant, _FC_CP, _NFC_CP, _FtCHO_C16_0, _RumenFA_C16_0, _FtCHO_C16_1, _
@@ -147,12 +147,12 @@ Partial Public Class clsCattle
         _Ration = New clsRation(newRation)
 
         Dim Sgl_Feds As New Dictionary(Of String, clsFeed)
-        Dim Sgl_Feds_DM_Jalnenex As New Dictionary(Of String, Single)
+        Dim Sgl_Feds_DM_Amounts As New Dictionary(Of String, Single)
 
-        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Jalnenex)
+        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Amounts)
 
         Try
-            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Jalnenex, _WaterSource, _
+            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Amounts, _WaterSource, _
                             Use_WaterSource, _MilkProduction, _Temp, _UseVersion5PeptideModel, _Use_Pitt_CHO_B3_kd_Adj, _FBW, _
                             _PsgRateEquation, _Additive, _km_FC, _km_NFC, _Yld_FC, _Yld_NFC, _Protein_B3_kd, _
                             _N_Feed_Constant, _N_Micro_Constant, _FC_CP, _NFC_CP, _FtCHO_C16_0, _RumenFA_C16_0, _FtCHO_C16_1, _
@@ -217,13 +217,13 @@ Partial Public Class clsCattle
         Dim thisTime As Date = Now
 
         Dim Sgl_Feds As New Dictionary(Of String, clsFeed)
-        Dim Sgl_Feds_DM_Jalnenex As New Dictionary(Of String, Single)
+        Dim Sgl_Feds_DM_Amounts As New Dictionary(Of String, Single)
 
-        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Jalnenex)
+        _Ration.Get_Singleton_Values(Sgl_Feds, Sgl_Feds_DM_Amounts)
         Now.Subtract(thisTime)
         thisTime = Now
         Try
-            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Jalnenex, _WaterSource, _
+            _GIT = New clsGIT(_AnimalType, Sgl_Feds, Sgl_Feds_DM_Amounts, _WaterSource, _
                             Use_WaterSource, _MilkProduction, _Temp, _UseVersion5PeptideModel, _Use_Pitt_CHO_B3_kd_Adj, _FBW, _
                             _PsgRateEquation, _Additive, _km_FC, _km_NFC, _Yld_FC, _Yld_NFC, _Protein_B3_kd, _
                             _N_Feed_Constant, _N_Micro_Constant, _FC_CP, _NFC_CP, _FtCHO_C16_0, _RumenFA_C16_0, _FtCHO_C16_1, _
@@ -584,18 +584,18 @@ Partial Public Class clsCattle
             ' Both breakdowns come from the same composite, so they are expected to hold the same
             ' single-feed IDs. A key present only in the new breakdown throws
             ' KeyNotFoundException.
-            Dim Sgl_Feds_DM_Jalnenex_org As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(orgDMamt)
-            Dim Sgl_Feds_DM_Jalnenex_new As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(newDMamt)
-            Dim Sgl_Feds_DM_Jalnenex_delta As New Dictionary(Of String, Single)
+            Dim Sgl_Feds_DM_Amounts_org As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(orgDMamt)
+            Dim Sgl_Feds_DM_Amounts_new As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(newDMamt)
+            Dim Sgl_Feds_DM_Amounts_delta As New Dictionary(Of String, Single)
             Dim SgFdID As String
-            For Each kvp As KeyValuePair(Of String, Single) In Sgl_Feds_DM_Jalnenex_new
+            For Each kvp As KeyValuePair(Of String, Single) In Sgl_Feds_DM_Amounts_new
                 SgFdID = kvp.Key
-                DeltaDMAmt = Sgl_Feds_DM_Jalnenex_new(SgFdID) - Sgl_Feds_DM_Jalnenex_org(SgFdID)
-                Sgl_Feds_DM_Jalnenex_delta.Add(kvp.Key, DeltaDMAmt)
+                DeltaDMAmt = Sgl_Feds_DM_Amounts_new(SgFdID) - Sgl_Feds_DM_Amounts_org(SgFdID)
+                Sgl_Feds_DM_Amounts_delta.Add(kvp.Key, DeltaDMAmt)
             Next
             ' All ingredient deltas are applied to the model in one call, and the ration is
             ' updated after the model.
-            _GIT.Edit_DM_Feed_Amounts(Sgl_Feds_DM_Jalnenex_delta)
+            _GIT.Edit_DM_Feed_Amounts(Sgl_Feds_DM_Amounts_delta)
             _Ration.Edit_DM_Amount(FeedID, orgDMamt, newDMamt, Formulator)
         End If
         Evaluate_Growth = True
@@ -616,16 +616,16 @@ Partial Public Class clsCattle
             _GIT.Edit_DM_Feed_Amount(FeedID, DeltaDMAmt, Evaluate_GIT_Edit_Feed_Amt)
             _Ration.Edit_DM_Amount(FeedID, orgDMamt, newDMamt, Formulator)
         Else
-            Dim Sgl_Feds_DM_Jalnenex_org As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(orgDMamt)
-            Dim Sgl_Feds_DM_Jalnenex_new As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(newDMamt)
-            Dim Sgl_Feds_DM_Jalnenex_delta As New Dictionary(Of String, Single)
+            Dim Sgl_Feds_DM_Amounts_org As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(orgDMamt)
+            Dim Sgl_Feds_DM_Amounts_new As Dictionary(Of String, Single) = CType(_Ration.Recipe(FeedID), clsComposite).Get_Singleton_DM_Amounts(newDMamt)
+            Dim Sgl_Feds_DM_Amounts_delta As New Dictionary(Of String, Single)
             Dim SgFdID As String
-            For Each kvp As KeyValuePair(Of String, Single) In Sgl_Feds_DM_Jalnenex_new
+            For Each kvp As KeyValuePair(Of String, Single) In Sgl_Feds_DM_Amounts_new
                 SgFdID = kvp.Key
-                DeltaDMAmt = Sgl_Feds_DM_Jalnenex_new(SgFdID) - Sgl_Feds_DM_Jalnenex_org(SgFdID)
-                Sgl_Feds_DM_Jalnenex_delta.Add(kvp.Key, DeltaDMAmt)
+                DeltaDMAmt = Sgl_Feds_DM_Amounts_new(SgFdID) - Sgl_Feds_DM_Amounts_org(SgFdID)
+                Sgl_Feds_DM_Amounts_delta.Add(kvp.Key, DeltaDMAmt)
             Next
-            _GIT.Edit_DM_Feed_Amounts(Sgl_Feds_DM_Jalnenex_delta)
+            _GIT.Edit_DM_Feed_Amounts(Sgl_Feds_DM_Amounts_delta)
             _Ration.Edit_DM_Amount(FeedID, orgDMamt, newDMamt, Formulator)
         End If
         Evaluate_Growth = True

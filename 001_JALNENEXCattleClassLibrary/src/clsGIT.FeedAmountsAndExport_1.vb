@@ -56,7 +56,7 @@ Partial Public Class clsGIT
         ' division yields infinity or NaN, and that value spreads into every amount below.
         Dim conv_factor As Single = newTotalDMFed / _TotalDMFed
 
-        'loop through feed jalnenex to reset to new DMI
+        'loop through feed amounts to reset to new DMI
         Dim FeedIDs As New List(Of String)
         Dim FeedTypes As New List(Of String)
         Dim DMamts As New List(Of Single)

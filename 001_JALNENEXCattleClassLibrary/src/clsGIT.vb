@@ -54,7 +54,7 @@ Partial Public Class clsGIT
     ' Important to use Find or IndexOf and then Contains to retrieve or be safe, you can get a run-time error 
     ' Could use the constant which is part of the identifier of the Singleton_DMamts so that if the 
     ' constant changes, then the code still works: 
-    ' But best to use the Singleton_DMJalnenex(FeedName) routine in clsSingletonDataSets that handles the situation
+    ' But best to use the Singleton_DMAmounts(FeedName) routine in clsSingletonDataSets that handles the situation
     ' in one place
     ''' <summary>
     ''' None of these fields has an initializer. Until assigned, object, String and array fields

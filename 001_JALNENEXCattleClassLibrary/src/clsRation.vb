@@ -390,17 +390,17 @@ Public Class clsRation
                     comp_DMfed = DMFed(temp_FeedID)
                     Dim temp_Comp As clsComposite = CType(Me.Feeds(i), clsComposite)
                     Dim temp_feeds As New ArrayList
-                    Dim temp_perDM_jalnenex As New List(Of Single)
-                    ' temp_feeds and temp_perDM_jalnenex are filled in step, so index k of the
+                    Dim temp_perDM_amounts As New List(Of Single)
+                    ' temp_feeds and temp_perDM_amounts are filled in step, so index k of the
                     ' percentage list belongs to feed k.
-                    temp_Comp.DecomposeToSingletons(Me.Recipe.perDM(i), temp_feeds, temp_perDM_jalnenex)
+                    temp_Comp.DecomposeToSingletons(Me.Recipe.perDM(i), temp_feeds, temp_perDM_amounts)
                     If temp_feeds.Count > 0 Then
                         For k = 0 To temp_feeds.Count - 1
                             If TypeOf (temp_feeds(k)) Is clsFeed Then
                                 ' Every match adds to the total, so a feed listed twice in a blend
                                 ' is counted twice.
                                 If DirectCast(temp_feeds(k), clsFeed).ID = FeedID Then
-                                    temp_perDM = temp_perDM_jalnenex(k) / 100
+                                    temp_perDM = temp_perDM_amounts(k) / 100
                                     f += (temp_perDM * comp_DMfed)
                                 End If
                             End If

@@ -643,7 +643,7 @@ Public Class clsRecipe
    Public Function Define_with_DM_Amounts(ByVal kg_DMs As List(Of Single)) As Single
       'allows a user to define both the PerDM and total TotalDMFed from the already created Feed arraylist
       'will return the total DM fed
-      'make sure that the DM_Jalnenex list is in the same order as the feeds are within the Feeds arraylist!!!!
+      'make sure that the DM_Amounts list is in the same order as the feeds are within the Feeds arraylist!!!!
       Dim DMper As New List(Of Single)
       Dim TotalDMFed As Single = 0
       If kg_DMs.Count > 0 Then
@@ -675,28 +675,28 @@ Public Class clsRecipe
    Public Function Define_with_AF_Amounts(ByVal kg_AFs As List(Of Single)) As Single
       'allows a user to define both the PerDM and total TotalDMFed from the already created Feed arraylist
       'will return the total DM fed
-      'make sure that the as_Fed_Jalnenex list is in the same order as the feeds are within the Feeds arraylist!!!!
-      Dim DM_Jalnenex As New List(Of Single)
+      'make sure that the as_Fed_Amounts list is in the same order as the feeds are within the Feeds arraylist!!!!
+      Dim DM_Amounts As New List(Of Single)
       Dim TotalDMFed As Single = 0
       Dim DM As Single
 
       '' of course, the way the user might have did the feeds might not be similar to the way this recipe is set up
-      '' the as fed jalnenex of each are forced away from the ideal of the recipe by scaling jalnenex up due to their respective dm%s
+      '' the as fed amounts of each are forced away from the ideal of the recipe by scaling amounts up due to their respective dm%s
       For i = 0 To kg_AFs.Count - 1
          ' Feeds(i) is read for every index of kg_AFs, so that list must not be longer than Feeds.
          If TypeOf Feeds(i) Is clsFeed Then
             DM = CType(Feeds(i), clsFeed).DM / 100
-            DM_Jalnenex.Add(kg_AFs(i) * DM)
+            DM_Amounts.Add(kg_AFs(i) * DM)
             TotalDMFed += kg_AFs(i) * DM
          ElseIf TypeOf Feeds(i) Is clsComposite Then
             Dim DMamt As Single = CType(Feeds(i), clsComposite).Get_DM_Amt(kg_AFs(i))
-            DM_Jalnenex.Add(DMamt)
+            DM_Amounts.Add(DMamt)
             TotalDMFed += DMamt
          End If
       Next
 
-      'now that DM_Jalnenex is computed, use that to compute the DMamts, perDMs, and TotalDMFed
-      Return Define_with_DM_Amounts(DM_Jalnenex)
+      'now that DM_Amounts is computed, use that to compute the DMamts, perDMs, and TotalDMFed
+      Return Define_with_DM_Amounts(DM_Amounts)
 
    End Function
 
@@ -707,20 +707,20 @@ Public Class clsRecipe
    ''' </summary>
    Public Function Edit_DM_Amount(ByVal Fd_ID As String, ByVal new_DMamt As Single, ByVal curTotalDMFed As Single) As Single
       'allows a user to edit a feed's dm_amt within the recipe, returns the new total DM fed amount after the change
-      Dim DM_Jalnenex As New List(Of Single)
+      Dim DM_Amounts As New List(Of Single)
 
       If Me.Feeds.Count > 0 Then
          For i = 0 To Me.Feeds.Count - 1
             If FeedID(i) <> Fd_ID Then
-               DM_Jalnenex.Add(Me.Get_DMamt(i, curTotalDMFed))
+               DM_Amounts.Add(Me.Get_DMamt(i, curTotalDMFed))
             Else
-               DM_Jalnenex.Add(new_DMamt)
+               DM_Amounts.Add(new_DMamt)
             End If
          Next
       End If
 
-      'now that DM_Jalnenex is computed, use that to compute the DMamts, perDMs, and TotalDMFed
-      Return Define_with_DM_Amounts(DM_Jalnenex)
+      'now that DM_Amounts is computed, use that to compute the DMamts, perDMs, and TotalDMFed
+      Return Define_with_DM_Amounts(DM_Amounts)
 
    End Function
 
@@ -732,26 +732,26 @@ Public Class clsRecipe
       'allows a user to edit a feed's af_amt within the recipe
       Dim new_DM_Amt As Single
       Dim DM As Single
-      Dim DM_Jalnenex As New List(Of Single)
+      Dim DM_Amounts As New List(Of Single)
       If Me.Feeds.Count > 0 Then
          For i = 0 To Me.Feeds.Count - 1
             If FeedID(i) <> Fd_ID Then
-               DM_Jalnenex.Add(Me.Get_DMamt(i, curTotalDMFed))
+               DM_Amounts.Add(Me.Get_DMamt(i, curTotalDMFed))
             Else
                If TypeOf Me.Feeds(i) Is clsFeed Then
                   DM = CType(Me.Feeds(i), clsFeed).DM / 100
                   new_DM_Amt = new_AFamt * DM
-                  DM_Jalnenex.Add(new_DM_Amt)
+                  DM_Amounts.Add(new_DM_Amt)
                ElseIf TypeOf Me.Feeds(i) Is clsComposite Then
                   new_DM_Amt = CType(Me.Feeds(i), clsComposite).Get_DM_Amt(new_AFamt)
-                  DM_Jalnenex.Add(new_DM_Amt)
+                  DM_Amounts.Add(new_DM_Amt)
                End If
             End If
          Next
       End If
 
-      'now that DM_Jalnenex is computed, use that to compute the DMamts, perDMs, and TotalDMFed
-      Return Define_with_DM_Amounts(DM_Jalnenex)
+      'now that DM_Amounts is computed, use that to compute the DMamts, perDMs, and TotalDMFed
+      Return Define_with_DM_Amounts(DM_Amounts)
    End Function
 
    ''' <summary>
@@ -920,7 +920,7 @@ Public Class clsRecipe
    End Sub
 
    Public Function Compute_perDMs(ByVal kg_DMs As List(Of Single)) As Single
-      'this function computes the percent by DM for a recipe created only using the feeds and dm jalnenex for those feeds
+      'this function computes the percent by DM for a recipe created only using the feeds and dm amounts for those feeds
       'this last part is important...many of the computations in the recipe depend on TotalDM fed which is provided here
 
       Dim totalDM As Single = 0

@@ -176,11 +176,11 @@ Partial Public Class clsAdvOpt
       End If
 
       For i As Integer = 0 To SortedTrials.Count - 1
-        Dim rJalnenex As New List(Of Single)
+        Dim rAmounts As New List(Of Single)
         For j As Integer = 0 To SortedTrials(i).Feeds.Count - 1
-          rJalnenex.Add(SortedTrials(i).Feeds(j).DMamt)
+          rAmounts.Add(SortedTrials(i).Feeds(j).DMamt)
         Next
-        bestRations.Add(New Cattle_Class_Library.clsRation(RName, lstFds, rJalnenex))
+        bestRations.Add(New Cattle_Class_Library.clsRation(RName, lstFds, rAmounts))
       Next
     End If
     ' Raised even when there are no sorted trials, with an empty list.

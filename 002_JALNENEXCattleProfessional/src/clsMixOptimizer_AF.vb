@@ -121,7 +121,7 @@ Public Class clsMixOptimizer_AF
                 ' Otherwise every feed of the mix gets an amount: its solved amount if selected, 0
                 ' if not. The lists passed on then cover the whole mix in mix order.
                 Dim MixFeedIDs As New List(Of String)
-                Dim MixDO_AFJalnenex As New List(Of Single)
+                Dim MixDO_AFAmounts As New List(Of Single)
                 ' A mix with no feeds skips this branch, and the function ends with Nothing.
                 If Mix.Feeds.Count > 0 Then
                     For FD = 0 To Mix.Feeds.Count - 1
@@ -140,15 +140,15 @@ Public Class clsMixOptimizer_AF
                                 End If
                             Next
                             If indx >= 0 Then
-                                MixFeedIDs.Add(FeedIDs(indx)) : MixDO_AFJalnenex.Add(AFamts(indx))
+                                MixFeedIDs.Add(FeedIDs(indx)) : MixDO_AFAmounts.Add(AFamts(indx))
                             End If
                         Else
                             MixFeedIDs.Add(FeedID)
-                            MixDO_AFJalnenex.Add(0)
+                            MixDO_AFAmounts.Add(0)
                         End If
                     Next
                     Dim optM As New Cattle_Class_Library.clsComposite(Mix)
-                    optM.Adjust_Mix_With_AF_Amounts(MixFeedIDs, MixDO_AFJalnenex)
+                    optM.Adjust_Mix_With_AF_Amounts(MixFeedIDs, MixDO_AFAmounts)
                     Return optM
                 End If
             End If
@@ -320,7 +320,7 @@ Public Class clsMixOptimizer_AF
             'I'm getting rid of the constraints that allow a single Mineral and Composite feed to be used
             'to provide a set amount of Ca, P, Flavor, or Yeast. Before they got 1 added to AF_amt and then
             'times the NC value. That hardly ever happen.
-            'That's the AF_Jalnenex variables. The 2nd variable is the deviations from the violated constraints.
+            'That's the AF_Amounts variables. The 2nd variable is the deviations from the violated constraints.
             Dim colno() As Integer = New Integer(NumCols - 1) {}
             Dim row() As Double = New Double(NumCols - 1) {}
             Dim collast() As Integer = New Integer(NumCols - 1) {}

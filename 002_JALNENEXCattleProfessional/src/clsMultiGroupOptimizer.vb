@@ -49,12 +49,12 @@ Public Class clsMultiGroupOptimizer
     ''' <summary>
     ''' Flattened list of minimum dry matter amounts allowed for each feed among multiple rations/recipes
     ''' </summary>
-    Private opt_MinTotalJalnenex As Dictionary(Of String, Single)
+    Private opt_MinTotalAmounts As Dictionary(Of String, Single)
 
     ''' <summary>
     ''' Flattened list of maximum dry matter amounts allowed for each feed among multiple rations/recipes
     ''' </summary>
-    Private opt_MaxTotalJalnenex As Dictionary(Of String, Single)
+    Private opt_MaxTotalAmounts As Dictionary(Of String, Single)
 
     ''' <summary>
     ''' Flattened list of dry matter amounts for each feed in each group recipe
@@ -268,8 +268,8 @@ Public Class clsMultiGroupOptimizer
                 opt_NCs = New List(Of List(Of NutrientConstraint))
                 opt_NumAnimals = New List(Of List(Of Single))
 
-                opt_MinTotalJalnenex = New Dictionary(Of String, Single)
-                opt_MaxTotalJalnenex = New Dictionary(Of String, Single)
+                opt_MinTotalAmounts = New Dictionary(Of String, Single)
+                opt_MaxTotalAmounts = New Dictionary(Of String, Single)
 
 
                 opt_DMamts = New List(Of List(Of Single))
@@ -308,7 +308,7 @@ Public Class clsMultiGroupOptimizer
                     Dim fdCosts As New List(Of Single)
                     Dim fdMins As New List(Of Single)
                     Dim fdMaxs As New List(Of Single)
-                    Dim fdJalnenex As New List(Of Single)
+                    Dim fdAmounts As New List(Of Single)
 
                     Dim ncRows As New List(Of linNC)
                     Dim fcRows As New List(Of linFC)
@@ -316,7 +316,7 @@ Public Class clsMultiGroupOptimizer
                     Dim Confs As New List(Of String)
                     Dim Warns As New List(Of String)
 
-                    Call mod_LinearOptimizer.Initialize_Linear_Optimizer_Values(c, feedIDs, fdCosts, fdMins, fdMaxs, fdJalnenex, fcRows, ncRows, Confs, Warns)
+                    Call mod_LinearOptimizer.Initialize_Linear_Optimizer_Values(c, feedIDs, fdCosts, fdMins, fdMaxs, fdAmounts, fcRows, ncRows, Confs, Warns)
 
                     ' opt_Warnings and opt_Conflicts get one entry per group, in orgCattle order;
                     ' Conflict_Groups relies on that index match.
@@ -443,8 +443,8 @@ Public Class clsMultiGroupOptimizer
                     ' shrink, 88% DM, 60%, 30 days gives ≈ 167.2 and ≈ 278.67.
                     FeedAmt = Calculate_DM_Amt_Per_Day(f.InventoryAmount, invDays, ShrinkPer, Get_Feed_DM(FdID))
                     AllowableAmt = FeedAmt * (AllowablePer / 100.0F)
-                    opt_MinTotalJalnenex.Add(FdID, AllowableAmt)
-                    opt_MaxTotalJalnenex.Add(FdID, FeedAmt)
+                    opt_MinTotalAmounts.Add(FdID, AllowableAmt)
+                    opt_MaxTotalAmounts.Add(FdID, FeedAmt)
                 Next
 
                 ' optCattle was reset above and holds no result for these inputs yet.
@@ -501,10 +501,10 @@ Public Class clsMultiGroupOptimizer
         Dim AllowableAmt As Single = FeedAmt * (AllowablePer / 100.0F)
         ' Remove returns False instead of throwing for an unknown ID, so this also adds limits for
         ' a feed that had none.
-        opt_MinTotalJalnenex.Remove(FdID)
-        opt_MaxTotalJalnenex.Remove(FdID)
-        opt_MinTotalJalnenex.Add(FdID, AllowableAmt)
-        opt_MaxTotalJalnenex.Add(FdID, FeedAmt)
+        opt_MinTotalAmounts.Remove(FdID)
+        opt_MaxTotalAmounts.Remove(FdID)
+        opt_MinTotalAmounts.Add(FdID, AllowableAmt)
+        opt_MaxTotalAmounts.Add(FdID, FeedAmt)
 
     End Sub
 
@@ -954,8 +954,8 @@ Public Class clsMultiGroupOptimizer
         ' One GE/LE row pair per unique feed ties the groups together. Every column for that feed,
         ' in any group, takes that group's NForNormalization as its coefficient, so the rows bound
         ' the sum over groups of N times amount. Example: groups with N = 160 and 80 feeding 2 and
-        ' 3 of the feed give 320 + 240 = 560, which is compared with opt_MinTotalJalnenex and
-        ' opt_MaxTotalJalnenex.
+        ' 3 of the feed give 320 + 240 = 560, which is compared with opt_MinTotalAmounts and
+        ' opt_MaxTotalAmounts.
         For I = 0 To UniqueFeedIDs.Count - 1
             FdID = UniqueFeedIDs(I)
             selI = 0
@@ -1009,8 +1009,8 @@ Public Class clsMultiGroupOptimizer
             ' With Ignore_Inventory the rows are still added, so the row count and the layout of
             ' the duals stay the same. Only their limits change, to 0 and 10000000.
             If Not Ignore_Inventory Then
-                lpsolve55.add_constraintex(NumTotRows, selI, dblVals, selVals, lpsolve55.lpsolve_constr_types.GE, opt_MinTotalJalnenex(FdID))
-                lpsolve55.add_constraintex(NumTotRows, selI, dblVals2, selVals2, lpsolve55.lpsolve_constr_types.LE, opt_MaxTotalJalnenex(FdID))
+                lpsolve55.add_constraintex(NumTotRows, selI, dblVals, selVals, lpsolve55.lpsolve_constr_types.GE, opt_MinTotalAmounts(FdID))
+                lpsolve55.add_constraintex(NumTotRows, selI, dblVals2, selVals2, lpsolve55.lpsolve_constr_types.LE, opt_MaxTotalAmounts(FdID))
             Else
                 lpsolve55.add_constraintex(NumTotRows, selI, dblVals, selVals, lpsolve55.lpsolve_constr_types.GE, 0.0)
                 lpsolve55.add_constraintex(NumTotRows, selI, dblVals2, selVals2, lpsolve55.lpsolve_constr_types.LE, 10000000.0)
@@ -1533,8 +1533,8 @@ Public Class clsMultiGroupOptimizer
 
             Next
 
-            lpsolve55.add_constraintex(NumTotRows, selI, dblVals, selVals, lpsolve55.lpsolve_constr_types.GE, opt_MinTotalJalnenex(FdID))
-            lpsolve55.add_constraintex(NumTotRows, selI, dblVals2, selVals2, lpsolve55.lpsolve_constr_types.LE, opt_MaxTotalJalnenex(FdID))
+            lpsolve55.add_constraintex(NumTotRows, selI, dblVals, selVals, lpsolve55.lpsolve_constr_types.GE, opt_MinTotalAmounts(FdID))
+            lpsolve55.add_constraintex(NumTotRows, selI, dblVals2, selVals2, lpsolve55.lpsolve_constr_types.LE, opt_MaxTotalAmounts(FdID))
         Next
 
         lpsolve55.set_add_rowmode(NumTotRows, False)

@@ -591,36 +591,36 @@ Partial Public Class frmComposites
             End If
 
             '-extract a list of all constituent Feeds for this Composite (if there are any)
-            Dim conAF_Jalnenex As New ArrayList
+            Dim conAF_Amounts As New ArrayList
             Dim conAF_Pcs As New List(Of Single)
-            ' Decompose fills two parallel lists, each item in conAF_Jalnenex paired with its
+            ' Decompose fills two parallel lists, each item in conAF_Amounts paired with its
             ' percentage at the same index in conAF_Pcs. Every removal must hit both lists at the
             ' same index to keep them aligned.
-            Call Comp.Decompose(100, conAF_Jalnenex, conAF_Pcs)
+            Call Comp.Decompose(100, conAF_Amounts, conAF_Pcs)
 
             '-remove the currently selected Feed ID from the Composite and edit the composite accordingly.
-            If conAF_Jalnenex.Count > 0 Then
+            If conAF_Amounts.Count > 0 Then
 
                 ' Exit For after RemoveAt is needed: the loop bound is fixed when the loop starts,
                 ' and going on after a removal would index past the shortened list. Only the first
                 ' match is removed.
-                For i As Integer = 0 To conAF_Jalnenex.Count - 1
+                For i As Integer = 0 To conAF_Amounts.Count - 1
 
-                    If TypeOf conAF_Jalnenex(i) Is clsFeed Then
+                    If TypeOf conAF_Amounts(i) Is clsFeed Then
 
-                        If CType(conAF_Jalnenex(i), clsFeed).ID = selFeedID Then
+                        If CType(conAF_Amounts(i), clsFeed).ID = selFeedID Then
 
-                            conAF_Jalnenex.RemoveAt(i)
+                            conAF_Amounts.RemoveAt(i)
                             conAF_Pcs.RemoveAt(i)
                             Exit For
 
                         End If
 
-                    ElseIf TypeOf conAF_Jalnenex(i) Is clsComposite Then
+                    ElseIf TypeOf conAF_Amounts(i) Is clsComposite Then
 
-                        If CType(conAF_Jalnenex(i), clsComposite).ID = selFeedID Then
+                        If CType(conAF_Amounts(i), clsComposite).ID = selFeedID Then
 
-                            conAF_Jalnenex.RemoveAt(i)
+                            conAF_Amounts.RemoveAt(i)
                             conAF_Pcs.RemoveAt(i)
                             Exit For
 
@@ -645,7 +645,7 @@ Partial Public Class frmComposites
                             compSource, _
                             compSourceID, _
                             compMill_ID, _
-                            conAF_Jalnenex, _
+                            conAF_Amounts, _
                             conAF_Pcs, _
                             "", _
                             Action_Caller.Composites_Screen, _
@@ -820,17 +820,17 @@ Partial Public Class frmComposites
             If FeedIDs_To_Remove.Count <> 0 Then
                 '-extract a list of all constituent Feeds
                 '   for this Composite (if there are any)
-                Dim conAF_Jalnenex As New ArrayList
+                Dim conAF_Amounts As New ArrayList
                 Dim conAF_Pcs As New List(Of Single)
                 ' Close is reached only inside the branch below, so an empty decomposition or an
                 ' empty selection leaves the dialog open.
-                Call Comp.Decompose(100, conAF_Jalnenex, conAF_Pcs)
+                Call Comp.Decompose(100, conAF_Amounts, conAF_Pcs)
 
                 Dim ID_2_Remove As String
 
                 'remove all IDs from the temp Composite and its 
                 '   corresponding %AF List
-                If conAF_Jalnenex.Count <> 0 Then
+                If conAF_Amounts.Count <> 0 Then
 
                     ' For each ID only the first match is removed. Exit For is needed because the
                     ' inner loop bound is fixed when the loop starts.
@@ -838,20 +838,20 @@ Partial Public Class frmComposites
 
                         ID_2_Remove = FeedIDs_To_Remove(j)
 
-                        For k As Integer = 0 To conAF_Jalnenex.Count - 1
+                        For k As Integer = 0 To conAF_Amounts.Count - 1
 
-                            If TypeOf conAF_Jalnenex(k) Is clsFeed Then
+                            If TypeOf conAF_Amounts(k) Is clsFeed Then
 
-                                If CType(conAF_Jalnenex(k), clsFeed).ID = ID_2_Remove Then
-                                    conAF_Jalnenex.RemoveAt(k)
+                                If CType(conAF_Amounts(k), clsFeed).ID = ID_2_Remove Then
+                                    conAF_Amounts.RemoveAt(k)
                                     conAF_Pcs.RemoveAt(k)
                                     Exit For
                                 End If
 
-                            ElseIf TypeOf conAF_Jalnenex(k) Is clsComposite Then
+                            ElseIf TypeOf conAF_Amounts(k) Is clsComposite Then
 
-                                If CType(conAF_Jalnenex(k), clsComposite).ID = ID_2_Remove Then
-                                    conAF_Jalnenex.RemoveAt(k)
+                                If CType(conAF_Amounts(k), clsComposite).ID = ID_2_Remove Then
+                                    conAF_Amounts.RemoveAt(k)
                                     conAF_Pcs.RemoveAt(k)
                                     Exit For
                                 End If
@@ -874,7 +874,7 @@ Partial Public Class frmComposites
                                     source, _
                                     sourceID, _
                                     mill_ID, _
-                                    conAF_Jalnenex, _
+                                    conAF_Amounts, _
                                     conAF_Pcs, _
                                     "", _
                                     Action_Caller.Composites_Screen, _

@@ -34,9 +34,9 @@ Partial Public Class frmImportCPMFile
                 comps.Add(f)
             Next
         End If
-        ' comps is built in the order of cpmComp.Feeds, as is the list from GetDMJalnenex, so the
+        ' comps is built in the order of cpmComp.Feeds, as is the list from GetDMAmounts, so the
         ' two stay parallel by index.
-        Return New clsComposite(Name, Owner, SourceID, DefaultMillID, comps, cpmComp.GetDMJalnenex, Nothing, Nothing)
+        Return New clsComposite(Name, Owner, SourceID, DefaultMillID, comps, cpmComp.GetDMAmounts, Nothing, Nothing)
 
     End Function
 
@@ -342,7 +342,7 @@ Public Structure CPM_Composite
 
     ''' <summary>
     ''' A CPM_Composite made without this constructor has Nothing for Feeds and perAsFed, and
-    ''' GetDMJalnenex then fails on Feeds.Count.
+    ''' GetDMAmounts then fails on Feeds.Count.
     ''' </summary>
     Sub New(ByVal compName As String)
         Me.Name = compName
@@ -353,7 +353,7 @@ Public Structure CPM_Composite
     ''' perAsFed must hold at least one entry per feed, at the same index as its feed. A shorter
     ''' list throws ArgumentOutOfRangeException.
     ''' </summary>
-    Function GetDMJalnenex() As Generic.List(Of Single)
+    Function GetDMAmounts() As Generic.List(Of Single)
         Dim result As New Generic.List(Of Single)
         If Me.Feeds.Count > 0 Then
             For i As Integer = 0 To Me.Feeds.Count - 1

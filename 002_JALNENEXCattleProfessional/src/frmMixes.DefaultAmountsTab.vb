@@ -222,14 +222,14 @@ Partial Public Class frmMixes
     Private Sub fpCompData_EditModeOn(ByVal sender As Object, ByVal e As System.EventArgs) Handles fpCompData.EditModeOn
         ' The value at the start of the edit is kept so it can be compared, logged or restored
         ' when editing ends.
-        holdVal_DefJalnenex = CSng(fpCompData.ActiveSheet.ActiveCell.Value)
+        holdVal_DefAmounts = CSng(fpCompData.ActiveSheet.ActiveCell.Value)
     End Sub
     Private Sub fpCompData_EditModeOff(ByVal sender As Object, ByVal e As System.EventArgs) Handles fpCompData.EditModeOff
         'Return without doing anything if nothing was changed.
-        If holdVal_DefJalnenex < 0 Then Exit Sub
+        If holdVal_DefAmounts < 0 Then Exit Sub
         ' The pre-edit display value is kept in display units, like the new value: Action__Edit_Feed
         ' converts both to stored units.
-        Dim holdVal As Single = holdVal_DefJalnenex
+        Dim holdVal As Single = holdVal_DefAmounts
         Dim ALLOWCHANGE As Boolean = True
         ' The active cell is taken to be the cell that was just edited.
         Dim myRow As Integer = fpCompData.ActiveSheet.ActiveCell.Row.Index
@@ -241,8 +241,8 @@ Partial Public Class frmMixes
             ALLOWCHANGE = False
         ElseIf CSng(fpCompData.ActiveSheet.ActiveCell.Value) < 0 Then
             ALLOWCHANGE = False
-        ElseIf CSng(fpCompData.ActiveSheet.ActiveCell.Value) = holdVal_DefJalnenex Then
-            holdVal_DefJalnenex = -1
+        ElseIf CSng(fpCompData.ActiveSheet.ActiveCell.Value) = holdVal_DefAmounts Then
+            holdVal_DefAmounts = -1
             Exit Sub
         Else
             newVal = CSng(fpCompData.ActiveSheet.ActiveCell.Value)
@@ -250,8 +250,8 @@ Partial Public Class frmMixes
         If ALLOWCHANGE = False Then
             ' The pre-edit value is restored in display units, because it was captured from the
             ' cell.
-            fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefJalnenex
-            holdVal_DefJalnenex = 0
+            fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefAmounts
+            holdVal_DefAmounts = 0
             Exit Sub
         End If
         ' The row order here must match the row labels and the order the values are filled in
@@ -311,8 +311,8 @@ Partial Public Class frmMixes
                 Dim min1 As Double = CSng(fpCompData.ActiveSheet.Cells(myRow, myCol + 1).Value)
                 If max1 > min1 Then
                     MsgBox(RM.GetString("Minimum value must be less than or equal to the Maximum value."), MsgBoxStyle.Information, RM.GetString("Invalid Entry"))
-                    fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefJalnenex
-                    holdVal_DefJalnenex = 0
+                    fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefAmounts
+                    holdVal_DefAmounts = 0
                     Exit Sub
                 End If
             Case "LDC_Opt_Max", "LBC_Opt_Max", "DC_Opt_Max", "RH_Opt_Max", "GF_Opt_Max", "DP_Opt_Max" 'These all applied to the Maximum column
@@ -323,16 +323,16 @@ Partial Public Class frmMixes
 
                 If max1 < min1 Then
                     MsgBox(RM.GetString("Maximum value must be greater than or equal to the Minimum value."), MsgBoxStyle.Information, RM.GetString("Invalid Entry"))
-                    fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefJalnenex
-                    holdVal_DefJalnenex = 0
+                    fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefAmounts
+                    holdVal_DefAmounts = 0
                     Exit Sub
                 End If
         End Select
         ' Unlock is requested only after the range checks pass; if it is refused, the cell reverts
         ' and nothing is logged or saved.
         If Unlock_Mix() = False Then
-            fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefJalnenex
-            holdVal_DefJalnenex = 0
+            fpCompData.ActiveSheet.ActiveCell.Value = holdVal_DefAmounts
+            holdVal_DefAmounts = 0
             Exit Sub
         End If
 

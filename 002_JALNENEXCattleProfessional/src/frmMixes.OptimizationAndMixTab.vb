@@ -299,7 +299,7 @@ Partial Public Class frmMixes
 
         ' Now look at the feed constraints
         Dim FCcount As Integer = 0
-        Dim maxJalnenex As Single = 0.0#
+        Dim maxAmounts As Single = 0.0#
         Dim maxDMs As Single = 0.0#
         Dim SelFCMax As Single
         Dim SelFCdm As Single
@@ -318,7 +318,7 @@ Partial Public Class frmMixes
                 SelFCdm = SelFCMax / (CType(Mix.Feeds(FeedID), JALNENEX.Cattle_Class_Library.clsComposite).DM / 100.0F)
             End If
             If Mix.OptFCs(FeedID).Selected Then
-                maxJalnenex += SelFCMax
+                maxAmounts += SelFCMax
                 maxDMs += SelFCdm
             End If
         Next
@@ -330,7 +330,7 @@ Partial Public Class frmMixes
         If BatchSize_DM_Basis Then
             ' On a DM basis the raw maximums are summed. Otherwise the DM-adjusted sums are used,
             ' and either sum is compared with the weight from RetrieveWeight(BatchSize).
-            If maxJalnenex < RetrieveWeight(BatchSize) Then Return "Max Amounts Too Low"
+            If maxAmounts < RetrieveWeight(BatchSize) Then Return "Max Amounts Too Low"
 
         Else
             If maxDMs < RetrieveWeight(BatchSize) Then Return "Max Amounts Too Low"

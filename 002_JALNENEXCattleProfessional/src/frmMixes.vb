@@ -107,7 +107,7 @@ Partial Public Class frmMixes
     Private UnitsStr As String
 
     'Misc.
-    Private holdVal, holdVal_DefJalnenex As Single
+    Private holdVal, holdVal_DefAmounts As Single
 
     'Integrated Workflow Members
 #End Region

@@ -547,7 +547,7 @@ Done:
     Public Sub AddFeedToRecipeComposite(ByVal CompID As String, _
                                         ByVal ParentSheet As SheetView, _
                                         ByVal Recipe_FeedIDs As List(Of String), _
-                                        ByVal DMJalnenex As List(Of Single), _
+                                        ByVal DMAmounts As List(Of Single), _
                                         Optional ByVal newFd As Object = Nothing)
         Dim C As clsComposite
 
@@ -565,12 +565,12 @@ Done:
         If Recipe_FeedIDs.Count > 0 Then
             For i = 0 To Recipe_FeedIDs.Count - 1
                 FeedList.Add(C.Feeds(Recipe_FeedIDs(i)))
-                tmpTot += DMJalnenex(i)
+                tmpTot += DMAmounts(i)
             Next
         End If
         If Not newFd Is Nothing Then
             FeedList.Add(newFd)
-            DMJalnenex.Add(0)
+            DMAmounts.Add(0)
         End If
 
         FeedName = GetFeedName(CompID)
@@ -578,7 +578,7 @@ Done:
         FeedSourceID = GetSourceID(CompID)
         FeedMill_ID = GetMill_ID(CompID)
 
-        Action__Edit_Farm_Composite(FeedName, FeedSource, FeedSourceID, FeedMill_ID, FeedList, DMJalnenex, workingC.ID, _
+        Action__Edit_Farm_Composite(FeedName, FeedSource, FeedSourceID, FeedMill_ID, FeedList, DMAmounts, workingC.ID, _
                                    Action_Caller.Recipe_Screen, True, True)
 
         ' A tagged sheet is a nested mix whose Tag is the parent mix ID. The parent's list is
@@ -586,30 +586,30 @@ Done:
         ' mix gets tmpTot, and the recursion climbs until the top sheet, which has no Tag.
         If Not ParentSheet.Tag Is Nothing Then
 
-            C.SetFeeds_DM(FeedList, DMJalnenex)
+            C.SetFeeds_DM(FeedList, DMAmounts)
 
             Dim ParentCompID As String
             ParentCompID = CType(ParentSheet.Tag, String)
             GetComposite(ParentCompID, ParentSheet.Parent)
 
             Dim Parent_Recipe_FeedIDs As New List(Of String)
-            Dim Parent_DMJalnenex As New List(Of Single)
+            Dim Parent_DMAmounts As New List(Of Single)
 
             If ParentSheet.Rows.Count > 0 Then
                 For i = 0 To ParentSheet.Rows.Count - 1
                     If Not ParentSheet.Cells(i, 3).Text = CompID Then
                         Parent_Recipe_FeedIDs.Add(ParentSheet.Cells(i, 3).Text)
-                        Parent_DMJalnenex.Add(RetrieveWeight(CType(ParentSheet.Cells(i, 1).Value, Single)))
+                        Parent_DMAmounts.Add(RetrieveWeight(CType(ParentSheet.Cells(i, 1).Value, Single)))
                     Else
 
                         Parent_Recipe_FeedIDs.Add(CompID)
-                        Parent_DMJalnenex.Add(tmpTot)
+                        Parent_DMAmounts.Add(tmpTot)
 
                     End If
                 Next
             End If
 
-            AddFeedToRecipeComposite(ParentCompID, ParentSheet.Parent, Parent_Recipe_FeedIDs, Parent_DMJalnenex)
+            AddFeedToRecipeComposite(ParentCompID, ParentSheet.Parent, Parent_Recipe_FeedIDs, Parent_DMAmounts)
         End If
 
     End Sub

@@ -48,7 +48,7 @@ Public Sub SetUp_PRT_Dig_Tab()
     Dim cmpFeed As clsComposite
     Dim lstFeedsInRation As ArrayList
     Dim sngFoo As Single
-    Dim lstFeedsJalnenex As List(Of Single)
+    Dim lstFeedsAmounts As List(Of Single)
 
     If Not IsNothing(workingC) Then
         If Not workingC.Ration Is Nothing Then
@@ -60,7 +60,7 @@ Public Sub SetUp_PRT_Dig_Tab()
                     ' These lists are new for each composite, so one composite's singletons never
                     ' carry over into the next.
                     lstFeedsInRation = New ArrayList
-                    lstFeedsJalnenex = New List(Of Single)
+                    lstFeedsAmounts = New List(Of Single)
 
                     cmpFeed = workingC.Ration.Feeds(feedCtr)
 
@@ -78,7 +78,7 @@ Public Sub SetUp_PRT_Dig_Tab()
                     End If
 
                     'Find the amount of each singleton in the Composite
-                    cmpFeed.DecomposeToSingletons(sngFoo, lstFeedsInRation, lstFeedsJalnenex)
+                    cmpFeed.DecomposeToSingletons(sngFoo, lstFeedsInRation, lstFeedsAmounts)
 
                     If lstFeedsInRation.Count > 0 Then
                         For singletonCtr = 0 To lstFeedsInRation.Count - 1

@@ -662,7 +662,7 @@ Partial Public Class frmRecipes
                         .Cells(EdtRow, 1).Value = DisplayWeight(tmpAF)
                     End If
                 Next i
-                'Setup incremental topdress jalnenex in grid
+                'Setup incremental topdress amounts in grid
 
                 '================================================================================================
                 EdtRow = TotalRow + 5

@@ -75,19 +75,19 @@ Partial Public Class frmRobot_Feeding
 
 
         'now scale everything so total diet is mix amt & only pellet index is concentrate amt
-        Dim oldDMJalnenex As List(Of Single)
-        oldDMJalnenex = workingRecipe.Get_DMamts(workingC.TotalDMFed)
+        Dim oldDMAmounts As List(Of Single)
+        oldDMAmounts = workingRecipe.Get_DMamts(workingC.TotalDMFed)
         Dim i As Integer
-        For i = 0 To oldDMJalnenex.Count - 1
+        For i = 0 To oldDMAmounts.Count - 1
             ' Every feed except the pellet is multiplied by pmrIntake / tdmfed, and the pellet
             ' entry is replaced outright by concentrateIntake. For example, TotalDMFed 20 and
             ' pmrIntake 18 give a scale of 0.9, so a 5 kg feed becomes 4.5 kg, whatever the pellet
             ' held before.
-            If i <> pelletIndex Then oldDMJalnenex(i) = oldDMJalnenex(i) * scale Else oldDMJalnenex(i) = concentrateIntake
+            If i <> pelletIndex Then oldDMAmounts(i) = oldDMAmounts(i) * scale Else oldDMAmounts(i) = concentrateIntake
         Next i
 
         'define recipe on dm basis
-        workingRecipe.Define_with_DM_Amounts(oldDMJalnenex)
+        workingRecipe.Define_with_DM_Amounts(oldDMAmounts)
         'unmix recipe
         workingRecipe = workingRecipe.Unmix_Recipe()
         'add recipe to output cattle group

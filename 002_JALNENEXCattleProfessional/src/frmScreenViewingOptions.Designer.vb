@@ -194,8 +194,8 @@ Partial Class frmScreenViewingOptions
     Friend WithEvents lblConfirmSanpshotWorkingSwitch As System.Windows.Forms.Label
     Friend WithEvents grpRationAmountColumns As System.Windows.Forms.GroupBox
     Friend WithEvents tlpRationAmountColumns As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents chkShowAFJalnenex As System.Windows.Forms.CheckBox
-    Friend WithEvents chkShowDMJalnenex As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowAFAmounts As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowDMAmounts As System.Windows.Forms.CheckBox
     Friend WithEvents chkShowDMPers As System.Windows.Forms.CheckBox
     Friend WithEvents chkShowAFPers As System.Windows.Forms.CheckBox
     Friend WithEvents grpRationShots As System.Windows.Forms.GroupBox

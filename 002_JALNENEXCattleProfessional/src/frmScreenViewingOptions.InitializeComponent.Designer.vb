@@ -85,8 +85,8 @@ Partial Class frmScreenViewingOptions
         Me.lblConfirmSanpshotWorkingSwitch = New System.Windows.Forms.Label
         Me.grpRationAmountColumns = New System.Windows.Forms.GroupBox
         Me.tlpRationAmountColumns = New System.Windows.Forms.TableLayoutPanel
-        Me.chkShowAFJalnenex = New System.Windows.Forms.CheckBox
-        Me.chkShowDMJalnenex = New System.Windows.Forms.CheckBox
+        Me.chkShowAFAmounts = New System.Windows.Forms.CheckBox
+        Me.chkShowDMAmounts = New System.Windows.Forms.CheckBox
         Me.chkShowDMPers = New System.Windows.Forms.CheckBox
         Me.chkShowAFPers = New System.Windows.Forms.CheckBox
         Me.grpRationShots = New System.Windows.Forms.GroupBox

@@ -655,8 +655,8 @@ Partial Class frmScreenViewingOptions
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33334!))
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 150.0!))
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33334!))
-        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFJalnenex, 1, 3)
-        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMJalnenex, 1, 1)
+        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFAmounts, 1, 3)
+        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMAmounts, 1, 1)
         Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMPers, 3, 1)
         Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFPers, 3, 3)
         Me.tlpRationAmountColumns.Dock = System.Windows.Forms.DockStyle.Fill
@@ -671,33 +671,33 @@ Partial Class frmScreenViewingOptions
         Me.tlpRationAmountColumns.Size = New System.Drawing.Size(359, 114)
         Me.tlpRationAmountColumns.TabIndex = 0
         '
-        'chkShowAFJalnenex
+        'chkShowAFAmounts
         '
-        Me.chkShowAFJalnenex.AutoSize = True
-        Me.chkShowAFJalnenex.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.chkShowAFJalnenex.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.chkShowAFJalnenex.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.chkShowAFJalnenex.Location = New System.Drawing.Point(24, 68)
-        Me.chkShowAFJalnenex.Margin = New System.Windows.Forms.Padding(5)
-        Me.chkShowAFJalnenex.Name = "chkShowAFJalnenex"
-        Me.chkShowAFJalnenex.Size = New System.Drawing.Size(140, 25)
-        Me.chkShowAFJalnenex.TabIndex = 48
-        Me.chkShowAFJalnenex.Text = "As-Fed"
-        Me.chkShowAFJalnenex.UseVisualStyleBackColor = True
+        Me.chkShowAFAmounts.AutoSize = True
+        Me.chkShowAFAmounts.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkShowAFAmounts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkShowAFAmounts.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.chkShowAFAmounts.Location = New System.Drawing.Point(24, 68)
+        Me.chkShowAFAmounts.Margin = New System.Windows.Forms.Padding(5)
+        Me.chkShowAFAmounts.Name = "chkShowAFAmounts"
+        Me.chkShowAFAmounts.Size = New System.Drawing.Size(140, 25)
+        Me.chkShowAFAmounts.TabIndex = 48
+        Me.chkShowAFAmounts.Text = "As-Fed"
+        Me.chkShowAFAmounts.UseVisualStyleBackColor = True
         '
-        'chkShowDMJalnenex
+        'chkShowDMAmounts
         '
-        Me.chkShowDMJalnenex.AutoSize = True
-        Me.chkShowDMJalnenex.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.chkShowDMJalnenex.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.chkShowDMJalnenex.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.chkShowDMJalnenex.Location = New System.Drawing.Point(24, 19)
-        Me.chkShowDMJalnenex.Margin = New System.Windows.Forms.Padding(5)
-        Me.chkShowDMJalnenex.Name = "chkShowDMJalnenex"
-        Me.chkShowDMJalnenex.Size = New System.Drawing.Size(140, 25)
-        Me.chkShowDMJalnenex.TabIndex = 47
-        Me.chkShowDMJalnenex.Text = "Dry Matter"
-        Me.chkShowDMJalnenex.UseVisualStyleBackColor = True
+        Me.chkShowDMAmounts.AutoSize = True
+        Me.chkShowDMAmounts.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkShowDMAmounts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkShowDMAmounts.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
+        Me.chkShowDMAmounts.Location = New System.Drawing.Point(24, 19)
+        Me.chkShowDMAmounts.Margin = New System.Windows.Forms.Padding(5)
+        Me.chkShowDMAmounts.Name = "chkShowDMAmounts"
+        Me.chkShowDMAmounts.Size = New System.Drawing.Size(140, 25)
+        Me.chkShowDMAmounts.TabIndex = 47
+        Me.chkShowDMAmounts.Text = "Dry Matter"
+        Me.chkShowDMAmounts.UseVisualStyleBackColor = True
         '
         'chkShowDMPers
         '

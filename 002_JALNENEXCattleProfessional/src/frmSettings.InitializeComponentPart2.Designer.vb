@@ -790,8 +790,8 @@ Partial Class frmSettings
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33334!))
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 150.0!))
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33334!))
-        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFJalnenex, 1, 3)
-        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMJalnenex, 1, 1)
+        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFAmounts, 1, 3)
+        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMAmounts, 1, 1)
         Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMPers, 3, 1)
         Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFPers, 3, 3)
         Me.tlpRationAmountColumns.Dock = System.Windows.Forms.DockStyle.Fill
@@ -807,33 +807,33 @@ Partial Class frmSettings
         Me.tlpRationAmountColumns.Size = New System.Drawing.Size(401, 74)
         Me.tlpRationAmountColumns.TabIndex = 0
         '
-        'chkShowAFJalnenex
+        'chkShowAFAmounts
         '
-        Me.chkShowAFJalnenex.AutoSize = True
-        Me.chkShowAFJalnenex.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.chkShowAFJalnenex.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.chkShowAFJalnenex.Font = New System.Drawing.Font("Segoe UI", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.chkShowAFJalnenex.Location = New System.Drawing.Point(37, 42)
-        Me.chkShowAFJalnenex.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.chkShowAFJalnenex.Name = "chkShowAFJalnenex"
-        Me.chkShowAFJalnenex.Size = New System.Drawing.Size(142, 25)
-        Me.chkShowAFJalnenex.TabIndex = 48
-        Me.chkShowAFJalnenex.Text = "As-Fed"
-        Me.chkShowAFJalnenex.UseVisualStyleBackColor = True
+        Me.chkShowAFAmounts.AutoSize = True
+        Me.chkShowAFAmounts.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkShowAFAmounts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkShowAFAmounts.Font = New System.Drawing.Font("Segoe UI", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkShowAFAmounts.Location = New System.Drawing.Point(37, 42)
+        Me.chkShowAFAmounts.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.chkShowAFAmounts.Name = "chkShowAFAmounts"
+        Me.chkShowAFAmounts.Size = New System.Drawing.Size(142, 25)
+        Me.chkShowAFAmounts.TabIndex = 48
+        Me.chkShowAFAmounts.Text = "As-Fed"
+        Me.chkShowAFAmounts.UseVisualStyleBackColor = True
         '
-        'chkShowDMJalnenex
+        'chkShowDMAmounts
         '
-        Me.chkShowDMJalnenex.AutoSize = True
-        Me.chkShowDMJalnenex.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.chkShowDMJalnenex.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.chkShowDMJalnenex.Font = New System.Drawing.Font("Segoe UI", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.chkShowDMJalnenex.Location = New System.Drawing.Point(37, 6)
-        Me.chkShowDMJalnenex.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.chkShowDMJalnenex.Name = "chkShowDMJalnenex"
-        Me.chkShowDMJalnenex.Size = New System.Drawing.Size(142, 25)
-        Me.chkShowDMJalnenex.TabIndex = 47
-        Me.chkShowDMJalnenex.Text = "Dry Matter"
-        Me.chkShowDMJalnenex.UseVisualStyleBackColor = True
+        Me.chkShowDMAmounts.AutoSize = True
+        Me.chkShowDMAmounts.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkShowDMAmounts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkShowDMAmounts.Font = New System.Drawing.Font("Segoe UI", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkShowDMAmounts.Location = New System.Drawing.Point(37, 6)
+        Me.chkShowDMAmounts.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
+        Me.chkShowDMAmounts.Name = "chkShowDMAmounts"
+        Me.chkShowDMAmounts.Size = New System.Drawing.Size(142, 25)
+        Me.chkShowDMAmounts.TabIndex = 47
+        Me.chkShowDMAmounts.Text = "Dry Matter"
+        Me.chkShowDMAmounts.UseVisualStyleBackColor = True
         '
         'chkShowDMPers
         '

@@ -54,17 +54,17 @@ Partial Public Class frmSettings
         End If
     End Sub
 
-    Private Sub chkShowDMJalnenex_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowDMJalnenex.CheckedChanged
+    Private Sub chkShowDMAmounts_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowDMAmounts.CheckedChanged
         ' While the form is filling its controls, Setting_Up is set. Handlers then skip saving so
         ' that loading values does not write them back.
         If Not Setting_Up Then
-            Edit_Setting("Show_Recipes_Amt_DM", chkShowDMJalnenex.Checked)
+            Edit_Setting("Show_Recipes_Amt_DM", chkShowDMAmounts.Checked)
 
             ' At least one of the DM and AF amount columns must stay selected. Unchecking the last
             ' one re-checks the other box. That fires its own handler, which saves that setting
             ' and refreshes the recipe screens again.
-            If Not chkShowDMJalnenex.Checked AndAlso Not chkShowAFJalnenex.Checked Then
-                chkShowAFJalnenex.Checked = True
+            If Not chkShowDMAmounts.Checked AndAlso Not chkShowAFAmounts.Checked Then
+                chkShowAFAmounts.Checked = True
             End If
 
             ' More than one recipe screen can be open, so each one is redrawn with its current
@@ -79,14 +79,14 @@ Partial Public Class frmSettings
         End If
     End Sub
 
-    Private Sub chkShowAFJalnenex_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowAFJalnenex.CheckedChanged
+    Private Sub chkShowAFAmounts_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowAFAmounts.CheckedChanged
         If Not Setting_Up Then
-            Edit_Setting("Show_Recipes_Amt_AF", chkShowAFJalnenex.Checked)
+            Edit_Setting("Show_Recipes_Amt_AF", chkShowAFAmounts.Checked)
 
             ' Same rule as the DM box: if both amount columns would be off, DM is switched back
             ' on. Its handler then saves and refreshes as well.
-            If Not chkShowAFJalnenex.Checked AndAlso Not chkShowDMJalnenex.Checked Then
-                chkShowDMJalnenex.Checked = True
+            If Not chkShowAFAmounts.Checked AndAlso Not chkShowDMAmounts.Checked Then
+                chkShowDMAmounts.Checked = True
             End If
 
             For Each openform As Form In Application.OpenForms

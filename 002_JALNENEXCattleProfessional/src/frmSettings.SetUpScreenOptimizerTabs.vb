@@ -106,8 +106,8 @@ Partial Public Class frmSettings
 
         'Recipes Screen Settings Tab
         grpRationAmountColumns.Text = RM.GetString("Ration Amount Columns")
-        chkShowDMJalnenex.Text = RM.GetString("Dry Matter")
-        chkShowAFJalnenex.Text = RM.GetString("As-Fed")
+        chkShowDMAmounts.Text = RM.GetString("Dry Matter")
+        chkShowAFAmounts.Text = RM.GetString("As-Fed")
         chkShowDMPers.Text = RM.GetString("% Dry Matter")
         chkShowAFPers.Text = RM.GetString("% As-Fed")
         grpRationShots.Text = RM.GetString("Ration Shots")
@@ -454,8 +454,8 @@ Partial Public Class frmSettings
         Setting_Up = True
 
         'Recipes Settings Tab
-        chkShowDMJalnenex.Checked = My.Settings.Show_Recipes_Amt_DM
-        chkShowAFJalnenex.Checked = My.Settings.Show_Recipes_Amt_AF
+        chkShowDMAmounts.Checked = My.Settings.Show_Recipes_Amt_DM
+        chkShowAFAmounts.Checked = My.Settings.Show_Recipes_Amt_AF
         chkShowDMPers.Checked = My.Settings.Show_Recipes_Per_DM
         chkShowAFPers.Checked = My.Settings.Show_Recipes_Per_AF
         chkAutoCreateFirstRationShot.Checked = My.Settings.Auto_Create_First_Ration_Shot

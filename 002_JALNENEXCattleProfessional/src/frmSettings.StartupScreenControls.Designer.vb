@@ -46,8 +46,8 @@ Partial Class frmSettings
     Friend WithEvents lblConfirmSanpshotWorkingSwitch As Label
     Friend WithEvents grpRationAmountColumns As GroupBox
     Friend WithEvents tlpRationAmountColumns As TableLayoutPanel
-    Friend WithEvents chkShowAFJalnenex As CheckBox
-    Friend WithEvents chkShowDMJalnenex As CheckBox
+    Friend WithEvents chkShowAFAmounts As CheckBox
+    Friend WithEvents chkShowDMAmounts As CheckBox
     Friend WithEvents chkShowDMPers As CheckBox
     Friend WithEvents chkShowAFPers As CheckBox
     Friend WithEvents grpRationShots As GroupBox

@@ -862,8 +862,8 @@ Partial Class frmSettingsFileGenerator
         Me.tlpRationAmountColumns.ColumnCount = 2
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.tlpRationAmountColumns.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMJalnenex, 0, 0)
-        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFJalnenex, 1, 0)
+        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMAmounts, 0, 0)
+        Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFAmounts, 1, 0)
         Me.tlpRationAmountColumns.Controls.Add(Me.chkShowDMPers, 0, 1)
         Me.tlpRationAmountColumns.Controls.Add(Me.chkShowAFPers, 1, 1)
         Me.tlpRationAmountColumns.Dock = System.Windows.Forms.DockStyle.Fill
@@ -872,21 +872,21 @@ Partial Class frmSettingsFileGenerator
         Me.tlpRationAmountColumns.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.tlpRationAmountColumns.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         '
-        'chkShowDMJalnenex
+        'chkShowDMAmounts
         '
-        Me.chkShowDMJalnenex.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.chkShowDMJalnenex.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.chkShowDMJalnenex.Name = "chkShowDMJalnenex"
-        Me.chkShowDMJalnenex.UseVisualStyleBackColor = True
-        Me.chkShowDMJalnenex.Text = "Dry Matter"
+        Me.chkShowDMAmounts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkShowDMAmounts.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.chkShowDMAmounts.Name = "chkShowDMAmounts"
+        Me.chkShowDMAmounts.UseVisualStyleBackColor = True
+        Me.chkShowDMAmounts.Text = "Dry Matter"
         '
-        'chkShowAFJalnenex
+        'chkShowAFAmounts
         '
-        Me.chkShowAFJalnenex.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.chkShowAFJalnenex.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.chkShowAFJalnenex.Name = "chkShowAFJalnenex"
-        Me.chkShowAFJalnenex.UseVisualStyleBackColor = True
-        Me.chkShowAFJalnenex.Text = "As-Fed"
+        Me.chkShowAFAmounts.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkShowAFAmounts.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.chkShowAFAmounts.Name = "chkShowAFAmounts"
+        Me.chkShowAFAmounts.UseVisualStyleBackColor = True
+        Me.chkShowAFAmounts.Text = "As-Fed"
         '
         'chkShowDMPers
         '

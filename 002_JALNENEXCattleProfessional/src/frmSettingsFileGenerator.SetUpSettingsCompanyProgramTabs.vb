@@ -104,8 +104,8 @@ Partial Public Class frmSettingsFileGenerator
         Me.btnAddFeedPassword.Text = RM.GetString("Add Password")
         Me.btnRemoveFeedPassword.Text = RM.GetString("Remove Selected Password")
         Me.grpRationAmountColumns.Text = RM.GetString("Ration Amount Columns")
-        Me.chkShowDMJalnenex.Text = RM.GetString("Dry Matter")
-        Me.chkShowAFJalnenex.Text = RM.GetString("As-Fed")
+        Me.chkShowDMAmounts.Text = RM.GetString("Dry Matter")
+        Me.chkShowAFAmounts.Text = RM.GetString("As-Fed")
         Me.chkShowDMPers.Text = RM.GetString("% Dry Matter")
         Me.chkShowAFPers.Text = RM.GetString("% As-Fed")
 

@@ -3,20 +3,20 @@ Imports JALNENEX.Cattle_Class_Library
 Partial Module mod_Actions
 #Region "Recipe Actions"
     ''' <summary>
-    ''' Sets each feed's share of the recipe from the Jalnenex amounts, read as dry-matter amounts
+    ''' Sets each feed's share of the recipe from the Amounts, read as dry-matter amounts
     ''' when DM_basis is True and as as-fed amounts otherwise. Returns whatever the chosen Compute
     ''' method returns.
     ''' </summary>
-    Public Function Action__Edit_Recipe(ByVal RecipeName As String, ByVal Jalnenex As List(Of Single), Optional ByVal DM_basis As Boolean = True, Optional ByVal Caller As Action_Caller = Action_Caller.Recipe_Screen, Optional ByVal Create_Undo_Action As Boolean = True) As Single
+    Public Function Action__Edit_Recipe(ByVal RecipeName As String, ByVal Amounts As List(Of Single), Optional ByVal DM_basis As Boolean = True, Optional ByVal Caller As Action_Caller = Action_Caller.Recipe_Screen, Optional ByVal Create_Undo_Action As Boolean = True) As Single
         Dim recipe As clsRecipe = Nothing
         Dim g As Single = 0.0
         recipe = New clsRecipe(FarmDB_Get_Recipe(RecipeName), "")
         If recipe IsNot Nothing Then
             Dim newDMamts As New List(Of Single)(recipe.Get_DMamts(100))
             If DM_basis Then
-                g = recipe.Compute_perDMs(Jalnenex)
+                g = recipe.Compute_perDMs(Amounts)
             Else
-                g = recipe.Compute_perDMs_from_AFs(Jalnenex)
+                g = recipe.Compute_perDMs_from_AFs(Amounts)
             End If
             recipe.Formulator = My.Settings.UserID
             ' Going through the short date string keeps only the day, so the stored edit date

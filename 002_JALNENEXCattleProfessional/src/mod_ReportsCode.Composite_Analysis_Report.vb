@@ -933,8 +933,8 @@ Partial Module mod_ReportsCode
             Dim ConstrFeeds As New List(Of String)
             Dim ConstrIDs As New List(Of String)
             Dim ConstrPrice As New List(Of Single)
-            Dim ConstrDMJalnenex As New List(Of Single)
-            Dim ConstrAFJalnenex As New List(Of Single)
+            Dim ConstrDMAmounts As New List(Of Single)
+            Dim ConstrAFAmounts As New List(Of Single)
             Dim ConstrDMPer As New List(Of Single)
             Dim ConstrAFPer As New List(Of Single)
 
@@ -1042,8 +1042,8 @@ Partial Module mod_ReportsCode
                             ConstrIDs.Add(CurrentComposite.SourceID)
                         End If
                         ConstrPrice.Add(CurrentPrice)
-                        ConstrDMJalnenex.Add(CurrentDMAmt)
-                        ConstrAFJalnenex.Add(CurrentAFAmt)
+                        ConstrDMAmounts.Add(CurrentDMAmt)
+                        ConstrAFAmounts.Add(CurrentAFAmt)
                         ConstrDMPer.Add(Comp.DMper(eye))
                         ConstrAFPer.Add(Comp.AFper(eye))
                     Next
@@ -1074,12 +1074,12 @@ Partial Module mod_ReportsCode
                                                 Temp = ConstrPrice.Item(Idx1)
                                                 ConstrPrice.Item(Idx1) = ConstrPrice.Item(Idx2)
                                                 ConstrPrice.Item(Idx2) = Temp
-                                                Temp = ConstrDMJalnenex.Item(Idx1)
-                                                ConstrDMJalnenex.Item(Idx1) = ConstrDMJalnenex.Item(Idx2)
-                                                ConstrDMJalnenex.Item(Idx2) = Temp
-                                                Temp = ConstrAFJalnenex.Item(Idx1)
-                                                ConstrAFJalnenex.Item(Idx1) = ConstrAFJalnenex.Item(Idx2)
-                                                ConstrAFJalnenex.Item(Idx2) = Temp
+                                                Temp = ConstrDMAmounts.Item(Idx1)
+                                                ConstrDMAmounts.Item(Idx1) = ConstrDMAmounts.Item(Idx2)
+                                                ConstrDMAmounts.Item(Idx2) = Temp
+                                                Temp = ConstrAFAmounts.Item(Idx1)
+                                                ConstrAFAmounts.Item(Idx1) = ConstrAFAmounts.Item(Idx2)
+                                                ConstrAFAmounts.Item(Idx2) = Temp
                                                 Temp = ConstrDMPer.Item(Idx1)
                                                 ConstrDMPer.Item(Idx1) = ConstrDMPer.Item(Idx2)
                                                 ConstrDMPer.Item(Idx2) = Temp
@@ -1098,12 +1098,12 @@ Partial Module mod_ReportsCode
                                                 Temp = ConstrPrice.Item(Idx1)
                                                 ConstrPrice.Item(Idx1) = ConstrPrice.Item(Idx2)
                                                 ConstrPrice.Item(Idx2) = Temp
-                                                Temp = ConstrDMJalnenex.Item(Idx1)
-                                                ConstrDMJalnenex.Item(Idx1) = ConstrDMJalnenex.Item(Idx2)
-                                                ConstrDMJalnenex.Item(Idx2) = Temp
-                                                Temp = ConstrAFJalnenex.Item(Idx1)
-                                                ConstrAFJalnenex.Item(Idx1) = ConstrAFJalnenex.Item(Idx2)
-                                                ConstrAFJalnenex.Item(Idx2) = Temp
+                                                Temp = ConstrDMAmounts.Item(Idx1)
+                                                ConstrDMAmounts.Item(Idx1) = ConstrDMAmounts.Item(Idx2)
+                                                ConstrDMAmounts.Item(Idx2) = Temp
+                                                Temp = ConstrAFAmounts.Item(Idx1)
+                                                ConstrAFAmounts.Item(Idx1) = ConstrAFAmounts.Item(Idx2)
+                                                ConstrAFAmounts.Item(Idx2) = Temp
                                                 Temp = ConstrDMPer.Item(Idx1)
                                                 ConstrDMPer.Item(Idx1) = ConstrDMPer.Item(Idx2)
                                                 ConstrDMPer.Item(Idx2) = Temp
@@ -1114,7 +1114,7 @@ Partial Module mod_ReportsCode
                                         End If
                                     Case RM.GetString("Dry Matter Amount")
                                         If OrderBy = RM.GetString("Ascending") Then
-                                            If ConstrDMJalnenex.Item(Idx2) < ConstrDMJalnenex.Item(Idx1) Then
+                                            If ConstrDMAmounts.Item(Idx2) < ConstrDMAmounts.Item(Idx1) Then
                                                 Temp = ConstrFeeds.Item(Idx1)
                                                 ConstrFeeds.Item(Idx1) = ConstrFeeds.Item(Idx2)
                                                 ConstrFeeds.Item(Idx2) = Temp
@@ -1124,12 +1124,12 @@ Partial Module mod_ReportsCode
                                                 Temp = ConstrPrice.Item(Idx1)
                                                 ConstrPrice.Item(Idx1) = ConstrPrice.Item(Idx2)
                                                 ConstrPrice.Item(Idx2) = Temp
-                                                Temp = ConstrDMJalnenex.Item(Idx1)
-                                                ConstrDMJalnenex.Item(Idx1) = ConstrDMJalnenex.Item(Idx2)
-                                                ConstrDMJalnenex.Item(Idx2) = Temp
-                                                Temp = ConstrAFJalnenex.Item(Idx1)
-                                                ConstrAFJalnenex.Item(Idx1) = ConstrAFJalnenex.Item(Idx2)
-                                                ConstrAFJalnenex.Item(Idx2) = Temp
+                                                Temp = ConstrDMAmounts.Item(Idx1)
+                                                ConstrDMAmounts.Item(Idx1) = ConstrDMAmounts.Item(Idx2)
+                                                ConstrDMAmounts.Item(Idx2) = Temp
+                                                Temp = ConstrAFAmounts.Item(Idx1)
+                                                ConstrAFAmounts.Item(Idx1) = ConstrAFAmounts.Item(Idx2)
+                                                ConstrAFAmounts.Item(Idx2) = Temp
                                                 Temp = ConstrDMPer.Item(Idx1)
                                                 ConstrDMPer.Item(Idx1) = ConstrDMPer.Item(Idx2)
                                                 ConstrDMPer.Item(Idx2) = Temp
@@ -1138,7 +1138,7 @@ Partial Module mod_ReportsCode
                                                 ConstrAFPer.Item(Idx2) = Temp
                                             End If
                                         Else
-                                            If ConstrDMJalnenex.Item(Idx2) > ConstrDMJalnenex.Item(Idx1) Then
+                                            If ConstrDMAmounts.Item(Idx2) > ConstrDMAmounts.Item(Idx1) Then
                                                 Temp = ConstrFeeds.Item(Idx1)
                                                 ConstrFeeds.Item(Idx1) = ConstrFeeds.Item(Idx2)
                                                 ConstrFeeds.Item(Idx2) = Temp
@@ -1148,12 +1148,12 @@ Partial Module mod_ReportsCode
                                                 Temp = ConstrPrice.Item(Idx1)
                                                 ConstrPrice.Item(Idx1) = ConstrPrice.Item(Idx2)
                                                 ConstrPrice.Item(Idx2) = Temp
-                                                Temp = ConstrDMJalnenex.Item(Idx1)
-                                                ConstrDMJalnenex.Item(Idx1) = ConstrDMJalnenex.Item(Idx2)
-                                                ConstrDMJalnenex.Item(Idx2) = Temp
-                                                Temp = ConstrAFJalnenex.Item(Idx1)
-                                                ConstrAFJalnenex.Item(Idx1) = ConstrAFJalnenex.Item(Idx2)
-                                                ConstrAFJalnenex.Item(Idx2) = Temp
+                                                Temp = ConstrDMAmounts.Item(Idx1)
+                                                ConstrDMAmounts.Item(Idx1) = ConstrDMAmounts.Item(Idx2)
+                                                ConstrDMAmounts.Item(Idx2) = Temp
+                                                Temp = ConstrAFAmounts.Item(Idx1)
+                                                ConstrAFAmounts.Item(Idx1) = ConstrAFAmounts.Item(Idx2)
+                                                ConstrAFAmounts.Item(Idx2) = Temp
                                                 Temp = ConstrDMPer.Item(Idx1)
                                                 ConstrDMPer.Item(Idx1) = ConstrDMPer.Item(Idx2)
                                                 ConstrDMPer.Item(Idx2) = Temp
@@ -1164,7 +1164,7 @@ Partial Module mod_ReportsCode
                                         End If
                                     Case RM.GetString("As-Fed Amount")
                                         If OrderBy = RM.GetString("Ascending") Then
-                                            If ConstrAFJalnenex.Item(Idx2) < ConstrAFJalnenex.Item(Idx1) Then
+                                            If ConstrAFAmounts.Item(Idx2) < ConstrAFAmounts.Item(Idx1) Then
                                                 Temp = ConstrFeeds.Item(Idx1)
                                                 ConstrFeeds.Item(Idx1) = ConstrFeeds.Item(Idx2)
                                                 ConstrFeeds.Item(Idx2) = Temp
@@ -1174,12 +1174,12 @@ Partial Module mod_ReportsCode
                                                 Temp = ConstrPrice.Item(Idx1)
                                                 ConstrPrice.Item(Idx1) = ConstrPrice.Item(Idx2)
                                                 ConstrPrice.Item(Idx2) = Temp
-                                                Temp = ConstrDMJalnenex.Item(Idx1)
-                                                ConstrDMJalnenex.Item(Idx1) = ConstrDMJalnenex.Item(Idx2)
-                                                ConstrDMJalnenex.Item(Idx2) = Temp
-                                                Temp = ConstrAFJalnenex.Item(Idx1)
-                                                ConstrAFJalnenex.Item(Idx1) = ConstrAFJalnenex.Item(Idx2)
-                                                ConstrAFJalnenex.Item(Idx2) = Temp
+                                                Temp = ConstrDMAmounts.Item(Idx1)
+                                                ConstrDMAmounts.Item(Idx1) = ConstrDMAmounts.Item(Idx2)
+                                                ConstrDMAmounts.Item(Idx2) = Temp
+                                                Temp = ConstrAFAmounts.Item(Idx1)
+                                                ConstrAFAmounts.Item(Idx1) = ConstrAFAmounts.Item(Idx2)
+                                                ConstrAFAmounts.Item(Idx2) = Temp
                                                 Temp = ConstrDMPer.Item(Idx1)
                                                 ConstrDMPer.Item(Idx1) = ConstrDMPer.Item(Idx2)
                                                 ConstrDMPer.Item(Idx2) = Temp
@@ -1188,7 +1188,7 @@ Partial Module mod_ReportsCode
                                                 ConstrAFPer.Item(Idx2) = Temp
                                             End If
                                         Else
-                                            If ConstrAFJalnenex.Item(Idx2) > ConstrAFJalnenex.Item(Idx1) Then
+                                            If ConstrAFAmounts.Item(Idx2) > ConstrAFAmounts.Item(Idx1) Then
                                                 Temp = ConstrFeeds.Item(Idx1)
                                                 ConstrFeeds.Item(Idx1) = ConstrFeeds.Item(Idx2)
                                                 ConstrFeeds.Item(Idx2) = Temp
@@ -1198,12 +1198,12 @@ Partial Module mod_ReportsCode
                                                 Temp = ConstrPrice.Item(Idx1)
                                                 ConstrPrice.Item(Idx1) = ConstrPrice.Item(Idx2)
                                                 ConstrPrice.Item(Idx2) = Temp
-                                                Temp = ConstrDMJalnenex.Item(Idx1)
-                                                ConstrDMJalnenex.Item(Idx1) = ConstrDMJalnenex.Item(Idx2)
-                                                ConstrDMJalnenex.Item(Idx2) = Temp
-                                                Temp = ConstrAFJalnenex.Item(Idx1)
-                                                ConstrAFJalnenex.Item(Idx1) = ConstrAFJalnenex.Item(Idx2)
-                                                ConstrAFJalnenex.Item(Idx2) = Temp
+                                                Temp = ConstrDMAmounts.Item(Idx1)
+                                                ConstrDMAmounts.Item(Idx1) = ConstrDMAmounts.Item(Idx2)
+                                                ConstrDMAmounts.Item(Idx2) = Temp
+                                                Temp = ConstrAFAmounts.Item(Idx1)
+                                                ConstrAFAmounts.Item(Idx1) = ConstrAFAmounts.Item(Idx2)
+                                                ConstrAFAmounts.Item(Idx2) = Temp
                                                 Temp = ConstrDMPer.Item(Idx1)
                                                 ConstrDMPer.Item(Idx1) = ConstrDMPer.Item(Idx2)
                                                 ConstrDMPer.Item(Idx2) = Temp
@@ -1232,9 +1232,9 @@ Partial Module mod_ReportsCode
                             CF_Rpt.Cells(RowIndex, ColIndex).Text = Format(ConstrPrice.Item(Look), "0.00")
                             ColIndex = ColIndex + 1
                         End If
-                        CF_Rpt.Cells(RowIndex, ColIndex).Text = Format(ConstrDMJalnenex.Item(Look), fmtStr)
+                        CF_Rpt.Cells(RowIndex, ColIndex).Text = Format(ConstrDMAmounts.Item(Look), fmtStr)
                         ColIndex = ColIndex + 1
-                        CF_Rpt.Cells(RowIndex, ColIndex).Text = Format(ConstrAFJalnenex.Item(Look), fmtStr)
+                        CF_Rpt.Cells(RowIndex, ColIndex).Text = Format(ConstrAFAmounts.Item(Look), fmtStr)
                         ColIndex = ColIndex + 1
                         CF_Rpt.Cells(RowIndex, ColIndex).Text = Format(ConstrDMPer.Item(Look), "0.00")
                         ColIndex = ColIndex + 1

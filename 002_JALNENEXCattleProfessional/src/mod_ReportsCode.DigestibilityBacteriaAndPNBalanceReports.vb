@@ -39,10 +39,10 @@ Partial Module mod_ReportsCode
             For i As Integer = 0 To (rt.NumFeeds - 1)
                 If TypeOf (rt.Feeds(i)) Is clsComposite Then
                     Dim iFeeds As New ArrayList
-                    Dim iJalnenex As New List(Of Single)
+                    Dim iAmounts As New List(Of Single)
                     ' Only the feed IDs from the decomposition are used here, and each ID is kept
                     ' once.
-                    DirectCast(rt.Feeds(i), clsComposite).DecomposeToSingletons(DecompAmt, iFeeds, iJalnenex)
+                    DirectCast(rt.Feeds(i), clsComposite).DecomposeToSingletons(DecompAmt, iFeeds, iAmounts)
                     If iFeeds.Count > 0 Then
                         For k = 0 To iFeeds.Count - 1
                             PID = DirectCast(iFeeds(k), clsFeed).ID

@@ -158,8 +158,8 @@ Public Structure Group_FeedReqs
     ''' As structure fields, these lists are references, so a copy of the structure shares the same
     ''' lists.
     ''' </summary>
-    Public DM_Jalnenex As List(Of Single)
-    Public AF_Jalnenex As List(Of Single)
+    Public DM_Amounts As List(Of Single)
+    Public AF_Amounts As List(Of Single)
     Public TotalDMFed As Single
     Public TotalAsFed As Single
     Public Cost As Single
@@ -171,8 +171,8 @@ Public Structure Group_FeedReqs
 
         NumAnimals = 0
         NumDays = 0
-        DM_Jalnenex = New List(Of Single)
-        AF_Jalnenex = New List(Of Single)
+        DM_Amounts = New List(Of Single)
+        AF_Amounts = New List(Of Single)
         TotalDMFed = 0!
         TotalAsFed = 0.0!
         Cost = 0.0!
@@ -217,8 +217,8 @@ Public Structure Location_FeedReqs
     Public NumAnimals As Integer
     Public NumDays As Single
     Public NumDaysAllSame As Boolean
-    Public DM_Jalnenex As List(Of Single)
-    Public AF_Jalnenex As List(Of Single)
+    Public DM_Amounts As List(Of Single)
+    Public AF_Amounts As List(Of Single)
     Public TotalDMFed As Single
     Public TotalAsFed As Single
     Public Cost As Single
@@ -231,8 +231,8 @@ Public Structure Location_FeedReqs
         NumDays = 0
         ' Starts True; nothing in this structure clears it.
         NumDaysAllSame = True
-        DM_Jalnenex = New List(Of Single)
-        AF_Jalnenex = New List(Of Single)
+        DM_Amounts = New List(Of Single)
+        AF_Amounts = New List(Of Single)
         TotalDMFed = 0!
         TotalAsFed = 0!
         Cost = 0!
@@ -283,8 +283,8 @@ Public Structure Farm_FeedReqs
     Public NumAnimals As Integer
     Public NumDays As Single
     Public NumDaysAllSame As Boolean
-    Public DM_Jalnenex As List(Of Single)
-    Public AF_Jalnenex As List(Of Single)
+    Public DM_Amounts As List(Of Single)
+    Public AF_Amounts As List(Of Single)
     Public TotalDMFed As Single
     Public TotalAsFed As Single
     Public Cost As Single
@@ -296,8 +296,8 @@ Public Structure Farm_FeedReqs
         NumAnimals = 0
         NumDays = 0
         NumDaysAllSame = True
-        DM_Jalnenex = New List(Of Single)
-        AF_Jalnenex = New List(Of Single)
+        DM_Amounts = New List(Of Single)
+        AF_Amounts = New List(Of Single)
         TotalDMFed = 0!
         TotalAsFed = 0!
         Cost = 0!

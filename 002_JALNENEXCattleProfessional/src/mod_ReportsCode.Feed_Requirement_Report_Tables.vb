@@ -226,10 +226,10 @@ Partial Module mod_ReportsCode
                                 AFamt_per_Head_sng = 0
                             End If
                             ' The recipe and no-recipe branches both add exactly NumFeeds entries,
-                            ' so DM_Jalnenex(FeedNum) lines up with FeedIDs(FeedNum) in the table
+                            ' so DM_Amounts(FeedNum) lines up with FeedIDs(FeedNum) in the table
                             ' loops.
-                            mGroup.DM_Jalnenex.Add(DMamt_per_Head_sng)
-                            mGroup.AF_Jalnenex.Add(AFamt_per_Head_sng)
+                            mGroup.DM_Amounts.Add(DMamt_per_Head_sng)
+                            mGroup.AF_Amounts.Add(AFamt_per_Head_sng)
                             TotalDMs_forEach_Feed_sng(FeedNum) += DMamt_per_Head_sng
                             TotalAFs_forEach_Feed_sng(FeedNum) += AFamt_per_Head_sng
 
@@ -244,8 +244,8 @@ Partial Module mod_ReportsCode
                         TotalAsFed_per_Head_sng = 0
                         mGroup.Cost = 0
                         For FeedNum = 0 To NumFeeds - 1
-                            mGroup.DM_Jalnenex.Add(0)
-                            mGroup.AF_Jalnenex.Add(0)
+                            mGroup.DM_Amounts.Add(0)
+                            mGroup.AF_Amounts.Add(0)
                         Next
                     End If
                     ' Example: 10 kg DM per head, 50 head and 30 days give a TotalDMFed of 15000.
@@ -309,8 +309,8 @@ Partial Module mod_ReportsCode
                 'But I anything that needs to be defaulted/initialized, do it here.
                 For FeedNum = 0 To NumFeeds - 1
                     ' For a barn without groups, indexes 0 to NumFeeds - 1 read as zero.
-                    tmpLoc.DM_Jalnenex.Add(0)
-                    tmpLoc.AF_Jalnenex.Add(0)
+                    tmpLoc.DM_Amounts.Add(0)
+                    tmpLoc.AF_Amounts.Add(0)
                 Next
                 tmpLoc.TotalDMFed = 0
                 tmpLoc.TotalAsFed = 0
@@ -319,8 +319,8 @@ Partial Module mod_ReportsCode
             'Add the Barn additive reqs (and add to the Farm reqs later)
             For FeedNum = 0 To NumFeeds - 1
                 ' Per-feed barn totals over all of the barn's groups, selected or not.
-                tmpLoc.DM_Jalnenex.Add(TotalDMs_forEach_Feed_sng(FeedNum))
-                tmpLoc.AF_Jalnenex.Add(TotalAFs_forEach_Feed_sng(FeedNum))
+                tmpLoc.DM_Amounts.Add(TotalDMs_forEach_Feed_sng(FeedNum))
+                tmpLoc.AF_Amounts.Add(TotalAFs_forEach_Feed_sng(FeedNum))
             Next
 
             'Determine if Barn/Lot (tmpLoc) is one of the selected
@@ -359,8 +359,8 @@ Partial Module mod_ReportsCode
 
         'Add the Farm additive reqs
         For FeedNum = 0 To NumFeeds - 1
-            mFarm.DM_Jalnenex.Add(TotalDMs_forEach_Feed_pass1_sng(FeedNum))
-            mFarm.AF_Jalnenex.Add(TotalAFs_forEach_Feed_pass1_sng(FeedNum))
+            mFarm.DM_Amounts.Add(TotalDMs_forEach_Feed_pass1_sng(FeedNum))
+            mFarm.AF_Amounts.Add(TotalAFs_forEach_Feed_pass1_sng(FeedNum))
         Next
 
         Dim strtmp As String()
@@ -611,7 +611,7 @@ Partial Module mod_ReportsCode
             For index = 0 To NumFeeds - 1
                 IsFeedUsed_Bool(index) = False
                 For indexG = 0 To myGroups.Count - 1
-                    If myGroups(indexG).DM_Jalnenex(index) > 0 Then
+                    If myGroups(indexG).DM_Amounts(index) > 0 Then
                         IsFeedUsed_Bool(index) = True
                         Exit For
                     End If
@@ -678,24 +678,24 @@ Partial Module mod_ReportsCode
                             RowNum_int += 1
                             If FeedBasis = "DM Basis" Then
                                 If perKG_Basis Then
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myGroups(index).DM_Jalnenex(FeedNum)), strtmp(FeedNum))
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myGroups(index).DM_Amounts(FeedNum)), strtmp(FeedNum))
                                 Else
                                     ' On a MT or Tons basis the amount is divided by 1000 before
                                     ' DisplayTon. It is shown with two decimals whatever the
                                     ' feed's setting, e.g. 15000 becomes 15.00.
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myGroups(index).DM_Jalnenex(FeedNum) / 1000), "0.00")
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myGroups(index).DM_Amounts(FeedNum) / 1000), "0.00")
                                 End If
                             ElseIf FeedBasis = "As-Fed Basis" Then
                                 If perKG_Basis Then
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myGroups(index).AF_Jalnenex(FeedNum)), strtmp(FeedNum))
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myGroups(index).AF_Amounts(FeedNum)), strtmp(FeedNum))
                                 Else
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myGroups(index).AF_Jalnenex(FeedNum) / 1000), "0.00")
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myGroups(index).AF_Amounts(FeedNum) / 1000), "0.00")
                                 End If
                             ElseIf FeedBasis = "Both" Then
                                 If perKG_Basis Then
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myGroups(index).DM_Jalnenex(FeedNum)), strtmp(FeedNum)) & " / " & Format(DisplayWeight(myGroups(index).AF_Jalnenex(FeedNum)), strtmp(FeedNum))
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myGroups(index).DM_Amounts(FeedNum)), strtmp(FeedNum)) & " / " & Format(DisplayWeight(myGroups(index).AF_Amounts(FeedNum)), strtmp(FeedNum))
                                 Else
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myGroups(index).DM_Jalnenex(FeedNum) / 1000), "0.00") & " / " & Format(DisplayTon(myGroups(index).AF_Jalnenex(FeedNum) / 1000), "0.00")
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myGroups(index).DM_Amounts(FeedNum) / 1000), "0.00") & " / " & Format(DisplayTon(myGroups(index).AF_Amounts(FeedNum) / 1000), "0.00")
                                 End If
                             End If
                         End If
@@ -786,7 +786,7 @@ Partial Module mod_ReportsCode
                 For indexG = 0 To myLocations.Count - 1
                     ' myLocations stays in farm barn order, not in the order of the Locations
                     ' list.
-                    If myLocations(indexG).DM_Jalnenex(index) > 0 Then
+                    If myLocations(indexG).DM_Amounts(index) > 0 Then
                         IsFeedUsed_Bool(index) = True
                         Exit For
                     End If
@@ -842,21 +842,21 @@ Partial Module mod_ReportsCode
                             RowNum_int += 1
                             If FeedBasis = "DM Basis" Then
                                 If perKG_Basis Then
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myLocations(index).DM_Jalnenex(FeedNum)), strtmp(FeedNum))
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myLocations(index).DM_Amounts(FeedNum)), strtmp(FeedNum))
                                 Else
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myLocations(index).DM_Jalnenex(FeedNum) / 1000), "0.00")
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myLocations(index).DM_Amounts(FeedNum) / 1000), "0.00")
                                 End If
                             ElseIf FeedBasis = "As-Fed Basis" Then
                                 If perKG_Basis Then
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myLocations(index).AF_Jalnenex(FeedNum)), strtmp(FeedNum))
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myLocations(index).AF_Amounts(FeedNum)), strtmp(FeedNum))
                                 Else
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myLocations(index).AF_Jalnenex(FeedNum) / 1000), "0.00")
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myLocations(index).AF_Amounts(FeedNum) / 1000), "0.00")
                                 End If
                             ElseIf FeedBasis = "Both" Then
                                 If perKG_Basis Then
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myLocations(index).DM_Jalnenex(FeedNum)), strtmp(FeedNum)) & " / " & Format(DisplayWeight(myLocations(index).AF_Jalnenex(FeedNum)), strtmp(FeedNum))
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(myLocations(index).DM_Amounts(FeedNum)), strtmp(FeedNum)) & " / " & Format(DisplayWeight(myLocations(index).AF_Amounts(FeedNum)), strtmp(FeedNum))
                                 Else
-                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myLocations(index).DM_Jalnenex(FeedNum) / 1000), "0.00") & " / " & Format(DisplayTon(myLocations(index).AF_Jalnenex(FeedNum) / 1000), "0.00")
+                                    .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(myLocations(index).DM_Amounts(FeedNum) / 1000), "0.00") & " / " & Format(DisplayTon(myLocations(index).AF_Amounts(FeedNum) / 1000), "0.00")
                                 End If
                             End If
                         End If
@@ -941,7 +941,7 @@ Partial Module mod_ReportsCode
             For index = 0 To NumFeeds - 1
                 ' A farm feed row appears only when the farm's total DM for that feed is above
                 ' zero.
-                If mFarm.DM_Jalnenex(index) > 0 Then IsFeedUsed_Bool(index) = True Else IsFeedUsed_Bool(index) = False
+                If mFarm.DM_Amounts(index) > 0 Then IsFeedUsed_Bool(index) = True Else IsFeedUsed_Bool(index) = False
             Next
             With FarmReqsTable
                 .Style.Font = New System.Drawing.Font(My.Settings.ProgramFont.Name, 8, FontStyle.Regular)
@@ -989,21 +989,21 @@ Partial Module mod_ReportsCode
                         RowNum_int += 1
                         If FeedBasis = "DM Basis" Then
                             If perKG_Basis Then
-                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(mFarm.DM_Jalnenex(index)), strtmp(index))
+                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(mFarm.DM_Amounts(index)), strtmp(index))
                             Else
-                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(mFarm.DM_Jalnenex(index) / 1000), "0.00")
+                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(mFarm.DM_Amounts(index) / 1000), "0.00")
                             End If
                         ElseIf FeedBasis = "As-Fed Basis" Then
                             If perKG_Basis Then
-                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(mFarm.AF_Jalnenex(index)), strtmp(index))
+                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(mFarm.AF_Amounts(index)), strtmp(index))
                             Else
-                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(mFarm.AF_Jalnenex(index) / 1000), "0.00")
+                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(mFarm.AF_Amounts(index) / 1000), "0.00")
                             End If
                         ElseIf FeedBasis = "Both" Then
                             If perKG_Basis Then
-                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(mFarm.DM_Jalnenex(index)), strtmp(index)) & " / " & Format(DisplayWeight(mFarm.AF_Jalnenex(index)), strtmp(index))
+                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayWeight(mFarm.DM_Amounts(index)), strtmp(index)) & " / " & Format(DisplayWeight(mFarm.AF_Amounts(index)), strtmp(index))
                             Else
-                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(mFarm.DM_Jalnenex(index) / 1000), "0.00") & " / " & Format(DisplayTon(mFarm.AF_Jalnenex(index) / 1000), "0.00")
+                                .Cells(RowNum_int, ColNum_int).Text = Format(DisplayTon(mFarm.DM_Amounts(index) / 1000), "0.00") & " / " & Format(DisplayTon(mFarm.AF_Amounts(index) / 1000), "0.00")
                             End If
                         End If
                         'Now fill column 3 (0 based column 2.. the "pct DM" column), and column 4 (0 based column 3.. the price column)
