@@ -221,8 +221,8 @@ Partial Public Class clsGIT
     Public Sub Calculate_Drinking_Water_Pools()
 
         Dim FeedKey As String
-        Dim CPfraction As Single
-        Dim TotalMybpDM As Single
+        Dim RationDMPercent As Single
+        Dim TotalCPIntake As Single
         Dim TotalMyNa As Single
 
         If _WaterSource_DM_Added <> 0 Then
@@ -238,9 +238,9 @@ Partial Public Class clsGIT
         If _Ration_TotalAsFed > 0 Then
             ' Ration DM as a % of as-fed weight, so 22 DM in 44 as fed gives 50. Zero as-fed gives
             ' 0 instead of dividing by zero.
-            CPfraction = (_Ration_TotalDMFed / _Ration_TotalAsFed) * 100
+            RationDMPercent = (_Ration_TotalDMFed / _Ration_TotalAsFed) * 100
         Else
-            CPfraction = 0
+            RationDMPercent = 0
         End If
 
 
@@ -263,17 +263,17 @@ Partial Public Class clsGIT
             'Question: Need to determine total drinking water also	based on palatability want a very low value
 
             'Dry Cows
-            TotalMybpDM = 0
+            TotalCPIntake = 0
             For Each kvp As KeyValuePair(Of String, clsFeed) In _SingletonFeeds
                 FeedKey = kvp.Key
                 ' Reads pools filled by Calculate_Feed_Pools, so that must have run for every
                 ' current feed first or stale values are summed.
-                TotalMybpDM = TotalMybpDM + _CP_Intake(FeedKey)
+                TotalCPIntake = TotalCPIntake + _CP_Intake(FeedKey)
             Next
 
-            ' Example: CPfraction 50, DM 12 and a CP sum of 1.5 give about 27.74. An empty ration
+            ' Example: RationDMPercent 50, DM 12 and a CP sum of 1.5 give about 27.74. An empty ration
             ' yields -10.34, not 0.
-            _Predicted_Free_Water_Intake = (-10.34 + (0.2296 * CPfraction) + (2.212 * _Ration_TotalDMFed) + (0.03944 * TotalMybpDM))
+            _Predicted_Free_Water_Intake = (-10.34 + (0.2296 * RationDMPercent) + (2.212 * _Ration_TotalDMFed) + (0.03944 * TotalCPIntake))
         End If
 
         If Not IsNothing(WaterSource) AndAlso _Use_WaterSource Then
