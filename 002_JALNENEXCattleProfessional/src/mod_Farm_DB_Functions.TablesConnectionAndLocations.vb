@@ -652,7 +652,7 @@ Partial Module mod_Farm_DB_Functions
             Dim farmRecipeNames As List(Of String) = FarmDB_Get_RecipeNames()
 
             'Now, let's read each water source and it's values to the farm's water source list.
-            Dim waterTestages As List(Of clsWaterSource) = FarmDB_Get_Water_Sources()
+            Dim waterSources As List(Of clsWaterSource) = FarmDB_Get_Water_Sources()
 
             'Now let's add these items to the Farm
 
@@ -758,7 +758,7 @@ Partial Module mod_Farm_DB_Functions
             'Clear the List of Water Testages first
             Farm.WaterSources.Clear()
             'Then set the list read from the file
-            Farm.WaterSources = waterTestages
+            Farm.WaterSources = waterSources
 
             'Finally, let's connect to the Output Database
             ConnectTo_Outputs_DB(GetCleanFarmName(FarmDB_PathAndName), Farm.Name)
