@@ -68,8 +68,8 @@ Module mod_ReportsCode_Charts
 
         ' *** MAKE THE CHART ***
 
-        Dim HerdBook As C1.Win.C1Chart.C1Chart = New C1.Win.C1Chart.C1Chart()
-        With HerdBook
+        Dim ContributionsChart As C1.Win.C1Chart.C1Chart = New C1.Win.C1Chart.C1Chart()
+        With ContributionsChart
             .Style.BackColor = Color.White
             .Style.Border.BorderStyle = C1.Win.C1Chart.BorderStyleEnum.None
             With .Header
@@ -107,7 +107,7 @@ Module mod_ReportsCode_Charts
                 .Pie.Start = 10
                 With .ChartData
                     Dim nser As C1.Win.C1Chart.ChartDataSeries
-                    HerdBook.ChartGroups(0).ChartData.SeriesList.Clear()
+                    ContributionsChart.ChartGroups(0).ChartData.SeriesList.Clear()
                     Dim values(NutrientValues.Keys.Count - 1) As Single
                     Dim Series_Colors(NutrientValues.Keys.Count - 1) As Color
                     Dim FeedIDs2 As New List(Of String)
@@ -161,7 +161,7 @@ Module mod_ReportsCode_Charts
                         End With
                         ' The label is attached by series index, so it follows the slice added in
                         ' the same pass.
-                        Dim flabel As C1.Win.C1Chart.Label = HerdBook.ChartLabels.LabelsCollection.AddNewLabel()
+                        Dim flabel As C1.Win.C1Chart.Label = ContributionsChart.ChartLabels.LabelsCollection.AddNewLabel()
                         flabel.AttachMethod = C1.Win.C1Chart.AttachMethodEnum.DataIndex
                         With flabel.AttachMethodData
                             .GroupIndex = 0
@@ -202,8 +202,8 @@ Module mod_ReportsCode_Charts
         End With
 
         'save image
-        Dim ChartImage As Image = HerdBook.GetImage(ImageFormat.Emf)
-        HerdBook.Dispose()
+        Dim ChartImage As Image = ContributionsChart.GetImage(ImageFormat.Emf)
+        ContributionsChart.Dispose()
         HeaderFont.Dispose()
         FooterFont.Dispose()
         LegendFont.Dispose()
