@@ -15,9 +15,9 @@ Partial Public Class frmRecipes
         Dim i As Integer
         Dim ID As String, Name As String
         Dim NumRows As Integer
-        Dim Recipe_SheetView As FarPoint.Win.Spread.SheetView = Me.fpOutputs.Sheets(Tab.P_E)
+        Dim Output_SheetView As FarPoint.Win.Spread.SheetView = Me.fpOutputs.Sheets(Tab.P_E)
 
-        With Recipe_SheetView
+        With Output_SheetView
             .ColumnHeader.Visible = False
             .RowHeader.Visible = False
 
@@ -190,9 +190,9 @@ Partial Public Class frmRecipes
                 Next i
             End If
         End If
-        Dim Recipe_SheetView As FarPoint.Win.Spread.SheetView = Me.fpOutputs.Sheets(Tab.ProteinPools)
+        Dim Output_SheetView As FarPoint.Win.Spread.SheetView = Me.fpOutputs.Sheets(Tab.ProteinPools)
 
-        With Recipe_SheetView
+        With Output_SheetView
             .ColumnHeader.Visible = False
             .RowHeader.Visible = False
 
