@@ -47,7 +47,7 @@ Public Sub SetUp_PRT_Dig_Tab()
 
     Dim cmpFeed As clsComposite
     Dim lstFeedsInRation As ArrayList
-    Dim sngFoo As Single
+    Dim sngCompDMper As Single
     Dim lstFeedsAmounts As List(Of Single)
 
     If Not IsNothing(workingC) Then
@@ -78,7 +78,7 @@ Public Sub SetUp_PRT_Dig_Tab()
                     End If
 
                     'Find the amount of each singleton in the Composite
-                    cmpFeed.DecomposeToSingletons(sngFoo, lstFeedsInRation, lstFeedsAmounts)
+                    cmpFeed.DecomposeToSingletons(sngCompDMper, lstFeedsInRation, lstFeedsAmounts)
 
                     If lstFeedsInRation.Count > 0 Then
                         For singletonCtr = 0 To lstFeedsInRation.Count - 1
