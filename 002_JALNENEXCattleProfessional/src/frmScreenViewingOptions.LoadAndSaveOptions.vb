@@ -274,7 +274,7 @@ Partial Public Class frmScreenViewingOptions
     ''' Closing the dialog in any way runs this, so whatever is checked at that moment is written to
     ''' settings and saved.
     ''' </summary>
-    Private Sub frmSettingsFileGenerator_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmScreenViewingOptions_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Retrieve_Settings_Values()
     End Sub
 End Class
