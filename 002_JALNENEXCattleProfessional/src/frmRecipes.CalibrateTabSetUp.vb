@@ -27,7 +27,7 @@ Partial Public Class frmRecipes
         dtpCalibrate_ProductionEffectiveDate.Value = Now()
 
         ' 2.205 is the kilogram-to-pound factor, so a TotalDMFed of 20 shows as 44.1.
-        nudCalibrate_ActualDMI.Value = 2.205F * workingC.TotalDMFed
+        nudCalibrate_ActualDMI.Value = KGtoLBS * workingC.TotalDMFed
 
         Dim StarchScore As Single
         Dim FiberScore As Single

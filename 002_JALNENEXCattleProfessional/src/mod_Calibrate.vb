@@ -131,11 +131,11 @@ Module mod_Calibrate
         Dim DMFed_lbs, GPN, FPN, Total_DMFed_lbs As Double
         Dim Line As String
 
-        Total_DMFed_lbs = 2.205F * C.Ration.TotalDMFed
+        Total_DMFed_lbs = KGtoLBS * C.Ration.TotalDMFed
 
         If IsNothing(C.Ration.Recipe) = False Then
             For i = 0 To C.Ration.Recipe.Feeds.Count - 1
-                DMFed_lbs = 2.205F * C.Ration.DMFed(i)
+                DMFed_lbs = KGtoLBS * C.Ration.DMFed(i)
                 If TypeOf C.Ration.Recipe.Feeds(i) Is clsFeed Then
                     With CType(C.Ration.Recipe.Feeds(i), clsFeed)
                         ItemID = .ID
@@ -173,11 +173,11 @@ Module mod_Calibrate
         Dim DMFed_lbs, GPN, FPN, Total_DMFed_lbs As Double
         Dim Line As String
 
-        Total_DMFed_lbs = 2.205F * C.Ration.TotalDMFed
+        Total_DMFed_lbs = KGtoLBS * C.Ration.TotalDMFed
 
         If IsNothing(C.Ration.Recipe) = False Then
             For i = 0 To C.Ration.Recipe.Feeds.Count - 1
-                DMFed_lbs = 2.205F * C.Ration.DMFed(i)
+                DMFed_lbs = KGtoLBS * C.Ration.DMFed(i)
                 If TypeOf C.Ration.Recipe.Feeds(i) Is clsFeed Then
                     With CType(C.Ration.Recipe.Feeds(i), clsFeed)
                         ItemID = .ID
@@ -279,10 +279,10 @@ Module mod_Calibrate
         End If
 
         'Convert to Calibrate requirements - lbs
-        Total_Starch_lbs = 2.205F * Total_Starch_lbs
-        Total_NDF_lbs = 2.205F * Total_NDF_lbs
-        Starch_Pct = (Total_Starch_lbs / (2.205F * C.TotalDMFed)) * 100
-        NDF_Pct = (Total_NDF_lbs / (2.205F * C.TotalDMFed)) * 100
+        Total_Starch_lbs = KGtoLBS * Total_Starch_lbs
+        Total_NDF_lbs = KGtoLBS * Total_NDF_lbs
+        Starch_Pct = (Total_Starch_lbs / (KGtoLBS * C.TotalDMFed)) * 100
+        NDF_Pct = (Total_NDF_lbs / (KGtoLBS * C.TotalDMFed)) * 100
 
         'Build the XML Document
         Dim xmlDoc As New Xml.XmlDocument
@@ -298,7 +298,7 @@ Module mod_Calibrate
         RootNode.AppendChild(XML_Element(xmlDoc, "SystemName", "JALNENEX"))
         RootNode.AppendChild(XML_Element(xmlDoc, "DietType", DietType))
         RootNode.AppendChild(XML_Element(xmlDoc, "EffDate", Format(EffDate, "Short Date")))
-        RootNode.AppendChild(XML_Element(xmlDoc, "DMlbDay", 2.205F * C.Ration.TotalDMFed))
+        RootNode.AppendChild(XML_Element(xmlDoc, "DMlbDay", KGtoLBS * C.Ration.TotalDMFed))
         RootNode.AppendChild(XML_Element(xmlDoc, "ForageTarget", RUNDF))
         RootNode.AppendChild(XML_Element(xmlDoc, "StarchTarget", RDS))
         RootNode.AppendChild(XML_Element(xmlDoc, "Starch", Starch_Pct))
@@ -311,7 +311,7 @@ Module mod_Calibrate
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkPriceDollarsPer100Lbs", 0.45351475F * Farm.NetMilkPrice * 100))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkFatDollarsPerLb", 0.45351475F * Farm.FatPrice))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkProteinDollarsPerLb", 0.45351475F * Farm.ProteinPrice))
-        RootNode.AppendChild(XML_Element(xmlDoc, "MilkProductionLbs", 2.205F * C.MilkProduction))
+        RootNode.AppendChild(XML_Element(xmlDoc, "MilkProductionLbs", KGtoLBS * C.MilkProduction))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkFatPercent", C.MilkFat))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkProteinPercent", C.MilkProtein))
         RootNode.AppendChild(XML_Element(xmlDoc, "TMRCostPerCow", C.Ration.TotalCost))
@@ -321,7 +321,7 @@ Module mod_Calibrate
 
         If C.Ration.Feeds.Count > 0 Then
             For i = 0 To C.Ration.Feeds.Count - 1
-                DMFed_lbs = 2.205F * C.Ration.DMFed(i)
+                DMFed_lbs = KGtoLBS * C.Ration.DMFed(i)
                 Dim CSP_Pct, Ingred_NDF_Pct, Ingred_Starch_lbs, FiberRDP_lbs, RDP_Pct, RUIP_Pct As Single
                 If TypeOf C.Ration.Feeds(i) Is clsFeed Then
                     With CType(C.Ration.Feeds(i), clsFeed)
@@ -420,10 +420,10 @@ Module mod_Calibrate
         End If
 
         'Convert to Calibrate requirements - lbs
-        Total_Starch_lbs = 2.205F * Total_Starch_lbs
-        Total_NDF_lbs = 2.205F * Total_NDF_lbs
-        Starch_Pct = (Total_Starch_lbs / (2.205F * C.TotalDMFed)) * 100
-        NDF_Pct = (Total_NDF_lbs / (2.205F * C.TotalDMFed)) * 100
+        Total_Starch_lbs = KGtoLBS * Total_Starch_lbs
+        Total_NDF_lbs = KGtoLBS * Total_NDF_lbs
+        Starch_Pct = (Total_Starch_lbs / (KGtoLBS * C.TotalDMFed)) * 100
+        NDF_Pct = (Total_NDF_lbs / (KGtoLBS * C.TotalDMFed)) * 100
 
         'Build the XML Document
         Dim xmlDoc As New Xml.XmlDocument
@@ -439,7 +439,7 @@ Module mod_Calibrate
         RootNode.AppendChild(XML_Element(xmlDoc, "SystemName", "JALNENEX"))
         RootNode.AppendChild(XML_Element(xmlDoc, "DietType", DietType))
         RootNode.AppendChild(XML_Element(xmlDoc, "EffDate", Format(EffDate, "Short Date")))
-        RootNode.AppendChild(XML_Element(xmlDoc, "DMlbDay", 2.205F * C.Ration.TotalDMFed))
+        RootNode.AppendChild(XML_Element(xmlDoc, "DMlbDay", KGtoLBS * C.Ration.TotalDMFed))
         RootNode.AppendChild(XML_Element(xmlDoc, "ForageTarget", RUNDF))
         RootNode.AppendChild(XML_Element(xmlDoc, "StarchTarget", RDS))
         RootNode.AppendChild(XML_Element(xmlDoc, "Starch", Starch_Pct))
@@ -452,7 +452,7 @@ Module mod_Calibrate
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkPriceDollarsPer100Lbs", 0.45351475F * Farm.NetMilkPrice * 100))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkFatDollarsPerLb", 0.45351475F * Farm.FatPrice))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkProteinDollarsPerLb", 0.45351475F * Farm.ProteinPrice))
-        RootNode.AppendChild(XML_Element(xmlDoc, "MilkProductionLbs", 2.205F * C.MilkProduction))
+        RootNode.AppendChild(XML_Element(xmlDoc, "MilkProductionLbs", KGtoLBS * C.MilkProduction))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkFatPercent", C.MilkFat))
         RootNode.AppendChild(XML_Element(xmlDoc, "MilkProteinPercent", C.MilkProtein))
         RootNode.AppendChild(XML_Element(xmlDoc, "TMRCostPerCow", C.Ration.TotalCost))
@@ -462,7 +462,7 @@ Module mod_Calibrate
 
         If C.Ration.Feeds.Count > 0 Then
             For i = 0 To C.Ration.Feeds.Count - 1
-                DMFed_lbs = 2.205F * C.Ration.DMFed(i)
+                DMFed_lbs = KGtoLBS * C.Ration.DMFed(i)
                 If TypeOf C.Ration.Feeds(i) Is clsFeed Then
                     Dim CSP_Pct As Single = ((CType(C.Ration.Feeds(i), clsFeed)).Calibrate_Starch)
                     Dim Ingred_Starch_lbs As Single

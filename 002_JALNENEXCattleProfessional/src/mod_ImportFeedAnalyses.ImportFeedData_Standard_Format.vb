@@ -425,15 +425,15 @@ Partial Module mod_ImportFeedAnalyses
             Case "VitAIUlb"
                 ' Per lb becomes per kg (×2.205) and IU becomes KIU (÷1000). Example: 4,000 IU/lb
                 ' gives 8.82 KIU/kg.
-                Return AnalysisVal / 1000 * 2.205F '1,000 IU/kg for 1 KIU/kg
+                Return AnalysisVal / 1000 * KGtoLBS '1,000 IU/kg for 1 KIU/kg
 
             Case "VitDIUkg"
                 Return AnalysisVal / 1000 '1,000 IU/kg for 1 KIU/kg
             Case "VitDIUlb"
-                Return AnalysisVal / 1000 * 2.205F '1,000 IU/kg for 1 KIU/kg
+                Return AnalysisVal / 1000 * KGtoLBS '1,000 IU/kg for 1 KIU/kg
 
             Case "VitEIUlb"
-                Return AnalysisVal * 2.205F
+                Return AnalysisVal * KGtoLBS
 
             Case "uNDFom_IV_12", "uNDFDom_IV_12hr"
                 If NDF > 0 Then
@@ -475,13 +475,13 @@ Partial Module mod_ImportFeedAnalyses
                 'Note Analyses reuire an as-fed pro basis
             Case "NELMcallb"
                 ' Mcal per lb becomes Mcal per kg. Example: 0.75 gives about 1.65.
-                Return AnalysisVal * 2.205F
+                Return AnalysisVal * KGtoLBS
 
             Case "NEMMcallb"
-                Return AnalysisVal * 2.205F
+                Return AnalysisVal * KGtoLBS
 
             Case "NEGMcallb"
-                Return AnalysisVal * 2.205F
+                Return AnalysisVal * KGtoLBS
 
             Case "RUP_CP"
                 If CP > 0 Then
