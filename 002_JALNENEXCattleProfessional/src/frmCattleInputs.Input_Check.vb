@@ -210,25 +210,25 @@ Partial Public Class frmCattleInputs
                     Dim tempOld As Object = oldVal * 0.96
                     Dim tempNew As Object = newVal * 0.96
                 Case "Days In Period"
-                    Dim tempEndDate As Object = Farm.Locations(locName).Cattle(cattleName).PeriodDate_End
-                    Dim tempStartDate As Object = Farm.Locations(locName).Cattle(cattleName).PeriodDate_Start.AddDays(CInt(newVal))
-                    Action__Edit_Cattle(locName, cattleName, "PeriodDate_End", tempEndDate, tempStartDate, Action_Caller.Cattle_Screen, True)
+                    Dim oldValue As Object = Farm.Locations(locName).Cattle(cattleName).PeriodDate_End
+                    Dim newValue As Object = Farm.Locations(locName).Cattle(cattleName).PeriodDate_Start.AddDays(CInt(newVal))
+                    Action__Edit_Cattle(locName, cattleName, "PeriodDate_End", oldValue, newValue, Action_Caller.Cattle_Screen, True)
                 Case "PeriodDate_Start"
                     Dim daysinPeriod As Integer
                     daysinPeriod = Farm.Locations(locName).Cattle(cattleName).PeriodDate_End.Subtract(CDate(newVal)).Days
                     If daysinPeriod > 0 Then
-                        Dim tempEndDate As Object = Farm.Locations(locName).Cattle(cattleName).DaysInPeriod
-                        Dim tempStartDate As Object = daysinPeriod
-                        Action__Edit_Cattle(locName, cattleName, "Days In Period", tempEndDate, tempStartDate, Action_Caller.Cattle_Screen, True)
+                        Dim oldValue As Object = Farm.Locations(locName).Cattle(cattleName).DaysInPeriod
+                        Dim newValue As Object = daysinPeriod
+                        Action__Edit_Cattle(locName, cattleName, "Days In Period", oldValue, newValue, Action_Caller.Cattle_Screen, True)
                     End If
 
                 Case "PeriodDate_End"
                     Dim daysinPeriod As Integer
                     daysinPeriod = CDate(newVal).Subtract(Farm.Locations(locName).Cattle(cattleName).PeriodDate_Start).Days
                     If daysinPeriod > 0 Then
-                        Dim tempEndDate As Object = Farm.Locations(locName).Cattle(cattleName).DaysInPeriod
-                        Dim tempStartDate As Object = daysinPeriod
-                        Action__Edit_Cattle(locName, cattleName, "Days In Period", tempEndDate, tempStartDate, Action_Caller.Cattle_Screen, True)
+                        Dim oldValue As Object = Farm.Locations(locName).Cattle(cattleName).DaysInPeriod
+                        Dim newValue As Object = daysinPeriod
+                        Action__Edit_Cattle(locName, cattleName, "Days In Period", oldValue, newValue, Action_Caller.Cattle_Screen, True)
                     End If
             End Select
             Activate()
