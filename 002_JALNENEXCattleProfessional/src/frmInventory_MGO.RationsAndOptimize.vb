@@ -713,7 +713,6 @@ Partial Public Class frmInventory_MGO
             If CurCol > MGO.optCattle.Count - 1 Then Exit Sub
 
             Dim tGrp As clsCattle = MGO.optCattle(CurCol)
-            Dim tmpLoc As String = tGrp.Location
             Dim tmpGrpName As String = tGrp.Name
 
             MsgBox(CStr(MGO.opt_Evaluations(CurCol)), MsgBoxStyle.Information, RM.GetString("Evaluation for") & ": " & tmpGrpName)
