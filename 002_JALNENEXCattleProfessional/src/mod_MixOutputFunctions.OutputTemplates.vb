@@ -42,8 +42,8 @@ Partial Module mod_MixOutputFunctions
     Public Function Load_Mix_Outputs_Template(ByVal MO_Template_PathName As String) As clsMixOutputTemplate
         If File.Exists(MO_Template_PathName) Then
             Using MO_Template_Stream As FileStream = File.OpenRead(MO_Template_PathName)
-            Dim MO_Template_FormatterL As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Return CType(MO_Template_FormatterL.Deserialize(MO_Template_Stream), clsMixOutputTemplate)
+            Dim MO_Template_Formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            Return CType(MO_Template_Formatter.Deserialize(MO_Template_Stream), clsMixOutputTemplate)
             End Using
         Else
             Return Nothing
