@@ -181,11 +181,9 @@ Public Class clsCR_Farm
 
     Public ReadOnly Property NetMilkPrice_cwt As Single
         Get
-            Dim fltTemp As Single
             ' Works from the stored value, not from NetMilkPrice, so the per-weight conversion is
             ' not applied first.
-            fltTemp = DisplayPerCWT(_NetMilkPrice)
-            Return fltTemp
+            Return DisplayPerCWT(_NetMilkPrice)
         End Get
     End Property
     Private _ProteinPrice As Single
