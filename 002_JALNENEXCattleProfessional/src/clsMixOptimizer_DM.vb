@@ -772,11 +772,9 @@ Public Class clsMixOptimizer_DM
 		Dim MCs As Boolean
 
 		If TypeOf OptFd Is clsFeed Then
-			Dim localF As clsFeed = CType(OptFd, clsFeed)
 			FID = CType(OptFd, clsFeed).ID
 			MCs = False
 		Else
-			Dim localComp As clsComposite = CType(OptFd, clsComposite)
 			FID = CType(OptFd, clsComposite).ID
 			MCs = True
 		End If
