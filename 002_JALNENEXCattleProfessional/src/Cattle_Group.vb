@@ -1146,7 +1146,6 @@ Public Class Cattle_Group
         Dim AOFC_days As Single = CInt(AOFC * 30.4)
         ' PeakLact is not rounded and never goes below 0. AOFC 24 gives 24 × 30.4 − 280 = 449.6.
         Dim PeakLact As Single = Math.Max(AOFC * 30.4 - 280, 0)
-        Dim CalvesSinceCalving As Single = DaysSinceCalving / 7
         Dim NumDaysLact As Integer
         ' NumDaysLact counts lactations begun. Age 50, AOFC 24 and CalvingInterval 13 give 1 +
         ' Floor(26 / 13) = 3. It is 0 before AOFC, and also when CalvingInterval is not positive,
@@ -1268,9 +1267,6 @@ Public Class Cattle_Group
                 AdjMatureFBW = FinalFBW
 
         End Select
-
-        Dim MM As Single
-        MM = AdjMeanSBW ^ 0.75
 
         Dim TB_Adjust_Exp As Single
 
