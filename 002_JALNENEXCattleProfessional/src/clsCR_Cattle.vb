@@ -458,8 +458,6 @@ Public Class clsCR_Cattle
     Public Sub SetUp_FeedingSheet_Feeds(ByVal C As JALNENEX.Cattle_Class_Library.clsCattle)
         Dim FeedID As String
         Dim ID_List As New List(Of String)
-        Dim TD_IDs As New List(Of String)
-        Dim peNDF_Differences As New Dictionary(Of String, Single)
         Dim DMamt, AFamt, DM, Perc_AF, Perc_DM, TD_Perc, TD_AF, TD_DM As Single
         Dim Excluded As Boolean
         Dim Running_AF, Running_DM As Single
