@@ -99,7 +99,6 @@ Public Class clsMixOptimizer_AF
         'Assuming that CP is a constraint based on percent of mix. Need to convert to percent of AFamt.
         Dim NCs As List(Of MixNutrientConstraint) = Get_Mix_Nutrient_Constraint_Rows(Mix, SelFds, MinAFamt, MaxAFamt)
         Dim AFamts As New List(Of Single)
-        Dim FC_LBs As New List(Of Single)
         Dim FC_UBs As New List(Of Single)
         Dim DualsA As New List(Of Single)
         Dim DualsB As New List(Of Single)
