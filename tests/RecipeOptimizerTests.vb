@@ -363,7 +363,7 @@ Public Class RecipeOptimizerTests
             Screen.GetType.GetField("optC", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Screen, optC)
             ' A mix's MET and LYS rows as % of MP take the same weight per kg DM as their grams, as a feed's do.
             For Each AA In {"MET", "LYS"}
-                Dim Grams = CSng(Screen.GetNutrientCoefficient(AA & " (g)", Mix))
+                Dim Grams = Screen.GetNutrientCoefficient(AA & " (g)", Mix)
                 Assert.NotEqual(0, Grams)
                 Assert.Equal(Grams, CSng(Screen.GetNutrientCoefficient(AA & " (%MP)", Mix)), 5)
             Next
