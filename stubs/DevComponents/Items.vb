@@ -200,8 +200,8 @@ Namespace DevComponents.DotNetBar
                 ' The bar dispatches the shortcut keys; the menu only shows the first.
                 mi.ShortcutKeyDisplayString = If(Shortcuts.Count = 0, Nothing, New KeysConverter().ConvertToString(CType(Shortcuts(0), Keys)))
             End If
-            Dim sp = TryCast(View, ToolStripDropDownButton)
-            If sp IsNot Nothing Then sp.ShowDropDownArrow = OffersSubItems
+            Dim dropButton = TryCast(View, ToolStripDropDownButton)
+            If dropButton IsNot Nothing Then dropButton.ShowDropDownArrow = OffersSubItems
         End Sub
 
     End Class
