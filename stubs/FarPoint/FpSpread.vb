@@ -389,15 +389,15 @@ Namespace FarPoint.Win.Spread
         End Function
 
         Private Function TabWidths(L As LayoutInfo) As List(Of KeyValuePair(Of Integer, Rectangle))
-            Dim l2 As New List(Of KeyValuePair(Of Integer, Rectangle))
+            Dim tabRects As New List(Of KeyValuePair(Of Integer, Rectangle))
             Dim x As Integer = L.Tabs.X + 2
             For i As Integer = 0 To mSheets.Count - 1
                 If Not mSheets(i).Visible Then Continue For
                 Dim w As Integer = TextRenderer.MeasureText(If(mSheets(i).SheetName, ""), Font).Width + 14
-                l2.Add(New KeyValuePair(Of Integer, Rectangle)(i, New Rectangle(x, L.Tabs.Y, w, L.Tabs.Height - 1)))
+                tabRects.Add(New KeyValuePair(Of Integer, Rectangle)(i, New Rectangle(x, L.Tabs.Y, w, L.Tabs.Height - 1)))
                 x += w
             Next
-            Return l2
+            Return tabRects
         End Function
 
         Private Function TabAt(L As LayoutInfo, x As Integer) As Integer
