@@ -156,8 +156,7 @@ Namespace C1.C1Preview
         ''' <summary>A System.Drawing.Printing document that prints the pages.</summary>
         Friend Function MakePrintDocument() As PrintDocument
             Dim pd As New PrintDocument()
-            Dim ps As C1PageSettings = PageLayout.PageSettings
-            pd.DefaultPageSettings.Landscape = ps.Landscape
+            pd.DefaultPageSettings.Landscape = PageLayout.PageSettings.Landscape
             Dim current As Integer = 0
             Dim last As Integer = 0
             AddHandler pd.BeginPrint, Sub(s, e)
