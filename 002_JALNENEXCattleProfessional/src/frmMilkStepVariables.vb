@@ -32,16 +32,16 @@ Public Class frmMilkStepVariables
         btnOK.Text = RM.GetString("OK")
         btnCancel.Text = RM.GetString("Cancel")
 
-        Dim TD_Fd As String = "", TD_Loc As String = "", TD_Nm As String = "", TD_Rec As String = ""
-        Dim MS As Single = 0
+        Dim StepFeedName As String = "", StepSource As String = "", StepSourceID As String = "", StepMill_ID As String = ""
+        Dim StepSize As Single = 0
         Dim Steps As Integer = 0
-        FarmDB_Get_Milk_Step_Variables(LocationName, CattleName, RecipeName, TD_Fd, TD_Loc, TD_Nm, TD_Rec, MS, Steps)
+        FarmDB_Get_Milk_Step_Variables(LocationName, CattleName, RecipeName, StepFeedName, StepSource, StepSourceID, StepMill_ID, StepSize, Steps)
 
         cboFeed.Items.Clear()
         For Each ID As String In FeedIDs
             cboFeed.Items.Add(GetSimplestFeedID(ID))
         Next
-        Dim StepFeedID As String = If(TD_Fd <> "", GetFeedID(TD_Fd, TD_Loc, TD_Nm, TD_Rec), "")
+        Dim StepFeedID As String = If(StepFeedName <> "", GetFeedID(StepFeedName, StepSource, StepSourceID, StepMill_ID), "")
         If FeedIDs.Contains(StepFeedID) Then
             cboFeed.SelectedIndex = FeedIDs.IndexOf(StepFeedID)
         ElseIf cboFeed.Items.Count > 0 Then
@@ -50,7 +50,7 @@ Public Class frmMilkStepVariables
 
         nudMilkProduction.Value = Math.Min(CDec(Math.Max(DisplayWeight(MilkProduction), 0)), nudMilkProduction.Maximum)
         ' The step size is kept in display units.
-        nudStepSize.Value = Math.Min(CDec(Math.Max(MS, 0)), nudStepSize.Maximum)
+        nudStepSize.Value = Math.Min(CDec(Math.Max(StepSize, 0)), nudStepSize.Maximum)
         nudSteps.Value = Math.Min(CDec(Math.Max(Steps, 0)), nudSteps.Maximum)
     End Sub
 
