@@ -54,11 +54,11 @@ Public Class frmReorderList
     Private Sub Move_Selected(ByVal Offset As Integer)
         Dim i As Integer = lstItems.SelectedIndex
         If i < 0 OrElse i + Offset < 0 OrElse i + Offset >= lstItems.Items.Count Then Exit Sub
-        Dim Itm As Object = lstItems.Items(i)
+        Dim Entry As Object = lstItems.Items(i)
         Dim Item As Object = Items(i)
         lstItems.Items.RemoveAt(i)
         Items.RemoveAt(i)
-        lstItems.Items.Insert(i + Offset, Itm)
+        lstItems.Items.Insert(i + Offset, Entry)
         Items.Insert(i + Offset, Item)
         lstItems.SelectedIndex = i + Offset
     End Sub
