@@ -16,22 +16,7 @@ Module mod_LinearOptimizer_w_Parametrics
         Dim vPrices As New List(Of Single)
         Dim vMins As New List(Of Single)
         Dim vMaxs As New List(Of Single)
-        Dim vFromVals As List(Of Single)
-        Dim vTillVals As List(Of Single)
         Static Default_Param_Val As Single = -1
-
-        Dim mods_PC1 As Parametric_Constraint
-        Dim mods_PC2 As Parametric_Constraint
-
-
-        Dim Is_FC1, Is_FC2 As Boolean
-
-        Is_FC1 = PC1.Is_FC
-        ' A PC2 with no Name means a one-constraint sweep, and the second-constraint fields are
-        ' not read.
-        If Not IsNothing(PC2.Name) Then
-            Is_FC2 = PC2.Is_FC
-        End If
 
         'make the new FC and NC lists
         GetSelectedFeeds(optC, FCs)
@@ -269,20 +254,7 @@ Module mod_LinearOptimizer_w_Parametrics
         Dim vPrices As New List(Of Single)
         Dim vMins As New List(Of Single)
         Dim vMaxs As New List(Of Single)
-        Dim vFromVals As List(Of Single)
-        Dim vTillVals As List(Of Single)
         Static Default_Param_Val As Single = -1
-
-        Dim mods_PC1 As Parametric_Constraint
-        Dim mods_PC2 As Parametric_Constraint
-
-
-        Dim Is_FC1, Is_FC2 As Boolean
-
-        Is_FC1 = PC1.Is_FC
-        If Not IsNothing(PC2.Name) Then
-            Is_FC2 = PC2.Is_FC
-        End If
 
         'make the new FC and NC lists
         GetSelectedFeeds(optC, FCs)
