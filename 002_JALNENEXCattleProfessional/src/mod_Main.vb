@@ -2123,7 +2123,6 @@ Module mod_Main
     ''' </summary>
     Public Function GetSimplestFeedID(FeedID As String) As String
 
-        Dim result As String
         If My.Settings.Show_Complete_FeedIDs = True Then
             Return FeedID
         Else
