@@ -241,7 +241,7 @@ Module mod_Calibrate
         Dim ItemID As String
         Dim Calibrate_Starch_Pct As Single 'Calibrate Starch Percentage
         Dim Calibrate_NDF_Pct As Single 'Calibrate NDF Percentage
-        Dim DM_Pct, GPN_Pct, FPN_Pct As Single
+        Dim DM_Pct As Single
         Dim DMFed_lbs, Starch_lbs, NDF_lbs As Single
         Dim Total_Starch_lbs As Single = 0
         Dim Total_NDF_lbs As Single = 0
@@ -255,8 +255,6 @@ Module mod_Calibrate
                         DM_Pct = .DM
                         Calibrate_Starch_Pct = .Calibrate_Starch
                         Calibrate_NDF_Pct = .Calibrate_Fiber
-                        GPN_Pct = .GPN
-                        FPN_Pct = .FPN
                     End With
                 Else
                     With CType(f, clsComposite)
@@ -264,8 +262,6 @@ Module mod_Calibrate
                         DM_Pct = .DM
                         Calibrate_Starch_Pct = .Calibrate_Starch
                         Calibrate_NDF_Pct = .Calibrate_Fiber
-                        GPN_Pct = .GPN
-                        FPN_Pct = .FPN
                     End With
                 End If
                 DMFed_lbs = C.Ration.DMFed(ItemID)
@@ -382,7 +378,7 @@ Module mod_Calibrate
         Dim ItemID As String
         Dim Calibrate_Starch_Pct As Single 'Calibrate Starch Percentage
         Dim Calibrate_NDF_Pct As Single 'Calibrate NDF Percentage
-        Dim DM_Pct, GPN_Pct, FPN_Pct As Single
+        Dim DM_Pct As Single
         Dim DMFed_lbs, Starch_lbs, NDF_lbs As Single
         Dim Total_Starch_lbs As Single = 0
         Dim Total_NDF_lbs As Single = 0
@@ -396,8 +392,6 @@ Module mod_Calibrate
                         DM_Pct = .DM
                         Calibrate_Starch_Pct = .Calibrate_Starch
                         Calibrate_NDF_Pct = .Calibrate_Fiber
-                        GPN_Pct = .GPN
-                        FPN_Pct = .FPN
                     End With
                 Else
                     With CType(f, clsComposite)
@@ -405,8 +399,6 @@ Module mod_Calibrate
                         DM_Pct = .DM
                         Calibrate_Starch_Pct = .Calibrate_Starch
                         Calibrate_NDF_Pct = .Calibrate_Fiber
-                        GPN_Pct = .GPN
-                        FPN_Pct = .FPN
                     End With
                 End If
                 DMFed_lbs = C.Ration.DMFed(ItemID)
