@@ -56,13 +56,13 @@ Module mod_Reconciling_Feeds
 
                 ' Get the Factory FBs.
                 Dim Factory_FBs As New List(Of String)
-                Dim FB_NoFilePath_NoExample As String
+                Dim FB_NoFilePath_NoExtension As String
                 For Each File As String In Files
                     ' The bare name is what Get_Feedbank_Info and Import_Reconcilable_Feedbank use
                     ' to rebuild the path. This Replace is case-sensitive, so only a lower-case
                     ' extension is stripped.
-                    FB_NoFilePath_NoExample = IO.Path.GetFileName(File).Replace(".jalnenex_feedbank", "")
-                    Factory_FBs.Add(FB_NoFilePath_NoExample)
+                    FB_NoFilePath_NoExtension = IO.Path.GetFileName(File).Replace(".jalnenex_feedbank", "")
+                    Factory_FBs.Add(FB_NoFilePath_NoExtension)
                 Next
 
                 ' Get information about each feedbank.
