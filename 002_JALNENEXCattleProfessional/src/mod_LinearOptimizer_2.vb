@@ -254,6 +254,7 @@ Module mod_LinearOptimizer_2
                 objStream = System.IO.File.OpenRead(filePath)
 
                 Dim binFormat As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                binFormat.Binder = New ProgramFileTypeBinder()
                 Dim obj As New clsRecipe(DirectCast(binFormat.Deserialize(objStream), JALNENEX.Cattle_Class_Library.clsRecipe), "")
                 objStream.Close()
                 Return obj
@@ -295,7 +296,7 @@ Module mod_LinearOptimizer_2
                 objStream = System.IO.File.OpenRead(FilePathName)
                 'Object used to deserialize the data
                 Dim binFormat As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                binFormat.Binder = New RecipeTypeBinder()
+                binFormat.Binder = New ProgramFileTypeBinder()
                 'Read the stream using the binary formatter
                 'and copy the data to the clsRecipe object
                 Dim obj As New clsRecipe(DirectCast(binFormat.Deserialize(objStream), JALNENEX.Cattle_Class_Library.clsRecipe), "")
@@ -317,7 +318,7 @@ Module mod_LinearOptimizer_2
         End If
     End Function
 
-    Private Class RecipeTypeBinder
+    Friend Class ProgramFileTypeBinder
         Inherits System.Runtime.Serialization.SerializationBinder
 
         Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
@@ -328,7 +329,7 @@ Module mod_LinearOptimizer_2
             End Try
             If t Is Nothing Then t = Type.GetType(typeName & ", " & New System.Reflection.AssemblyName(assemblyName).Name)
             If t Is Nothing OrElse Not IsAllowedType(t) Then
-                Throw New System.Runtime.Serialization.SerializationException("Type not permitted in recipe file: " & typeName)
+                Throw New System.Runtime.Serialization.SerializationException("Type not permitted in this file: " & typeName)
             End If
             Return t
         End Function
@@ -340,7 +341,8 @@ Module mod_LinearOptimizer_2
                     If Not IsAllowedType(a) Then Return False
                 Next
             End If
-            If t.Assembly Is GetType(clsRecipe).Assembly Then Return True
+            If t.Assembly Is GetType(clsRecipe).Assembly OrElse t.Assembly Is GetType(ProgramFileTypeBinder).Assembly Then Return True
+            If t Is GetType(Font) OrElse t Is GetType(FontStyle) OrElse t Is GetType(GraphicsUnit) OrElse t Is GetType(Color) Then Return True
             If t.Assembly IsNot GetType(String).Assembly Then Return False
             If GetType([Delegate]).IsAssignableFrom(t) Then Return False
             If t Is GetType(String) OrElse t.IsValueType Then Return True
