@@ -63,6 +63,7 @@ Module mod_Settings_File_Code
             Try
                 fs = IO.File.OpenRead(SettingsFile_PathName)
                 Dim binaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                binaryFormatter.Binder = New ProgramFileTypeBinder()
                 Dim Out_Data As New clsCattle_Settings(CType(binaryFormatter.Deserialize(fs), clsCattle_Settings))
                 fs.Close()
                 Return Out_Data
@@ -88,6 +89,7 @@ Module mod_Settings_File_Code
             Try
                 fs = IO.File.OpenRead(SettingsFile_PathName)
                 Dim binaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                binaryFormatter.Binder = New ProgramFileTypeBinder()
                 Dim Out_Data As New clsCattle_Settings_PRE_05_31_2014(CType(binaryFormatter.Deserialize(fs), clsCattle_Settings_PRE_05_31_2014))
                 fs.Close()
                 Return Out_Data
@@ -113,6 +115,7 @@ Module mod_Settings_File_Code
             Try
                 fs = IO.File.OpenRead(SettingsFile_PathName)
                 Dim binaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                binaryFormatter.Binder = New ProgramFileTypeBinder()
                 Dim Out_Data As New clsCattle_Settings_PRE_03_15_2015(CType(binaryFormatter.Deserialize(fs), clsCattle_Settings_PRE_03_15_2015))
                 fs.Close()
                 Return Out_Data
@@ -138,6 +141,7 @@ Module mod_Settings_File_Code
             Try
                 fs = IO.File.OpenRead(SettingsFile_PathName)
                 Dim binaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                binaryFormatter.Binder = New ProgramFileTypeBinder()
                 Dim Out_Data As New clsCattle_Settings_PRE_08_24_2015(CType(binaryFormatter.Deserialize(fs), clsCattle_Settings_PRE_08_24_2015))
                 fs.Close()
                 Return Out_Data
