@@ -53,6 +53,7 @@ Partial Module CustomReport_Functions
             Try
                 fileStream = File.OpenRead(filepath)
                 Dim Formatter As New BinaryFormatter
+                Formatter.Binder = New ProgramFileTypeBinder()
                 Dim CR As New clsCustomReport(CType(Formatter.Deserialize(fileStream), clsCustomReport))
                 fileStream.Close()
                 Return CR
@@ -76,6 +77,7 @@ Partial Module CustomReport_Functions
             Try
                 fileStream = File.OpenRead(filepath)
                 Dim Formatter As New BinaryFormatter
+                Formatter.Binder = New ProgramFileTypeBinder()
                 Dim CR As New clsCustomReport(CType(Formatter.Deserialize(fileStream), clsCustomReport))
                 fileStream.Close()
                 Return CR
