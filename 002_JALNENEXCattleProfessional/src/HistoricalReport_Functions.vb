@@ -53,6 +53,7 @@ Module HistoricalReport_Functions
             Try
                 fs = IO.File.OpenRead(outfile_path)
                 Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                formatter.Binder = New ProgramFileTypeBinder()
                 Cust_Report = New clsCustomReport(CType(formatter.Deserialize(fs), clsCustomReport))
                 fs.Close()
                 Return Cust_Report
@@ -79,6 +80,7 @@ Module HistoricalReport_Functions
             Try
                 fs = IO.File.OpenRead(outfile_path)
                 Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                formatter.Binder = New ProgramFileTypeBinder()
                 Cust_Report = New clsCustomReport(CType(formatter.Deserialize(fs), clsCustomReport))
                 fs.Close()
                 Return Cust_Report
