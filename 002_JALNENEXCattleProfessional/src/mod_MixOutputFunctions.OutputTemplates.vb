@@ -43,6 +43,7 @@ Partial Module mod_MixOutputFunctions
         If File.Exists(MO_Template_PathName) Then
             Using MO_Template_Stream As FileStream = File.OpenRead(MO_Template_PathName)
             Dim MO_Template_Formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            MO_Template_Formatter.Binder = New ProgramFileTypeBinder()
             Return CType(MO_Template_Formatter.Deserialize(MO_Template_Stream), clsMixOutputTemplate)
             End Using
         Else
