@@ -30,6 +30,7 @@ Partial Module mod_RationOuputFunctions
         If File.Exists(RO_Template_PathName) Then
             Using FS As FileStream = File.OpenRead(RO_Template_PathName)
                 Dim BF As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                BF.Binder = New ProgramFileTypeBinder()
                 Return BF.Deserialize(FS)
             End Using
         Else
