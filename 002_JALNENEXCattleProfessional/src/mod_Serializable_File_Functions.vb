@@ -42,6 +42,7 @@ Module mod_Serializable_File_Functions
 
                 FileStream = IO.File.OpenRead(File_Name)
                 Dim deserializer As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                deserializer.Binder = New ProgramFileTypeBinder()
                 User_Default_ROs = deserializer.Deserialize(FileStream)
                 FileStream.Close()
                 Check_and_Update_User_Default_ROs()
@@ -324,6 +325,7 @@ Module mod_Serializable_File_Functions
 
                 FileStream = IO.File.OpenRead(File_Name)
                 Dim deserializer As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                deserializer.Binder = New ProgramFileTypeBinder()
                 User_Default_MOs = deserializer.Deserialize(FileStream)
                 FileStream.Close()
                 Check_and_Update_User_Default_MOs()
@@ -400,6 +402,7 @@ Module mod_Serializable_File_Functions
 
                 Using Use_File_Stream As IO.FileStream = IO.File.OpenRead(Feed_Binary_PathName)
                     Dim Use_Deserialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                    Use_Deserialize.Binder = New ProgramFileTypeBinder()
                     Return Use_Deserialize.Deserialize(Use_File_Stream)
                 End Using
 
@@ -423,6 +426,7 @@ Module mod_Serializable_File_Functions
 
                 Using Use_File_Stream As IO.FileStream = IO.File.OpenRead(Composite_Binary_PathName)
                     Dim Use_Deserialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                    Use_Deserialize.Binder = New ProgramFileTypeBinder()
                     Return Use_Deserialize.Deserialize(Use_File_Stream)
                 End Using
 
@@ -450,6 +454,7 @@ Module mod_Serializable_File_Functions
 
                 Using Use_File_Stream As IO.FileStream = IO.File.OpenRead(Opti_Composite_Binary_PathName)
                     Dim Use_Deserialize As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                    Use_Deserialize.Binder = New ProgramFileTypeBinder()
                     Return Use_Deserialize.Deserialize(Use_File_Stream)
                 End Using
 
