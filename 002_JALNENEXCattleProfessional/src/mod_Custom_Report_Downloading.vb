@@ -43,10 +43,10 @@ Module mod_Custom_Report_Downloading
         Dim myFiles() As FTPFile
         Try
             Con = New FTPConnection
-            Con.ServerAddress() = "ftp.reports.example"
+            Con.ServerAddress() = My.Settings.Reports_Server_Address
             Con.ServerDirectory() = "Custom Reports"
-            Con.UserName() = "reports.user@reports.example"
-            Con.Password() = "FTP_PASSWORD_PLACEHOLDER"
+            Con.UserName() = My.Settings.Reports_User_Name
+            Con.Password() = My.Settings.Reports_Password
             Con.Connect()
             Con.TransferType() = FTPTransferType.BINARY
             ' A failure at any step here ends the run before anything is downloaded. With
@@ -186,10 +186,10 @@ Module mod_Custom_Report_Downloading
         Dim myFiles() As FTPFile
         Try
             Con = New FTPConnection
-            Con.ServerAddress() = "ftp.reports.example"
+            Con.ServerAddress() = My.Settings.Reports_Server_Address
             Con.ServerDirectory() = "Historical Reports"
-            Con.UserName() = "reports.user@reports.example"
-            Con.Password() = "FTP_PASSWORD_PLACEHOLDER"
+            Con.UserName() = My.Settings.Reports_User_Name
+            Con.Password() = My.Settings.Reports_Password
             Con.Connect()
             Con.TransferType() = FTPTransferType.BINARY
             myFiles = Con.GetFileInfos()

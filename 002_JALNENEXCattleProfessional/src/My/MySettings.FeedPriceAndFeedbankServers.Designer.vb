@@ -524,6 +524,42 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("ftp.reports.example")>  _
+        Public Property Reports_Server_Address() As String
+            Get
+                Return CType(Me("Reports_Server_Address"),String)
+            End Get
+            Set
+                Me("Reports_Server_Address") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("reports.user@reports.example")>  _
+        Public Property Reports_User_Name() As String
+            Get
+                Return CType(Me("Reports_User_Name"),String)
+            End Get
+            Set
+                Me("Reports_User_Name") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("FTP_PASSWORD_PLACEHOLDER")>  _
+        Public Property Reports_Password() As String
+            Get
+                Return CType(Me("Reports_Password"),String)
+            End Get
+            Set
+                Me("Reports_Password") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("")>  _
         Public Property FPs_File_Name() As String
             Get
