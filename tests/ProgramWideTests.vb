@@ -68,4 +68,23 @@ Public Class ProgramWideTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub The_settings_file_generator_takes_the_current_feed_removal_confirmation_as_set()
+        ProgramStart.Start()
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim Kept = {S.ConfirmFeedUnlocking, S.ConfirmFeedRemoval}
+        Try
+            S.ConfirmFeedUnlocking = False
+            S.ConfirmFeedRemoval = True
+            Using G As New frmSettingsFileGenerator
+                G.Show()
+                G.btnImportCurrentSettings.PerformClick()
+                Assert.True(G.chkConfirmFeedRemoval.Checked)
+            End Using
+        Finally
+            S.ConfirmFeedUnlocking = Kept(0)
+            S.ConfirmFeedRemoval = Kept(1)
+        End Try
+    End Sub
+
 End Class
