@@ -237,6 +237,10 @@ Public Class CattleTests
         ' ppd is $/cwt of milk: 2 / 100 * 2.205 per kg, in the income over all and over purchased feed.
         Assert.Equal(Milk * 0.0441!, C.IOFC(True, 0, 8, 6, 1, 0, 0, 2, 0) - C.IOFC(True, 0, 8, 6, 1, 0, 0, 0, 0), 2)
         Assert.Equal(Milk * 0.0441!, C.IOpurFC(True, 0, 8, 6, 1, 0, 0, 2, 0) - C.IOpurFC(True, 0, 8, 6, 1, 0, 0, 0, 0), 2)
+        ' Actual milk set under its lbs/day label (stored as given, as every label is) is what the income counts.
+        C.Edit_Cattle_Input("IOFC Calculation", "Actual")
+        C.Edit_Cattle_Input("Actual Milk Production (lbs/day)", 30!)
+        Assert.Equal(30 * 0.0441!, C.IOFC(True, 0, 8, 6, 1, 0, 0, 2, 0) - C.IOFC(True, 0, 8, 6, 1, 0, 0, 0, 0), 2)
         ' The NRC intake holds the lag factor once; weather and mud factors follow.
         Assert.Equal(C.PredDMI_LactDairy_NRC_Base * C.PredDMI_LT_20_Factor * C.PredDMI_GT_20_wo_NightCooling_Factor * C.PredDMI_GT_20_w_NightCooling_Factor * C.PredDMI_MudDepth_Factor, C.PredDMI_NRC, 3)
         ' CO2 equivalents per kg of milk: the cow's CO2 in kg plus 25 times its methane in kg.

@@ -109,7 +109,7 @@ Partial Public Class clsCattle
                     ' batching edits.
                     Evaluate_MG = False
                 Case "Actual Milk Production (kg/day)", _
-                     "Actual_Milk Production (lbs/day)"
+                     "Actual Milk Production (lbs/day)"
                     Actual_MilkProduction = Value
                     Evaluate_MG = False
                 Case "Actual Milk Fat"
