@@ -105,6 +105,11 @@ Public Class CattleTests
         ' The group the recipe screen loads next time is fed the saved ration.
         Dim Again As New clsCattle(FarmDB_Get_Cattle("Barn", "Cows"), "N/A", True)
         Assert_Same_Supply(C, Again)
+
+        ' Corn taken down to 0 kg DM stays in the ration; its optimizer values are 0, not 0 / 0.
+        Dim Corn = C.Ration.Recipe.FeedID(2)
+        C.Edit_Ration_Feed_DM_Amount(Corn, 6, 0, "tester")
+        Assert.Equal({0!, 0!, 0!}, {C.Opt_aTDN(Corn), C.Opt_NH3_Conc(Corn), C.Opt_Ferm_CHO_Conc(Corn)})
     End Sub
 
     <Fact>

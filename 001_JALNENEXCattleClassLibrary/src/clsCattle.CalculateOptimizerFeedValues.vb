@@ -249,8 +249,8 @@ Partial Public Class clsCattle
                 Dim Allowable_TDN As Single = Avail_CP + Avail_CHO + Avail_Fat_TDN
 
                 ' aTDN is stored as grams per gram of DM. For example, 1300 g on 2 kg DM gives
-                ' 0.65. A negative estimate is stored as 0.
-                If Allowable_TDN >= 0 Then
+                ' 0.65. A negative estimate, or a feed with no DM, is stored as 0.
+                If Allowable_TDN >= 0 AndAlso DMamt > 0 Then
                     TotalDigestibleNutrients.Add(ID, Allowable_TDN / (DMamt * 1000))
                 Else
                     TotalDigestibleNutrients.Add(ID, 0)
@@ -424,7 +424,11 @@ Partial Public Class clsCattle
                 Dim NH3FromPEP As Single = 0.975 * (0.16 * _GIT.Rumen.RDPEP(ID))
                 Dim NH3fromNFC As Single = 0.16 * (.CP / 100 * 1000 * DMamt) * 0.103
                 Dim NH3_Conc As Single = (TotalNH3Hashamt + NH3FromPEP + NH3fromNFC) / DMamt
-                NH3_Allow_Conc.Add(ID, NH3_Conc)
+                If DMamt > 0 Then
+                    NH3_Allow_Conc.Add(ID, NH3_Conc)
+                Else
+                    NH3_Allow_Conc.Add(ID, 0)
+                End If
 
                 Dim Ferm_FC_Amt As Single = (_GIT.Rumen.RDCA4(ID) + _GIT.Rumen.RDCB1(ID) + _
                                                     _GIT.Rumen.RDCB2(ID) + _GIT.Rumen.RDCB3(ID)) / DMamt
@@ -436,11 +440,19 @@ Partial Public Class clsCattle
                 ' The local names and the stored names differ. Ferm_CHO_Conc holds the sum of A4,
                 ' B1, B2 and B3, while Ferm_FC_Conc holds B3 alone and later fills
                 ' _Opt_Ferm_Fiber_Conc.
-                Ferm_CHO_Conc.Add(ID, Ferm_FC_Amt)
-                Ferm_FC_Conc.Add(ID, Ferm_Fiber_Amt)
-                Ferm_Starch_Conc.Add(ID, Ferm_Starch_Amt)
-                Ferm_Sugar_Conc.Add(ID, Ferm_Sugar_Amt)
-                Ferm_Sol_Fiber_Conc.Add(ID, Ferm_Sol_Fiber_Amt)
+                If DMamt > 0 Then
+                    Ferm_CHO_Conc.Add(ID, Ferm_FC_Amt)
+                    Ferm_FC_Conc.Add(ID, Ferm_Fiber_Amt)
+                    Ferm_Starch_Conc.Add(ID, Ferm_Starch_Amt)
+                    Ferm_Sugar_Conc.Add(ID, Ferm_Sugar_Amt)
+                    Ferm_Sol_Fiber_Conc.Add(ID, Ferm_Sol_Fiber_Amt)
+                Else
+                    Ferm_CHO_Conc.Add(ID, 0)
+                    Ferm_FC_Conc.Add(ID, 0)
+                    Ferm_Starch_Conc.Add(ID, 0)
+                    Ferm_Sugar_Conc.Add(ID, 0)
+                    Ferm_Sol_Fiber_Conc.Add(ID, 0)
+                End If
             End With
         Next
 
