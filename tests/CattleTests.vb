@@ -290,6 +290,9 @@ Public Class CattleTests
         C.Edit_Cattle_Input("Age At First Calving (months)", 21)
         C.Edit_Cattle_Input("Age (months)", 20)
         Assert.Equal(0!, C.Target_SWG)
+        ' The cattle screen sends the age of first calving under its own label: 4 months left to gain in.
+        C.Edit_Cattle_Input("Age of First Calving (months)", 24)
+        Assert.True(C.Target_SWG > 0)
     End Sub
 
     <Fact>

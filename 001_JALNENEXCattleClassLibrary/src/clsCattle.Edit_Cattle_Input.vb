@@ -81,6 +81,7 @@ Partial Public Class clsCattle
                     Evaluate_TargetWeightsAndGain = True
                     Evaluate_Uterus = True
                 Case "Age At First Calving (months)", _
+                     "Age of First Calving (months)", _
                      "AOFC"
                     AOFC = Value
                     Evaluate_TargetWeightsAndGain = True
