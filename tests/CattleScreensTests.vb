@@ -438,6 +438,12 @@ Public Class CattleScreensTests
                         CType(D, frmCSVImportMessage).btnSkip.PerformClick()
                         Return True
                     End Function)
+        ' A file of the herd without the milk and calving columns still lists its records.
+        Dim Heads = Folder & "\heads.csv"
+        IO.File.WriteAllText(Heads, "Pen,Head" & vbCrLf & "P7,125" & vbCrLf)
+        F.txtImportFile.Text = Heads
+        Run(F, "TxtImportFile_Leave", F, EventArgs.Empty)
+        Assert.Equal({"125", ""}, {F.fpsImport.ActiveSheet.Cells(1, 3).Text, F.fpsImport.ActiveSheet.Cells(1, 4).Text})
         F.Close()
         Assert.Contains("250", Asked)
 

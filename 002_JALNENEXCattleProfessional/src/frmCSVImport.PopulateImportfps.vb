@@ -121,7 +121,7 @@ Partial Public Class frmCSVImport
             End Select
 
             ' The first CSV line must be a header. IndexOf is exact and case-sensitive, and a name
-            ' not found gives -1.
+            ' not found gives -1, whose cells are left empty.
             Dim csvHeader As List(Of String) = myReader.ReadFields.ToList
 
             Dim MappedFieldsIndex As New List(Of Integer)
@@ -195,7 +195,7 @@ Partial Public Class frmCSVImport
 
                 j = 3
                 While j < MappedFields.Count + 3
-                    fpsImport.ActiveSheet.Cells(i, j).Text = currentRow(MappedFieldsIndex(j - 3))
+                    fpsImport.ActiveSheet.Cells(i, j).Text = If(MappedFieldsIndex(j - 3) < 0, "", currentRow(MappedFieldsIndex(j - 3)))
                     fpsImport.ActiveSheet.Cells(i, j).Locked = True
                     fpsImport.ActiveSheet.Cells(i, j).HorizontalAlignment = CellHorizontalAlignment.Center
                     If i Mod 2 = 0 Then
