@@ -218,6 +218,24 @@ Public Class FeedsMixesTests
     End Sub
 
     <Fact>
+    Public Sub Composites_screen_keeps_the_clicked_feed_when_the_feeds_grid_header_is_clicked()
+        NewFarm("Header Click")
+        Dim A = Bring("Corn Silage", "JAL001")
+        Dim CompID = NewMix("Clicked")
+        SetDM(CompID, {A}, {5})
+        Dim Screen As New frmComposites
+        Try
+            Screen.SetUp(CompID)
+            For Each Row In {0, -1}
+                Run(Screen, "fpCompFeeds_CellClick", Screen.fpCompFeeds, Activator.CreateInstance(GetType(CellClickEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {Row, 1, False, Row < 0}, Nothing))
+            Next
+            Assert.Equal(A.ID, Field(Screen, "selFeedID"))
+        Finally
+            Close_Screen(Screen)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Mix_analysis_report_of_a_mix_that_holds_no_feed_shows_its_tables()
         NewFarm("Empty Mix Report")
         Dim CompID = NewMix("Empty")

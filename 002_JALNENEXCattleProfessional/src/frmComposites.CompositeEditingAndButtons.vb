@@ -69,7 +69,7 @@ Partial Public Class frmComposites
         Dim RowNum As Integer = e.Row
         Dim ColNum As Integer = e.Column
 
-        selFeedID = CStr(fpCompFeeds.Sheets(0).Rows.Item(RowNum).Tag)
+        If RowNum >= 0 Then selFeedID = CStr(fpCompFeeds.Sheets(0).Rows.Item(RowNum).Tag)
 
         If compFeedsRtMouseBtn Then
             ' A feedbank protected by a password never shows the shortcut menu.
