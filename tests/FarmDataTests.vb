@@ -387,4 +387,30 @@ Public Class FarmDataTests
         Assert.Equal(Inner.WorkingPrice, CType(Saved.Feeds(0), clsComposite).WorkingPrice, 2)
     End Sub
 
+    <Fact>
+    Public Sub Farm_feeds_grid_shows_a_mix_whose_later_feed_is_password_protected_as_protected()
+        ProgramStart.Start()
+        Build_Farm("Guarded Mix", {12, 6, 2})
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        ' The mix has no password of its own; its second feed has one the user has not entered.
+        Dim Meal = Farm(Farm.FeedIDs(2))
+        Action__Set_Feed_Password(Meal.Name, Meal.Source, Meal.SourceID, Meal.Mill_ID, "", GetFeedPasswordHash("spelt"), Action_Caller.Farm_Feeds_Screen)
+        Dim MixID = Action__Transfer_Feed_To_Farm(New clsComposite("Guarded", S.UserID, "C070707", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim Mix As clsComposite = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Action__Edit_Farm_Composite(Mix.Name, Mix.Source, Mix.SourceID, Mix.Mill_ID, New ArrayList({FarmDB_Get_Feed(Farm(Farm.FeedIDs(0))), FarmDB_Get_Feed(Farm(Meal.ID))}), New List(Of Single)({5, 5}), "", Action_Caller.Composites_Screen)
+        ' The Feeds screen opened on its expanded grid of mixes.
+        S.FarmFeeds_View_Option_Simple = False : S.FarmFeeds_FeedType = "Composite"
+        Try
+            ScreenHelpers.Run(MainForm, "mnuBtnFeeds_Click", Nothing, EventArgs.Empty)
+            Dim Sh = Farm_Feeds_Screen.fpFeeds_Expanded.ActiveSheet
+            Dim Row = Enumerable.Range(0, Sh.RowCount).Single(Function(r) CStr(Sh.Rows(r).Tag) = MixID)
+            ' Neither its edit nor its print button is offered.
+            Assert.True(Sh.Cells(Row, 1).Locked)
+            Assert.True(Sh.Cells(Row, 2).Locked)
+        Finally
+            S.FarmFeeds_View_Option_Simple = True : S.FarmFeeds_FeedType = "Non-Composite"
+            Close_Screen(Farm_Feeds_Screen)
+        End Try
+    End Sub
+
 End Class

@@ -53,23 +53,21 @@ Partial Public Class frmFarmFeeds
                 PwdProtectedFeedPresent = True
             End If
         Else
-            ' With no composite password, only the first ingredient is checked, because both
-            ' branches exit the loop. PwdProtectedFeedPresent stays False on this path, so such
-            ' rows get the limited setup.
+            ' With no composite password, the ingredients are checked until the first protected
+            ' one. PwdProtectedFeedPresent stays False on this path, so such rows get the limited
+            ' setup.
             If Comp.Feeds.Count > 0 Then
                 For ctr As Integer = 0 To Comp.Feeds.Count - 1
                     ' Any entry that is not a clsFeed is cast to clsComposite, so Feeds must hold
                     ' only those two types or CType throws.
                     If TypeOf (Comp.Feeds(ctr)) Is clsFeed Then
                         If Feed_Password_Present(CType(Comp.Feeds(ctr), clsFeed).Password) Then
-                            Exit For
                         Else
                             PwdProtected = True
                             Exit For
                         End If
                     Else
                         If Feed_Password_Present(CType(Comp.Feeds(ctr), clsComposite).Password) = True Then
-                            Exit For
                         Else
                             PwdProtected = True
                             Exit For
