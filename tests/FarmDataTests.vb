@@ -413,4 +413,22 @@ Public Class FarmDataTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Farm_overview_hides_the_pregnancy_and_calving_rows_of_a_growing_group()
+        New_Farm("Steer Farm")
+        Assert.Equal("OK", Action__Create_Location("Pen"))
+        Assert.Equal("OK", Action__Create_Cattle("Pen", "Steers", "Growing/Finishing"))
+        ScreenHelpers.Run(MainForm, "tbtnTree_Click", MainForm, EventArgs.Empty)
+        Dim Tree As frmFarmOverview = FarmTree
+        Try
+            Tree.tvFarm.SelectedNode = Tree.tvFarm.SelectedNode.Nodes.Cast(Of DevComponents.AdvTree.Node).Single(Function(N) N.Text = "Steers")
+            Dim S = Tree.fpData.ActiveSheet
+            Dim Shown = Function(Tag As String) S.Rows(Enumerable.Range(0, S.RowCount).First(Function(i) CStr(S.Rows(i).Tag) = Tag)).Visible
+            Assert.False(Shown("Days Pregnant"))
+            Assert.False(Shown("Days Since Calving"))
+        Finally
+            Close_Screen(Tree)
+        End Try
+    End Sub
+
 End Class

@@ -180,6 +180,9 @@ Partial Public Class frmFarmOverview
                         Show_Period_Gain = False
                 End Select
             Next
+            ' As on the cattle inputs screen, the per-group rules stand when the sheet's barn holds
+            ' groups; otherwise these rows are shown.
+            Record_Weights = Farm.Location_Exists(Sheet.Cells(0, 0).Value) AndAlso Farm.Locations(Sheet.Cells(0, 0).Value).Cattle_Groups.Count > 0
             If Not Record_Weights Then
                 Show_Days_Since_Calving = False
                 Show_BCs_5scale = False
