@@ -414,6 +414,34 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub Farm_feeds_grid_keeps_the_stored_optimizer_minimum_when_a_typed_one_is_refused()
+        ProgramStart.Start()
+        Build_Farm("Min Above Max", {12, 6, 2})
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim ID = Farm.FeedIDs(0)
+        Dim Stored = Function() FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).LDC_Opt_Min
+        Dim Before = Stored()
+        S.FarmFeeds_View_Option_Simple = False
+        Try
+            ScreenHelpers.Run(MainForm, "mnuBtnFeeds_Click", Nothing, EventArgs.Empty)
+            curScreen = "Farm Feeds"
+            Dim fp = Farm_Feeds_Screen.fpFeeds_Expanded, Sh = fp.ActiveSheet
+            Dim Row = Enumerable.Range(0, Sh.RowCount).Single(Function(r) CStr(Sh.Rows(r).Tag) = ID)
+            fp.ActiveSheet = fp.Sheets.Cast(Of FarPoint.Win.Spread.SheetView).Single(Function(x) x.SheetName = "Opt. Defaults")
+            Sh = fp.ActiveSheet
+            Dim Col = Enumerable.Range(0, Sh.ColumnCount).Single(Function(c) CStr(Sh.Columns(c).Tag) = "LDC Opt. Min (kg)")
+            ' A minimum typed above the maximum beside it is refused, and the grid shows the old one.
+            Dim Seen = With_Modals(Sub() Type_In(fp, Row, Col, CStr(CSng(Sh.Cells(Row, Col + 1).Value) + 5)))
+            Assert.Equal(1, Seen.Count)
+            Assert.Equal(Before, CSng(Sh.Cells(Row, Col).Value))
+            Assert.Equal(Before, Stored())
+        Finally
+            S.FarmFeeds_View_Option_Simple = True
+            Close_Screen(Farm_Feeds_Screen)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Farm_overview_hides_the_pregnancy_and_calving_rows_of_a_growing_group()
         New_Farm("Steer Farm")
         Assert.Equal("OK", Action__Create_Location("Pen"))

@@ -631,14 +631,6 @@ Partial Public Class frmFarmFeeds
         ' columns go through this generic save.
         If Not ColTag = "Feed Name" AndAlso Not ColTag = "Working Price" Then
 
-            Try
-                ' An exception from the save comes back as its message text instead of
-                ' propagating.
-                Action__Edit_Feed("Farm", Name, Source, SourceID, MillID, ColTag, holdValue, NewValue, Action_Caller.Farm_Feeds_Screen, DM, True, True)
-            Catch ex As Exception
-                Return ex.Message
-            End Try
-
             Dim ColName As String = ColTag
 
             Dim dbColName As String = ColName
@@ -777,8 +769,8 @@ Partial Public Class frmFarmFeeds
             End Select
 
             ' Compared in display units straight from the grid, and each Min column must sit
-            ' immediately left of its Max. This runs after the Action__Edit_Feed call above, and a
-            ' failed check skips only the in-memory update below.
+            ' immediately left of its Max. This runs before the Action__Edit_Feed call below, so a
+            ' failed check saves nothing.
             Select Case dbColName
                 Case "LDC_Opt_Min", "LBC_Opt_Min", "DC_Opt_Min", "RH_Opt_Min", "GF_Opt_Min", "DP_Opt_Min"
                     Dim theMinValue As Single = CType(fpFeeds_Expanded.ActiveSheet.Cells(row, col).Value, Single)
@@ -789,6 +781,14 @@ Partial Public Class frmFarmFeeds
                     Dim theMaxValue As Single = CType(fpFeeds_Expanded.ActiveSheet.Cells(row, col).Value, Single)
                     If theMaxValue < theMinValue Then Return "Maximum value must be greater than or equal to the Minimum value."
             End Select
+
+            Try
+                ' An exception from the save comes back as its message text instead of
+                ' propagating.
+                Action__Edit_Feed("Farm", Name, Source, SourceID, MillID, ColTag, holdValue, NewValue, Action_Caller.Farm_Feeds_Screen, DM, True, True)
+            Catch ex As Exception
+                Return ex.Message
+            End Try
 
             ' These three columns are shown as %DM but stored relative to their base, which the
             ' first Select put in DM (CP or NDF). For example, ADIP 2 %DM with CP 20 stores 2 /
