@@ -130,7 +130,11 @@ Partial Public Class frmFarmOverview
                         Show_Days_Pregnant = False
                         Show_Days_Since_Calving = False
                         Show_Days_To_Target_BCS = False
-                    Case "Dry Cow", "Lactating Sheep", "Lactating Goat"
+                    Case "Dry Cow"
+                        Show_Days_Pregnant = False
+                        Show_Days_To_Target_BCS = False
+                    Case "Dry Sheep", "Dry Goat"
+                        Show_BCs_5scale = False
                         Show_Days_Pregnant = False
                         Show_Days_To_Target_BCS = False
                     Case "Replacement Heifer"
