@@ -301,6 +301,12 @@ Partial Public Class frmMixes
             .Cells(Row, 7).Locked = True
             ' The optimized columns show "-" and stay text cells until an optimized mix exists.
             If Not IsNothing(optMix) Then
+                ' The optimized mix's share of the batch, split as SetUp_Mix_Feeds_Grid splits it.
+                If Not BatchSize_DM_Basis Then
+                    Mix_Optimized_AF_Tons = optMix.AFper(Mix_Feed_ID) / 100 * BatchSize
+                Else
+                    Mix_Optimized_AF_Tons = optMix.DMper(Mix_Feed_ID) / 100 * BatchSize / (Mix_Optimized_Pct_DM / 100)
+                End If
                 If Not Feed_TypeStr = "Composite" Then
                     ' Dry matter = as-fed × DM% / 100. For example, 10 at 35% DM gives 3.5.
                     Mix_Optimized_DM_Tons = Mix_Optimized_AF_Tons * (MFeed.DM / 100)             ' Dry Matter
