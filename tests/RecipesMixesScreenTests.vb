@@ -283,6 +283,17 @@ Public Class RecipesMixesScreenTests
     End Sub
 
     <Fact>
+    Public Sub The_mixes_screens_optimizer_grid_shows_each_feeds_current_amounts_and_cost()
+        On_Mixes_Screen_In_Pounds("Optimizer Tab Farm",
+            Sub(Screen, MixID)
+                Screen.SetUp_Mix_Optimizer()
+                Dim Mix = Screen.fpMixFeeds.ActiveSheet, Opt = Screen.fpOptFCs.ActiveSheet
+                ' Working DM, working as fed and price of the Mix tab's grid.
+                Assert.Equal({Mix.Cells(0, 2).Value, Mix.Cells(0, 4).Value, Mix.Cells(0, 7).Value}, {Opt.Cells(0, 3).Value, Opt.Cells(0, 4).Value, Opt.Cells(0, 7).Value})
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Adv_Optimizer_tab_paints_its_violation_bars()
         Dim IDs = New_Recipe_Farm("Adv Opt Farm")
         ' The option as a confirmed licence sets it.

@@ -289,15 +289,15 @@ Partial Public Class frmMixes
             End Select
             .Cells(Row, 3).CellType = Decimal_Cell                                                                      ' Current Dry Matter Amount in Feed Fed
             ' Current amounts and cost are read from fpMixFeeds by the same row index, so both
-            ' grids must list the feeds of Mix in the same order. fpMixFeeds columns 1, 2 and 3
-            ' map to columns 3, 4 and 7 here.
-            .Cells(Row, 3).Value = Me.fpMixFeeds.ActiveSheet.Cells(Row, 1).Value
+            ' grids must list the feeds of Mix in the same order. fpMixFeeds columns 2, 4 and 7
+            ' (working DM, working as fed, price) map to columns 3, 4 and 7 here.
+            .Cells(Row, 3).Value = Me.fpMixFeeds.ActiveSheet.Cells(Row, 2).Value
             .Cells(Row, 3).Locked = True
             .Cells(Row, 4).CellType = Decimal_Cell                                                                      ' Current As Fed Amount in Feed Fed
-            .Cells(Row, 4).Value = Me.fpMixFeeds.ActiveSheet.Cells(Row, 2).Value
+            .Cells(Row, 4).Value = Me.fpMixFeeds.ActiveSheet.Cells(Row, 4).Value
             .Cells(Row, 4).Locked = True
             .Cells(Row, 7).CellType = Decimal2Cell                                                                      ' Cost
-            .Cells(Row, 7).Value = Me.fpMixFeeds.ActiveSheet.Cells(Row, 3).Value
+            .Cells(Row, 7).Value = Me.fpMixFeeds.ActiveSheet.Cells(Row, 7).Value
             .Cells(Row, 7).Locked = True
             ' The optimized columns show "-" and stay text cells until an optimized mix exists.
             If Not IsNothing(optMix) Then
