@@ -39,4 +39,24 @@ Public Class RobotFeedingTests
         Close_Screen(Screen)
     End Sub
 
+    <Fact>
+    Public Sub Robot_screen_grid_filled_again_without_reformatting_keeps_each_value_in_its_column()
+        New_Farm("Robot Refill Farm")
+        Assert.Equal("OK", Action__Create_Location("Barn"))
+        Assert.Equal("OK", Action__Create_Cattle("Barn", "Cows", "Lactating Dairy Cow"))
+        Assert.Equal("OK", Action__Create_Recipe("R1", ""))
+        Assert.Equal("OK", Action__Assign_Recipe("R1", "Barn", "Cows"))
+        Dim F = Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\JALNENEX Feeds.jalnenex_feedbank", Feedbanks_PWD).Find(Function(x) x.Name = "Corn Silage")
+        Dim ID = Action__Transfer_Feed("JALNENEX Feeds", "Farm", F.Name, F.Source, F.SourceID, F.Mill_ID, Action_Caller.Feeds_Screen)
+        Assert.Equal("OK", Action__Add_Recipe_Feed("R1", FarmDB_Get_Singleton_Feed(Farm(ID), Nothing), 10))
+        Action__Edit_Cattle("Barn", "Cows", "TotalDMFed", 0, 22.0F)
+        Dim Screen As New frmRobot_Feeding
+        Screen.Show()
+        Dim Row0 = Function() Enumerable.Range(0, Screen.fpRecipe.Sheets(0).ColumnCount).Select(Function(c) Screen.fpRecipe.Sheets(0).Cells(0, c).Text).ToList
+        Dim Before = Row0()
+        Screen.Fill_Recipe_Grid(0, False)
+        Assert.Equal(Before, Row0())
+        Close_Screen(Screen)
+    End Sub
+
 End Class

@@ -16,7 +16,8 @@ Partial Public Class frmRobot_Feeding
     ''' <summary>
     ''' Fills the recipe grid from the working and snapshot cattle. With Reformat True it rebuilds
     ''' the headers, rows, cell types, widths and column visibility; with False it only rewrites
-    ''' values in the existing rows. TotalDMFed is the DM total used for the %AF and total cells,
+    ''' values in the existing rows, unless an earlier call has already removed the hidden columns,
+    ''' when it rebuilds as with True. TotalDMFed is the DM total used for the %AF and total cells,
     ''' and 0 means it is taken from the working cattle.
     ''' </summary>
     Public Sub Fill_Recipe_Grid(Optional ByVal TotalDMFed As Single = 0, Optional ByVal Reformat As Boolean = False)
@@ -37,6 +38,9 @@ Partial Public Class frmRobot_Feeding
         ' Layout is suspended so the many cell and column changes below do not each cause a
         ' relayout.
         fpRecipe.SuspendLayout()
+        ' Values are written by the 14-column layout, which the removals at the end of each call
+        ' shrink.
+        If fpRecipe.Sheets(0).ColumnCount < 14 Then Reformat = True
         ' If reading the working total throws, TotalDMFed stays 0 and the %AF and total cells are
         ' built from 0.
         If TotalDMFed = 0 Then
