@@ -446,6 +446,27 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub Cancel_on_making_a_mix_price_editable_in_the_specialty_evaluation_tool_keeps_the_mix_price()
+        Dim IDs As List(Of String) = Nothing
+        Open_Recipe_Screen(IDs).Close()
+        Dim User = JALNENEX.Cattle.Professional.My.MySettings.Default.UserID
+        Assert.Equal("OK", Action__Create_Composite_From_Recipe("R1", "Mix1", User, "C000000", DefaultMillID, New List(Of String) From {IDs(0), IDs(3)}, New List(Of Single) From {500, 500}, 50))
+        Dim MixID = GetFeedID("Mix1", User, "C000000", DefaultMillID)
+        Dim Tool As New frmSpecialtyEvaluationTool("Barn", "Cows")
+        Tool.Show()
+        Try
+            Dim Price = CType(Tool.C.Ration.Recipe.Feeds(MixID), clsComposite).WorkingPrice
+            Dim Row = Enumerable.Range(0, Tool.fpRecipe.ActiveSheet.RowCount).First(Function(r) CStr(Tool.fpRecipe.ActiveSheet.Cells(r, 6).Value) = MixID)
+            ' A new price typed for the mix; the "Make Mix Price Editable?" dialog is closed, its Cancel.
+            With_Modals(Sub() Type_In(Tool.fpRecipe, Row, 5, "123"))
+            Assert.False(CType(Tool.C.Ration.Recipe.Feeds(MixID), clsComposite).IndependentWorkingPrice)
+            Assert.Equal(Price, CType(Tool.C.Ration.Recipe.Feeds(MixID), clsComposite).WorkingPrice)
+        Finally
+            Tool.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Advanced_optimizer_trials_keep_feed_limits_and_score_by_the_safe_ranges()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)

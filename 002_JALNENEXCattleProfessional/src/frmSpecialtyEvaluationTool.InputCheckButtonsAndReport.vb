@@ -205,9 +205,9 @@ Partial Public Class frmSpecialtyEvaluationTool
 
 							RecipeHoldVal = RecipeHoldTemp
 
-							' Any result other than No goes on to switch IWP on and apply the
-							' price.
-							If eResult = eTaskDialogResult.No Then
+							' Cancel keeps IWP off; any other result goes on to switch IWP on and
+							' apply the price.
+							If eResult = eTaskDialogResult.Cancel Then
 								'they do not want to change the iwp, so change it back by exiting
 								Recipe_Input_Check = "CANCEL"
 
