@@ -389,4 +389,20 @@ Public Class RecipesMixesScreenTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub A_second_analyses_file_imported_while_the_import_window_is_open_is_shown_in_it()
+        New_Farm("Analyses Farm")
+        Dim Files = {"Hay A", "Hay B"}.Select(Function(N)
+                                                  Dim P = IO.Path.Combine(DataFolder, N & ".xml")
+                                                  IO.File.WriteAllText(P, "<Lab><Lab_Name Value=""Lab""/><Sample_Data><Desc_1 Value=""" & N & """/></Sample_Data></Lab>")
+                                                  Return P
+                                              End Function).ToList
+        With_Main_Shown(
+            Sub()
+                Import_Feed_Analyses(Files(0))
+                Import_Feed_Analyses(Files(1))
+                Assert.Equal({"Hay B"}, IFA.cboLabFeed.Items.Cast(Of String))
+            End Sub)
+    End Sub
+
 End Class

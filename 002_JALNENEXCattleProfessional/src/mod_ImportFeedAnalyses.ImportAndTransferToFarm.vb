@@ -75,6 +75,10 @@ Partial Module mod_ImportFeedAnalyses
             Exit Sub
         End If
 
+        ' The window of an earlier import shows that file's analyses, so it is closed (its
+        ' FormClosed clears IFA) and opened again on the new ones.
+        If Not IsNothing(IFA) Then IFA.Close()
+
         If IsNothing(IFA) Then
 
             IFA = New frmImportFeedAnalyses(ALA)
