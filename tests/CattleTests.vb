@@ -246,6 +246,11 @@ Public Class CattleTests
         C.Edit_Cattle_Input("IOFC Calculation", "Actual")
         C.Edit_Cattle_Input("Actual Milk Production (lbs/day)", 30!)
         Assert.Equal(30 * 0.0441!, C.IOFC(True, 0, 8, 6, 1, 0, 0, 2, 0) - C.IOFC(True, 0, 8, 6, 1, 0, 0, 0, 0), 2)
+        ' Milk fat raised in a batch without evaluating, then actual milk fat set with evaluating: the milk energy takes the new fat.
+        Dim NE = C.MG.NE_Req
+        C.Edit_Cattle_Input("Milk Fat", C.MilkFat + 1, False)
+        C.Edit_Cattle_Input("Actual Milk Fat", 4.0!)
+        Assert.True(C.MG.NE_Req > NE)
         ' The NRC intake holds the lag factor once; weather and mud factors follow.
         Assert.Equal(C.PredDMI_LactDairy_NRC_Base * C.PredDMI_LT_20_Factor * C.PredDMI_GT_20_wo_NightCooling_Factor * C.PredDMI_GT_20_w_NightCooling_Factor * C.PredDMI_MudDepth_Factor, C.PredDMI_NRC, 3)
         ' CO2 equivalents per kg of milk: the cow's CO2 in kg plus 25 times its methane in kg.

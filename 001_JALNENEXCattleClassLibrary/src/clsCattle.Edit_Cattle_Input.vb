@@ -104,24 +104,18 @@ Partial Public Class clsCattle
                 Case "IOFC Calculation", _
                      "IOFC_Calculation"
                     IOFC_Calculation = Value
-                    ' Assigns False rather than leaving the flag alone, so any Evaluate_MG request
-                    ' left by an earlier edit made with Evaluate_Cattle False is cleared. The same
-                    ' holds for the other Actual milk labels below. Keep this in mind when
-                    ' batching edits.
-                    Evaluate_MG = False
+                    ' The income over feed cost inputs here and the Actual milk labels below set
+                    ' no flag, so an Evaluate_MG request left by an earlier edit made with
+                    ' Evaluate_Cattle False stays in place.
                 Case "Actual Milk Production (kg/day)", _
                      "Actual Milk Production (lbs/day)"
                     Actual_MilkProduction = Value
-                    Evaluate_MG = False
                 Case "Actual Milk Fat"
                     Actual_MilkFat = Value
-                    Evaluate_MG = False
                 Case "Actual Milk True Protein"
                     Actual_MilkProtein = Value
-                    Evaluate_MG = False
                 Case "Actual Milk Lactose"
                     Actual_MilkLactose = Value
-                    Evaluate_MG = False
                 Case "Relative Milk Production"
                     ' CSng converts explicitly. Nothing becomes 0, and a non-numeric string
                     ' throws, which is reported as an ApplicationException. The same holds for the
