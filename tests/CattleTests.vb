@@ -154,6 +154,16 @@ Public Class CattleTests
     End Sub
 
     <Fact>
+    Public Sub Taking_the_only_fed_feed_out_of_the_snapshot_leaves_the_other_feeds_at_zero()
+        ' Silage at 8 kg DM, hay at 0; the recipe screen takes the silage out of the snapshot and sets its total to 8 - 8.
+        Dim C = NewGroup("Lactating Dairy Cow", 8, 0)
+        Dim Total = C.TotalDMFed, Silage = C.Ration.Recipe.FeedID(0), Hay = C.Ration.Recipe.FeedID(1)
+        C.GIT.Remove_Feed(Silage, True)
+        C.GIT.Set_TotalDMFed(Total - 8)
+        Assert.Equal({0!, 0!}, {CSng(C.GIT.DMFed(Hay)), C.GIT.Ration_TotalAsFed})
+    End Sub
+
+    <Fact>
     Public Sub Renaming_a_feed_keeps_its_amount_constraint_and_supply()
         Dim C = NewGroup("Lactating Dairy Cow", 8, 4, 6, 3)
         Dim OldID = C.Ration.Recipe.FeedID(2)

@@ -52,9 +52,10 @@ Partial Public Class clsGIT
     ''' </summary>
     Public Sub Set_TotalDMFed(ByVal newTotalDMFed As Single)
         ' This is the ratio of the new total DMI to the current one, and it is applied to every
-        ' feed; for example, going from 20 to 25 gives 1.25. When _TotalDMFed is 0 the Single
-        ' division yields infinity or NaN, and that value spreads into every amount below.
-        Dim conv_factor As Single = newTotalDMFed / _TotalDMFed
+        ' feed; for example, going from 20 to 25 gives 1.25. When _TotalDMFed is 0 every feed is
+        ' at 0, so the factor is 0 and the amounts and the as-fed total stay at 0.
+        Dim conv_factor As Single
+        If _TotalDMFed > 0.0! Then conv_factor = newTotalDMFed / _TotalDMFed Else conv_factor = 0.0!
 
         'loop through feed amounts to reset to new DMI
         Dim FeedIDs As New List(Of String)
