@@ -629,7 +629,7 @@ Partial Public Class frmFarmFeeds
 
         ' Rename and working-price edits were already saved inside their cases, so only other
         ' columns go through this generic save.
-        If Not ColTag = "Feed Name" AndAlso Not ColTag = "Working Price" Then
+        If Not ColTag = "Feed Name" AndAlso Not ColTag = "Working Price" AndAlso Not ColTag = "Price" Then
 
             Dim ColName As String = ColTag
 
