@@ -226,6 +226,7 @@ Public Class CattleScreensTests
         Assert.NotEqual("OK", Screen.Cattle_Value_Eval("Dry Cow", "Milk Production (kg/day)", 1))
         Assert.Equal("OK", Screen.Cattle_Value_Eval("Replacement Heifer", "Age (months)", 0.1))
         Assert.NotEqual("OK", Screen.Cattle_Value_Eval("Lactating Dairy Cow", "Age (months)", 0.1))
+        Assert.Equal("OK", Screen.Cattle_Value_Eval("Dual Purpose", "Actual Milk Production (kg/day)", 30))
         ' Crude protein is checked as 0.93 of the true-protein limit.
         Assert.Equal("OK", Screen.Cattle_Value_Eval("Lactating Dairy Cow", "Milk True Protein", 9.5))
         Assert.NotEqual("OK", Screen.Cattle_Value_Eval("Lactating Dairy Cow", "Milk Crude Protein", 9.5))

@@ -156,9 +156,7 @@ Partial Public Class frmCattleInputs
                 MilkProtein_MIN = 0 : MilkProtein_MAX = 10
                 MilkLactose_MIN = 0 : MilkLactose_MAX = 10
 
-                ' The actual milk production maximum is 0 here, while the MilkProduction maximum
-                ' is 200.
-                Actual_MilkProduction_MIN = 0 : Actual_MilkProduction_MAX = 0
+                Actual_MilkProduction_MIN = 0 : Actual_MilkProduction_MAX = 200
                 Actual_MilkFat_MIN = 0 : Actual_MilkFat_MAX = 10
                 Actual_MilkProtein_MIN = 0 : Actual_MilkProtein_MAX = 10
                 Actual_MilkLactose_MIN = 0 : Actual_MilkLactose_MAX = 10
