@@ -121,8 +121,10 @@ Partial Public Class frmRecipes
             End If
         Else
             ' A negative value makes every later "TotDryMatter > 0" check skip the feed and
-            ' topdress setup.
+            ' topdress setup, and the emptied lists leave no feed rows to fill.
             TotDryMatter = -1
+            FeedingSheet_FeedIDs = New List(Of String)
+            Excluded_FeedIDs = New List(Of String)
         End If
         'set up a list
         tmpTopdressFeeds = New List(Of String)
@@ -382,7 +384,7 @@ Partial Public Class frmRecipes
 
         ' A FeedingSheet_By of 0 means each column is a schedule value scaled by intake. Anything
         ' else means each column is a batch amount shared out by proportion.
-        If workingC.FeedingSheet_By = 0 Then 'by Schedule
+        If IsNothing(workingC) = False AndAlso workingC.FeedingSheet_By = 0 Then 'by Schedule
             IncrementIsAmt = True
             EdtPerSchedule = CInt(nudNumOrAmt.Value)
         Else 'by Amt
@@ -404,7 +406,7 @@ Partial Public Class frmRecipes
             End If
         Next
         With fpFeedingSheet
-            .Font = New Drawing.Font(workingC.FeedingSheet_Font_Name, workingC.FeedingSheet_Font_Size)
+            If IsNothing(workingC) = False Then .Font = New Drawing.Font(workingC.FeedingSheet_Font_Name, workingC.FeedingSheet_Font_Size)
             'Change the colors of the rows to alternate colors
             'Feeding Sheet 
             For j = 0 To .Sheets.Count - 1
