@@ -221,6 +221,25 @@ Public Class RecipeOptimizerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Feeding_sheet_tab_is_left_empty_when_the_recipe_screen_turns_to_a_recipe_without_a_group()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Assert.Equal("OK", Action__Create_Recipe("R2", ""))
+        Try
+            Set_DM_Amounts(Screen, IDs, {10, 5, 5, 2})
+            Screen.tabGroup.SelectedTab = Screen.tbpFeedingSheet
+            Screen.cboRecipe.SelectedIndex = Screen.cboRecipe.FindString("R2")
+            Assert.Null(Screen.workingC)
+            ' The handler a drag of a row in the last group's sheet runs.
+            Run(Screen, "fpFeedingSheet_RowDragMoveCompleted", Screen.fpFeedingSheet, Activator.CreateInstance(GetType(FarPoint.Win.Spread.DragMoveCompletedEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {0, 2}, Nothing))
+            Dim Sh = Screen.fpFeedingSheet.Sheets(0)
+            Assert.All(Enumerable.Range(0, Sh.RowCount), Sub(k) Assert.Equal("", Sh.Cells(k, 0).Text))
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
     ' The limits as entered on the screen: DMI 21..23 kg (safe 20..24) and CP 16..17 % of DM
     ' (safe 15..18) the only nutrients in the optimizer; feed limits in kg DM.
     Private Sub Set_Limits(Screen As frmRecipes, IDs As List(Of String), Mins() As Single, Maxs() As Single, Selected() As Boolean)

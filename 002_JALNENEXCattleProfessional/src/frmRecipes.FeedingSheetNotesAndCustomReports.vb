@@ -11,6 +11,8 @@ Partial Public Class frmRecipes
 
 #Region "Feeding Sheet"
     Public Sub Format_Feeding_Sheet_Grid()
+        ' With no group there are no feeding sheet settings, so the sheet is left as built, empty.
+        If IsNothing(workingC) = True Then Exit Sub
 
         Dim Group_Together_Number As Integer = workingC.FeedingSheet_perIntake
         Dim FeedSheet_Increment As Single = workingC.FeedingSheet_Increment
