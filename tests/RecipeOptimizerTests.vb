@@ -486,6 +486,21 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub A_total_as_fed_typed_in_the_specialty_evaluation_tool_while_no_feed_is_fed_leaves_the_feed_amounts_at_zero()
+        Dim IDs As List(Of String) = Nothing
+        Open_Recipe_Screen(IDs).Close()
+        Dim Tool As New frmSpecialtyEvaluationTool("Barn", "Cows")
+        Tool.Show()
+        Try
+            Type_In(Tool.fpRecipe, CInt(Field(Tool, "TotalRowNum")), 4, "20")
+            Assert.Equal(0F, Tool.C.TotalDMFed)
+            Assert.Equal(0F, Tool.C.Ration.DMFed(IDs(0)))
+        Finally
+            Tool.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Advanced_optimizer_trials_keep_feed_limits_and_score_by_the_safe_ranges()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)

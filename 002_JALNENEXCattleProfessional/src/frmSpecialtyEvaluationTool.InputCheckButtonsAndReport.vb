@@ -128,6 +128,11 @@ Partial Public Class frmSpecialtyEvaluationTool
 								altC.Set_TotalDMFed(TotalDMFed)
 							Else
 								OldWeight = RetrieveWeight(CSng(RecipeHoldVal))
+								' An as-fed total of zero, with no feed fed yet, gives no ratio to scale by.
+								If OldWeight = 0 Then
+									Recipe_Input_Check = "EXIT"
+									Exit Function
+								End If
 
 								' The new total scales the dry matter total by the ratio of new to
 								' old as-fed totals, e.g. as-fed 50 to 60 with dry matter 25 gives
