@@ -729,12 +729,12 @@ Partial Public Class frmRecipes
                 Case "Monensin (mg/day)", "Monensin (ppm)"
                     Coeff = Comp.Monensin
                 Case "DCAD1 (meq/kg)"
-                    ' The composite DCAD formula works from percentage inputs divided by 100. For
-                    ' example, Na 0.2, K 1.2, Cl 0.4 and S 0.25 give 0.87 + 3.072 − (1.128 + 1.56)
-                    ' = 1.254.
-                    Coeff = 435 * Comp.Na / 100 + 256 * Comp.K / 100 - (282 * Comp.Cl / 100 + 624 * Comp.S / 100)
+                    ' The composite DCAD formula works from percentage inputs, as for a feed. For
+                    ' example, Na 0.2, K 1.2, Cl 0.4 and S 0.25 give 87 + 307.2 − (112.8 + 156)
+                    ' = 125.4.
+                    Coeff = 435 * Comp.Na + 256 * Comp.K - (282 * Comp.Cl + 624 * Comp.S)
                 Case "DCAD2 (meq/kg)"
-                    Coeff = 75.0 * Comp.Ca / 100 + 123.45 * Comp.Mg / 100 + 435 * Comp.Na / 100 + 256 * Comp.K / 100 - (282 * Comp.Cl / 100 + 374.4 * Comp.S / 100 + 484.0 * Comp.P / 100)
+                    Coeff = 75.0 * Comp.Ca + 123.45 * Comp.Mg + 435 * Comp.Na + 256 * Comp.K - (282 * Comp.Cl + 374.4 * Comp.S + 484.0 * Comp.P)
                 Case "Org_Zn (%Zn)"
                     Coeff = Comp.Org_Zinc / 100 * Comp.Zn
                 Case "Org_Se (%Se)"
@@ -748,15 +748,15 @@ Partial Public Class frmRecipes
                 Case "Org_Chromium (%Chromium)"
                     Coeff = Comp.Org_Chromium / 100 * Comp.Chromium
                 Case "Ferm. CHO (%DM)"
-                    Coeff = optC.Opt_Ferm_CHO_Conc(ID)
+                    Coeff = optC.Opt_Ferm_CHO_Conc(ID) / 1000
                 Case "Ferm. Fiber (%DM)"
-                    Coeff = optC.Opt_Ferm_Fiber_Conc(ID)
+                    Coeff = optC.Opt_Ferm_Fiber_Conc(ID) / 1000
                 Case "Ferm. Starch (%DM)"
-                    Coeff = optC.Opt_Ferm_Starch_Conc(ID)
+                    Coeff = optC.Opt_Ferm_Starch_Conc(ID) / 1000
                 Case "Ferm. Sugar (%DM)"
-                    Coeff = optC.Opt_Ferm_Sugar_Conc(ID)
+                    Coeff = optC.Opt_Ferm_Sugar_Conc(ID) / 1000
                 Case "Ferm. Sol. Fiber (%DM)"
-                    Coeff = optC.Opt_Ferm_Sol_Fiber_Conc(ID)
+                    Coeff = optC.Opt_Ferm_Sol_Fiber_Conc(ID) / 1000
                 ' Composites are matched on "RUP (g)". Feeds are matched on "Inputted RUP (g)"
                 ' instead, so each label returns -999 for the other type. The value is % of DM
                 ' converted to g per kg, for example 6 becomes 60.
