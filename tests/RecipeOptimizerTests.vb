@@ -366,17 +366,25 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
-    Public Sub Linear_optimizer_weighs_a_mix_amino_acid_in_MP_by_its_MP_as_for_a_feed()
+    Public Sub Linear_optimizer_weighs_a_mix_as_its_feeds_in_the_amino_acid_in_MP_fermentable_CHO_salt_added_mineral_and_DCAD_rows()
         Dim IDs As List(Of String) = Nothing
         Dim First = Open_Recipe_Screen(IDs)
         Set_DM_Amounts(First, IDs, {10, 5, 5, 2})
         First.Close()
+        ' The soybean meal mixed alone, and fed beside that mix.
         Dim User = JALNENEX.Cattle.Professional.My.MySettings.Default.UserID
-        Assert.Equal("OK", Action__Create_Composite_From_Recipe("R1", "Mix1", User, "C000000", DefaultMillID, New List(Of String) From {IDs(0), IDs(3)}, New List(Of Single) From {500, 500}, 50))
+        Assert.Equal("OK", Action__Create_Composite_From_Recipe("R1", "Mix1", User, "C000000", DefaultMillID, New List(Of String) From {IDs(3)}, New List(Of Single) From {1000}, 10))
+        Assert.Equal("OK", Action__Add_Recipe_Feed("R1", FarmDB_Get_Feed(Farm(IDs(3)))))
+        ' Limestone given salt, and a mix of it alone.
+        Dim L = Get_Feeds_List_From_Feedbank(Feedbanks_Folder_Path & "\JALNENEX Feeds.jalnenex_feedbank", Feedbanks_PWD).Find(Function(x) x.Name = "Limestone")
+        Dim Lime As clsFeed = FarmDB_Get_Feed(Farm(Action__Transfer_Feed("JALNENEX Feeds", "Farm", L.Name, L.Source, L.SourceID, L.Mill_ID, Action_Caller.Feeds_Screen)))
+        Lime.Salt = 0.5
+        Dim LimeMix As New clsComposite("Mix2", User, "C000001", DefaultMillID, New ArrayList From {Lime}, New List(Of Single) From {1000})
         Dim Screen As New frmRecipes("Barn", "Cows")
         Screen.Show()
         Try
             Dim Mix = Screen.workingC.Ration.Recipe.Feeds.Cast(Of Object).Single(Function(x) TypeOf x Is clsComposite)
+            Dim SBM = Screen.workingC.Ration.Recipe.Feeds.Cast(Of Object).Single(Function(x) TypeOf x Is clsFeed AndAlso CType(x, clsFeed).ID = IDs(3))
             Dim optC As New clsCattle(Screen.workingC, "Cows - Optimized", False)
             optC.Evaluate()
             Screen.GetType.GetField("optC", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Screen, optC)
@@ -385,6 +393,18 @@ Public Class RecipeOptimizerTests
                 Dim Grams = Screen.GetNutrientCoefficient(AA & " (g)", Mix)
                 Assert.NotEqual(0, Grams)
                 Assert.Equal(Grams, CSng(Screen.GetNutrientCoefficient(AA & " (%MP)", Mix)), 5)
+                ' And in the rows the optimizer window builds (Get_Nutrient_Constraint_Row).
+                Assert.Equal(Grams, Get_Nutrient_Coefficient(optC, AA & " (%MP)", Mix), 5)
+            Next
+            Assert.NotEqual(0, Get_Nutrient_Coefficient(optC, "Ferm. CHO (%DM)", SBM))
+            Assert.NotEqual(0, Get_Nutrient_Coefficient(optC, "DCAD1 (meq/kg)", Lime))
+            For Each N In {"Ferm. CHO (%DM)", "Ferm. Fiber (%DM)", "Ferm. Starch (%DM)", "Ferm. Sugar (%DM)", "Ferm. Sol. Fiber (%DM)"}
+                Assert.Equal(Get_Nutrient_Coefficient(optC, N, SBM), Get_Nutrient_Coefficient(optC, N, Mix), 3)
+                Assert.Equal(Screen.GetNutrientCoefficient(N, SBM), Screen.GetNutrientCoefficient(N, Mix), 3)
+            Next
+            For Each N In {"Salt (%DM)", "Ca Added (%DM)", "DCAD1 (meq/kg)", "DCAD2 (meq/kg)"}
+                Assert.Equal(Get_Nutrient_Coefficient(optC, N, Lime), Get_Nutrient_Coefficient(optC, N, LimeMix), 2)
+                Assert.Equal(Screen.GetNutrientCoefficient(N, Lime), Screen.GetNutrientCoefficient(N, LimeMix), 2)
             Next
         Finally
             Screen.Close()

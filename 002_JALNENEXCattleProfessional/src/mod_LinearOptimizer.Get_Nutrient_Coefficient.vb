@@ -368,8 +368,8 @@ Partial Module mod_LinearOptimizer
                 Case "PHE (%Rqd)" : TmpVal = optC.Opt_PHE_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
                 Case "TRP (%Rqd)" : TmpVal = optC.Opt_TRP_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
 
-                Case "MET (%MP)" : TmpVal = optC.Opt_MET_Conc(IDstring)
-                Case "LYS (%MP)" : TmpVal = optC.Opt_LYS_Conc(IDstring)
+                Case "MET (%MP)" : TmpVal = optC.Opt_MET_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
+                Case "LYS (%MP)" : TmpVal = optC.Opt_LYS_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
                 Case "ARG (%MP)" : TmpVal = optC.Opt_ARG_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
                 Case "THR (%MP)" : TmpVal = optC.Opt_THR_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
                 Case "LEU (%MP)" : TmpVal = optC.Opt_LEU_Conc(IDstring) * optC.Opt_MP_Conc(IDstring)
@@ -456,8 +456,8 @@ Partial Module mod_LinearOptimizer
                 Case "Chromium (ppm)" : TmpVal = NComp.Chromium
                 Case "Choline (ppm)" : TmpVal = NComp.Choline
                 Case "Monensin (mg/day)", "Monensin (ppm)" : TmpVal = NComp.Monensin
-                Case "DCAD1 (meq/kg)" : TmpVal = 435 * NComp.Na / 100 + 256 * NComp.K / 100 - (282 * NComp.Cl / 100 + 624 * NComp.S / 100)
-                Case "DCAD2 (meq/kg)" : TmpVal = 75.0 * NComp.Ca / 100 + 123.45 * NComp.Mg / 100 + 435 * NComp.Na / 100 + 256 * NComp.K / 100 - (282 * NComp.Cl / 100 + 374.4 * NComp.S / 100 + 484.0 * NComp.P / 100)
+                Case "DCAD1 (meq/kg)" : TmpVal = 435 * NComp.Na + 256 * NComp.K - (282 * NComp.Cl + 624 * NComp.S)
+                Case "DCAD2 (meq/kg)" : TmpVal = 75.0 * NComp.Ca + 123.45 * NComp.Mg + 435 * NComp.Na + 256 * NComp.K - (282 * NComp.Cl + 374.4 * NComp.S + 484.0 * NComp.P)
 
                 Case "Org_Zn (%Zn)" : TmpVal = NComp.Org_Zinc / 100 * (NComp.Zn / 100)
                 Case "Org_Se (%Se)" : TmpVal = NComp.Org_Selenium / 100 * (NComp.Se / 100)
@@ -466,11 +466,11 @@ Partial Module mod_LinearOptimizer
                 Case "Org_Cu (%Cu)" : TmpVal = NComp.Org_Copper / 100 * (NComp.Cu / 100)
                 Case "Org_Chromium (%Chromium)" : TmpVal = NComp.Org_Chromium / 100 * (NComp.Chromium / 100)
 
-                Case "Ferm. CHO (%DM)" : TmpVal = optC.Opt_Ferm_CHO_Conc(IDstring)
-                Case "Ferm. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Fiber_Conc(IDstring)
-                Case "Ferm. Starch (%DM)" : TmpVal = optC.Opt_Ferm_Starch_Conc(IDstring)
-                Case "Ferm. Sugar (%DM)" : TmpVal = optC.Opt_Ferm_Sugar_Conc(IDstring)
-                Case "Ferm. Sol. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Sol_Fiber_Conc(IDstring)
+                Case "Ferm. CHO (%DM)" : TmpVal = optC.Opt_Ferm_CHO_Conc(IDstring) / 1000
+                Case "Ferm. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Fiber_Conc(IDstring) / 1000
+                Case "Ferm. Starch (%DM)" : TmpVal = optC.Opt_Ferm_Starch_Conc(IDstring) / 1000
+                Case "Ferm. Sugar (%DM)" : TmpVal = optC.Opt_Ferm_Sugar_Conc(IDstring) / 1000
+                Case "Ferm. Sol. Fiber (%DM)" : TmpVal = optC.Opt_Ferm_Sol_Fiber_Conc(IDstring) / 1000
                 ' As for single feeds, RUP in grams is read from optC.GIT by ID.
                 Case "RUP (g)" : TmpVal = optC.GIT.RUP_g(IDstring)
                 Case "Urea (g)" : TmpVal = NComp.Urea / 100 * 1000
@@ -481,7 +481,7 @@ Partial Module mod_LinearOptimizer
                 Case "Inputted NEm (Mcal)" : TmpVal = NComp.Inputted_NEm
                 Case "Inputted TDN (g)" : TmpVal = NComp.Inputted_TDN / 100 * 1000
 
-                Case "Salt (%DM)" : TmpVal = NComp.Salt / 100 * 1000
+                Case "Salt (%DM)" : TmpVal = NComp.Salt / 100
                 Case "Organic Fe (mg)" : TmpVal = NComp.Organic_Fe / 100 * NComp.Fe
                 Case "Carotene (mg)" : TmpVal = NComp.Carotene / 100
                 Case "Beta Carotene (mg)" : TmpVal = NComp.Beta_Carotene / 100 * 1000 * 1000
@@ -542,13 +542,13 @@ Partial Module mod_LinearOptimizer
                 Case "Forage NDF (%DM)" : TmpVal = NComp.Forage / 100 * (NComp.NDF / 100)
                 Case "Lignin (%DM)" : TmpVal = NComp.Lignin_DM / 100
                 Case "uNDF (%DM)" : TmpVal = NComp.uNDF / 100
-                Case "Ca Added (%DM)" : TmpVal = NComp.Ca_Added / 100
-                Case "P Added (%DM)" : TmpVal = NComp.P_Added / 100
-                Case "K Added (%DM)" : TmpVal = NComp.K_Added / 100
-                Case "Mg Added (%DM)" : TmpVal = NComp.Mg_Added / 100
-                Case "S Added (%DM)" : TmpVal = NComp.S_Added / 100
-                Case "Na Added (%DM)" : TmpVal = NComp.Na_Added / 100
-                Case "Cl Added (%DM)" : TmpVal = NComp.Cl_Added / 100
+                Case "Ca Added (%DM)" : TmpVal = NComp.Ca_Added / 100 * 1000
+                Case "P Added (%DM)" : TmpVal = NComp.P_Added / 100 * 1000
+                Case "K Added (%DM)" : TmpVal = NComp.K_Added / 100 * 1000
+                Case "Mg Added (%DM)" : TmpVal = NComp.Mg_Added / 100 * 1000
+                Case "S Added (%DM)" : TmpVal = NComp.S_Added / 100 * 1000
+                Case "Na Added (%DM)" : TmpVal = NComp.Na_Added / 100 * 1000
+                Case "Cl Added (%DM)" : TmpVal = NComp.Cl_Added / 100 * 1000
                 Case "Fe Added (ppm)" : TmpVal = NComp.Fe_Added
                 Case "Zn Added (ppm)" : TmpVal = NComp.Zn_Added
                 Case "Co Added (ppm)" : TmpVal = NComp.Co_Added
