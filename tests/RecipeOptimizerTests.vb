@@ -86,6 +86,19 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
+    Public Sub An_as_fed_total_typed_on_the_Total_row_while_nothing_is_fed_leaves_the_group_and_the_amounts_at_zero()
+        Dim IDs As List(Of String) = Nothing
+        Dim Screen = Open_Recipe_Screen(IDs)
+        Try
+            Type_In(Screen.fpRecipe, CInt(Field(Screen, "TotalsRow")), 4, "20")
+            Assert.Equal(0F, Farm.Locations("Barn").Get_Group("Cows").TotalDMFed)
+            Assert.Equal(0F, Screen.workingC.Ration.DMFed(IDs(0)))
+        Finally
+            Screen.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub A_group_chosen_in_Fed_To_after_others_are_deleted_is_the_one_opened()
         Dim IDs As List(Of String) = Nothing
         Open_Recipe_Screen(IDs).Close()

@@ -110,6 +110,11 @@ Partial Public Class frmRecipes
                                     End Try
                                 Else
                                     RecipeValOld = RetrieveWeight(RecipeHoldVal)
+                                    ' An old total of zero, with nothing fed yet, gives no ratio to
+                                    ' scale by, so the edit is dropped with "EXIT".
+                                    If RecipeValOld = 0 Then
+                                        Return "EXIT"
+                                    End If
                                     ' An amount on the Total row rescales TotalDMFed by new over
                                     ' old; for example old 20, new 22 and TotalDMFed 10 give 22 /
                                     ' 20 * 10 = 11.
