@@ -215,6 +215,11 @@ Partial Public Class frmRobot_Feeding
 
                                 Dim oldTotalval, newToalVal As Single
                                 oldTotalval = RetrieveWeight(CSng(RecipeHoldVal))
+                                ' An old as-fed total of zero, with nothing fed, gives no ratio
+                                ' to scale by.
+                                If oldTotalval = 0 Then
+                                    Return "EXIT"
+                                End If
                                 newToalVal = newVal_sng
                                 ' The dry matter total is scaled by the new displayed total over
                                 ' the old one. For example, old 20, new 22 and TotalDMFed 18 give
