@@ -256,7 +256,7 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
-    Public Sub The_farm_value_beside_an_imported_protein_fraction_or_uNDF_is_the_feeds_own()
+    Public Sub The_farm_value_beside_an_imported_protein_fraction_DCAD_or_uNDF_is_the_feeds_own()
         ProgramStart.Start()
         Build_Farm("Lab Farm Values", {12, 6, 2})
         Dim Silage As clsFeed = FarmDB_Get_Feed(Farm(Farm.FeedIDs(0)))
@@ -268,6 +268,13 @@ Public Class FarmDataTests
 
         Assert.Equal(CObj(Silage.Prot_B1_kd), GetFeedValFromTag_JALNENEX_Format(Silage.ID, Vals(0).Component))
         Assert.Equal(CObj(Silage.Prot_B1_ID), GetFeedValFromTag_JALNENEX_Format(Silage.ID, Vals(1).Component))
+
+        IO.File.WriteAllText(XML_File, "<JALNENEX_Cattle_Feeds><Feed><Identifier>Silage</Identifier>" &
+            "<Inputted_DCAD1>250</Inputted_DCAD1><Inputted_DCAD2>120</Inputted_DCAD2></Feed></JALNENEX_Cattle_Feeds>")
+        Vals = ImportFeedData_JALNENEX_Format(XML_File).Analyses.Single.Vals
+
+        Assert.Equal(CObj(Silage.Inputted_DCAD1), GetFeedValFromTag_JALNENEX_Format(Silage.ID, Vals(0).Component))
+        Assert.Equal(CObj(Silage.Inputted_DCAD2), GetFeedValFromTag_JALNENEX_Format(Silage.ID, Vals(1).Component))
 
         IO.File.WriteAllText(XML_File, "<Report><Sample_Data><Desc_1 Value=""Silage""/><uNDF Value=""12""/></Sample_Data></Report>")
         Dim Std = ImportFeedData_Standard_Format(XML_File).Analyses.Single.Vals.Single

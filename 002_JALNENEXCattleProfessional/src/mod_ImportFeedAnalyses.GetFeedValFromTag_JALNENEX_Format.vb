@@ -195,8 +195,8 @@ Partial Module mod_ImportFeedAnalyses
             Case "Toxin_Binders" : Return TheFeed.Toxin_Binders
             Case "Flavor" : Return TheFeed.Flavor
             ' DCAD tags return the inputted values, not any value the feed may derive.
-            Case "DCAD1" : Return TheFeed.Inputted_DCAD1
-            Case "DCAD2" : Return TheFeed.Inputted_DCAD2
+            Case "Inputted_DCAD1" : Return TheFeed.Inputted_DCAD1
+            Case "Inputted_DCAD2" : Return TheFeed.Inputted_DCAD2
             Case "NEL3X" : Return TheFeed.NEl_3X
             ' Tags not listed fall through here. A new field is invisible to imports and
             ' comparisons until it gets its own case.
