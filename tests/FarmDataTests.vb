@@ -373,6 +373,22 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub A_farm_mix_whose_feed_lacks_its_row_of_type_and_lab_values_is_still_read_with_its_feeds()
+        ProgramStart.Start()
+        Build_Farm("Mix Missing Row", {12, 6, 2})
+        Dim MixID = Action__Transfer_Feed_To_Farm(New clsComposite("Short Mix", JALNENEX.Cattle.Professional.My.MySettings.Default.UserID, "C080808", DefaultMillID), Action_Caller.Composites_Screen, False, True)
+        Dim Mix As clsComposite = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Dim Silage As clsFeed = FarmDB_Get_Feed(Farm(Farm.FeedIDs(0))), Meal As clsFeed = FarmDB_Get_Feed(Farm(Farm.FeedIDs(2)))
+        Action__Edit_Farm_Composite(Mix.Name, Mix.Source, Mix.SourceID, Mix.Mill_ID, New ArrayList({Silage, Meal}), New List(Of Single)({7, 3}), "", Action_Caller.Composites_Screen)
+        Run("DELETE FROM CompositeFeedData1 WHERE CompositeName = 'Short Mix' AND FeedName = '" & Meal.Name & "'")
+
+        Mix = FarmDB_Get_Composite(Farm(MixID), Nothing)
+
+        Assert.Equal({Silage.ID, Meal.ID}, {Mix.FeedID(0), Mix.FeedID(1)})
+        Assert.Equal(Meal.CP, CType(Mix.Feeds(1), clsFeed).CP)
+    End Sub
+
+    <Fact>
     Public Sub A_mix_inside_a_priced_mix_keeps_its_own_price_in_the_feedbank()
         ProgramStart.Start()
         Build_Farm("Inner Mix", {12, 6, 2})

@@ -101,8 +101,9 @@ Module mod_Farm_DB_Functions
         Dim OleDbFeedDataReader1 As OleDbDataReader = OleDbFeedDataCommand1.ExecuteReader()
         Try
         ' Only the first matching row is used. If the key matches several rows, any rows after the
-        ' first are ignored.
-        OleDbFeedDataReader1.Read()
+        ' first are ignored. With no matching row, as in each table below, its keys are left out
+        ' and the feed takes clsFeed's defaults for them.
+        If OleDbFeedDataReader1.Read() Then
 
         ' Item returns DBNull.Value for a NULL column, and that value is stored as it is. Code
         ' reading these entries has to allow for DBNull as well as the column's normal type.
@@ -124,6 +125,7 @@ Module mod_Farm_DB_Functions
             Feed_Properties.Add("LabSubmissionDate", #1/1/1900#)
         Else
             Feed_Properties.Add("LabSubmissionDate", OleDbFeedDataReader1.Item("LabSubmissionDate"))
+        End If
         End If
         Finally
             OleDbFeedDataReader1.Close()
@@ -166,7 +168,7 @@ Module mod_Farm_DB_Functions
         Next
         Dim OleDbFeedDataReader2 As OleDbDataReader = OleDbFeedDataCommand2.ExecuteReader()
         Try
-        OleDbFeedDataReader2.Read()
+        If OleDbFeedDataReader2.Read() Then
 
         ' As with the first table, NULL columns from here on are stored as DBNull.Value with no
         ' default applied.
@@ -269,6 +271,7 @@ Module mod_Farm_DB_Functions
 
         ' Variables for "L1 Nutrient Composition.prg"
         Feed_Properties.Add("NEl_3X", OleDbFeedDataReader2.Item("NEl_3X"))
+        End If
         ' Closed before the third query is run on the same connection.
         Finally
             OleDbFeedDataReader2.Close()
@@ -295,7 +298,7 @@ Module mod_Farm_DB_Functions
         Next
         Dim OleDbFeedDataReader3 As OleDbDataReader = OleDbFeedDataCommand3.ExecuteReader()
         Try
-        OleDbFeedDataReader3.Read()
+        If OleDbFeedDataReader3.Read() Then
 
         'This has: Minerals, Vitamins, InputtedDCAD's
 
@@ -387,6 +390,7 @@ Module mod_Farm_DB_Functions
         Feed_Properties.Add("Inputted_DCAD1", OleDbFeedDataReader3.Item("Inputted_DCAD1"))
         Feed_Properties.Add("Inputted_DCAD2", OleDbFeedDataReader3.Item("Inputted_DCAD2"))
 
+        End If
         ' Closed before the fourth query is run on the same connection.
         Finally
             OleDbFeedDataReader3.Close()
@@ -413,7 +417,7 @@ Module mod_Farm_DB_Functions
         Next
         Dim OleDbFeedDataReader4 As OleDbDataReader = OleDbFeedDataCommand4.ExecuteReader()
         Try
-        OleDbFeedDataReader4.Read()
+        If OleDbFeedDataReader4.Read() Then
 
         Feed_Properties.Add("RUP", OleDbFeedDataReader4.Item("RUP"))
         Feed_Properties.Add("Urea", OleDbFeedDataReader4.Item("Urea"))
@@ -524,6 +528,7 @@ Module mod_Farm_DB_Functions
         Feed_Properties.Add("GPN", OleDbFeedDataReader4.Item("GPN"))    'Added 7/29/2019
         Feed_Properties.Add("FPN", OleDbFeedDataReader4.Item("FPN"))    'Added 7/29/2019
 
+        End If
         Finally
             OleDbFeedDataReader4.Close()
             OleDbFeedDataCommand4.Dispose()
