@@ -132,6 +132,7 @@ Partial Module mod_DatabaseFunctions
             reader = cmd.ExecuteReader()
         Catch ex As Exception
             ErrMsg = RM.GetString("Retrieve Feed Error") & ":  " & ex.Message
+            conn.Close()
             Throw New System.ApplicationException(ErrMsg)
         End Try
         While reader.Read
