@@ -430,6 +430,9 @@ Partial Module mod_Farm_DB_Functions
         Catch ex As Exception
             Throw New ApplicationException(RM.GetString("Load CompositeFeeds") & ":  " & ex.Message)
         End Try
+        ' The reader is closed on every way out, the early returns included, so no reader is left
+        ' open on Sim_CN.
+        Try
         While rdr.Read
             FeedName = rdr("FeedName")
             FeedSource = rdr("FeedSource")
@@ -458,6 +461,10 @@ Partial Module mod_Farm_DB_Functions
                 End If
             End If
         End While
+        Finally
+            rdr.Close()
+            cmd.Dispose()
+        End Try
 
         Return False
 
