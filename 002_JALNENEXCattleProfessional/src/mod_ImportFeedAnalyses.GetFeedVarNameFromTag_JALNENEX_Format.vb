@@ -334,9 +334,9 @@ Partial Module mod_ImportFeedAnalyses
                 Return "Toxin Binders (act/kg)"
             Case "Flavor"
                 Return "Flavor (%DM)"
-            Case "DCAD1"
+            Case "Inputted_DCAD1"
                 Return "Inputted DCAD1 (meq/kg)"
-            Case "DCAD2"
+            Case "Inputted_DCAD2"
                 Return "Inputted DCAD2 (meq/kg)"
             ' These two headings break the "Name (unit)" pattern used elsewhere and carry no unit
             ' in brackets. The last one is returned exactly as its code.
