@@ -386,6 +386,11 @@ Public Class FarmDataTests
 
         Assert.Equal({Silage.ID, Meal.ID}, {Mix.FeedID(0), Mix.FeedID(1)})
         Assert.Equal(Meal.CP, CType(Mix.Feeds(1), clsFeed).CP)
+
+        ' A mix lacking its own row of default amounts and optimizer limits is read too.
+        Run("DELETE FROM Default_Opt_and_Amounts WHERE FeedName = 'Short Mix'")
+        Dim Again As clsComposite = FarmDB_Get_Composite(Farm(MixID), Nothing)
+        Assert.Equal({Silage.ID, Meal.ID}, {Again.FeedID(0), Again.FeedID(1)})
     End Sub
 
     <Fact>

@@ -145,9 +145,9 @@ Partial Module mod_Farm_DB_Functions
         Default_Opt_and_Amounts_Reader = Default_Opt_and_Amounts_Command.ExecuteReader
         Try
 
-        ' A Default_Opt_and_Amounts row must exist for this key. The return value of Read is not
-        ' checked, so with no row the field reads below throw.
-        Default_Opt_and_Amounts_Reader.Read()
+        ' With no Default_Opt_and_Amounts row for this key, the fields below keep the values a new
+        ' clsComposite starts with.
+        If Default_Opt_and_Amounts_Reader.Read() Then
 
         ' These columns are cast without a DBNull check and must be non-null.
         Ret_Comp.MinCompAmt = Default_Opt_and_Amounts_Reader("MinCompAmt")
@@ -174,6 +174,7 @@ Partial Module mod_Farm_DB_Functions
         Ret_Comp.DP_Opt_Min = Default_Opt_and_Amounts_Reader("DP_Opt_Min")
         Ret_Comp.DP_Opt_Max = Default_Opt_and_Amounts_Reader("DP_Opt_Max")
 
+        End If
         Finally
             Default_Opt_and_Amounts_Reader.Close()
         End Try
