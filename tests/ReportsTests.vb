@@ -563,6 +563,21 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Bacterial_evaluation_report_gives_as_metabolizable_protein_the_bacterial_true_protein_absorbed()
+        Dim C = MakeGroup("Bacterial Evaluation Farm")
+        ' The share of the bacterial true protein digested in the intestine, here below the whole.
+        C.GIT.FC_ID_TP = 0.8!
+        C.GIT.NFC_ID_TP = 0.9!
+        C.GIT.Evaluate()
+        Dim T = Tables(ReportDoc(New List(Of String) From {"Bacterial Evaluation"}, C)).Last()
+        Dim Row = Function(Label As String) Column(T, 0).IndexOf(RM.GetString(Label) & " " & RM.GetString("(g/d)"))
+        Dim TP = Row("True Protein"), MP = Row("Metabolizable Protein")
+        Assert.Equal(Format(C.GIT.MP_Bact, "0.00"), T.Cells(MP, 3).Text)
+        Near(CSng(T.Cells(TP, 1).Text) * 0.9, CSng(T.Cells(MP, 1).Text), 0.01)
+        Near(CSng(T.Cells(TP, 2).Text) * 0.8, CSng(T.Cells(MP, 2).Text), 0.01)
+    End Sub
+
+    <Fact>
     Public Sub Custom_report_is_saved_read_back_and_pulls_the_groups_values()
         Dim C = MakeGroup("Custom Report Farm")
         Dim CR As New clsCustomReport("Intake Check", New List(Of String) From {"DMI", "", "Milk Production", "Name", "", ""}, True)

@@ -366,9 +366,9 @@ Partial Module mod_ReportsCode
         Dim fcbacttp As String = Format(C.GIT.Rumen.FC_RE_TP, "0.00")
         Dim totalbacttp As String = Format(C.GIT.Rumen.Micro_RE_TP, "0.00")
         '-----------Metabolizable Protein-------------
-        Dim nfcbactmp As String = Format(C.GIT.Rumen.NFC_RE_TP, "0.00")
-        Dim fcbactmp As String = Format(C.GIT.Rumen.FC_RE_TP, "0.00")
-        Dim totalbactmp As String = Format(C.GIT.Rumen.Micro_RE_TP, "0.00")
+        Dim nfcbactmp As String = Format(C.GIT.LowerTract.NFC_Abs_TP, "0.00")
+        Dim fcbactmp As String = Format(C.GIT.LowerTract.FC_Abs_TP, "0.00")
+        Dim totalbactmp As String = Format(C.GIT.LowerTract.Micro_Abs_TP, "0.00")
         '-----------Carbohydrates-------------
         Dim nfcbactcho As String = Format(C.GIT.Rumen.NFC_RE_CHO, "0.00")
         Dim fcbactcho As String = Format(C.GIT.Rumen.FC_RE_CHO, "0.00")
