@@ -107,7 +107,7 @@ Partial Module mod_ReportsCode
 
     Public Function Get_Text_Width_In_CM(ByVal txt As String, ByVal Fnt As Font) As Single
         Dim bmSize As Size = TextRenderer.MeasureText(txt, Fnt)
-        Dim bm As New Bitmap(bmSize.Width, bmSize.Height)
+        Dim bm As New Bitmap(Math.Max(bmSize.Width, 1), Math.Max(bmSize.Height, 1))
         ' Pixels are converted to millimetres at the DPI of a Graphics on the bitmap (a new
         ' bitmap's own resolution reads 0 under Mono), then divided by 10 to give cm.
         ' For example, 96 px at 96 DPI gives 25.4 mm, which is 2.54 cm.
@@ -116,8 +116,8 @@ Partial Module mod_ReportsCode
     End Function
 
     ''' <summary>
-    ''' Drops one trailing character per pass until the text fits Max_CM_Width. Some leading part of
-    ''' orgText must fit, because nothing stops the loop once the string is empty.
+    ''' Drops one trailing character per pass until the text fits Max_CM_Width. Empty text measures
+    ''' zero, so text of which no character fits comes back empty.
     ''' </summary>
     Public Function Text_For_Width(ByVal orgText As String, ByVal Fnt As Font, ByVal Max_CM_Width As Single) As String
         Dim sTmp As String = orgText
@@ -131,7 +131,7 @@ Partial Module mod_ReportsCode
         Loop Until rowWidth <= Max_CM_Width
         ' The fit check applies to the text before the ellipsis is added; the result with "..." is
         ' not measured again.
-        If sTmp <> orgText Then
+        If sTmp <> orgText AndAlso sTmp <> "" Then
             'Append ellipsis at end
             sTmp = sTmp.Remove(sTmp.Length - 1, 1)  'remove last character so that ellipsis can fit
             sTmp += "..."
