@@ -154,7 +154,7 @@ Partial Module mod_ReportsCode
                     For j = 0 To ContributionData.Count - 1
                         If ContributionData(j).ContainsKey(AA_ID) Then
                             If ContributionData(j).Item(AA_ID) > 0 Then
-                                Feeds.Add(RM.GetString(AA_ID))
+                                Feeds.Add(AA_ID)
                                 Exit For
                             End If
                         End If
