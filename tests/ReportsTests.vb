@@ -563,6 +563,19 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Nutrient_contributions_report_lists_the_water_source_for_a_nutrient_ticked_before_one_water_lacks()
+        MakeGroup("Water Contributions Farm")
+        Assert.Equal("OK", Action__Create_WaterSource(New clsWaterSource_Sample("Well", Date.Today, 50, 20, 80, 20, 30, 5, 0.1, 0.1, 0.01, 0.05, 0, 400)))
+        Assert.Equal("OK", Action__Edit_Cattle("Barn", "Fresh Cows", "Water Source", "None", "Well"))
+        Assert.Equal("OK", Action__Edit_Cattle("Barn", "Fresh Cows", "Use Water Source", False, True))
+        Dim C = Group()
+        Dim T = Tables(Contributions_Report(C, {"Ca (g)", "P (g)"}).Doc).Last()
+        ' The well's row follows the feeds: it gives calcium, and no phosphorus.
+        Assert.Equal(Format(C.GIT.WaterSource_Ca, "0.000"), T.Cells(FeedNames.Length + 1, 1).Text)
+        Assert.Equal("-", T.Cells(FeedNames.Length + 1, 2).Text)
+    End Sub
+
+    <Fact>
     Public Sub Bacterial_evaluation_report_gives_as_metabolizable_protein_the_bacterial_true_protein_absorbed()
         Dim C = MakeGroup("Bacterial Evaluation Farm")
         ' The share of the bacterial true protein digested in the intestine, here below the whole.

@@ -137,9 +137,10 @@ Partial Module mod_ReportsCode
                 End If
             Next
             ' The water source is appended after the recipe feeds, so when present it is always
-            ' the last row. It is only added when its use is switched on.
-            If Not IsNothing(C.WaterSource) AndAlso C.Use_WaterSource AndAlso Contributions.Keys.Contains(C.WaterSource.Name) _
-            AndAlso Contributions.Item(C.WaterSource.Name) > 0 Then
+            ' the last row. It is only added when its use is switched on and, like a feed, when any
+            ' reported nutrient gets a positive amount from it.
+            If Not IsNothing(C.WaterSource) AndAlso C.Use_WaterSource AndAlso ContributionData.Exists(Function(D) D.ContainsKey(C.WaterSource.Name) _
+            AndAlso D.Item(C.WaterSource.Name) > 0) Then
                 Feeds.Add(C.WaterSource.Name)
             End If
 
