@@ -86,7 +86,7 @@ Public Class RecipeOptimizerTests
     End Sub
 
     <Fact>
-    Public Sub An_as_fed_total_typed_on_the_Total_row_while_nothing_is_fed_leaves_the_group_and_the_amounts_at_zero()
+    Public Sub An_as_fed_total_typed_on_the_Total_row_of_the_recipe_screen_or_the_specialty_evaluation_tool_while_nothing_is_fed_leaves_the_group_and_the_amounts_at_zero()
         Dim IDs As List(Of String) = Nothing
         Dim Screen = Open_Recipe_Screen(IDs)
         Try
@@ -95,6 +95,16 @@ Public Class RecipeOptimizerTests
             Assert.Equal(0F, Screen.workingC.Ration.DMFed(IDs(0)))
         Finally
             Screen.Close()
+        End Try
+        ' The same on the specialty evaluation tool's Total row.
+        Dim Tool As New frmSpecialtyEvaluationTool("Barn", "Cows")
+        Tool.Show()
+        Try
+            Type_In(Tool.fpRecipe, CInt(Field(Tool, "TotalRowNum")), 4, "20")
+            Assert.Equal(0F, Tool.C.TotalDMFed)
+            Assert.Equal(0F, Tool.C.Ration.DMFed(IDs(0)))
+        Finally
+            Tool.Close()
         End Try
     End Sub
 
@@ -513,21 +523,6 @@ Public Class RecipeOptimizerTests
             With_Modals(Sub() Type_In(Tool.fpRecipe, Row, 5, "123"))
             Assert.False(CType(Tool.C.Ration.Recipe.Feeds(MixID), clsComposite).IndependentWorkingPrice)
             Assert.Equal(Price, CType(Tool.C.Ration.Recipe.Feeds(MixID), clsComposite).WorkingPrice)
-        Finally
-            Tool.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub A_total_as_fed_typed_in_the_specialty_evaluation_tool_while_no_feed_is_fed_leaves_the_feed_amounts_at_zero()
-        Dim IDs As List(Of String) = Nothing
-        Open_Recipe_Screen(IDs).Close()
-        Dim Tool As New frmSpecialtyEvaluationTool("Barn", "Cows")
-        Tool.Show()
-        Try
-            Type_In(Tool.fpRecipe, CInt(Field(Tool, "TotalRowNum")), 4, "20")
-            Assert.Equal(0F, Tool.C.TotalDMFed)
-            Assert.Equal(0F, Tool.C.Ration.DMFed(IDs(0)))
         Finally
             Tool.Close()
         End Try
