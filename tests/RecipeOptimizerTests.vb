@@ -383,6 +383,18 @@ Public Class RecipeOptimizerTests
             Dim Point = Get_Parametric_NC(DM, 50, 21, 23)
             Assert.Equal(42, Point.Min, 2)
             Assert.Equal(46, Point.Max, 2)
+            ' DMI's in-optimizer box unticked on the Ration Outputs tab: as fed from the predicted intake.
+            Dim S = Screen.fpOutputs.Sheets(0)
+            Screen.fpOutputs.ActiveSheet = S
+            Dim Row = Enumerable.Range(0, S.RowCount).First(Function(i) Get_Ration_Output_Variable(S.Rows(i).Label) = "DMI")
+            S.SetActiveCell(Row, 7)
+            S.Cells(Row, 7).Value = False
+            Run(Screen, "fpOutputs_ButtonClicked", Screen.fpOutputs, Cell_Event(Row, 7))
+            Dim C As New clsCattle(Screen.workingC, "N/A", True)
+            Initialize_Nutrient_Constraint_Values(C, NCs)
+            DM = NCs.Single(Function(x) x.Name = "DM (%)")
+            Assert.Equal(C.PredDMI / 0.5, DM.Min, 2)
+            Assert.Equal(C.PredDMI / 0.48, DM.Max, 2)
         Finally
             Screen.Close()
         End Try

@@ -98,12 +98,14 @@ Partial Module mod_LinearOptimizer
                 End If
             Next
 
-            ' If no DMI row was found, Name stays "" and both limits stay -999. The base then
-            ' falls back to the predicted intake, and the same fallback applies whenever min + max
-            ' is 0.
+            ' If no DMI row was found, Name stays "" and the entry keeps both limits at -999. The
+            ' base then falls back to the predicted intake, and the same fallback applies whenever
+            ' min + max is 0. The intake limits used by the DM-based conversions below become
+            ' that predicted intake.
             If Base_DMI = 0 Then Base_DMI = C.PredDMI
 
             NCs.Add(New_linNC(Name, Min_DMI, Max_DMI, Base_DMI, False, -1, -1))
+            If Name = "" Then Min_DMI = Base_DMI : Max_DMI = Base_DMI
         End If
 
         Dim DryMatterIntake As Single
