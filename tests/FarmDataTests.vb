@@ -470,6 +470,32 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
+    Public Sub Farm_feeds_grid_turns_a_typed_dStarch2_into_the_starch_rate_for_a_feed_without_starch()
+        ProgramStart.Start()
+        Build_Farm("No Starch", {12, 6, 2})
+        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
+        Dim ID = Farm.FeedIDs(0), Fd = Farm(ID)
+        Action__Edit_Feed("Farm", Fd.Name, Fd.Source, Fd.SourceID, Fd.Mill_ID, "Starch (%DM)", FarmDB_Get_Singleton_Feed(Fd, Nothing).Starch, 0, Action_Caller.Feeds_Screen)
+        S.FarmFeeds_View_Option_Simple = False
+        Try
+            ScreenHelpers.Run(MainForm, "mnuBtnFeeds_Click", Nothing, EventArgs.Empty)
+            curScreen = "Farm Feeds"
+            Dim fp = Farm_Feeds_Screen.fpFeeds_Expanded
+            fp.ActiveSheet = fp.Sheets(0)
+            Dim Sh = fp.ActiveSheet
+            Dim Row = Enumerable.Range(0, Sh.RowCount).Single(Function(r) CStr(Sh.Rows(r).Tag) = ID)
+            Dim Col = Function(Tag As String) Enumerable.Range(0, Sh.ColumnCount).Single(Function(c) CStr(Sh.Columns(c).Tag) = Tag)
+            ' 18.13 % digested in 2 hours is a kd of about 10 %/hr, whatever the starch amount.
+            With_Modals(Sub() Type_In(fp, Row, Col("dStarch2 (%Starch)"), "18.13"))
+            Assert.Equal(10, FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).CHO_B1_kd, 1)
+            Assert.Equal(10, CSng(Sh.Cells(Row, Col("CHO-B1 kd (%/hr)")).Value), 1)
+        Finally
+            S.FarmFeeds_View_Option_Simple = True
+            Close_Screen(Farm_Feeds_Screen)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Farm_overview_hides_the_pregnancy_and_calving_rows_of_a_growing_group()
         New_Farm("Steer Farm")
         Assert.Equal("OK", Action__Create_Location("Pen"))

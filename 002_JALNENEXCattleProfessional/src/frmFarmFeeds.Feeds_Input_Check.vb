@@ -575,11 +575,11 @@ Partial Public Class frmFarmFeeds
                 Next
 
                 ' This is the inverse of the dStarch formula: kd = −ln(1 − d/100) / 2 × 100, so
-                ' 18.13 gives a kd of about 10. A value of 100 or more, or a starch amount of 0,
-                ' leaves no finite logarithm.
-                Dim kd As Single = (Math.Log(Starch_Amt) - Math.Log((100 - NewValue) / 100 * Starch_Amt)) / 2 * 100
+                ' 18.13 gives a kd of about 10. The starch amount cancels out, so a feed without
+                ' starch gets a finite kd too; only a value of 100 or more leaves no finite logarithm.
+                Dim kd As Single = -Math.Log((100 - NewValue) / 100) / 2 * 100
 
-                Dim D_Starch7 As Single = 100 - ((Math.Exp(Math.Log(Starch_Amt) - kd / 100 * 7) / Starch_Amt * 100))
+                Dim D_Starch7 As Single = 100 - ((Math.Exp(-kd / 100 * 7) * 100))
                 For i As Integer = 0 To fpFeeds_Expanded.Sheets(0).ColumnCount - 1
                     If fpFeeds_Expanded.Sheets(0).Columns(i).Tag = "CHO-B1 kd (%/hr)" Then
                         fpFeeds_Expanded.Sheets(0).Cells(row, i).Value = kd
@@ -607,9 +607,9 @@ Partial Public Class frmFarmFeeds
                 Next
 
                 ' Same inverse as for dStarch2 but over 7 hours, so 50.34 gives a kd of about 10.
-                Dim kd As Single = (Math.Log(Starch_Amt) - Math.Log((100 - NewValue) / 100 * Starch_Amt)) / 7 * 100
+                Dim kd As Single = -Math.Log((100 - NewValue) / 100) / 7 * 100
 
-                Dim D_Starch2 As Single = 100 - ((Math.Exp(Math.Log(Starch_Amt) - kd / 100 * 2) / Starch_Amt * 100))
+                Dim D_Starch2 As Single = 100 - ((Math.Exp(-kd / 100 * 2) * 100))
                 For i As Integer = 0 To fpFeeds_Expanded.Sheets(0).ColumnCount - 1
                     If fpFeeds_Expanded.Sheets(0).Columns(i).Tag = "CHO-B1 kd (%/hr)" Then
                         fpFeeds_Expanded.Sheets(0).Cells(row, i).Value = kd
