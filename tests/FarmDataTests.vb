@@ -470,7 +470,7 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
-    Public Sub Farm_feeds_grid_turns_a_typed_dStarch2_into_the_starch_rate_for_a_feed_without_starch()
+    Public Sub A_dStarch_typed_on_the_farm_feeds_grid_or_its_edit_dialog_sets_the_starch_rate_of_a_feed_without_starch()
         ProgramStart.Start()
         Build_Farm("No Starch", {12, 6, 2})
         Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
@@ -489,6 +489,16 @@ Public Class FarmDataTests
             With_Modals(Sub() Type_In(fp, Row, Col("dStarch2 (%Starch)"), "18.13"))
             Assert.Equal(10, FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).CHO_B1_kd, 1)
             Assert.Equal(10, CSng(Sh.Cells(Row, Col("CHO-B1 kd (%/hr)")).Value), 1)
+            ' The same edit in the feed's Edit dialog: 75.34 % in 7 hours is a kd of about 20 %/hr.
+            With_Modals(Sub() ScreenHelpers.Run(Farm_Feeds_Screen, "fpFeeds_Expanded_ButtonClicked", fp, Cell_Event(Row, 1)),
+                        Function(G)
+                            If Not TypeOf G Is frmEditFeed Then Return False
+                            Dim E = CType(G, frmEditFeed), ES = E.fpFeed.Sheets(0)
+                            Type_In(E.fpFeed, Enumerable.Range(0, ES.RowCount).First(Function(r) CStr(ES.Rows(r).Tag) = "dStarch7"), 2, "75.34")
+                            E.btnOK.PerformClick()
+                            Return True
+                        End Function)
+            Assert.Equal(20, FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).CHO_B1_kd, 1)
         Finally
             S.FarmFeeds_View_Option_Simple = True
             Close_Screen(Farm_Feeds_Screen)

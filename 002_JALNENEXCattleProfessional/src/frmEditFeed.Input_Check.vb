@@ -481,10 +481,10 @@ Partial Public Class frmEditFeed
 				'-kd_2hr = [	ln((	100-dStarch2	)/100	)	+	ln(starch) - ln(starch)	]	/	2	*	100
 				'-kd_2hr = [	ln((	100-dStarch2	)/100	)	]	/	2	*	100
 				'-kd_2hr = 	ln((	100-dStarch2	)/100	)	/	2	*	100
-				Dim kd_2hr As Single = (Math.Log(Starch) - Math.Log((100 - NewValue) / 100 * Starch)) / 2 * 100
+				Dim kd_2hr As Single = -Math.Log((100 - NewValue) / 100) / 2 * 100
 				' kd comes from inverting the same curve; a dStarch2 of 100 takes the log of zero,
 				' which gives an infinite kd that then flows into dStarch7.
-				Dim dStarch7 As Single = 100 - Math.Exp(Math.Log(Starch) - kd_2hr / 100 * 7) / Starch * 100
+				Dim dStarch7 As Single = 100 - Math.Exp(-kd_2hr / 100 * 7) * 100
 				With fpFeed.ActiveSheet
 					For i = 0 To .Rows.Count - 1
 						If CStr(.Rows(i).Tag) = "CHO-B1 kd (%/hr)" Then
@@ -520,9 +520,9 @@ Partial Public Class frmEditFeed
 				'-kd_2hr = [	ln((	100-dStarch7	)/100	)	+	ln(starch) - ln(starch)	]	/	7	*	100
 				'-kd_2hr = [	ln((	100-dStarch7	)/100	)	]	/	7	*	100
 				'-kd_2hr = 	ln((	100-dStarch7	)/100	)	/	7	*	100
-				Dim kd_2hr As Single = (Math.Log(Starch) - Math.Log((100 - NewValue) / 100 * Starch)) / 7 * 100
+				Dim kd_2hr As Single = -Math.Log((100 - NewValue) / 100) / 7 * 100
 				' Same inversion over 7 hours; a dStarch7 of 100 gives an infinite kd.
-				Dim dStarch2 As Single = 100 - Math.Exp(Math.Log(Starch) - kd_2hr / 100 * 2) / Starch * 100
+				Dim dStarch2 As Single = 100 - Math.Exp(-kd_2hr / 100 * 2) * 100
 				With fpFeed.ActiveSheet
 					For i = 0 To .Rows.Count - 1
 						If CStr(.Rows(i).Tag) = "CHO-B1 kd (%/hr)" Then
