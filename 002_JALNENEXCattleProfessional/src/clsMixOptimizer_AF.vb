@@ -930,10 +930,10 @@ Public Class clsMixOptimizer_AF
                 Case "Enzymes" : retValue = (CmpFd.Enzymes / 100) * (OptFd_WorkingDM / 100)
                 Case "Toxin_Binders" : retValue = (CmpFd.Toxin_Binders / 100) * (OptFd_WorkingDM / 100)
                 Case "Flavor" : retValue = (CmpFd.Flavor / 100) * (OptFd_WorkingDM / 100)
-                ' For a composite each mineral value is divided by 100 before weighting. Example:
-                ' Na 0.2 contributes 435 * 0.2 / 100 = 0.87 before the DM factor.
-                Case "DCAD1" : retValue = ((435 * CmpFd.Na / 100) + (256 * CmpFd.K / 100) - ((282 * CmpFd.Cl / 100) + (624 * CmpFd.S / 100))) * (OptFd_WorkingDM / 100)
-                Case "DCAD2" : retValue = ((75.0 * CmpFd.Ca / 100) + (123.45 * CmpFd.Mg / 100) + (435 * CmpFd.Na / 100) + (256 * CmpFd.K / 100) - ((282 * CmpFd.Cl / 100) + (374.4 * CmpFd.S / 100) + (484.0 * CmpFd.P / 100))) * (OptFd_WorkingDM / 100)
+                ' For a composite, as for a feed, each mineral value enters the weights directly.
+                ' Example: Na 0.2 contributes 435 * 0.2 = 87 before the DM factor.
+                Case "DCAD1" : retValue = ((435 * CmpFd.Na) + (256 * CmpFd.K) - ((282 * CmpFd.Cl) + (624 * CmpFd.S))) * (OptFd_WorkingDM / 100)
+                Case "DCAD2" : retValue = ((75.0 * CmpFd.Ca) + (123.45 * CmpFd.Mg) + (435 * CmpFd.Na) + (256 * CmpFd.K) - ((282 * CmpFd.Cl) + (374.4 * CmpFd.S) + (484.0 * CmpFd.P))) * (OptFd_WorkingDM / 100)
                 Case "Inputted_DCAD1" : retValue = (CmpFd.Inputted_DCAD1 / 100) * (OptFd_WorkingDM / 100)
                 Case "Inputted_DCAD2" : retValue = (CmpFd.Inputted_DCAD2 / 100) * (OptFd_WorkingDM / 100)
                 Case "Ca_Added" : retValue = (CmpFd.Ca_Added / 100) * (OptFd_WorkingDM / 100)
