@@ -515,10 +515,11 @@ Public Class RecipeOptimizerTests
         Assert.EndsWith("CP", AFOpt.Result)
 
         ' A mix taken as a feed counts like a single feed: Ash per kg as fed, NDIP_DM per kg DM,
-        ' and its DCAD (meq/kg DM) as it is, per kg as fed.
+        ' and its DCAD (meq/kg DM) as it is, per kg as fed or per kg DM.
         Assert.Equal(Mix.Ash / 100 * Mix.DM / 100, AFOpt.Get_Mix_Nutrient_Coefficient(Mix, "Ash", Mix), 5)
         Assert.Equal(Mix.NDIP_DM / 100, DMOpt.Get_Mix_Nutrient_Coefficient(Mix, "NDIP_DM", Mix), 5)
         Assert.Equal(Mix.DCAD1 * Mix.DM / 100, AFOpt.Get_Mix_Nutrient_Coefficient(Mix, "DCAD1", Mix), 1)
+        Assert.Equal(Mix.DCAD2, DMOpt.Get_Mix_Nutrient_Coefficient(Mix, "DCAD2", Mix), 1)
     End Sub
 
     <Fact>

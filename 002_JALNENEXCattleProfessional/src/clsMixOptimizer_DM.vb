@@ -990,8 +990,7 @@ Public Class clsMixOptimizer_DM
 					Get_Mix_Nutrient_Coefficient = (CType(OptFd, clsFeed).Flavor) / 100
 
 				Case "DCAD1"
-					' For a single feed the mineral values are used as they are. The composite
-					' branch divides each one by 100 before weighting.
+					' For a single feed the mineral values are used as they are, as for a composite.
 					Get_Mix_Nutrient_Coefficient = 435 * CType(OptFd, clsFeed).Na + 256 * CType(OptFd, clsFeed).K - _
 					(282 * CType(OptFd, clsFeed).Cl + 624 * CType(OptFd, clsFeed).S)
 				Case "DCAD2"
@@ -1345,13 +1344,13 @@ Public Class clsMixOptimizer_DM
 				Case "Flavor"
 					Get_Mix_Nutrient_Coefficient = (CType(OptFd, clsComposite).Flavor) / 100
 				Case "DCAD1"
-					' Each mineral value is divided by 100 before its DCAD weight is applied.
-					Get_Mix_Nutrient_Coefficient = 435 * CType(OptFd, clsComposite).Na / 100 + 256 * CType(OptFd, clsComposite).K / 100 - _
-					(282 * CType(OptFd, clsComposite).Cl / 100 + 624 * CType(OptFd, clsComposite).S / 100)
+					' Each mineral value (% of DM) takes its DCAD weight as it is, as for a single feed.
+					Get_Mix_Nutrient_Coefficient = 435 * CType(OptFd, clsComposite).Na + 256 * CType(OptFd, clsComposite).K - _
+					(282 * CType(OptFd, clsComposite).Cl + 624 * CType(OptFd, clsComposite).S)
 				Case "DCAD2"
-					Get_Mix_Nutrient_Coefficient = 75.0 * CType(OptFd, clsComposite).Ca / 100 + 123.45 * CType(OptFd, clsComposite).Mg / 100 + _
-					 435 * CType(OptFd, clsComposite).Na / 100 + 256 * CType(OptFd, clsComposite).K / 100 - _
-					(282 * CType(OptFd, clsComposite).Cl / 100 + 374.4 * CType(OptFd, clsComposite).S / 100 + 484.0 * CType(OptFd, clsComposite).P / 100)
+					Get_Mix_Nutrient_Coefficient = 75.0 * CType(OptFd, clsComposite).Ca + 123.45 * CType(OptFd, clsComposite).Mg + _
+					 435 * CType(OptFd, clsComposite).Na + 256 * CType(OptFd, clsComposite).K - _
+					(282 * CType(OptFd, clsComposite).Cl + 374.4 * CType(OptFd, clsComposite).S + 484.0 * CType(OptFd, clsComposite).P)
 				Case "Inputted_DCAD1"
 					Get_Mix_Nutrient_Coefficient = (CType(OptFd, clsComposite).Inputted_DCAD1) / 100
 				Case "Inputted_DCAD2"
