@@ -208,13 +208,13 @@ Partial Public Class frmFeedPricingAnalysis
             Me.FPACattleName = My.Settings.frmFeedPricingSelectedCattleName
 
             ' Under VB string comparison a Nothing setting equals "". A missing location or cattle
-            ' name is therefore resolved from the saved recipe.
+            ' name is therefore resolved from the saved recipe, or as if none were saved when no
+            ' group is fed it.
             If Me.FPALocationName = "" OrElse Me.FPACattleName = "" Then
-                If Me.FPARecipeName <> "" Then
+                If Me.FPARecipeName <> "" AndAlso mod_Main.Farm.Recipe_In_Use(Me.FPARecipeName) Then
                     'Using Mods! Farm Code
                     mod_Main.Farm.Get_Locations_Cattle_for_Recipe(Me.FPARecipeName, LocationNames, CattleNames)
-                    ' Takes the first location and group that feed this recipe. If no group feeds
-                    ' it, Item(0) throws.
+                    ' Takes the first location and group that feed this recipe.
                     Me.FPALocationName = LocationNames.Item(0)
                     Me.FPACattleName = CattleNames.Item(0)
 
