@@ -223,9 +223,9 @@ Partial Public Class frmFeedPricingAnalysis
                     My.Settings.frmFeedPricingSelectedLocationName = Me.FPALocationName
                     My.Settings.frmFeedPricingSelectedCattleName = Me.FPACattleName
                 Else
-                    ' With no recipe saved and none on the farm, only a message is shown.
-                    ' Construction still continues.
-                    If IsNothing(mod_Main.Farm.Recipes) OrElse mod_Main.Farm.Recipes.Count <= 0 Then
+                    ' With no usable recipe saved and none on the farm fed to a group, only a message
+                    ' is shown. Construction still continues.
+                    If IsNothing(mod_Main.Farm.Recipes) OrElse Not mod_Main.Farm.Recipes.Any(AddressOf mod_Main.Farm.Recipe_In_Use) Then
                         ErrMsg = RM.GetString("No Cattle object provided nor found, so the Feed Pricing Analysis screen cannot be opened.") _
                                     & vbCrLf & vbCrLf _
                                     & RM.GetString("Please try again.")
@@ -237,8 +237,9 @@ Partial Public Class frmFeedPricingAnalysis
                                 DialogTitle)
 
                     Else
-                        ' Falls back to the farm's first recipe when no recipe name was saved.
-                        Me.FPARecipeName = mod_Main.Farm.Recipes.First
+                        ' Falls back to the farm's first recipe fed to a group when no usable recipe
+                        ' name was saved.
+                        Me.FPARecipeName = mod_Main.Farm.Recipes.First(AddressOf mod_Main.Farm.Recipe_In_Use)
                         'Using Mods! Farm Code
                         mod_Main.Farm.Get_Locations_Cattle_for_Recipe(Me.FPARecipeName, LocationNames, CattleNames)
                         Me.FPALocationName = LocationNames.Item(0)
