@@ -490,14 +490,20 @@ Public Class FarmDataTests
             Assert.Equal(10, FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).CHO_B1_kd, 1)
             Assert.Equal(10, CSng(Sh.Cells(Row, Col("CHO-B1 kd (%/hr)")).Value), 1)
             ' The same edit in the feed's Edit dialog: 75.34 % in 7 hours is a kd of about 20 %/hr.
+            ' A kd of 10 typed there first shows 50.34 % in 7 hours.
+            Dim Shown_dStarch7 As Single
             With_Modals(Sub() ScreenHelpers.Run(Farm_Feeds_Screen, "fpFeeds_Expanded_ButtonClicked", fp, Cell_Event(Row, 1)),
                         Function(G)
                             If Not TypeOf G Is frmEditFeed Then Return False
                             Dim E = CType(G, frmEditFeed), ES = E.fpFeed.Sheets(0)
-                            Type_In(E.fpFeed, Enumerable.Range(0, ES.RowCount).First(Function(r) CStr(ES.Rows(r).Tag) = "dStarch7"), 2, "75.34")
+                            Dim R = Function(Tag As String) Enumerable.Range(0, ES.RowCount).First(Function(k) CStr(ES.Rows(k).Tag) = Tag)
+                            Type_In(E.fpFeed, R("CHO-B1 kd (%/hr)"), 2, "10")
+                            Shown_dStarch7 = CSng(ES.Cells(R("dStarch7"), 2).Value)
+                            Type_In(E.fpFeed, R("dStarch7"), 2, "75.34")
                             E.btnOK.PerformClick()
                             Return True
                         End Function)
+            Assert.Equal(50.34, Shown_dStarch7, 1)
             Assert.Equal(20, FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).CHO_B1_kd, 1)
         Finally
             S.FarmFeeds_View_Option_Simple = True

@@ -444,10 +444,9 @@ Partial Public Class frmEditFeed
 					Next i
 				End With
 				' Starch cancels out, so this is 100 * (1 - exp(-kd/100 * t)); a kd of 10 gives
-				' dStarch2 of about 18.1 and dStarch7 of about 50.3. A Starch of 0 makes Math.Log
-				' return negative infinity, and both results become NaN.
-				Dim dStarch2 As Single = 100 - Math.Exp(Math.Log(Starch) - kd_2hr / 100 * 2) / Starch * 100
-				Dim dStarch7 As Single = 100 - Math.Exp(Math.Log(Starch) - kd_2hr / 100 * 7) / Starch * 100
+				' dStarch2 of about 18.1 and dStarch7 of about 50.3, for a feed without starch too.
+				Dim dStarch2 As Single = 100 - Math.Exp(-kd_2hr / 100 * 2) * 100
+				Dim dStarch7 As Single = 100 - Math.Exp(-kd_2hr / 100 * 7) * 100
 				With fpFeed.ActiveSheet
 					For i = 0 To .Rows.Count - 1
 						If CStr(.Rows(i).Tag) = "dStarch2" Then
