@@ -442,49 +442,31 @@ Public Class FarmDataTests
     End Sub
 
     <Fact>
-    Public Sub Farm_feeds_grid_keeps_the_stored_optimizer_minimum_when_a_typed_one_is_refused()
+    Public Sub Farm_feeds_grid_keeps_a_refused_optimizer_minimum_and_turns_a_dStarch_typed_for_a_feed_without_starch_into_its_rate()
         ProgramStart.Start()
         Build_Farm("Min Above Max", {12, 6, 2})
         Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
-        Dim ID = Farm.FeedIDs(0)
+        Dim ID = Farm.FeedIDs(0), Fd = Farm(ID)
         Dim Stored = Function() FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).LDC_Opt_Min
         Dim Before = Stored()
+        Action__Edit_Feed("Farm", Fd.Name, Fd.Source, Fd.SourceID, Fd.Mill_ID, "Starch (%DM)", FarmDB_Get_Singleton_Feed(Fd, Nothing).Starch, 0, Action_Caller.Feeds_Screen)
         S.FarmFeeds_View_Option_Simple = False
         Try
             ScreenHelpers.Run(MainForm, "mnuBtnFeeds_Click", Nothing, EventArgs.Empty)
             curScreen = "Farm Feeds"
             Dim fp = Farm_Feeds_Screen.fpFeeds_Expanded, Sh = fp.ActiveSheet
             Dim Row = Enumerable.Range(0, Sh.RowCount).Single(Function(r) CStr(Sh.Rows(r).Tag) = ID)
+            Dim Col = Function(Tag As String) Enumerable.Range(0, Sh.ColumnCount).Single(Function(c) CStr(Sh.Columns(c).Tag) = Tag)
             fp.ActiveSheet = fp.Sheets.Cast(Of FarPoint.Win.Spread.SheetView).Single(Function(x) x.SheetName = "Opt. Defaults")
             Sh = fp.ActiveSheet
-            Dim Col = Enumerable.Range(0, Sh.ColumnCount).Single(Function(c) CStr(Sh.Columns(c).Tag) = "LDC Opt. Min (kg)")
+            Dim MinCol = Col("LDC Opt. Min (kg)")
             ' A minimum typed above the maximum beside it is refused, and the grid shows the old one.
-            Dim Seen = With_Modals(Sub() Type_In(fp, Row, Col, CStr(CSng(Sh.Cells(Row, Col + 1).Value) + 5)))
+            Dim Seen = With_Modals(Sub() Type_In(fp, Row, MinCol, CStr(CSng(Sh.Cells(Row, MinCol + 1).Value) + 5)))
             Assert.Equal(1, Seen.Count)
-            Assert.Equal(Before, CSng(Sh.Cells(Row, Col).Value))
+            Assert.Equal(Before, CSng(Sh.Cells(Row, MinCol).Value))
             Assert.Equal(Before, Stored())
-        Finally
-            S.FarmFeeds_View_Option_Simple = True
-            Close_Screen(Farm_Feeds_Screen)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub A_dStarch_typed_on_the_farm_feeds_grid_or_its_edit_dialog_sets_the_starch_rate_of_a_feed_without_starch()
-        ProgramStart.Start()
-        Build_Farm("No Starch", {12, 6, 2})
-        Dim S = JALNENEX.Cattle.Professional.My.MySettings.Default
-        Dim ID = Farm.FeedIDs(0), Fd = Farm(ID)
-        Action__Edit_Feed("Farm", Fd.Name, Fd.Source, Fd.SourceID, Fd.Mill_ID, "Starch (%DM)", FarmDB_Get_Singleton_Feed(Fd, Nothing).Starch, 0, Action_Caller.Feeds_Screen)
-        S.FarmFeeds_View_Option_Simple = False
-        Try
-            ScreenHelpers.Run(MainForm, "mnuBtnFeeds_Click", Nothing, EventArgs.Empty)
-            curScreen = "Farm Feeds"
-            Dim fp = Farm_Feeds_Screen.fpFeeds_Expanded
             fp.ActiveSheet = fp.Sheets(0)
-            Dim Sh = fp.ActiveSheet
-            Dim Row = Enumerable.Range(0, Sh.RowCount).Single(Function(r) CStr(Sh.Rows(r).Tag) = ID)
-            Dim Col = Function(Tag As String) Enumerable.Range(0, Sh.ColumnCount).Single(Function(c) CStr(Sh.Columns(c).Tag) = Tag)
+            Sh = fp.ActiveSheet
             ' 18.13 % digested in 2 hours is a kd of about 10 %/hr, whatever the starch amount.
             With_Modals(Sub() Type_In(fp, Row, Col("dStarch2 (%Starch)"), "18.13"))
             Assert.Equal(10, FarmDB_Get_Singleton_Feed(Farm(ID), Nothing).CHO_B1_kd, 1)
