@@ -39,6 +39,16 @@ Public Class RecipeOptimizerTests
         Next
     End Sub
 
+    ''' <summary>Ticks or unticks an output's in-optimizer box (column 7) on the Ration Outputs tab, through the grid's click handler.</summary>
+    Private Sub Click_In_Optimizer(Screen As frmRecipes, Output As String, Ticked As Boolean)
+        Dim S = Screen.fpOutputs.Sheets(0)
+        Screen.fpOutputs.ActiveSheet = S
+        Dim Row = Enumerable.Range(0, S.RowCount).First(Function(i) Get_Ration_Output_Variable(S.Rows(i).Label) = Output)
+        S.SetActiveCell(Row, 7)
+        S.Cells(Row, 7).Value = Ticked
+        Run(Screen, "fpOutputs_ButtonClicked", Screen.fpOutputs, Cell_Event(Row, 7))
+    End Sub
+
     <Fact>
     Public Sub Ration_totals_follow_the_DM_amounts_entered_on_the_recipe_screen()
         Dim IDs As List(Of String) = Nothing
@@ -206,12 +216,7 @@ Public Class RecipeOptimizerTests
                 ROs.Add(RO)
             Next
             Assert.Equal("OK", Action__Edit_Ration_Outputs("Barn", "Cows", Screen.workingC.RecipeOutputs, ROs))
-            Dim S = Screen.fpOutputs.Sheets(0)
-            Screen.fpOutputs.ActiveSheet = S
-            Dim Row = Enumerable.Range(0, S.RowCount).First(Function(i) Get_Ration_Output_Variable(S.Rows(i).Label) = "LYS:MET")
-            S.SetActiveCell(Row, 7)
-            S.Cells(Row, 7).Value = True
-            Run(Screen, "fpOutputs_ButtonClicked", Screen.fpOutputs, Cell_Event(Row, 7))
+            Click_In_Optimizer(Screen, "LYS:MET", True)
             Dim Saved As New clsCattle(FarmDB_Get_Cattle("Barn", "Cows"), "N/A", True)
             For Each O In {"LYS:MET", "MET (%MP)", "LYS (%MP)"}
                 Assert.True(Saved.RecipeOutputs(O).InOpt, O)
@@ -384,12 +389,7 @@ Public Class RecipeOptimizerTests
             Assert.Equal(42, Point.Min, 2)
             Assert.Equal(46, Point.Max, 2)
             ' DMI's in-optimizer box unticked on the Ration Outputs tab: as fed from the predicted intake.
-            Dim S = Screen.fpOutputs.Sheets(0)
-            Screen.fpOutputs.ActiveSheet = S
-            Dim Row = Enumerable.Range(0, S.RowCount).First(Function(i) Get_Ration_Output_Variable(S.Rows(i).Label) = "DMI")
-            S.SetActiveCell(Row, 7)
-            S.Cells(Row, 7).Value = False
-            Run(Screen, "fpOutputs_ButtonClicked", Screen.fpOutputs, Cell_Event(Row, 7))
+            Click_In_Optimizer(Screen, "DMI", False)
             Dim C As New clsCattle(Screen.workingC, "N/A", True)
             Initialize_Nutrient_Constraint_Values(C, NCs)
             DM = NCs.Single(Function(x) x.Name = "DM (%)")
